@@ -1,0 +1,4 @@
+Partial Public Class QFN
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,57 @@
+Partial Class WizPref
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ButtonWizBrowseDir As System.Windows.Forms.Button
+    Friend WithEvents FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents ToolBar1 As System.Windows.Forms.ToolBar
+    Friend WithEvents ToolBarButtonClose As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButtonSave As System.Windows.Forms.ToolBarButton
+    Friend WithEvents CheckBoxWizCloseAfterSave As System.Windows.Forms.CheckBox
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents TextBoxLibName As System.Windows.Forms.TextBox
+    Friend WithEvents TextBoxLibDir As System.Windows.Forms.TextBox
+    Friend WithEvents TextBoxCADFile As System.Windows.Forms.TextBox
+    Friend WithEvents ButtonCADFileBrowse As System.Windows.Forms.Button
+    Friend WithEvents LabelUserProfile As System.Windows.Forms.Label
+    Friend WithEvents CheckBoxWizEmail As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBoxFileAttrib As System.Windows.Forms.GroupBox
+    Friend WithEvents LabelCADFile As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents GroupBoxOutputOptions As System.Windows.Forms.GroupBox
+    Friend WithEvents PanelPadsAscii As System.Windows.Forms.Panel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents PanelPADS As System.Windows.Forms.Panel
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents PanelAllegro As System.Windows.Forms.Panel
+    Friend WithEvents LabelAllegrVer As System.Windows.Forms.Label
+    Friend WithEvents RadioButtonPadsV3 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonPadsV35 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonPadsV5 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonPadsV4 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonPadsManual As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonAllV140 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonAllV141 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonAllV142 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonAllV150 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonAllV152 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonAllV151 As System.Windows.Forms.RadioButton
+    Friend WithEvents CheckBoxPadsCreatePart As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBoxPadsCreateDecal As System.Windows.Forms.CheckBox
+    Friend WithEvents RadioButtonPadsAutoGen As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBoxWizard As System.Windows.Forms.GroupBox
+    Friend WithEvents RadioButtonProtel As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonPantheon As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonCADSTAR As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonOrCAD As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonPCAD As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonPulsonix As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonBoardStation As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonAllegro As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonPADS As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonPadsAscii As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonExpedition As System.Windows.Forms.RadioButton
+    Friend WithEvents ColumnHeaderAttribute As System.Windows.Forms.ColumnHeader
+End Class
