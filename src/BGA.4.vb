@@ -4,6 +4,7 @@ Imports System.Drawing.Printing
 Imports VB = Microsoft.VisualBasic
 Imports System.IO
 Imports System.Math
+Imports ELMEDEX.Wiz1_IO
 Partial Public Class BGA
 	Inherits System.Windows.Forms.Form
 
@@ -498,7 +499,7 @@ LocalError:
 
 	End Sub
 
-	Private Sub TabControl1_SelectedIndexClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub TabControl1_SelectedIndexClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl1.Click
 		If TabControl1.SelectedTab Is TabPageComp Then
 			RadioButtonCompTop.Checked = True
 		Else
@@ -507,7 +508,7 @@ LocalError:
 	End Sub
 
 
-	Private Sub ButtonBGADemo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub ButtonBGADemo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDemo.Click
 		SetUpForView()
 		Call Demo()
 	End Sub
@@ -550,7 +551,7 @@ LocalError:
 
 	End Sub
 
-	Private Sub TextBoxBall_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub TextBoxBall_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxBall.TextChanged
 		Call GetProcess()
 		Call ComponentChanged()
 	End Sub
@@ -573,7 +574,7 @@ LocalError:
 		End If
 	End Sub
 
-	Private Sub TextBoxRows_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub TextBoxRows_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxRows.TextChanged
 		Dim RowCounter As Integer
 		Dim Temp As String
 		Dim tempstr As String
@@ -664,7 +665,7 @@ LocalError:
 		Call ComponentChanged()
 	End Sub
 
-	Private Sub TextBoxColumns_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub TextBoxColumns_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxColumns.TextChanged
 		Try
 			ColumnCount = CInt(TextBoxColumns.Text)
 
@@ -735,23 +736,23 @@ LocalError:
 		Call ComponentChanged()
 	End Sub
 
-	Private Sub RadioButtonAddRange_CheckedChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
+	Private Sub RadioButtonAddRange_CheckedChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles RadioButtonAddRange.CheckedChanged
 		Call PinsChanged()
 	End Sub
 
-	Private Sub RadioButtonRemoveRange_CheckedChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
+	Private Sub RadioButtonRemoveRange_CheckedChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles RadioButtonRemoveRange.CheckedChanged
 		Call PinsChanged()
 	End Sub
 
-	Private Sub RadioButtonAddPin_CheckedChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
+	Private Sub RadioButtonAddPin_CheckedChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles RadioButtonAddPin.CheckedChanged
 		Call PinsChanged()
 	End Sub
 
-	Private Sub RadioButtonRemovePin_CheckedChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
+	Private Sub RadioButtonRemovePin_CheckedChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles RadioButtonRemovePin.CheckedChanged
 		Call PinsChanged()
 	End Sub
 
-	Private Sub TextBoxFromRowColumn_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub TextBoxFromRowColumn_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxFromRowColumn.TextChanged
 		If TextBoxFromRowColumn.Text <> "" Then
 			TextBoxTotalBalls.Visible = False
 			txtPinsTotal.Visible = True
@@ -763,7 +764,7 @@ LocalError:
 
 	End Sub
 
-	Private Sub TextBoxToRowColumn_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub TextBoxToRowColumn_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxToRowColumn.TextChanged
 		If TextBoxToRowColumn.Text <> "" Then
 			TextBoxTotalBalls.Visible = False
 			txtPinsTotal.Visible = True
@@ -797,7 +798,7 @@ LocalError:
 		Call OK()
 	End Sub
 
-	Private Sub CheckBoxFid_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub CheckBoxFid_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxFid.CheckedChanged
 		Call ComponentChanged()
 	End Sub
 

@@ -19,7 +19,7 @@ Partial Public Class BGA
     Inherits System.Windows.Forms.Form
 
 #Region " Local/Library Search "
-    Private Sub ButtonBGASearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ButtonBGASearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSearch.Click
         ' With Enableload False, the list and library selection handlers return early while this
         ' method changes selections.
         Enableload = False
@@ -65,10 +65,10 @@ Partial Public Class BGA
         End If
         Enableload = True
     End Sub
-    Private Sub ComboBoxLibrary_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBoxLibrary_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxLibrary.Click
         FatalError = False
     End Sub
-    Private Sub ComboBoxLibrary_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBoxLibrary_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxLibrary.SelectedIndexChanged
         If Enableload = False Then Exit Sub
         ' Index 0 is not a library path. Choosing it empties the list, columns included, and
         ' forgets the part file.
@@ -114,7 +114,7 @@ Partial Public Class BGA
                           TextBoxHmax.Text
     End Sub
 
-    Private Sub ButtonlibList_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ButtonlibList_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonlibList.Click
         OpenFileDialog1.Filter = "Library Part List Files|*.plb|All Files|*.*"
         OpenFileDialog1.InitialDirectory = MainForm1.WizCADDir
         If OpenFileDialog1.ShowDialog = DialogResult.OK Then
@@ -141,15 +141,15 @@ Partial Public Class BGA
         End If
     End Sub
 
-    Private Sub ButtonCloseSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ButtonCloseSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCloseSearch.Click
         SetUpForView()
     End Sub
 
-    Private Sub ListView1_DblClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ListView1_DblClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.DoubleClick
         OK()
     End Sub
 
-    Public Sub ListView1_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Public Sub ListView1_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown
         If e.KeyCode = Keys.Enter Then
             OK()
         End If
@@ -158,7 +158,7 @@ Partial Public Class BGA
 #End Region
 
 #Region " Single and Multiple Part Selection "
-    Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.SelectedIndexChanged
 
         ToolBarButtonWeb.Enabled = False
         If Enableload = False Then Exit Sub
@@ -393,17 +393,17 @@ Partial Public Class BGA
 
         TextBoxCYExcess.Text = BGACalc.CYExcess.ToString("0.00")
     End Sub
-    Private Sub ListView1_ColumnClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs)
+    Private Sub ListView1_ColumnClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles ListView1.ColumnClick
         Dim c As Integer
         For c = 0 To ListView1.Columns.Count - 1
             If e.Column = c Then
                 ListViewColumn = c
                 If ListView1.Columns.Item(c).Text.ToUpper = "LAND PATTERN" Then
                     ListView1.ListViewItemSorter = New LandPatternSorter
-                    ListView1.Sorting = SortOrder.Ascending
+                    ListView1.Sorting = System.Windows.Forms.SortOrder.Ascending
                 Else
                     ListView1.ListViewItemSorter = New ListSorter
-                    ListView1.Sorting = SortOrder.Ascending
+                    ListView1.Sorting = System.Windows.Forms.SortOrder.Ascending
                 End If
             End If
         Next
@@ -677,7 +677,7 @@ Partial Public Class BGA
     Private Sub TextBoxMinGx_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxMinGx.TextChanged
         SettingChanged()
     End Sub
-    Private Sub CheckBoxHinName_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBoxHinName_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxHinName.CheckedChanged
         SettingChanged()
     End Sub
     Private Sub TextBoxCYExcess_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxCYExcess.TextChanged
@@ -784,7 +784,7 @@ Partial Public Class BGA
         End If
         Redraw()
     End Sub
-    Private Sub CheckBoxGridOn_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBoxGridOn_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxGridOn.CheckedChanged
         If CheckBoxGridOn.Checked = True Then
             txtGrid.Visible = True
             LabelGrid.Visible = True
@@ -798,7 +798,7 @@ Partial Public Class BGA
         If PlotEnabled Then DrawObject()
         PictureBoxViewer.Select()
     End Sub
-    Private Sub ButtonMsgboxSize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ButtonMsgboxSize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonMsgboxSize.Click
         ' ImageIndex 1 marks the narrow panel; each click toggles the width between 120 and 304
         ' pixels.
         If ButtonMsgboxSize.ImageIndex = 1 Then

@@ -63,9 +63,9 @@ Partial Public Class BGA
                 ' Percent is stored as a fraction, so 25 becomes 0.25. It goes in slot 2 for
                 ' collapsing balls and slot 3 otherwise.
                 If RadioButtonCBalls.Checked = True Then BGAProc(Process, 2) = CDbl(TextBoxBallPercent.Text) * 0.01 Else BGAProc(Process, 3) = CDbl(TextBoxBallPercent.Text) * 0.01
-                BGAProc(Process, 4) = CDbl(TextBoxXRnd.Text) : BGAProc(Process, 5) = CDbl(TextBoxCYExcess.Text)
-                BGAProc(Process, 6) = CDbl(TextBoxFabTol.Text) : BGAProc(Process, 7) = CDbl(TextBoxAsyTol.Text)
-                BGAProc(Process, 8) = CDbl(TextBoxMinGx.Text)
+                BGAProc(Process, 4) = CDbl(TextBoxXRnd.Text)
+                BGAProc(Process, 5) = CDbl(TextBoxFabTol.Text) : BGAProc(Process, 6) = CDbl(TextBoxAsyTol.Text)
+                BGAProc(Process, 7) = CDbl(TextBoxMinGx.Text)
             End If
             txtMMC.Text = BGACalc.MMC.ToString("0.00") : txtLMC.Text = BGACalc.LMC.ToString("0.00")
             txtPeriphery.Text = BGACalc.Periphery.ToString("0.00")

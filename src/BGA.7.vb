@@ -13,6 +13,8 @@ Partial Public Class BGA
     'global variables
 #Region "Global Variable Declarations"
     Dim TotalBalls As Integer
+    Dim BodyW, BodyH, BodyZ, BodyW2, BodyH2, BodyZ2, BodyZ3, HalfCW, HalfCH, SilkW2, SilkH2 As Integer
+    Dim PinCountH, PinCountW, OriginBodyW, OriginBodyH As Integer
 
     Dim grSilk As Color
     Dim grDot As Color

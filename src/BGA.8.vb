@@ -92,8 +92,8 @@ Partial Public Class BGA
 
 
         ' Only V3 and V4 text library headers are accepted.
-        If buffer_metin.StartsWith("PCB Libraries V3 text Libfile") _
-            Or buffer_metin.StartsWith("PCB Libraries V4 text Libfile") Then
+        If buffer_metin.StartsWith("PrivaRio V3 text Libfile") _
+            Or buffer_metin.StartsWith("PrivaRio V4 text Libfile") Then
 
             buffer_metin = delta_akim.ReadLine()
 

@@ -131,6 +131,55 @@ Partial Public Class BGA
     Friend WithEvents ButtonOK As System.Windows.Forms.Button
     Friend WithEvents GroupBoxSettings As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBoxComponent As System.Windows.Forms.GroupBox
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents ButtonCloseSearch As System.Windows.Forms.Button
+    Friend WithEvents ButtonMsgboxSize As System.Windows.Forms.Button
+    Friend WithEvents ButtonSearch As System.Windows.Forms.Button
+    Friend WithEvents ButtonlibList As System.Windows.Forms.Button
+    Friend WithEvents CheckBoxFid As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBoxGridOn As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBoxLandPattern As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBoxVeiwer As System.Windows.Forms.GroupBox
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents ImageList2 As System.Windows.Forms.ImageList
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents LabelAdd As System.Windows.Forms.Label
+    Friend WithEvents LabelC1 As System.Windows.Forms.Label
+    Friend WithEvents LabelC2 As System.Windows.Forms.Label
+    Friend WithEvents LabelFromRowColumn As System.Windows.Forms.Label
+    Friend WithEvents LabelGrid As System.Windows.Forms.Label
+    Friend WithEvents LabelLibrary As System.Windows.Forms.Label
+    Friend WithEvents LabelPadX As System.Windows.Forms.Label
+    Friend WithEvents LabelPin As System.Windows.Forms.Label
+    Friend WithEvents LabelR1 As System.Windows.Forms.Label
+    Friend WithEvents LabelR2 As System.Windows.Forms.Label
+    Friend WithEvents LabelRange As System.Windows.Forms.Label
+    Friend WithEvents LabelRemove As System.Windows.Forms.Label
+    Friend WithEvents LabelToRowColumn As System.Windows.Forms.Label
+    Friend WithEvents LabelUnits As System.Windows.Forms.Label
+    Friend WithEvents LabelV1 As System.Windows.Forms.Label
+    Friend WithEvents LabelV2 As System.Windows.Forms.Label
+    Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents PanelComponent1 As System.Windows.Forms.Panel
+    Friend WithEvents PanelToRowColumn As System.Windows.Forms.Panel
+    Friend WithEvents PanelViewControl As System.Windows.Forms.Panel
+    Friend WithEvents PictureBoxPreview As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBoxWarn As System.Windows.Forms.PictureBox
+    Friend WithEvents RadioButtonAddPin As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonAddRange As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonRemovePin As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonRemoveRange As System.Windows.Forms.RadioButton
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPageComp As System.Windows.Forms.TabPage
+    Friend WithEvents TabPageLand As System.Windows.Forms.TabPage
+    Friend WithEvents TabPageSettings As System.Windows.Forms.TabPage
+    Friend WithEvents TextBoxMessage As System.Windows.Forms.TextBox
+    Friend WithEvents TextBoxWarnHeader As System.Windows.Forms.TextBox
+    Friend WithEvents ToolBarSeparator1 As System.Windows.Forms.ToolBarButton
 #End Region
 
 End Class

@@ -9,6 +9,23 @@ Partial Public Class BGA
     Private ZENVEREXComponent As String
     Private ZENVEREXProcess As String
     Private OldSearchStr As String
+    Private TitleType As String
+    Private txtWarning As String
+    Private SearchLandName As String
+    Private NewSearchStr As String
+    Private ListviewSelectedPart As String
+    Private strRowColumn As String
+    Private EnablePreview As Boolean
+    Private RowCount, ColumnCount, ArraySize, intRow, intCol As Integer
+    Private LandNameColumn As Integer
+    Private NumberofAttributes As Integer
+    Private BGArray() As String
+    Private RowNumber() As String
+    Private Attributes() As String
+    Private Values() As String
+    Private ColumnText() As String
+    Private LItem As ListViewItem
+    Private LItems As ListView.SelectedListViewItemCollection
 
     Friend WithEvents ButtonDemo As System.Windows.Forms.Button
     Friend WithEvents GroupBoxSearch As System.Windows.Forms.GroupBox

@@ -234,8 +234,8 @@ Public Class BGAPref
 
         Dim I As Integer
         For I = 1 To 13
-            If I > 2 Then
-                ' Fields 3 to 13 are scaled to mm, while fields 1 and 2 are kept as read. CInt
+            If I > 1 Then
+                ' Fields 2 to 13 are scaled to mm, while field 1 is kept as read. CInt
                 ' rounds to a whole number and throws on non-numeric text. The record needs at
                 ' least 13 fields after index 0, which holds the text before the equal sign.
                 valBGA(Count, I) = MainForm1.ConvFactor_u2mm * CInt(strArray(I))
@@ -265,6 +265,7 @@ Public Class BGAPref
         Else
             CheckBoxHinName.Checked = False
         End If
+        strEnvironment = MainForm1.GenVar(2)
     End Sub
 
     Sub SaveChanges()

@@ -2,10 +2,11 @@ Option Strict Off
 Option Explicit On
 Imports System.IO
 Imports System.Text
-Imports ModuleTwoPinCalc
-Imports ModuleMessages
-Imports ModuleUtility
-Imports ModuleWizard
+Imports ELMEDEX.ModuleTwoPinCalc.TwoPinCalc
+Imports ELMEDEX.ModuleMessages.Messages
+Imports ELMEDEX.ModuleUtility.Utilities
+Imports ELMEDEX.ModuleWizard.Wizard
+Imports ELMEDEX.Wiz1_IO
 
 Partial Public Class CAE
 	Inherits System.Windows.Forms.Form
@@ -173,7 +174,7 @@ PrintSetupExit:
 					LItems = ListView1.SelectedItems
 					MessageWizBatch()
 					dfltAssyTextH = 0
-					RaiseEvent OpenCAEWizardEvent()
+					RaiseEvent OpenCAEWizard()
 					Me.Activate()
 					' Nothing is created unless the wizard set SaveBatch.
 					If MainForm1.SaveBatch = False Then Exit Sub
@@ -314,7 +315,7 @@ PrintSetupExit:
 							If TargetSystem <> "" Then
 								NoAttributes = 1
 								UpdatePart()
-								NewCF.write(txtPartType)
+								NewCF.write(Wizard.txtPartType)
 							End If
 
 							If CADFilename <> "" Then
@@ -366,18 +367,18 @@ NormalReturn:
 					ProgressBar1.Visible = False
 					ToolBarButtonWizard.Enabled = True
 				Else 'Options calculator mainly
-					RaiseEvent OpenCAEWizardEvent()
+					RaiseEvent OpenCAEWizard()
 				End If
 
 			Case 3 'Web Expansion Notes
-				RaiseEvent CAEWebEvent()
+				RaiseEvent CAEWeb()
 				Exit Sub
 
 			Case 4
 				' Blank
 
 			Case 5 'Select Editing Library
-				RaiseEvent OpenCAEPrefEvent()
+				RaiseEvent OpenCAEPref()
 				SelectLibrary()
 				ParseProcess()
 				If FatalError Then Exit Sub

@@ -11,9 +11,6 @@ Partial Public Class CHPA
 
     '********************************************************************************************
 
-    Dim OriginBodyW, OriginBodyH, OriginLead1AH, OriginLead1BH, OriginLead1AW, OriginLead1BW,
-        OriginLeadnAH, OriginLeadnBH, OriginLeadnAW, OriginLeadnBW,
-        PinCountH, PinCountW As Integer
 
     '********************************************************************************************
     Public Sub DrawCompFandV()

@@ -4,14 +4,6 @@ Partial Public Class CHPA
     Inherits System.Windows.Forms.Form
 
     'Decalaration of variables used by more than one subroutine
-    Dim grComponentLine, grComponentTermB, grGoal, grText As Color, _
-        ComponentIsTop, GoalIsTop As Boolean, _
-        LeadSpanH, HalfLeadSpanH, LeadSpanW, HalfLeadSpanW, BodyZ, HalfLeadH, HalfLeadW, _
-        OriginBodyW, OriginBodyH, OriginLead1AH, OriginLead1AW, OriginLead1BW, _
-        OriginLeadnAH, OriginLeadnAW, OriginLeadnBW, PinCountH, PinCountW, _
-        TermT, TermW, TermT2, TermW2, PadY, CYVW, CYVH, HalfPadY, HalfCH, _
-        HalfTermW, HalfTermT, OriginW, OriginH, OriginCYVW, OriginCYVH, _
-        OriginPad1AW, OriginPad1AH, OriginPadnAW, OriginPad1BW As Integer
     'Declaration of Graphic Object Variables
 
     Sub DrawCompX()

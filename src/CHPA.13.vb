@@ -6,9 +6,6 @@ Partial Public Class CHPA
     'Setup and run
 
     'Courtyard Parameters
-    Dim TermT, TermW, TermW2, PadY, PadX, PadX2 As Integer,
-     CYVW, CYVH, SilkW, SilkH As Integer,
-     HalfPadY, HalfPadY2, HalfCH, HalfSilkW, HalfSilkH, HalfTermT, HalfTermW2 As Integer
 
 #End Region
 

@@ -10,9 +10,9 @@ Imports ELMEDEX.ModuleCHPACalc
 Imports ELMEDEX.ModuleCHPALand
 Imports ELMEDEX.ModuleConsts
 Imports ELMEDEX.ModuleFileOps
-Imports ELMEDEX.ModuleMessages
+Imports ELMEDEX.ModuleMessages.Messages
 Imports ELMEDEX.ModuleSettings
-Imports ELMEDEX.ModuleUtility
+Imports ELMEDEX.ModuleUtility.Utilities
 Partial Public Class CHPA
 	Inherits System.Windows.Forms.Form
 	
@@ -479,6 +479,7 @@ ProcessError:
         If Not EnableFirstDraw Then
             SetEnvironment()
             CheckEnvironment()
+            RaiseEvent CHPAChangeNameOption()
         End If
 		
         If EntryOK And CalculateEnabled Then

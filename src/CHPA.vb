@@ -234,6 +234,7 @@ Partial Public Class CHPA
 
     'Colors for view.
     Private grBackcolor As System.Drawing.Color
+    Private grComponentLine As System.Drawing.Color
     Private grComponentTermA As System.Drawing.Color
     Private grComponentTermB As System.Drawing.Color
     Private grSilk As System.Drawing.Color
@@ -252,6 +253,7 @@ Partial Public Class CHPA
     ''' size that comes out at exactly half a unit can round either way.
     ''' </summary>
     Private LeadSpanH, HalfLeadSpanH, LeadSpanW, HalfLeadSpanW, BodyZ, HalfBodyZ, BodyZ3, HalfLeadH, HalfLeadW As Integer
+    Private OriginBodyW As Integer
     Private OriginBodyH As Integer
     Private OriginLead1AH, OriginLead1BH, OriginLead1AW, OriginLead1BW As Integer
     Private OriginLeadnAH, OriginLeadnBH, OriginLeadnAW, OriginLeadnBW As Integer
@@ -262,6 +264,7 @@ Partial Public Class CHPA
     ''' </summary>
     Private drawPitch As Single
     Private PinCount As Integer
+    Private TermT As Integer
     Private TermW As Integer
     Private TermT2, TermW2 As Integer
     Private TermZ As Integer

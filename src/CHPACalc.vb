@@ -24,6 +24,7 @@ Module ModuleCHPACalc
         Public Shared PinsA As Integer
         Public Shared PinsB As Integer
         Public Shared PinsTotal As Integer
+        Public Shared pin1A As Integer = 1
 
         Public Shared L1min As Double, L1nom As Double, L1max As Double
         Public Shared L2min As Double, L2max As Double, L2nom As Double
@@ -859,8 +860,7 @@ Module ModuleCHPACalc
 
         ''' <summary>
         ''' Decrypts txtComponent in place and loads the part fields. Any failure, including a wrong
-        ''' field count or a first field other than "CHPA", sets FatalError; ExtractError is written
-        ''' only on success.
+        ''' field count or a first field other than "CHPA", sets ExtractError; a success clears it.
         ''' </summary>
         Public Shared Sub ExtractCHPAPart()
             Dim index As Integer = 0
@@ -938,7 +938,7 @@ Module ModuleCHPACalc
                 End While
                 ExtractError = False
             Catch ex As Exception
-                FatalError = True
+                ExtractError = True
             End Try
         End Sub
 
@@ -947,7 +947,7 @@ Module ModuleCHPACalc
 
             ' Fields past 13 are converted but ignored, and a short string leaves the later
             ' settings unchanged. On a conversion error the settings read so far stay set and
-            ' FatalError is raised.
+            ' ExtractError is raised.
             ExtractError = False
 
             Dim strParameters() As String
@@ -984,7 +984,7 @@ Module ModuleCHPACalc
             Exit Sub
 
 FatalErrorHandler:
-            FatalError = True
+            ExtractError = True
             On Error Resume Next
         End Sub
 

@@ -376,7 +376,7 @@ Public Class CHPAPref
 		' makes Pref_Closing cancel the close.
 		Saved = False
 		sw = CHPATypeIndex
-		If sw = 1 Then p = "CHP1=" Else p = "CHP2="
+		If sw = 1 Then p = "CHPA1=" Else p = "CHPA2="
 
 		Dim valCHPA1(CHPAProcessStart - 1) As Double
 

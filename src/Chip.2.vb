@@ -6,6 +6,10 @@ Imports ELMEDEX.ModuleMessages
 Imports ELMEDEX.ModuleWizard
 Imports ELMEDEX.ModuleTwoPinCalc
 Imports ELMEDEX.Wiz1_IO
+Imports ELMEDEX.ModuleUtility.Utilities
+Imports ELMEDEX.ModuleMessages.Messages
+Imports ELMEDEX.ModuleWizard.Wizard
+Imports ELMEDEX.ModuleTwoPinCalc.TwoPinCalc
 
 Partial Public Class Chip
   Inherits System.Windows.Forms.Form
@@ -190,7 +194,7 @@ PrintFailed:
             objFSO15 = CreateObject("scripting.filesystemobject")
             objFSOa = CreateObject("scripting.filesystemobject")
             ' Passing True overwrites an existing file of the same name.
-            PartTypeFile = objFSOa.createtextfile(PartFilename, True)
+            PartTypeFile = objFSOa.createtextfile(Wiz1_IO.PartFilename, True)
             DecalFileObj = objFSO15.createtextfile(DecalFilename, True)
             'Lets write the file headers
             DecalFileObj.write(Wizard.DecalFileHeader)
@@ -319,7 +323,7 @@ PrintFailed:
         If TargetSystem <> "" Then
           NoAttributes = 1
           UpdatePart()
-          PartTypeFile.write(txtPartType)
+          PartTypeFile.write(Wizard.txtPartType)
         End If
 
         ' Delete the last tab, add line feed.

@@ -1,8 +1,8 @@
 Imports System.Drawing.Printing
 Imports System.Windows.Forms
-Imports ModuleTwoPinCalc.TwoPinCalc
-Imports ModuleMessages.Messages
-Imports ModuleWizard.Wizard
+Imports ELMEDEX.ModuleTwoPinCalc.TwoPinCalc
+Imports ELMEDEX.ModuleMessages.Messages
+Imports ELMEDEX.ModuleWizard.Wizard
 Imports office = Microsoft.Office.Core
 Imports Microsoft.Win32
 Imports System.Math
@@ -383,7 +383,7 @@ Partial Public Class Chip
         T1max = TextBoxTmax.Text
         W1min = TextBoxWmin.Text
         W1max = TextBoxWmax.Text
-        Hmax = TextBoxHmax.Text
+        TwoPinCalc.Hmax = TextBoxHmax.Text
         If CheckBoxSettings.Checked Then
             UseMySettings = "T"
         Else

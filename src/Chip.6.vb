@@ -1,8 +1,8 @@
 Imports System.IO
 Imports System.Math
-Imports ModuleUtility.Utilities
-Imports ModuleMessages.Messages
-Imports ModuleTwoPinCalc.TwoPinCalc
+Imports ELMEDEX.ModuleUtility.Utilities
+Imports ELMEDEX.ModuleMessages.Messages
+Imports ELMEDEX.ModuleTwoPinCalc.TwoPinCalc
 
 Partial Public Class Chip
     Inherits System.Windows.Forms.Form

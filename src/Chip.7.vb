@@ -50,6 +50,28 @@ Partial Public Class Chip
     Dim ptrPrimaryForecolor As Color    'set in preferences
     Dim ptrSecondaryForecolor As Color  'set in preferences
 
+    Private components As System.ComponentModel.IContainer
+    Dim TitleType, TitleView, TitleCalc, TitleAudit As String
+    Dim txtMsg, txtPreview, txtWarning, usrNameSuffix As String
+    Dim ZENVEREXComponent, ZENVEREXProcess As String
+    Dim OldSearchStr, NewSearchStr, SearchLandName, ListviewSelectedPart, LandName As String
+    Dim CalculateEnabled, PlotEnabled, EnableFirstDraw, EnablePreview, EntryOK, InputFromLocalSearch As Boolean
+    Dim DrawR1, DrawR2, DrawDimple, Polarity, TrimHeel As Boolean
+    Dim Process As Integer
+    Dim CHPProcessStart As Integer
+    Dim LandNameColumn, NumberofAttributes As Integer
+    Dim ChipProc(,) As Double
+    Dim Attributes(), Values(), ColumnText() As String
+    Dim LItem As ListViewItem
+    Dim LItems As ListView.SelectedListViewItemCollection
+    Dim scrBackcolor, scrComponentLine, scrComponentTerminal, scrSilk, scrDot, scrGoal As Color
+    Dim scrAssembly, scrCourtyard, scrLand, scrText, scrGrid As Color
+    Dim CYW, CYH, PadW, PadH, PadC, PadW2, PadH2, HalfC, SilkW2, SilkH2 As Integer
+    Dim TermT, TermW2, TermZ, TermZ2, OriginBodyW, OriginTermW, OriginCYW, OriginCYH, EndWExtend As Integer
+
+    Public Event OpenCHPWizard As OpenCHPWizardEventHandler
+    Public Event CHPWeb As CHPWebEventHandler
+
     Public Delegate Sub CHPParseFailEventHandler()
     Public Delegate Sub CHPWebEventHandler()
     Public Delegate Sub OpenCHPPrefEventHandler()

@@ -380,7 +380,7 @@ Public Class EditPart
         ElseIf ListView1.Items(ListIndex).Text.ToUpper = ".PROCESS" Then
             required = True
             attribname = ".Process"
-        ElseIf ListView1.Items(ListIndex).Text.ToUpper = ".ON-LINE-LINK" Then
+        ElseIf ListView1.Items(ListIndex).Text.ToUpper = "ON-LINE-LINK" Then
             required = True
             attribname = "On-Line-Link"
         End If

@@ -6,7 +6,7 @@ Partial Public Class LCC
         If Not CalculateEnabled Then  Exit Sub
 
         ' Get data from form and store to QuadCalc module
-        With QuadCalc
+        With New QuadCalc
 
             ' Get information from each of the input boxes
 
@@ -80,7 +80,7 @@ Partial Public Class LCC
             ' results stay on screen and the Calculate button stays enabled.
             If .CalculateError = True Then  Exit Sub
 
-            With QuadCalc
+            With New QuadCalc
 
                 ' Display Calculations
 

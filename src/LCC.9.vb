@@ -798,7 +798,7 @@ Partial Public Class LCC
 
 		' Only V3 and V4 headers are accepted. An empty file gives Nothing here and lands in
 		' ReadError.
-		If ReadLine.StartsWith("PCB Libraries V3 text Libfile") Or ReadLine.StartsWith("PCB Libraries V4 text Libfile") Then
+		If ReadLine.StartsWith("PrivaRio V3 text Libfile") Or ReadLine.StartsWith("PrivaRio V4 text Libfile") Then
 
 			'Get columns
 			ReadLine = sr.ReadLine

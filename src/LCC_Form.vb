@@ -27,8 +27,8 @@ Partial Public Class LCC
 				SearchLandName = LItem.SubItems.Item(iCol).Text
 				LandNameColumn = iCol
 			ElseIf strTitle.ToUpper = "ON-LINE-LINK" Then
-				dataLink = LItem.SubItems.Item(iCol).Text
-				If dataLink <> "" Then
+				MainForm1.dataLink = LItem.SubItems.Item(iCol).Text
+				If MainForm1.dataLink <> "" Then
 					ToolBarButtonWeb.Enabled = True
 				End If
 			End If
@@ -47,7 +47,7 @@ Partial Public Class LCC
 		' Set before FirstDraw, so FirstDraw keeps the extracted process settings instead of
 		' loading defaults. The land name is stored only once both extractions have succeeded.
 		InputFromLocalSearch = True
-		ZENVEREXLand = landName
+		MainForm1.ZENVEREXLand = landName
 		FirstDraw()
 		Refresh()
 	End Sub
@@ -184,7 +184,7 @@ BadProcess:
 		Dim i As Integer
 
 		OpenFileDialog1.Filter = "Library Part List Files|*.plb|All Files|*.*"
-		OpenFileDialog1.InitialDirectory = WizCADDir
+		OpenFileDialog1.InitialDirectory = MainForm1.WizCADDir
 
 		With OpenFileDialog1
 			If .ShowDialog = System.Windows.Forms.DialogResult.OK Then
@@ -206,7 +206,7 @@ BadProcess:
 				ComboBoxLibrary.Items.Add(.FileName)
 				' Every name is added with a leading ';', so starting from an empty list, adding
 				' "a.plb" gives ";a.plb".
-				SessionLibFiles = SessionLibFiles & ";" & .FileName
+				MainForm1.SessionLibFiles = MainForm1.SessionLibFiles & ";" & .FileName
 				ComboBoxLibrary.SelectedIndex = ComboBoxLibrary.Items.Count - 1
 				GoSearch()
 				Enableload = True
@@ -655,7 +655,7 @@ BadProcess:
 		End If
 
 		ToolBarButtonWeb.Enabled = False
-		BuildBatch = False
+		MainForm1.BuildBatch = False
 		PictureBoxWarn.Visible = False
 		TextBoxMessage.Text = ""
 
@@ -671,7 +671,7 @@ BadProcess:
 			Exit Sub
 		End If
 
-		If Not InputFromSearch Then
+		If Not MainForm1.InputFromSearch Then
 			PictureBoxWarn.Visible = False
 			PanelMsgbox.Visible = False
 			ButtonMsgboxSize.ImageIndex = 1
@@ -936,7 +936,7 @@ BadProcess:
             FatalError = False
         Catch FilterException
             FatalError = True
-            strParseError = delimStr
+            MainForm1.strParseError = delimStr
             RaiseEvent LCCParseFail()
 
         End Try

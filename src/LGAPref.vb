@@ -52,7 +52,7 @@ Public Class LGAPref
             ToolBarButtonSave.Enabled = True
         End If
     End Sub
-    Private Sub CheckBoxHinName_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBoxHinName_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxHinName.CheckedChanged
         If EnableSave Then
             ToolBarButtonSave.Enabled = True
         End If

@@ -1,9 +1,13 @@
 Option Strict Off
 Option Explicit On
-Imports ModuleMessages
-Imports ModuleTwoPinCalc
-Imports ModuleUtility
-Imports ModuleWizard
+Imports ELMEDEX.ModuleMessages
+Imports ELMEDEX.ModuleTwoPinCalc
+Imports ELMEDEX.ModuleUtility
+Imports ELMEDEX.ModuleWizard
+Imports ELMEDEX.ModuleMessages.Messages
+Imports ELMEDEX.ModuleUtility.Utilities
+Imports ELMEDEX.ModuleWizard.Wizard
+Imports ELMEDEX.Wiz1_IO
 Partial Public Class MELF
 	Inherits System.Windows.Forms.Form
 
@@ -196,7 +200,7 @@ CancelPrint:
                             fso = CreateObject("scripting.filesystemobject")
                             fso1 = CreateObject("scripting.filesystemobject")
 
-                            fileptr = fso.createtextfile(PartFilename, True)
+                            fileptr = fso.createtextfile(Wiz1_IO.PartFilename, True)
                             filePTR1 = fso1.createtextfile(DecalFilename, True)
                             ' These writes write the first wizard batch lines out to the ascii decal and type files
                             ' that were chipcap commands.

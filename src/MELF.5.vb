@@ -1,9 +1,9 @@
 Option Strict Off
 Option Explicit On
 Imports System.Math
-Imports ModuleTwoPinCalc.TwoPinCalc
-Imports ModuleUtility.Utilities
-Imports ModuleMessages.Messages
+Imports ELMEDEX.ModuleTwoPinCalc.TwoPinCalc
+Imports ELMEDEX.ModuleUtility.Utilities
+Imports ELMEDEX.ModuleMessages.Messages
 Partial Public Class MELF
     Inherits System.Windows.Forms.Form
     ' Inputs:  MELF

@@ -95,6 +95,15 @@ Partial Public Class MELF
     Private SizeX As Integer
     Private SizeY As Integer
 
+    Private components As System.ComponentModel.IContainer
+    Private EntryOK, EnablePreview, TrimHeel As Boolean
+    Private txtMsg, txtPreview, txtWarning, usrNameSuffix, ZENVEREXComponent, ZENVEREXProcess As String
+    Private SearchLandName, ListviewSelectedPart, OldSearchStr, NewSearchStr, LandName As String
+    Private LandNameColumn, NumberofAttributes, SilkW, TermT2, TermZ2 As Integer
+    Private LItem As ListViewItem
+    Private LItems As ListView.SelectedListViewItemCollection
+    Private Attributes(), Values(), ColumnText() As String
+
 #End Region
 
 

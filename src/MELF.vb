@@ -9,6 +9,9 @@ Partial Public Class MELF
     Inherits System.Windows.Forms.Form
 
     Public Event MLFParseFail As MLFParseFailEventHandler
+    Public Event OpenMLFPref As OpenMLFPrefEventHandler
+    Public Event OpenMLFWizard As OpenMLFWizardEventHandler
+    Public Event MLFWeb As MLFWebEventHandler
 
     ''' <summary>
     ''' Every control field stays Nothing until InitializeComponent builds it, so any setup that

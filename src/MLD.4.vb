@@ -4,6 +4,7 @@ Option Explicit On
 Imports ELMEDEX.ModuleMessages
 Imports ELMEDEX.ModuleTwoPinCalc
 Imports ELMEDEX.ModuleWizard
+Imports ELMEDEX.ModuleMessages.Messages
 
 Partial Public Class MLD
     Inherits System.Windows.Forms.Form
@@ -45,9 +46,9 @@ Partial Public Class MLD
             TextBoxAsyTol.Enabled = True
             TextBoxAsyTol.Text = MLDProc(8).ToString("0.00")
             TextBoxZGRnd.Enabled = True
-            TextBoxZGRnd.Text = MLDProc(9).ToString("0.00")
+            TextBoxZGRnd.Text = MLDProc(10).ToString("0.00")
             TextBoxXRnd.Enabled = True
-            TextBoxXRnd.Text = MLDProc(10).ToString("0.00")
+            TextBoxXRnd.Text = MLDProc(9).ToString("0.00")
             TextBoxMinG.Enabled = True
             TextBoxMinG.Text = MLDProc(11).ToString("0.00")
         End If
@@ -455,8 +456,8 @@ Partial Public Class MLD
         ' built-in environments are never overwritten.
         If ComboBoxEnvironment.SelectedIndex = 3 Then
             MLDProc(2) = ComboBoxEnvironment.SelectedIndex
-            MLDProc(3) = CDbl(TextBoxToeGoal.Text)
-            MLDProc(4) = CDbl(TextBoxHeelGoal.Text)
+            MLDProc(4) = CDbl(TextBoxToeGoal.Text)
+            MLDProc(3) = CDbl(TextBoxHeelGoal.Text)
             MLDProc(5) = CDbl(TextBoxSideGoal.Text)
             MLDProc(6) = CDbl(TextBoxCYExcess.Text)
         End If

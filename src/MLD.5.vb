@@ -1,5 +1,5 @@
 Imports ModuleCommon.Common
-Imports ModuleTwoPinCalc.TwoPinCalc
+Imports ELMEDEX.ModuleTwoPinCalc.TwoPinCalc
 Imports Utility
 Imports System.Drawing.Drawing2D
 

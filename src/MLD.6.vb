@@ -1,9 +1,9 @@
 Imports System.IO
-Imports ModuleUtility.Utilities
+Imports ELMEDEX.ModuleUtility.Utilities
 Imports ModuleFileOps.FileOps
-Imports ModuleMessages.Messages
-Imports ModuleTwoPinCalc
-Imports ModuleTwoPinCalc.TwoPinCalc
+Imports ELMEDEX.ModuleMessages.Messages
+Imports ELMEDEX.ModuleTwoPinCalc
+Imports ELMEDEX.ModuleTwoPinCalc.TwoPinCalc
 
 Partial Public Class MLD
     Inherits System.Windows.Forms.Form
@@ -688,7 +688,7 @@ Partial Public Class MLD
         Instring = sr.ReadLine
 
         ' file stream input started
-        If Instring.StartsWith("PCB Libraries V3 text Libfile") Or Instring.StartsWith("PCB Libraries V4 text Libfile") Then
+        If Instring.StartsWith("PrivaRio V3 text Libfile") Or Instring.StartsWith("PrivaRio V4 text Libfile") Then
             ' Determine column names to add to listview x
             Instring = sr.ReadLine
             Dim S() As String = Instring.Split(ControlChars.Tab)

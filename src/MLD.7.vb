@@ -26,6 +26,24 @@ Partial Public Class MLD
 
     Private ptrBackcolor, ptrPrimaryForecolor, ptrSecondaryForecolor As Color
 
+    Private components As System.ComponentModel.IContainer
+    Private TitleType, TitleView, TitleCalc, TitleAudit As String
+    Private InputFromlocalSearch, EnableFirstDraw, CalculateEnabled, PlotEnabled As Boolean
+    Private MLDProc() As Double
+    Private MLDProcessStart As Integer
+    Private scrBackcolor, scrComponentLine, scrComponentTerminal, scrSilk, scrDot, scrGoal As Color
+    Private scrAssembly, scrCourtyard, scrLand, scrText, scrGrid As Color
+    Private EntryOK, EnablePreview, TrimHeel, Polarity, DrawR1, DrawR2 As Boolean
+    Private txtMsg, txtPreview, txtWarning, usrNameSuffix, ZENVEREXComponent, ZENVEREXProcess As String
+    Private SearchLandName, ListviewSelectedPart, OldSearchStr, NewSearchStr, LandName As String
+    Private LandNameColumn, NumberofAttributes As Integer
+    Private LItem As ListViewItem
+    Private LItems As ListView.SelectedListViewItemCollection
+    Private Attributes(), Values(), ColumnText() As String
+    Private TermW, TermT, BodyZ, PadC, CYW, SilkW, SilkH, HalfSilkW, HalfSilkH, HalfTermT, HalfTermW As Integer
+    Private TermZ3, HalfBodyH, HalfBodyZ, BodyTopW, DFillet, OriginBodyW, OriginBodyTopW, OriginBodyH As Integer
+    Private OriginTermW, GeneralW, GeneralH As Integer
+
     Public Delegate Sub MLDWebEventHandler()
     Public Delegate Sub MLDParseFailEventHandler()
     Public Delegate Sub OpenMLDPrefEventHandler()
@@ -97,10 +115,10 @@ Partial Public Class MLD
 
                 text = "Solder Joint Goals" + vbCrLf
                 text = text & "Environment is " & ComboBoxEnvironment.SelectedItem & vbCrLf & vbCrLf
-                text = text & "Toe Goal__________" + txtOutSideGoal.Text + vbCrLf
+                text = text & "Toe Goal__________" + txtInsideGoal.Text + vbCrLf
                 text = text & "Toe min.__________" + txtToeMin.Text + vbCrLf
                 text = text & "Toe max.__________" + txtToeMax.Text + vbCrLf
-                text = text & "Heel Goal_________" + txtInsideGoal.Text + vbCrLf
+                text = text & "Heel Goal_________" + txtOutSideGoal.Text + vbCrLf
                 text = text & "Heel Min._________" + txtHeelMin.Text + vbCrLf
                 text = text & "Heel max._________" + txtHeelMax.Text + vbCrLf
                 text = text & "Side Goal_________" + txtSideGoal.Text + vbCrLf

@@ -394,7 +394,7 @@ Public Class MLFPref
         ' Sized 0 to 11. Slot 0 is never filled or written.
         Dim valDBL(MLFProcessStart - 1) As Double
 
-        strPref = "MLF="
+        strPref = "MELF="
 
         If CheckBoxMLFSettings.Checked = False Then
             valDBL(1) = 0

@@ -27,27 +27,18 @@ Partial Public Class MainForm1
 
 #Region " Menu Dialogs"
     Dim WithEvents MLFDLG As MELF
-        Dim WithEvents MLFPDLG As MLFPref
         Dim WithEvents MLDDLG As MLD
-        Dim WithEvents MLDPDLG As MldPref
         Dim WithEvents OSCDLG As OSC
-        Dim WithEvents OSCPDLG As OSCPref
         Dim WithEvents QFPDLG As QFP
-        Dim WithEvents QFPPDLG As QFPPref
         Dim WithEvents QFNDLG As QFN
-        Dim WithEvents QFNPDLG As QFNPref
         Dim WithEvents SODLG As SO
-        Dim WithEvents SOJPDLG As SOJPref
         Dim WithEvents SONDLG As SON
         Dim WithEvents SOT23DLG As SOT23
-        Dim WithEvents SOTPDLG As SOTPref
         Dim WithEvents SOT223DLG As SOT223
         Dim WithEvents TODLG As _TO
-        Dim WithEvents TOPDLG As TOPref
         Dim WithEvents VIADLG As ViaCalc   'vias
         Dim WithEvents PTHPadDLG As PTH_PAD         'pthpads
         Dim WithEvents SELDLG As SelType
-        Dim WithEvents LDSDLG As LeadStyle
 
     ''' <summary>
     ''' Startup runs in this order: paths, then viewer mode as the baseline, then the licence
@@ -360,6 +351,7 @@ Partial Public Class MainForm1
                     End While
                 End If
 
+                MdiChildEnumerator = Me.MdiChildren.GetEnumerator
                 While MdiChildEnumerator.MoveNext
                     If MdiChildEnumerator.Current Is childformSearch Then
                         Exists = True
@@ -387,6 +379,7 @@ Partial Public Class MainForm1
                     End While
                 End If
 
+                MdiChildEnumerator = Me.MdiChildren.GetEnumerator
                 While MdiChildEnumerator.MoveNext
                     If MdiChildEnumerator.Current Is childformEditPLB Then
                         Exists = True
@@ -424,7 +417,7 @@ Partial Public Class MainForm1
                                                                "Create new file?")
                         If msg = "Y" Then
                             DatFile = OpenFileDialog1.FileName
-                            Dim h As Integer = DatFile.LastIndexOf("\")
+                            Dim h As Integer = DatFile.LastIndexOf(IO.Path.DirectorySeparatorChar)
                             DatFile = DatFile.Remove(0, h + 1)
                             DATPath = OpenFileDialog1.FileName
                             DATPath = DATPath.Replace(DatFile, "")
@@ -464,7 +457,7 @@ Partial Public Class MainForm1
                             End If
                         End If 'check dat file compatability
 
-                        Dim h As Integer = DatFile.LastIndexOf("\")
+                        Dim h As Integer = DatFile.LastIndexOf(IO.Path.DirectorySeparatorChar)
                         DatFile = DatFile.Remove(0, h + 1)
                         DATPath = OpenFileDialog1.FileName
                         DATPath = DATPath.Replace(DatFile, "")

@@ -222,7 +222,7 @@ Partial Public Class MainForm1
             End If
 
             Dim len As Integer
-            len = DefaultFile.LastIndexOf("\")
+            len = DefaultFile.LastIndexOf(IO.Path.DirectorySeparatorChar)
             DatFile = DefaultFile.Remove(0, len + 1)
             DATPath = DefaultFile.Replace(DatFile, "")
             ReadDat()

@@ -3,7 +3,7 @@ Option Explicit On
 Imports System.Management
 Imports System.IO
 
-Imports ModuleUtility.Utilities
+Imports ELMEDEX.ModuleUtility.Utilities
 
 #Region " MainForm Class"
 Partial Public Class MainForm1
@@ -135,9 +135,9 @@ Partial Public Class MainForm1
                     PLClib = GenLine
 
                     'QFN
-                ElseIf CompFields(0) = "QFN" Then
+                ElseIf CompFields(0) = "QFN1" Then
                     usrQFN(1) = GenLine
-                ElseIf CompFields(0) = "QFNPB" Then
+                ElseIf CompFields(0) = "QFN2" Then
                     usrQFN(2) = GenLine
                 ElseIf CompFields(0) = "QFNLib" Then
                     QFNlib = GenLine
@@ -630,7 +630,7 @@ Partial Public Class MainForm1
     ''' <summary>
     ''' Each preference save rewrites the whole settings file, not only the section that changed.
     ''' </summary>
-    Private Sub SearchPrefSave() Handles SRCHPDLG.SearchPrefSave
+    Private Sub SearchPrefSave() Handles SRCHPDLG.SearchPrefSave, XREFPDLG.ListPrefSave
         WriteDat()
     End Sub
 

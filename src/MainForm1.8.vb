@@ -539,6 +539,7 @@ Partial Public Class MainForm1
     ElseIf UseCalculator = "LCC" Then
       childformLCC = New LCC
       childformLCC.MdiParent = Me
+      frmOpenCalculator = childformLCC
       childformLCC.Show()
     ElseIf UseCalculator = "QFN" Then
       childformQFN = New QFN

@@ -1,4 +1,4 @@
-Imports ModuleUtility
+Imports ELMEDEX.ModuleUtility.Utilities
 Partial Public Class MainForm1
     Inherits System.Windows.Forms.Form
 

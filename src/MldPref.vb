@@ -222,29 +222,29 @@ Public Class MldPref
 
 
         If MLDEnv = 0 Then
-            TextBoxMLDToeGoal.Text = valMLD(MLDProcessStart).ToString("#.00")
-            TextBoxMLDHeelGoal.Text = valMLD(MLDProcessStart + 1).ToString("#.00")
+            TextBoxMLDToeGoal.Text = valMLD(MLDProcessStart + 1).ToString("#.00")
+            TextBoxMLDHeelGoal.Text = valMLD(MLDProcessStart).ToString("#.00")
             TextBoxMLDSideGoal.Text = valMLD(MLDProcessStart + 2).ToString("#.00")
             TextBoxMLDCYExcess.Text = valMLD(MLDProcessStart + 3).ToString("#.00")
             TextBoxNameSuffix.Text = "M"
             strEnvironment = TextBoxNameSuffix.Text
         ElseIf MLDEnv = 1 Then
-            TextBoxMLDToeGoal.Text = valMLD(MLDProcessStart + 4).ToString("#.00")
-            TextBoxMLDHeelGoal.Text = valMLD(MLDProcessStart + 5).ToString("#.00")
+            TextBoxMLDToeGoal.Text = valMLD(MLDProcessStart + 5).ToString("#.00")
+            TextBoxMLDHeelGoal.Text = valMLD(MLDProcessStart + 4).ToString("#.00")
             TextBoxMLDSideGoal.Text = valMLD(MLDProcessStart + 6).ToString("#.00")
             TextBoxMLDCYExcess.Text = valMLD(MLDProcessStart + 7).ToString("#.00")
             TextBoxNameSuffix.Text = "N"
             strEnvironment = TextBoxNameSuffix.Text
         ElseIf MLDEnv = 2 Then
-            TextBoxMLDToeGoal.Text = valMLD(MLDProcessStart + 8).ToString("#.00")
-            TextBoxMLDHeelGoal.Text = valMLD(MLDProcessStart + 9).ToString("#.00")
+            TextBoxMLDToeGoal.Text = valMLD(MLDProcessStart + 9).ToString("#.00")
+            TextBoxMLDHeelGoal.Text = valMLD(MLDProcessStart + 8).ToString("#.00")
             TextBoxMLDSideGoal.Text = valMLD(MLDProcessStart + 10).ToString("#.00")
             TextBoxMLDCYExcess.Text = valMLD(MLDProcessStart + 11).ToString("#.00")
             TextBoxNameSuffix.Text = "L"
             strEnvironment = TextBoxNameSuffix.Text
         Else
-            TextBoxMLDToeGoal.Text = valMLD(3).ToString("#.00")
-            TextBoxMLDHeelGoal.Text = valMLD(4).ToString("#.00")
+            TextBoxMLDToeGoal.Text = valMLD(4).ToString("#.00")
+            TextBoxMLDHeelGoal.Text = valMLD(3).ToString("#.00")
             TextBoxMLDSideGoal.Text = valMLD(5).ToString("#.00")
             TextBoxMLDCYExcess.Text = valMLD(6).ToString("#.00")
             TextBoxNameSuffix.Text = usrNameSuffix
@@ -453,7 +453,7 @@ Public Class MldPref
         ' leaves Saved False and the session untouched. Goals are taken from the boxes even for a
         ' preset level, so its values are copied into the user slots.
         If IsNumeric(TextBoxMLDToeGoal.Text) Then
-            strtempMLD(3) = MainForm1.ConvFactor_mm2u * CDbl(TextBoxMLDToeGoal.Text)
+            strtempMLD(4) = MainForm1.ConvFactor_mm2u * CDbl(TextBoxMLDToeGoal.Text)
         Else
             ModuleMessages.Messages.MessageInvalidInput("Toe Goal")
             TextBoxMLDToeGoal.SelectAll()
@@ -462,7 +462,7 @@ Public Class MldPref
         End If
 
         If IsNumeric(TextBoxMLDHeelGoal.Text) Then
-            strtempMLD(4) = MainForm1.ConvFactor_mm2u * CDbl(TextBoxMLDHeelGoal.Text)
+            strtempMLD(3) = MainForm1.ConvFactor_mm2u * CDbl(TextBoxMLDHeelGoal.Text)
         Else
             ModuleMessages.Messages.MessageInvalidInput("Heel Goal")
             TextBoxMLDHeelGoal.SelectAll()

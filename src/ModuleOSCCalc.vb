@@ -782,7 +782,7 @@ Module ModuleOSCCalc
 
         ''' <summary>
         ''' Decrypts txtComponent in place, so it holds plain text afterwards. Any parse failure or
-        ''' a wrong first field sets FatalError.
+        ''' a wrong first field sets ExtractError.
         ''' </summary>
         Public Shared Sub ExtractOSCComponent()
 
@@ -868,15 +868,15 @@ Module ModuleOSCCalc
                         End If
                     End If
                 Loop
-                FatalError = False
+                ExtractError = False
             Catch ClassError
-                FatalError = True
+                ExtractError = True
             End Try
         End Sub
 
         ''' <summary>
-        ''' Reads the process string written by CalculateIPC. A parse failure sets FatalError, not
-        ''' ExtractError. Missing trailing fields keep their prior values, and extra fields are
+        ''' Reads the process string written by CalculateIPC. A parse failure sets ExtractError.
+        ''' Missing trailing fields keep their prior values, and extra fields are
         ''' ignored.
         ''' </summary>
         Public Shared Sub ExtractProcess()
@@ -922,7 +922,7 @@ Module ModuleOSCCalc
             Exit Sub
 
 ProcessExtractError:
-            FatalError = True
+            ExtractError = True
             On Error Resume Next
         End Sub
 

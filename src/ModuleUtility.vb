@@ -251,8 +251,8 @@ Module ModuleUtility
                 Try
                     li1 = CType(o1, ListViewItem)
                     li2 = CType(o2, ListViewItem)
-                    strI1c0 = li1.SubItems(ListViewColumn).ToString.ToUpper
-                    strI2c0 = li2.SubItems(ListViewColumn).ToString.ToUpper
+                    strI1c0 = li1.SubItems(ListViewColumn).Text.ToUpper
+                    strI2c0 = li2.SubItems(ListViewColumn).Text.ToUpper
                     'compare items
                     If strI1c0 > strI2c0 Then
                         Return (1)
@@ -283,8 +283,8 @@ Module ModuleUtility
                 Try
                     li1 = CType(o1, ListViewItem)
                     li2 = CType(o2, ListViewItem)
-                    strI1c0 = li1.SubItems(ListViewColumn).ToString.ToUpper
-                    strI2c0 = li2.SubItems(ListViewColumn).ToString.ToUpper
+                    strI1c0 = li1.SubItems(ListViewColumn).Text.ToUpper
+                    strI2c0 = li2.SubItems(ListViewColumn).Text.ToUpper
                     strT1 = strI1c0
                     strT2 = strI2c0
 

@@ -49,6 +49,7 @@ Partial Module ModuleWizard
             DimensY = W_W
             Call SimpleAssembly()
 
+            Dim i As Integer
             'Group Lines for Resizing & Moving
             Dim GroupYstart As Double
             ' The first line lands one line width inside the body edge. For example, W_L 2 and

@@ -6,7 +6,7 @@ Partial Module ModuleWizard
         ' Part Library Wizard
         Public Shared SilkLineWidth, SilkTextW, SilkTextH, AssyTextW, AssyTextH As Double, _
         SilksceenLayer, AssemblyLayer, SoldermaskLayer, PastemaskLayer As Integer, _
-        Shapecount As Double, TotalPincount, TotalPadstackCount As Integer, txtDecal As String
+        Shapecount As Double, TotalPincount, TotalPadstackCount As Integer
 
         Public Shared Sub PLCWizard()
             ' Any error jumps to BuildError and skips the rest, so txtDecal keeps whatever text

@@ -51,13 +51,8 @@ Partial Module ModuleWizard
 
         Public Shared W_Text As String = "Construction Wizard"
         Public Shared txtKeepout As String = "KPTCIR 2 0 1 "
-        Public Shared SilkTextW As Double, SilkTextH As Double, AssyTextW As Double, AssyTextH As Double
         Public Shared RotateText As Boolean
         Public Shared Reference As Double
-        Public Shared PastemaskLayer As Integer
-        Public Shared Shapecount As Double
-        Public Shared TotalPincount As Integer
-        Public Shared TotalPadstackCount As Integer
         Public Shared CADDataFileHeader3 As String = "PrivaRio V3 text Libfile"
         Public Shared CADDataFileHeader4 As String = "PrivaRio V4 text Libfile"
         Public Shared DecalFileHeader As String = "*PADS-LIBRARY-PCB-DECALS-V4*" & vbCrLf & vbCrLf

@@ -12,6 +12,10 @@ Partial Public Class OSC
     Dim HalfTermT As Integer
     Dim DrawScale As Single
     Dim OriginPad1W, OriginPad1H, OriginPadnW, OriginPadnH As Integer
+    Dim BodyA, BodyB, HalfBodyZ, HalfC, HalfLeadSpanH, HalfLeadW, HalfPadX, HalfPadY As Integer
+    Dim HalfSilkW, HalfSilkH, PadC, SilkW, SilkH, MaxH, SizeX, SizeY, StartZoomX, StartZoomY As Integer
+    Dim DrawScaleInit As Single
+    Dim MouseMoved As Boolean
 
     Dim TextFont As System.Drawing.Font
 

@@ -202,7 +202,7 @@ Partial Public Class OSC
         Dim strLine As String = Strm.ReadLine
         ' An empty file returns Nothing here, and the resulting error goes to ErrorHandlerFormat.
         ' Only V3 and V4 text headers are accepted.
-        If strLine.StartsWith("PCB Libraries V3 text Libfile") Or strLine.StartsWith("PCB Libraries V4 text Libfile") Then
+        If strLine.StartsWith("PrivaRio V3 text Libfile") Or strLine.StartsWith("PrivaRio V4 text Libfile") Then
             strLine = Strm.ReadLine
             strSplit = strLine.Split(New Char() {ControlChars.Tab})
 
@@ -330,6 +330,7 @@ EndSub:
             ' An empty decrypted string leaves Found False, so the row is not listed.
             If strItem = "" Then Exit Sub
             strSplit = strItem.Split(New Char() {";"c})
+            n1 = strSplit.Length
             Dim MyEnumerator As System.Collections.IEnumerator = strSplit.GetEnumerator
             Dim Value As Double
             Dim TopLimit, BottomLimit As Double

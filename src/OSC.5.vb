@@ -2,9 +2,9 @@ Option Strict Off
 Option Explicit On 
 Imports VB = Microsoft.VisualBasic
 Imports System.IO
-Imports ModuleMessages
-Imports ModuleUtility
-Imports ModuleOSCCalc
+Imports ELMEDEX.ModuleMessages.Messages
+Imports ELMEDEX.ModuleUtility.Utilities
+Imports ELMEDEX.ModuleOSCCalc
 Partial Public Class OSC
     Inherits System.Windows.Forms.Form
 #Region " Onmax event procedures "
@@ -25,7 +25,7 @@ Partial Public Class OSC
         ' With the component panel enabled, OK is offered only in calculator mode; with it
         ' disabled, OK is always offered.
         If PanelComponent1.Enabled Then
-            If OptionCalculator Then
+            If MainForm1.OptionCalculator Then
                 ButtonOK.Enabled = True
             End If
         Else
@@ -51,7 +51,7 @@ Partial Public Class OSC
         Enableload = False
         SetUpForSearch()
         ResetProcess()
-        If Not OptionCalculator Then
+        If Not MainForm1.OptionCalculator Then
             PanelComponent1.Enabled = False
             PanelCompSide2.Enabled = False
             PanelCompCorner2.Enabled = False
@@ -160,7 +160,7 @@ Partial Public Class OSC
             NofSelections = NofSelections + 1
         Next
         'Get Selected part data
-        BuildBatch = False
+        MainForm1.BuildBatch = False
         ' Zero selections leave the preview unchanged; several switch to batch mode and disable
         ' OK.
         If NofSelections = 1 Then
@@ -169,7 +169,7 @@ Partial Public Class OSC
         ElseIf NofSelections > 1 Then
             ButtonOK.Enabled = False
             ToolBarButtonWizard.Enabled = True
-            BuildBatch = True
+            MainForm1.BuildBatch = True
             txtPreview = "Multiple Selection"
             PreviewGraphic()
         End If
@@ -192,8 +192,8 @@ Partial Public Class OSC
                 SearchLandName = LItem.SubItems.Item(CColumn).Text
                 LandNameColumn = CColumn
             ElseIf ColTitle.ToUpper = "ON-LINE-LINK" Then
-                dataLink = LItem.SubItems.Item(CColumn).Text
-                If dataLink <> "" Then ToolBarButtonWeb.Enabled = True
+                MainForm1.dataLink = LItem.SubItems.Item(CColumn).Text
+                If MainForm1.dataLink <> "" Then ToolBarButtonWeb.Enabled = True
             End If
         Next
         ExtractZENVEREXPart()
@@ -205,7 +205,7 @@ Partial Public Class OSC
         ' This must come after both extracts, because filling the dimension text boxes fires
         ' ComponentChanged, which clears InputFromLocalSearch.
         InputFromLocalSearch = True
-        ZENVEREXLand = LandText
+        MainForm1.ZENVEREXLand = LandText
         FirstDraw()
         Me.Refresh()
     End Sub
@@ -331,7 +331,7 @@ SubErrorExit:
             Next
             ComboBoxLibrary.Items.Add(OpenFileDialog1.FileName)
             ' Added libraries are kept as a semicolon-separated list for this session.
-            SessionLibFiles = SessionLibFiles & ";" & OpenFileDialog1.FileName
+            MainForm1.SessionLibFiles = MainForm1.SessionLibFiles & ";" & OpenFileDialog1.FileName
             ComboBoxLibrary.SelectedIndex = ComboBoxLibrary.Items.Count - 1
             GoSearch()
             Enableload = True
@@ -658,15 +658,15 @@ SubErrorExit:
         ParseProcess()
         If FatalError Then Exit Sub
         ToolBarButtonWeb.Enabled = False
-        BuildBatch = False
+        MainForm1.BuildBatch = False
         PictureBoxWarn.Visible = False
         TextBoxMessage.Text = ""
         Demo()
         TabControl1.SelectedIndex = 0
-        ' While a library part string is held, the reset stops here and the inputs are not
+        ' While the main form holds a part string, the reset stops here and the inputs are not
         ' cleared.
-        If ZENVEREXComponent <> "" Then Exit Sub
-        If Not InputFromSearch Then
+        If MainForm1.ZENVEREXComponent <> "" Then Exit Sub
+        If Not MainForm1.InputFromSearch Then
             PictureBoxWarn.Visible = False
             PanelMsgbox.Visible = False
             ButtonMsgboxSize.ImageIndex = 1

@@ -14,6 +14,23 @@ Partial Public Class OSC
     Dim ZENVEREXProcess As String
     Dim FatalError As Boolean
     Dim OldSearchStr As String
+    Dim NewSearchStr As String
+    Dim SearchLandName As String
+    Dim ListviewSelectedPart As String
+    Dim LandName As String
+    Dim txtWarning As String
+    Dim strGmin As String
+    Dim strGXmin As String
+    Dim EnablePreview As Boolean
+    Dim TrimHeel As Boolean
+    Dim TrimSide As Boolean
+    Dim LandNameColumn As Integer
+    Dim NumberofAttributes As Integer
+    Dim LItem As ListViewItem
+    Dim LItems As ListView.SelectedListViewItemCollection
+    Dim Attributes() As String
+    Dim Values() As String
+    Dim ColumnText() As String
 #End Region
 
 #Region " Demo Procedure"

@@ -171,7 +171,7 @@ Partial Public Class OSC
         ' stay separate in the message box.
         txtWarning = ""
 
-        If InputFromSearch = True Or InputFromLocalSearch = True Then
+        If MainForm1.InputFromSearch = True Or InputFromLocalSearch = True Then
             Dim searchPACKAGE_NAMEmessage As String
             searchPACKAGE_NAMEmessage = OSCCalc.VerifyOSC()
             If searchPACKAGE_NAMEmessage <> "" Then
@@ -180,7 +180,7 @@ Partial Public Class OSC
             End If
             ' A search result is titled as a view with the calculated name. A local search keeps
             ' SearchLandName and is titled as a calculation.
-            If InputFromSearch = True Then
+            If MainForm1.InputFromSearch = True Then
                 TextBoxlandName.Text = LandName
                 Wizard.DecalName = LandName
                 Wizard.PartName = LandName
@@ -200,7 +200,7 @@ Partial Public Class OSC
 
         ' The wizard button is only enabled for the librarian option, outside a local search, and
         ' while the viewer group is visible.
-        If InputFromLocalSearch = False And OptionLibrarian = True Then
+        If InputFromLocalSearch = False And MainForm1.OptionLibrarian = True Then
             If GroupBoxVeiwer.Visible = True Then
                 ToolBarButtonWizard.Enabled = True
             End If

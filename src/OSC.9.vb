@@ -1,4 +1,4 @@
-Imports ModuleOSCCalc
+Imports ELMEDEX.ModuleOSCCalc
 
 Partial Public Class OSC
     Inherits System.Windows.Forms.Form

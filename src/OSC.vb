@@ -59,6 +59,7 @@ Partial Public Class OSC : Inherits System.Windows.Forms.Form
     Public ptrBackcolor As Color = Color.Transparent
     Public ptrPrimaryForecolor As Color = Color.Black
     Public ptrSecondaryForecolor As Color = Color.LightGray
+    Private components As System.ComponentModel.IContainer
 
     ''' <summary>
     ''' Field initializers above run after MyBase.New and before InitializeComponent, so colors,

@@ -421,7 +421,7 @@ Public Class PLCPref
         ' Stays False on every early exit, which is how Pref_Closing keeps the form open when
         ' validation fails. No MainForm1 field is changed before all checks pass.
         Saved = False
-        Dim strSave As String = "PLC="
+        Dim strSave As String = "PLC127="
         ' Only indices 1 to PLCProcessStart - 1 are written back. The preset block is never saved
         ' from this form.
         Dim savePLC(PLCProcessStart - 1) As Double

@@ -3,8 +3,8 @@ Imports System.IO
 Imports System.Math
 Imports System.Drawing.Drawing2D
 Imports Microsoft.VisualBasic
-Imports ModuleMessages.Messages
-Imports ModuleUtility.Utilities
+Imports ELMEDEX.ModuleMessages.Messages
+Imports ELMEDEX.ModuleUtility.Utilities
 Imports System.Management
 
 Partial Public Class QFN
@@ -60,8 +60,8 @@ Partial Public Class QFN
         On Error GoTo FormatErr
         Dim tempString As String = MyStream.ReadLine()
 
-        If Not (tempString.StartsWith("PCB Libraries V3 text Libfile") _
-            Or tempString.StartsWith("PCB Libraries V4 text Libfile")) Then   'unrecognized file type
+        If Not (tempString.StartsWith("PrivaRio V3 text Libfile") _
+            Or tempString.StartsWith("PrivaRio V4 text Libfile")) Then   'unrecognized file type
             MsgBox("Unrecognized format", MsgBoxStyle.Exclamation)
             GoTo closefile
         End If

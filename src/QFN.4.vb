@@ -105,7 +105,7 @@ Partial Public Class QFN
         ' Only a loaded search file is watched. A reload is offered only when the file changed on
         ' disk and the search box is showing.
         If PFileName <> Nothing Then
-            If ModuleUtility.Utilities.CheckFileStatus(PFileLastWriteTime, PFileName) = True Then
+            If ModuleUtility.Utilities.CheckFileStatus(PFileLastWriteTime, PFileName) = 1 Then
                 If GroupBoxSearch.Visible = True Then
                     Dim Response As MsgBoxResult
                     Response = MsgBox(CStr("File " & CStr(PFileName) & " has changed." & vbCrLf & "Would you like to re-load this file?"), MsgBoxStyle.YesNo)

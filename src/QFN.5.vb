@@ -1,6 +1,6 @@
-Imports ModuleUtility
-Imports ModuleMessages
-Imports ModuleQuadCalc
+Imports ELMEDEX.ModuleUtility.Utilities
+Imports ELMEDEX.ModuleMessages.Messages
+Imports ELMEDEX.ModuleQuadCalc
 
 Partial Public Class QFN
     Inherits System.Windows.Forms.Form
@@ -18,7 +18,7 @@ Partial Public Class QFN
         ResetProcess()
 
         'If PCBLutility is from ZENVEREX then GroupBoxComponent is always enabled
-        If Not OptionCalculator Then
+        If Not MainForm1.OptionCalculator Then
             PanelComponent1.Enabled = False
             PanelComponent2.Enabled = False
         End If
@@ -163,7 +163,7 @@ Partial Public Class QFN
         For Each LItem In LItems
             i += 1
         Next
-        BuildBatch = False
+        MainForm1.BuildBatch = False
 
         If i = 1 Then
             txtPreview = ""
@@ -174,7 +174,7 @@ Partial Public Class QFN
             ' disabled.
             ButtonOK.Enabled = False
             ToolBarButtonWizard.Enabled = True
-            BuildBatch = True
+            MainForm1.BuildBatch = True
             txtPreview = "Multiple Selection"
             PreviewGraphic()
 
@@ -202,10 +202,10 @@ Partial Public Class QFN
                 ' again without a fresh library search.
                 LandNameColumn = i
             ElseIf StrComp((tCol.ToUpper), "ON-LINE-LINK") = 0 Then
-                dataLink = LItem.SubItems(i).Text
+                MainForm1.dataLink = LItem.SubItems(i).Text
                 ' The web button is enabled only for a non-empty link. The selection handler
                 ' disabled it beforehand.
-                If StrComp(dataLink, "") <> 0 Then ToolBarButtonWeb.Enabled = True
+                If StrComp(MainForm1.dataLink, "") <> 0 Then ToolBarButtonWeb.Enabled = True
             End If
         Next i
 
@@ -224,7 +224,7 @@ Partial Public Class QFN
         ' This is set only after both part and process parsed. OK then skips AssignProcess, so the
         ' library's process values are kept, and it resets the view to fit the new part.
         InputFromLocalSearch = True
-        ZENVEREXLand = tLand
+        MainForm1.ZENVEREXLand = tLand
 
         FirstDraw()
 
@@ -400,7 +400,7 @@ ProcError:
 
     Private Sub ButtonlibList_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonlibList.Click
         OpenFileDialog1.Filter = "Library Part List Files|*.plb|All Files|*.*"
-        OpenFileDialog1.InitialDirectory = WizCADDir
+        OpenFileDialog1.InitialDirectory = MainForm1.WizCADDir
 
         If OpenFileDialog1.ShowDialog = DialogResult.OK Then
             ' Scanning the list changes SelectedIndex for each entry. Enableload False keeps each
@@ -424,7 +424,7 @@ ProcError:
             ComboBoxLibrary.Items.Add(OpenFileDialog1.FileName)
             ' Entries are joined with ";" and a separator is added even when the list is empty.
             ' For example, "" becomes ";a.plb".
-            SessionLibFiles = SessionLibFiles & ";" & OpenFileDialog1.FileName
+            MainForm1.SessionLibFiles = MainForm1.SessionLibFiles & ";" & OpenFileDialog1.FileName
             ComboBoxLibrary.SelectedIndex = ComboBoxLibrary.Items.Count - 1
             GoSearch()
             Enableload = True
@@ -905,7 +905,7 @@ ProcError:
         End If
 
         ToolBarButtonWeb.Enabled = False
-        BuildBatch = False
+        MainForm1.BuildBatch = False
 
         PictureBoxWarn.Visible = False
         TextBoxMessage.Text = ""
@@ -920,7 +920,7 @@ ProcError:
             Exit Sub
         End If
 
-        If Not InputFromSearch Then
+        If Not MainForm1.InputFromSearch Then
             'do not turn off warning if from library search because msgbox was set up in SetUpForSearch
             PictureBoxWarn.Visible = False
             PanelMsgbox.Visible = False

@@ -269,8 +269,8 @@ skip:
     Public Sub AssignProcess()
         'update parameters according to the document values "QFNProc()"
         If CheckBoxPullback.Checked = True Then
-            Process = 1
-        Else : Process = 2
+            Process = 2
+        Else : Process = 1
         End If
 
         ' The letter in GenVar(2) picks the density level; any other value falls back to column 2

@@ -137,12 +137,12 @@ Partial Public Class QFN
 
         LandName = QuadCalc.LandName
 
-        ' QFNProc has one row per process: row 1 is pullback leads, row 2 is the plain case.
+        ' QFNProc has one row per process: row 1 is the plain case, row 2 is pullback leads.
         ' Column 2 holds the environment index and column 1 the settings check state.
         If CheckBoxPullback.Checked Then
-            Process = 1
-        Else
             Process = 2
+        Else
+            Process = 1
         End If
 
         QFNProc(Process, 2) = ComboBoxEnvironment.SelectedIndex

@@ -2,8 +2,8 @@ Option Strict Off
 Option Explicit On
 
 Imports System.Drawing.Printing
-Imports ModuleMessages.Messages
-Imports ModuleUtility
+Imports ELMEDEX.ModuleMessages.Messages
+Imports ELMEDEX.ModuleUtility
 
 Partial Public Class QFP
     Inherits System.Windows.Forms.Form

@@ -22,8 +22,6 @@ Partial Public Class QFP
 
     Private GrPrint As Bitmap
 
-    Private ptrPrimaryForecolor As System.Drawing.Color
-    Private ptrSecondaryForecolor As System.Drawing.Color
 
     Public Delegate Sub OpenPLCPrefEventHandler()
     Public Delegate Sub OpenQFPLeadStyleEventHandler()

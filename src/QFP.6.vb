@@ -108,7 +108,7 @@ Partial Public Class QFP
         End If
 
         'fill library combo
-        If MainForm1.UseCalculator = "PLC" Then
+        If MainForm1.UseCalculator = "PLCC" Then
             Call SelectPLCLibrary()
         Else
             Call SelectQFPLibrary()

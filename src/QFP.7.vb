@@ -1,6 +1,6 @@
-Imports ModuleUtility.Utilities
-Imports ModuleQuadCalc.QuadCalc
-Imports ModuleMessages.Messages
+Imports ELMEDEX.ModuleUtility.Utilities
+Imports ELMEDEX.ModuleQuadCalc.QuadCalc
+Imports ELMEDEX.ModuleMessages.Messages
 
 Partial Public Class QFP
     Inherits System.Windows.Forms.Form

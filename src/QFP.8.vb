@@ -1,5 +1,5 @@
-Imports ModuleMessages
-Imports ModuleQuadCalc
+Imports ELMEDEX.ModuleMessages.Messages
+Imports ELMEDEX.ModuleQuadCalc
 Partial Public Class QFP
     Inherits System.Windows.Forms.Form
 

@@ -1,4 +1,4 @@
-Imports ModuleDualCalc.DualCalc
+Imports ELMEDEX.ModuleDualCalc.DualCalc
 Partial Public Class SO
 
     Inherits System.Windows.Forms.Form

@@ -18,6 +18,13 @@ Partial Public Class SO
 	Dim Value As String
 	Dim Found As Boolean
     Dim LastLibIndex As Integer
+	Dim Attributes(), Values(), ColumnText() As String
+	Dim NumberofAttributes As Integer
+	Dim OldSearchStr, NewSearchStr As String
+	Dim LItems As ListView.SelectedListViewItemCollection
+	Dim LItem As ListViewItem
+	Dim LandNameColumn As Integer
+	Dim SearchLandName, ListviewSelectedPart As String
 	'Temporary zooming variables
 	Dim MouseX As Integer
 	Dim MouseY As Integer

@@ -1,9 +1,9 @@
 Imports System.Math
-Imports ModuleDualCalc.DualCalc
+Imports ELMEDEX.ModuleDualCalc.DualCalc
 Imports ModuleDualCalc.MathFunctions
-Imports ModuleUtility.Utilities
+Imports ELMEDEX.ModuleUtility.Utilities
 Imports ModuleUtility.WizUtilities
-Imports ModuleMessages.Messages
+Imports ELMEDEX.ModuleMessages.Messages
 Imports ModuleLaunch.Launch
 
 Partial Public Class SO
@@ -56,7 +56,7 @@ Partial Public Class SO
 		InputFromLocalSearch = False
 		CalculateEnabled = False
 		If PanelComponent.Enabled Then
-			If OptionCalculator Then ButtonOK.Enabled = True
+			If MainForm1.OptionCalculator Then ButtonOK.Enabled = True
 		Else
 			ButtonOK.Enabled = True
 		End If
@@ -81,7 +81,7 @@ Partial Public Class SO
 		Enableload = False
 		SetUpForSearch()
 		ResetProcess()
-		If Not OptionCalculator Then PanelComponent.Enabled = False
+		If Not MainForm1.OptionCalculator Then PanelComponent.Enabled = False
 		' Index 0 is the default library and has no file to search.
 		If ComboBoxLibrary.SelectedIndex > 0 Then
 			OldSearchStr = NewSearchStr
@@ -153,7 +153,7 @@ Partial Public Class SO
 		' This key is only compared with OldSearchStr to decide whether the library must be
 		' searched again. It includes UseCalculator and the tab check state, so toggling either
 		' forces a new search.
-		NewSearchStr = UseCalculator & TextBoxPitch.Text & TextBoxPins.Text & TextBoxLmin.Text & TextBoxLmax.Text _
+		NewSearchStr = MainForm1.UseCalculator & TextBoxPitch.Text & TextBoxPins.Text & TextBoxLmin.Text & TextBoxLmax.Text _
 			& TextBoxT1min.Text & TextBoxT1max.Text & TextBoxW1min.Text & TextBoxW1max.Text & CheckBoxTab.CheckState _
 			& TextBoxT2min.Text & TextBoxT2max.Text & TextBoxW2min.Text & TextBoxW2max.Text _
 			& TextBoxAmax.Text & TextBoxBmax.Text & TextBoxHmax.Text
@@ -179,7 +179,7 @@ Partial Public Class SO
 		For Each LItem In LItems
 			i = i + 1
 		Next
-		BuildBatch = False
+		MainForm1.BuildBatch = False
 		' With several rows selected, single-part OK is disabled and the batch wizard is offered
 		' instead.
 		If i = 1 Then
@@ -188,7 +188,7 @@ Partial Public Class SO
 		ElseIf i > 1 Then
 			ButtonOK.Enabled = False
 			ToolBarButtonWizard.Enabled = True
-			BuildBatch = True
+			MainForm1.BuildBatch = True
 			txtPreview = "Multiple Selection"
 			PreviewGraphic()
 		End If
@@ -216,8 +216,8 @@ Partial Public Class SO
 				' row.
 				LandNameColumn = i
 			ElseIf Tmp.ToUpper = "ON-LINE-LINK" Then
-				dataLink = LItem.SubItems(i).Text
-				If Not dataLink = "" Then ToolBarButtonWeb.Enabled = True
+				MainForm1.dataLink = LItem.SubItems(i).Text
+				If Not MainForm1.dataLink = "" Then ToolBarButtonWeb.Enabled = True
 			End If
 		Next
 		ExtractZENVEREXPart()
@@ -229,7 +229,7 @@ Partial Public Class SO
 		InputFromLocalSearch = True ' Reset to indicate getting input from the local search
 		' Applied only after both parsers succeed, so a failed row leaves the previous land
 		' unchanged.
-		ZENVEREXLand = TmpLand
+		MainForm1.ZENVEREXLand = TmpLand
 		FirstDraw()
 		Refresh()
 	End Sub
@@ -325,7 +325,7 @@ Partial Public Class SO
 
 	Private Sub ButtonlibList_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonlibList.Click
 		OpenFileDialog1.Filter = "Library Part List Files|*.plb|All Files|*.*"
-		OpenFileDialog1.InitialDirectory = WizCADDir
+		OpenFileDialog1.InitialDirectory = MainForm1.WizCADDir
 		If OpenFileDialog1.ShowDialog() = MsgBoxResult.Ok Then
 			Enableload = False
 			' Setting SelectedIndex here would start a search through SelectedIndexChanged;
@@ -341,7 +341,7 @@ Partial Public Class SO
 			' A file that is not listed is appended, remembered in SessionLibFiles as a
 			' ';'-separated list, and selected.
 			ComboBoxLibrary.Items.Add(OpenFileDialog1.FileName)
-			SessionLibFiles = SessionLibFiles & ";" & OpenFileDialog1.FileName
+			MainForm1.SessionLibFiles = MainForm1.SessionLibFiles & ";" & OpenFileDialog1.FileName
 			ComboBoxLibrary.SelectedIndex = ComboBoxLibrary.Items.Count - 1
 			GoSearch()
 			Enableload = True
@@ -631,14 +631,14 @@ Partial Public Class SO
 	Sub Reset()
 		ParseProcess() : If FatalError Then Exit Sub
 		ToolBarButtonWeb.Enabled = False
-		BuildBatch = False
+		MainForm1.BuildBatch = False
 		Demo()
 		TabControl1.SelectedIndex = 0 ' to display General Tab
 		' When the main form supplies a component, reset stops after the demo and keeps the
 		' current entries.
 		If MainForm1.ZENVEREXComponent <> "" Then Exit Sub
 		' Warnings are cleared only when the input did not come from a search.
-		If InputFromSearch = False Then ' the demo component will be loaded
+		If MainForm1.InputFromSearch = False Then ' the demo component will be loaded
 			PictureBoxWarn.Visible = False : PanelMsgbox.Visible = False
 			ButtonMsgboxSize.ImageIndex = 1 : PanelMsgbox.Width = 120
 			TextBoxMessage.Text = ""

@@ -15,6 +15,11 @@ Partial Public Class SO
     Dim ZENVEREXProcess As String
 
     Dim FatalError As Boolean
+    Dim TitleType As String
+    Dim EnablePreview As Boolean
+    Dim txtWarning As String
+    Dim LandName As String
+    Dim TrimInside, TrimSide As Boolean
 
     Public Sub Demo()
         If Me.GroupBoxSearch.Visible = True Then 'Search is active

@@ -9,6 +9,7 @@ Partial Public Class SO
     Private DrawScale As Single
     Private OriginW, OriginH, OriginCYVW, OriginCYVH, OriginPad1W, OriginPad1H, OriginPadnW, OriginPadnH As Integer
     Private DrawDimens As Boolean
+    Private PadC, HalfTermT, OriginLeadnW, OriginLeadnH As Integer
     Private Gr As Graphics
     Private Pn As Pen
     Private Br As SolidBrush

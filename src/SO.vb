@@ -35,6 +35,7 @@ Partial Public Class SO
     ''' </summary>
     Dim ConvFactor_u2mm As Single = MainForm1.ConvFactor_u2mm
     Dim MatchTol As Double = 0.055
+    Private components As System.ComponentModel.IContainer
     Dim InputFromLocalSearch As Boolean = False
     ''' <summary>
     ''' VB bounds are inclusive, so this holds 6 by 34 values, with indices 0 to 5 and 0 to 33.

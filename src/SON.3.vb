@@ -15,7 +15,7 @@ Partial Public Class SON
 		ProgressBar1.Visible = False
 		
 		'only allow multiselect if the user has full version of ZENVEREX
-		If ZENVEREXVersion = True Then
+		If MainForm1.ZENVEREXVersion = True Then
 			' Batch export walks the selected items, so several parts can be exported at once only
 			' with the full version.
 			ListView1.MultiSelect = True
@@ -64,7 +64,7 @@ Partial Public Class SON
 		TabControl1.Enabled = True
 		Reset()
 		
-		If InputFromSearch = True Then
+		If MainForm1.InputFromSearch = True Then
 			
 			' The form is hidden on a fatal error, but the controls below are still set up.
 			If FatalError Then
@@ -83,7 +83,7 @@ Partial Public Class SON
 		Else
 			' Both modes disable settings and environment; the calculator mode also offers
 			' preferences and the demo.
-			If OptionCalculator = False Then
+			If MainForm1.OptionCalculator = False Then
 				GroupBoxComponent.Enabled = True
 				PanelComponent.Enabled = True
 				GroupBoxSettings.Enabled = False
@@ -167,7 +167,7 @@ ErrorHandler:
 				
 			Case 2 ' Open Wizard
 				' Without a batch build the wizard is only opened, with no files written.
-				If BuildBatch Then
+				If MainForm1.BuildBatch Then
 					Dim DWFile, DWFilePT, DWFSO As Object
 					LItems = ListView1.SelectedItems
 					
@@ -178,7 +178,7 @@ ErrorHandler:
 					Activate()
 					
 					' If the wizard was not saved, leave before any output file is created.
-					If SaveBatch = False Then Exit Sub
+					If MainForm1.SaveBatch = False Then Exit Sub
 					
 					ModuleWizard.Wizard.PartFileName = PFileName
 					
@@ -418,8 +418,8 @@ SkipErrorHandler:
 		Dim LibIndex As Integer
 		Dim strArray() As Char
 		
-		libfiles = SessionLibFiles.Replace("LibFile=", "") 'replace libfile= with nothing
-		filename = SONlib.Replace("SONLib=", "")
+		libfiles = MainForm1.SessionLibFiles.Replace("LibFile=", "") 'replace libfile= with nothing
+		filename = MainForm1.SONlib.Replace("SONLib=", "")
 		
 		'create character array for Splitting
 		ReDim strArray(1)
@@ -612,7 +612,7 @@ SkipErrorHandler:
         ' With the component panel enabled, OK is offered only in calculator mode; otherwise any
         ' change enables it.
         If PanelComponent.Enabled = True Then
-            If OptionCalculator = True Then ButtonOK.Enabled = True
+            If MainForm1.OptionCalculator = True Then ButtonOK.Enabled = True
         Else
             ButtonOK.Enabled = True
         End If
@@ -635,7 +635,7 @@ SkipErrorHandler:
         EnableLoad = False
         SetUpForSearch()
         ResetProcess()
-        If OptionCalculator = False Then PanelComponent.Enabled = False
+        If MainForm1.OptionCalculator = False Then PanelComponent.Enabled = False
 
         If ComboBoxLibrary.SelectedIndex > 0 Then
             OldSearchStr = NewSearchStr

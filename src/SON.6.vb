@@ -105,11 +105,11 @@ Partial Public Class SON
         DrawSilk = DualCalc.DrawSilk
 
         If CheckBoxPullback.Checked Then
-            Process = 1
-        Else
             Process = 2
+        Else
+            Process = 1
         End If
-        ' SONProc keeps one row per lead type: row 1 for pullback, row 2 for non-pullback. Saving
+        ' SONProc keeps one row per lead type: row 1 for non-pullback, row 2 for pullback. Saving
         ' to one row leaves the other lead type's saved choices untouched.
         SONProc(Process, 2) = ComboBoxEnvironment.SelectedIndex  'Environment
 

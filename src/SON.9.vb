@@ -15,8 +15,8 @@ Imports System.Windows.Forms
 Imports System.XML
 Imports System.Math
 Imports System.Configuration.AppSettingsReader
-Imports ModuleMessages
-Imports ModuleUtility
+Imports ELMEDEX.ModuleMessages
+Imports ELMEDEX.ModuleUtility
 Partial Public Class SON
     Inherits System.Windows.Forms.Form
 
@@ -149,7 +149,7 @@ Partial Public Class SON
 
         Dim strLine As String
         strLine = oReaderPartFile.ReadLine()
-        If strLine.StartsWith("PCB Libraries V3 text Libfile") Or strLine.StartsWith("PCB Libraries V4 text Libfile") Then
+        If strLine.StartsWith("PrivaRio V3 text Libfile") Or strLine.StartsWith("PrivaRio V4 text Libfile") Then
             strLine = oReaderPartFile.ReadLine()
             Dim strArr() As String
             strArr = strLine.Split(CType(vbTab, Char))

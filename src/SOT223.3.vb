@@ -189,7 +189,7 @@ Err_PrintSOT:
                     LItems = ListView1.SelectedItems
                     Messages.MessageWizBatch()
                     Wiz1_IO.dfltAssyTextH = 0
-                    RaiseEvent OpenSOTWizardEvent()
+                    RaiseEvent OpenSOTWizard()
 
                     ' If the form is not already active, this raises Activated, which reruns the
                     ' file-changed check in Search_Activated.
@@ -378,17 +378,17 @@ Err_PrintSOT:
                     ToolBarButtonWizard.Enabled = True
 
                 Else
-                    RaiseEvent OpenSOTWizardEvent()
+                    RaiseEvent OpenSOTWizard()
                 End If
 
             Case 3 'Web
-                RaiseEvent SOT223WebEvent()
+                RaiseEvent SOT223Web()
 
             Case 4 'Wiz1_error help
 
             Case 5 'User Prefs
                 'if prefs are selected then process toolbar
-                RaiseEvent OpenSOTPrefEvent()
+                RaiseEvent OpenSOTPref()
                 ' Libraries and processes are reloaded after the preferences dialog closes.
                 SelectLibrary()
                 ParseProcess()

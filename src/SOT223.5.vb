@@ -2,10 +2,10 @@
 
 Imports System.Math
 Imports System.Drawing.Graphics
-Imports ModuleDualCalc.DualCalc
-Imports ModuleMessages.Messages
-Imports DualCalc = ModuleDualCalc.DualCalc
-Imports Wizard = ModuleWizard.Wizard
+Imports ELMEDEX.ModuleDualCalc.DualCalc
+Imports ELMEDEX.ModuleMessages.Messages
+Imports DualCalc = ELMEDEX.ModuleDualCalc.DualCalc
+Imports Wizard = ELMEDEX.ModuleWizard.Wizard
 
 #End Region
 

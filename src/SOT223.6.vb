@@ -386,7 +386,7 @@ Partial Public Class SOT223
 		
 		On Error GoTo ErrHandlerRead
 		LineBuf = PFileReader.ReadLine()
-		If LineBuf.StartsWith("PCB Libraries V3 text Libfile") Or LineBuf.StartsWith("PCB Libraries V4 text Libfile") Then
+		If LineBuf.StartsWith("PrivaRio V3 text Libfile") Or LineBuf.StartsWith("PrivaRio V4 text Libfile") Then
 			LineBuf = PFileReader.ReadLine
 			AData = LineBuf.Split(vbTab)
 			AEnum = AData.GetEnumerator

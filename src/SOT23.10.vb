@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
-Imports ModuleDualCalc
-Imports ModuleMessages
+Imports ELMEDEX.ModuleDualCalc.DualCalc
+Imports ELMEDEX.ModuleMessages.Messages
 
 Partial Public Class SOT23
 	Inherits System.Windows.Forms.Form

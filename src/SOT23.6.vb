@@ -1,6 +1,6 @@
-Imports ELMEDEX.ModuleDualCalc
+Imports ELMEDEX.ModuleDualCalc.DualCalc
 Imports ELMEDEX.ModuleMessages
-Imports ELMEDEX.ModuleUtility
+Imports ELMEDEX.ModuleUtility.Utilities
 Partial Public Class SOT23
     Inherits System.Windows.Forms.Form
 

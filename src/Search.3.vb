@@ -554,4 +554,253 @@ Partial Public Class Search
         End Try
     End Sub
 
+#Region " Routines to Search the Library "
+
+    Private Sub ComboBoxLibrary_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxLibrary.SelectedIndexChanged
+        ' Index 0 is the prompt, and UpdateLibList selects it with Enableload False.
+        If Enableload = False Or ComboBoxLibrary.SelectedIndex < 1 Then Exit Sub
+        PFileName = ComboBoxLibrary.SelectedItem.ToString
+        LoadLibrary()
+    End Sub
+
+    Private Sub ButtonlibList_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonlibList.Click
+        Dim I As Integer
+        OpenFileDialog1.Filter = "Library Part List Files|*.plb|All Files|*.*"
+        OpenFileDialog1.InitialDirectory = MainForm1.WizCADDir
+        If OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            Enableload = False
+            For I = 1 To ComboBoxLibrary.Items.Count - 1
+                If ComboBoxLibrary.Items(I).ToString = OpenFileDialog1.FileName Then Exit For
+            Next
+            ' A library not in the list yet is added for this session.
+            If I > ComboBoxLibrary.Items.Count - 1 Then
+                ComboBoxLibrary.Items.Add(OpenFileDialog1.FileName)
+                MainForm1.SessionLibFiles = MainForm1.SessionLibFiles & ";" & OpenFileDialog1.FileName
+            End If
+            ComboBoxLibrary.SelectedIndex = I
+            Enableload = True
+            PFileName = ComboBoxLibrary.SelectedItem.ToString
+            LoadLibrary()
+        End If
+    End Sub
+
+    ' Reads the header of PFileName: the columns, the search categories and the number of parts.
+    Public Sub LoadLibrary()
+        Dim varColName() As String
+        Dim myColName As String
+        Dim RootNode As TreeNode
+
+        ListView1.Items.Clear()
+        ListView1.Columns.Clear()
+        ListView1.Sorting = SortOrder.None
+        TreeView1.Nodes.Clear()
+        NumberOfParts = 0
+        LabelNoParts.Text = "Parts in library:"
+        LabelSearchResults.Text = "Search Results:"
+        Me.ToolBarButtonView.Enabled = False
+        Me.ToolBarButtonLink.Enabled = False
+        Me.ToolBarButtonVerify.Enabled = False
+        Me.EnableWizard = False
+        Me.Cursor = Cursors.WaitCursor
+        Try
+            TextFS = New FileStream(PFileName, FileMode.Open, FileAccess.Read)
+        Catch ex As Exception
+            Call ModuleMessages.Messages.MessageErrFileOpen(PFileName)
+            Me.Cursor = Cursors.Default
+            Exit Sub
+        End Try
+        TextStreamRead = New StreamReader(TextFS)
+        Try
+            PFileLastWriteTime = File.GetLastWriteTimeUtc(PFileName)
+            NewLine = TextStreamRead.ReadLine
+            If NewLine.StartsWith("PrivaRio V3 text Libfile") Or NewLine.StartsWith("PrivaRio V4 text Libfile") Then
+                NewLine = TextStreamRead.ReadLine
+                varColName = NewLine.Split(ControlChars.Tab)
+                RootNode = TreeView1.Nodes.Add("All Categories")
+                For Each myColName In varColName
+                    myColName = myColName.Trim
+                    ' Columns whose names start with "." are kept at width 0 and are no category.
+                    If myColName.StartsWith(".") Then
+                        ListView1.Columns.Add(myColName, 0, HorizontalAlignment.Left)
+                    Else
+                        ListView1.Columns.Add(myColName, 140, HorizontalAlignment.Left)
+                        RootNode.Nodes.Add(myColName)
+                    End If
+                Next
+                RootNode.Expand()
+                TreeView1.SelectedNode = RootNode
+                NewLine = TextStreamRead.ReadLine
+                While Not NewLine Is Nothing
+                    If NewLine <> "" Then NumberOfParts = NumberOfParts + 1
+                    NewLine = TextStreamRead.ReadLine
+                End While
+                LabelNoParts.Text = "Parts in library: " & NumberOfParts
+            Else
+                Call ModuleMessages.Messages.MessageUnrFileFormat()
+            End If
+        Catch ex As Exception
+            Call ModuleMessages.Messages.MessageErrFileRead()
+        End Try
+        TextStreamRead.Close()
+        TextFS.Close()
+        Me.Cursor = Cursors.Default
+        TextBoxSearchWord.Select()
+    End Sub
+
+    Private Sub ButtonGo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonGo.Click
+        ValueToMatch = TextBoxSearchWord.Text
+        ' A category node searches its column only; the root node searches every column.
+        AttributeToMatch = ""
+        If Not TreeView1.SelectedNode Is Nothing Then
+            If Not TreeView1.SelectedNode.Parent Is Nothing Then AttributeToMatch = TreeView1.SelectedNode.Text
+        End If
+        SearchLibrary()
+    End Sub
+
+    Private Sub TreeView1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TreeView1.DoubleClick
+        ButtonGo_Click(sender, e)
+    End Sub
+
+    Private Sub TextBoxSearchWord_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBoxSearchWord.KeyDown
+        If e.KeyCode = Keys.Enter Then ButtonGo_Click(sender, e)
+    End Sub
+
+    Private Sub TextBoxSearchWord_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxSearchWord.TextChanged
+        ButtonGo.Enabled = True
+    End Sub
+
+    ' Lists the parts of PFileName that match ValueToMatch in the column AttributeToMatch ("" = every column),
+    ' with the rule of SearchXref.
+    Public Sub SearchLibrary()
+        Dim col As Integer
+        Dim splitline As String()
+        Dim var As String
+        Dim matchfound As Boolean
+        Dim ValueWhenWildCard As String
+
+        ButtonGo.Enabled = False
+        Me.ToolBarButtonView.Enabled = False
+        Me.ToolBarButtonLink.Enabled = False
+        Me.ToolBarButtonVerify.Enabled = False
+        Me.EnableWizard = False
+
+        If ValueToMatch = "" Then
+            MsgBox("Nothing to search for", MsgBoxStyle.Information)
+            Exit Sub
+        End If
+        If ComboBoxLibrary.SelectedIndex < 1 Or ListView1.Columns.Count = 0 Then
+            MsgBox("No library selected", MsgBoxStyle.Information)
+            Exit Sub
+        End If
+
+        LabelSearchResults.Text = "Search Results: """ & ValueToMatch & """"
+        If ValueToMatch = "*" Then
+            LabelSearchResults.Text = "Search Results: everything"
+        End If
+        If AttributeToMatch = "" Then
+            LabelSearchResults.Text = LabelSearchResults.Text & " in all categories"
+        Else
+            LabelSearchResults.Text = LabelSearchResults.Text & " in category: " & AttributeToMatch
+        End If
+        ListView1.Items.Clear()
+        Me.Cursor = Cursors.WaitCursor
+
+        ValueToMatch = ValueToMatch.ToUpper
+        ValueWhenWildCard = ValueToMatch.Replace("*", "")
+        Try
+            TextFS = New FileStream(PFileName, FileMode.Open, FileAccess.Read)
+            TextStreamRead = New StreamReader(TextFS)
+            ' The signature and the column names were read by LoadLibrary.
+            NewLine = TextStreamRead.ReadLine
+            NewLine = TextStreamRead.ReadLine
+            NewLine = TextStreamRead.ReadLine
+            LineCounter = 0
+            ProgressBar1.Visible = True
+            Do While Not NewLine Is Nothing
+                If NewLine <> "" Then
+                    LineCounter = LineCounter + 1
+                    If LineCounter <= NumberOfParts Then ProgressBar1.Value = CInt(100 * (LineCounter / NumberOfParts))
+                    splitline = NewLine.Split(ControlChars.Tab)
+                    matchfound = False
+                    Dim curlistviewitem As New ListViewItem
+                    For col = 0 To ListView1.Columns.Count - 1
+                        var = ""
+                        If col < splitline.Length Then var = splitline(col)
+                        If col = 0 Then
+                            curlistviewitem.Text = var
+                        Else
+                            curlistviewitem.SubItems.Add(var)
+                        End If
+                        If matchfound = False Then
+                            If AttributeToMatch = "" Or ListView1.Columns(col).Text = AttributeToMatch Then
+                                var = var.ToUpper
+                                If ValueToMatch = "*" Then
+                                    matchfound = True
+                                ElseIf ValueToMatch.EndsWith("*") Then
+                                    If var.IndexOf(ValueWhenWildCard) > -1 Then matchfound = True
+                                ElseIf var = ValueToMatch Then
+                                    matchfound = True
+                                End If
+                            End If
+                        End If
+                    Next
+                    If matchfound Then ListView1.Items.Add(curlistviewitem)
+                End If
+                NewLine = TextStreamRead.ReadLine
+            Loop
+            TextStreamRead.Close()
+            TextFS.Close()
+        Catch ex As Exception
+            Call ModuleMessages.Messages.MessageErrFileRead()
+        End Try
+        ProgressBar1.Visible = False
+        Me.Cursor = Cursors.Default
+        LabelSearchResults.Text = LabelSearchResults.Text & " (" & ListView1.Items.Count & ")"
+        If ListView1.Items.Count = 0 Then
+            MsgBox("No matching item found", MsgBoxStyle.Information)
+        Else
+            ListView1.Select()
+        End If
+    End Sub
+
+    ' Takes the fields of the one selected part by their column names, for View, Link and Verify.
+    Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.SelectedIndexChanged
+        Dim i As Integer
+        LItems = ListView1.SelectedItems
+        ZENVEREXComponent = ""
+        ZENVEREXProcess = ""
+        ZENVEREXLand = ""
+        LandName = ""
+        dataLink = ""
+        If LItems.Count = 1 Then
+            LItem = LItems(0)
+            For i = 0 To ListView1.Columns.Count - 1
+                Select Case ListView1.Columns(i).Text.ToUpper
+                    Case ".COMPONENT"
+                        ZENVEREXComponent = LItem.SubItems(i).Text
+                    Case ".PROCESS"
+                        ZENVEREXProcess = LItem.SubItems(i).Text
+                    Case ".LAND"
+                        ZENVEREXLand = LItem.SubItems(i).Text
+                    Case "LAND PATTERN"
+                        LandName = LItem.SubItems(i).Text
+                    Case "ON-LINE-LINK"
+                        dataLink = LItem.SubItems(i).Text
+                End Select
+            Next
+        End If
+        Me.ToolBarButtonView.Enabled = (ZENVEREXComponent <> "")
+        Me.ToolBarButtonLink.Enabled = (dataLink <> "")
+        Me.ToolBarButtonVerify.Enabled = (LItems.Count > 0)
+        Me.EnableWizard = (LItems.Count > 0)
+    End Sub
+
+    Private Sub ListView1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.DoubleClick
+        If ToolBarButtonView.Enabled Then
+            ToolBar1_ButtonClick(ToolBar1, New ToolBarButtonClickEventArgs(ToolBarButtonView))
+        End If
+    End Sub
+
+#End Region
+
 End Class

@@ -146,6 +146,7 @@ Partial Public Class Search
     Private XRefFileName As String
     Private ListAttrib As String
     Private ListValue As String
+    Private ListLink As String
     Private XrefAttributeToMatch As String
     Private XrefValueToMatch As String
     Private NumberInList As Long

@@ -89,7 +89,7 @@ Partial Public Class Search
         End If
 
         LabelSearchListResults.Text = "Search Results: """ & XrefValueToMatch & """"
-        If TextBoxSearchWord.Text = "*" Then
+        If XrefValueToMatch = "*" Then
             LabelSearchListResults.Text = "Search Results: everything in all categories"
         Else
             If XrefAttributeToMatch = "" Then
@@ -240,6 +240,180 @@ exitit:
         Else
 
         End If
+    End Sub
+
+    Private Sub ComboBoxSearchList_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxSearchList.SelectedIndexChanged
+        ' Index 0 is the placeholder, and UpdateXrefList selects it with Enableload False.
+        If Enableload = False Or ComboBoxSearchList.SelectedIndex < 1 Then Exit Sub
+        XRefFileName = ComboBoxSearchList.SelectedItem.ToString
+        LoadXrefList()
+    End Sub
+
+    Private Sub ButtonAddList_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonAddList.Click
+        Dim I As Integer
+        OpenFileDialog1.Filter = "Cross reference List Files|*.xrf|All Files|*.*"
+        OpenFileDialog1.InitialDirectory = MainForm1.WizCADDir
+        If OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            Enableload = False
+            For I = 1 To ComboBoxSearchList.Items.Count - 1
+                If ComboBoxSearchList.Items(I).ToString = OpenFileDialog1.FileName Then Exit For
+            Next
+            If I > ComboBoxSearchList.Items.Count - 1 Then ComboBoxSearchList.Items.Add(OpenFileDialog1.FileName)
+            ComboBoxSearchList.SelectedIndex = I
+            Enableload = True
+            XRefFileName = ComboBoxSearchList.SelectedItem.ToString
+            LoadXrefList()
+        End If
+    End Sub
+
+    ' Reads the header of XRefFileName: the columns, the categories, the manufacturers and the number of parts.
+    Public Sub LoadXrefList()
+        Dim splitChar(0) As Char
+        Dim splitline As String()
+        Dim colName As String
+        Dim MfrCol As Integer = -1
+        Dim RootNode As TreeNode
+        Dim LineRead As String
+
+        splitChar(0) = ControlChars.Tab
+        ListView2.Items.Clear()
+        ListView2.Columns.Clear()
+        TreeView2.Nodes.Clear()
+        ComboBoxMfr.Items.Clear()
+        ComboBoxMfr.Items.Add("All Manufacturers")
+        NumberInList = 0
+        LabelListNoParts.Text = "Parts in list:"
+        LabelSearchListResults.Text = "Search Results:"
+        ToolBarButtonListXRef.Enabled = False
+        ToolBarButtonListLink.Enabled = False
+        Me.Cursor = Cursors.WaitCursor
+        Try
+            Dim fs As New IO.FileStream(XRefFileName, IO.FileMode.Open, IO.FileAccess.Read)
+            Dim r As New IO.StreamReader(fs)
+            LineRead = r.ReadLine
+            If LineRead.StartsWith("PrivaRio V3 text Xreffile") Or LineRead.StartsWith("PrivaRio V4 text Xreffile") Then
+                LineRead = r.ReadLine
+                RootNode = TreeView2.Nodes.Add("All Categories")
+                For Each colName In LineRead.Split(splitChar)
+                    colName = colName.Trim
+                    ListView2.Columns.Add(colName, 140, HorizontalAlignment.Left)
+                    RootNode.Nodes.Add(colName)
+                    If colName.ToUpper = "MANUFACTURER" Then MfrCol = ListView2.Columns.Count - 1
+                Next
+                RootNode.Expand()
+                TreeView2.SelectedNode = RootNode
+                LineRead = r.ReadLine
+                Do While LineRead IsNot Nothing
+                    ' Every line after the column names is one part, as SearchXref counts them.
+                    NumberInList = NumberInList + 1
+                    splitline = LineRead.Split(splitChar)
+                    If MfrCol > -1 And MfrCol < splitline.Length Then
+                        If Not ComboBoxMfr.Items.Contains(splitline(MfrCol)) Then ComboBoxMfr.Items.Add(splitline(MfrCol))
+                    End If
+                    LineRead = r.ReadLine
+                Loop
+                LabelListNoParts.Text = "Parts in list: " & NumberInList
+            Else
+                MsgBox("Unrecognized format", MsgBoxStyle.Exclamation)
+            End If
+            r.Close()
+            fs.Close()
+        Catch ex As Exception
+            MsgBox("Error reading cross reference file", MsgBoxStyle.Critical)
+        End Try
+        ComboBoxMfr.SelectedIndex = 0
+        Me.Cursor = Cursors.Default
+    End Sub
+
+    Private Sub ComboBoxMfr_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxMfr.SelectedIndexChanged
+        ButtonsearchListGo.Enabled = True
+    End Sub
+
+    Private Sub ButtonsearchListGo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonsearchListGo.Click
+        XrefValueToMatch = TextBoxSearchList.Text
+        ' A category node searches its column only; the root node searches every column.
+        XrefAttributeToMatch = ""
+        If Not TreeView2.SelectedNode Is Nothing Then
+            If Not TreeView2.SelectedNode.Parent Is Nothing Then XrefAttributeToMatch = TreeView2.SelectedNode.Text
+        End If
+        SearchXref()
+    End Sub
+
+    Private Sub TreeView2_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TreeView2.DoubleClick
+        ButtonsearchListGo_Click(sender, e)
+    End Sub
+
+    Private Sub TextBoxSearchList_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBoxSearchList.KeyDown
+        If e.KeyCode = Keys.Enter Then ButtonsearchListGo_Click(sender, e)
+    End Sub
+
+    Private Sub TextBoxSearchList_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxSearchList.TextChanged
+        ButtonsearchListGo.Enabled = True
+    End Sub
+
+    ' Takes the land pattern and the link of the selected row for Transfer and Open Web Page.
+    Private Sub ListView2_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView2.SelectedIndexChanged
+        Dim i As Integer
+        ListAttrib = "Land Pattern"
+        ListValue = ""
+        ListLink = ""
+        If ListView2.SelectedItems.Count = 1 Then
+            For i = 0 To ListView2.Columns.Count - 1
+                Select Case ListView2.Columns(i).Text.ToUpper
+                    Case "LAND PATTERN"
+                        ListValue = ListView2.SelectedItems(0).SubItems(i).Text
+                    Case "ON-LINE-LINK"
+                        ListLink = ListView2.SelectedItems(0).SubItems(i).Text
+                End Select
+            Next
+        End If
+        ToolBarButtonListXRef.Enabled = (ListValue <> "")
+        ToolBarButtonListLink.Enabled = (ListLink <> "")
+    End Sub
+
+    Private Sub ListView2_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView2.DoubleClick
+        If ToolBarButtonListXRef.Enabled Then
+            ToolBarXRef_ButtonClick(ToolBarXRef, New ToolBarButtonClickEventArgs(ToolBarButtonListXRef))
+        End If
+    End Sub
+
+    Private Sub ListView2_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles ListView2.ColumnClick
+        Me.Cursor = Cursors.WaitCursor
+        ' As ListView1_ColumnClick: sort once by the clicked column, then remove the sorter.
+        Utilities.ListViewColumn = e.Column
+        If ListView2.Columns.Item(e.Column).Text.ToUpper = "LAND PATTERN" Then
+            ListView2.ListViewItemSorter = New Utilities.LandPatternSorter()
+        Else
+            ListView2.ListViewItemSorter = New Utilities.ListSorter()
+        End If
+        ListView2.Sorting = SortOrder.Ascending
+        ListView2.ListViewItemSorter = Nothing
+        ListView2.Sorting = SortOrder.None
+        Me.Cursor = Cursors.Default
+    End Sub
+
+    Private Sub ToolBarXRef_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBarXRef.ButtonClick
+        Select Case ToolBarXRef.Buttons.IndexOf(e.Button)
+            Case 0
+                'Transfer: search the library for the row's land pattern
+                TextBoxSearchWord.Text = ListValue
+                ValueToMatch = ListValue
+                AttributeToMatch = ListAttrib
+                SearchLibrary()
+            Case 1
+                'Separator
+            Case 2
+                'Link
+                ToolBarButtonListLink.Enabled = False
+                MainForm1.dataLink = ListLink
+                RaiseEvent WebSearch()
+            Case 3
+                'Separator
+            Case 4
+                'Lists preferences
+                RaiseEvent OpenXrefPref()
+                UpdateXrefList()
+        End Select
     End Sub
 
 #End Region

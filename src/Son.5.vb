@@ -134,9 +134,9 @@ Partial Public Class SON
         'This routine checks the PANASERT setting and sets the process accordingly.  
         '8/17/05 - Pullback toggles checkboxpullback
         If CheckBoxPullback.Checked = True Then
-            Process = 1 'Middle
+            Process = 2 'Middle
         Else
-            Process = 2 'Side
+            Process = 1 'Side
         End If
         'Sets the environment from GenVar
         If MainForm1.GenVar(2) = "M" Then

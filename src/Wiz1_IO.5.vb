@@ -13,8 +13,6 @@ Imports VB = Microsoft.VisualBasic
 Partial Public Class Wiz1_IO 
     Inherits System.Windows.Forms.Form
 
-    Private WithEvents PRFDLG As WizPref
-    Private WithEvents WEMDLG As WizMail
 
     Private Sub Wizard_Load(ByVal sender As System.Object, ByVal e As EventArgs) Handles MyBase.Load
         LabelUserProfile.Text = "Current User Profile: " & MainForm1.DatFile

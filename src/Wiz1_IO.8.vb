@@ -1,6 +1,7 @@
 Imports System.IO
 Imports System.Security.Cryptography
 Imports System.Runtime.InteropServices
+Imports Outlook = Microsoft.Office.Interop.Outlook
 
 Partial Public Class Wiz1_IO
     Inherits System.Windows.Forms.Form
@@ -305,7 +306,7 @@ skipmail:
 
             'verify path of tempfile location
             strDir = CADFilename
-            intLastPos = strDir.LastIndexOf("\")
+            intLastPos = strDir.LastIndexOf(Path.DirectorySeparatorChar)
             strDir = strDir.Remove(0, intLastPos + 1)     'name of file only
 
             strout = CADFilename
@@ -454,7 +455,7 @@ skipmail:
             strout = TextBoxCADFile.Text
             ' A new CAD file needs its folder; the file name is cut after the last backslash to
             ' get it.
-            intLastPos = strout.LastIndexOf("\")
+            intLastPos = strout.LastIndexOf(Path.DirectorySeparatorChar)
             strDir = strout.Remove(0, intLastPos + 1)     'name of file only
             strout = strout.Replace(strDir, "")
             If Not IO.Directory.Exists(strout) Then

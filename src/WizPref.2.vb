@@ -454,26 +454,25 @@ Partial Public Class WizPref
         CADOptionChanged()
     End Sub
     ''' <summary>
-    ''' This handler has no Handles clause, so it runs only if attached with AddHandler; the same
-    ''' holds for the other layer text boxes and the combo, radio and check handlers below that lack
-    ''' one.
+    ''' Editing a layer number counts as a change to save. The combo, radio and check handlers
+    ''' further below that lack a Handles clause run only if attached with AddHandler.
     ''' </summary>
-    Private Sub TextBoxSilkLayer_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBoxSilkLayer_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxSilkLayer.TextChanged
         CADOptionChanged()
     End Sub
-    Private Sub TextBoxSMaskLayer_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBoxSMaskLayer_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxSMaskLayer.TextChanged
         CADOptionChanged()
     End Sub
-    Private Sub TextBoxPasteLayer_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBoxPasteLayer_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxPasteLayer.TextChanged
         CADOptionChanged()
     End Sub
-    Private Sub TextBox3DLayer_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox3DLayer_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox3DLayer.TextChanged
         CADOptionChanged()
     End Sub
-    Private Sub TextBoxCYLayer_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBoxCYLayer_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxCYLayer.TextChanged
         CADOptionChanged()
     End Sub
-    Private Sub TextBoxAssyLayer_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBoxAssyLayer_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxAssyLayer.TextChanged
         CADOptionChanged()
     End Sub
     Private Sub ComboBoxLayersBoardsta_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxLayersBoardsta.SelectedIndexChanged

@@ -14,11 +14,8 @@ Partial Module ModuleWizard
         Public Shared OutlineWidth As Double    'Line width of generic body outline
         Public Shared SMaskOverUnder As Double
         Public Shared PMaskOverUnder As Double
-        Public Shared SilksceenLayer As Integer
         Public Shared CourtyardLayer As Integer
         Public Shared OutlineLayer As Integer
-        Public Shared AssemblyLayer As Integer
-        Public Shared SoldermaskLayer As Integer
         Public Shared AssociatePin As Integer
         ''' <summary>
         ''' Each routine appends to this text, so call order is the order of the output.

@@ -1,7 +1,7 @@
 Imports System.Drawing.Drawing2D
 Imports ELMEDEX.ModuleTOCalc
-Imports ELMEDEX.ModuleUtility
-Imports ELMEDEX.ModuleMessages
+Imports ELMEDEX.ModuleUtility.Utilities
+Imports ELMEDEX.ModuleMessages.Messages
 Imports System.Convert
 
 Partial Public Class _TO

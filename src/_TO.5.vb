@@ -87,9 +87,8 @@ Partial Public Class _TO
         ButtonCalculate.Enabled = False
         txtG1min.Text = TOCalc.G1min.ToString("0.00")
         txtZ1max.Text = TOCalc.Z1max.ToString("0.00")
-        ' PinCount is assigned in Plot, so this reads the pin count from the last plot. Below 4
-        ' pins the gap is doubled, e.g. pitch 2.29 and X1 1.00 give 2.58.
-        If PinCount < 4 Then txtGXmin.Text = (2 * (TOCalc.Pitch - TOCalc.X1)).ToString("0.00") Else txtGXmin.Text = (TOCalc.Pitch - TOCalc.X1).ToString("0.00")
+        ' Below 4 pins the two leads sit 2 * Pitch apart, e.g. pitch 2.29 and X1 1.00 give 3.58.
+        If TOCalc.Pins < 4 Then txtGXmin.Text = (2 * TOCalc.Pitch - TOCalc.X1).ToString("0.00") Else txtGXmin.Text = (TOCalc.Pitch - TOCalc.X1).ToString("0.00")
         txtX1.Text = TOCalc.X1.ToString("0.00")
         txtX2.Text = TOCalc.X2.ToString("0.00")
         txtY1.Text = TOCalc.Y1.ToString("0.00")

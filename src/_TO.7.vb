@@ -1,8 +1,8 @@
 Option Strict Off
 Option Explicit On
 
-Imports ModuleMessages
-Imports ModuleUtility
+Imports ELMEDEX.ModuleMessages.Messages
+Imports ELMEDEX.ModuleUtility.Utilities
 
 Partial Public Class _TO
     Inherits System.Windows.Forms.Form

@@ -1,6 +1,6 @@
-Imports ModuleDualCalc
-Imports ModuleMessages
-Imports ModuleUtility
+Imports ELMEDEX.ModuleDualCalc.DualCalc
+Imports ELMEDEX.ModuleMessages.Messages
+Imports ELMEDEX.ModuleUtility.Utilities
 Partial Public Class SOT223
   Inherits System.Windows.Forms.Form
 
