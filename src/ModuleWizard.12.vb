@@ -199,7 +199,7 @@ BuildError:
             ConstructPad()
             ' The second stack applies only to pin number PadArray, the tab. That is why the
             ' header counts two pad stacks.
-            txtDecal = String.Concat(txtDecal, "PAD ", DualCalc.PadArray, " 6 N 0")
+            txtDecal = String.Concat(txtDecal, "PAD ", CStr(DualCalc.PadArray), " 6 N 0")
             txtDecal = String.Concat(txtDecal, vbCrLf, "-2", strPadLayer)
             txt = {txtDecal, vbCrLf & "-1 0 R " & vbCrLf & "0 0 R " & vbCrLf, SoldermaskLayer & " " & strSMaskLayer & vbCrLf _
                    , PastemaskLayer & " " & strPMaskLayer & vbCrLf, AssemblyLayer & strPadLayer}
@@ -366,7 +366,7 @@ BuildError:
             ConstructTab()
             ' The tab stack has only 5 layer lines and no paste mask line, because the tab's paste
             ' comes from the separate paste shapes.
-            txtDecal = String.Concat(txtDecal, "PAD ", TOCalc.Pins, " 5 N 0")
+            txtDecal = String.Concat(txtDecal, "PAD ", CStr(TOCalc.Pins), " 5 N 0")
             txtDecal = String.Concat(txtDecal, vbCrLf, "-2", strPadLayer)
             txt = {txtDecal, vbCrLf & "-1 0 R " & vbCrLf & "0 0 R " & vbCrLf, SoldermaskLayer & " " & strSMaskLayer & vbCrLf _
                    , AssemblyLayer & strPadLayer}

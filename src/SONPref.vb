@@ -474,7 +474,7 @@ Public Class SONPref
         Dim k As Integer
         Dim strX As String
 
-        If ComboBoxSONType.SelectedIndex = 0 Then
+        If i = 1 Then
             strX = "SON1="
         Else
             strX = "SON2="

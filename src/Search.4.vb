@@ -561,7 +561,7 @@ Partial Public Class Search
             If Wiz1_IO.FatalError = False Then
 
                 ' Builds the report text. Process now equals the number of selected rows.
-                ReportPath = System.String.Concat("PrivaRio Power Wizard Report" & vbNewLine & vbNewLine, Process, " parts were selected.", vbNewLine & vbNewLine)
+                ReportPath = System.String.Concat("PrivaRio Power Wizard Report" & vbNewLine & vbNewLine, Process.ToString, " parts were selected.", vbNewLine & vbNewLine)
 
                 'TELL THE USER HOW MANY DECALS WERE STORED
                 If FailCount > 0 Then

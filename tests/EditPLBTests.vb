@@ -42,7 +42,7 @@ Public Class EditPLBTests
         Try
             m.Invoke(target, {e})
         Catch ex As TargetInvocationException
-            Throw ex.InnerException
+            Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
         End Try
         Application.DoEvents()
     End Sub
@@ -51,14 +51,37 @@ Public Class EditPLBTests
         Raise(bar, "OnButtonClick", New ToolBarButtonClickEventArgs(bar.Buttons(index)))
     End Sub
 
-    ' In EditPart: pick a row, choose a menu entry and, for the entries that ask for text, enter it with OK.
+    ' In EditPart: pick a row, choose a menu entry and, for the entries that ask for text, enter it (Enter = OK).
     Private Shared Sub EditRow(ep As EditPart, row As Integer, item As MenuItem, Optional text As String = Nothing)
         ep.ListView1.Items(row).Selected = True
         item.PerformClick()
         If text IsNot Nothing Then
             ep.TextBox1.Text = text
-            ep.ButtonOk.PerformClick()
+            Raise(ep.TextBox1, "OnKeyDown", New KeyEventArgs(Keys.Enter))
         End If
+    End Sub
+
+    Private handlerError As Exception
+
+    ' Works in the next EditPart shown, then closes it as Done does (a failure is kept for the test to throw).
+    ' The work runs after the dialog watcher's tick (BeginInvoke), so the message boxes it raises are answered.
+    Private Sub OnEditPart(work As Action(Of EditPart))
+        DialogHandlers.Enqueue(Sub(f)
+                                   Dim ep = CType(f, EditPart)
+                                   ep.BeginInvoke(New MethodInvoker(Sub()
+                                                                        Try
+                                                                            work(ep)
+                                                                        Catch ex As Exception
+                                                                            handlerError = ex
+                                                                        Finally
+                                                                            ep.Close()
+                                                                        End Try
+                                                                    End Sub))
+                               End Sub)
+    End Sub
+
+    Private Sub ThrowHandlerError()
+        If handlerError IsNot Nothing Then Throw New Exception("In EditPart: " & handlerError.Message, handlerError)
     End Sub
 
     <Fact>
@@ -75,8 +98,7 @@ Public Class EditPLBTests
     <Fact>
     Public Sub Editing_a_part_rewrites_the_file_with_the_change_for_every_part()
         Dim ed = OpenLibrary()
-        DialogHandlers.Enqueue(Sub(f)
-                                   Dim ep = CType(f, EditPart)
+        OnEditPart(Sub(ep)
                                    EditRow(ep, 4, ep.MenuItemEditValue, "Thick film resistor")
                                    EditRow(ep, 4, ep.MenuItemEditAttrib, "Details")
                                    EditRow(ep, 0, ep.MenuItemAdd, "Vendor")
@@ -84,8 +106,7 @@ Public Class EditPLBTests
                                    EditRow(ep, 5, ep.MenuItemDeleteAttrib)
                                    EditRow(ep, 2, ep.MenuItemDeleteAttrib)
                                    EditRow(ep, 2, ep.MenuItemRestore)
-                                   ep.ButtonDone.PerformClick()
-                               End Sub)
+                   End Sub)
         ' Yes to both deletions and to "Save changes?".
         Answers.Enqueue(MsgBoxResult.Yes)
         Answers.Enqueue(MsgBoxResult.Yes)
@@ -94,6 +115,7 @@ Public Class EditPLBTests
                  ed.ListView1.Items(0).Selected = True
                  Raise(ed.ListView1, "OnDoubleClick", EventArgs.Empty)
              End Sub)
+        ThrowHandlerError()
         Assert.Equal({"EditPart"}, Dialogs)
         Assert.Equal({"PrivaRio V4 text Libfile",
                       ".Component" & vbTab & ".Process" & vbTab & ".Land" & vbTab & "Land Pattern" & vbTab & "Details" & vbTab & "Vendor",
@@ -107,15 +129,14 @@ Public Class EditPLBTests
     Public Sub A_land_pattern_another_part_uses_is_refused()
         Dim before = File.ReadAllText(libPath)
         Dim ed = OpenLibrary()
-        DialogHandlers.Enqueue(Sub(f)
-                                   Dim ep = CType(f, EditPart)
+        OnEditPart(Sub(ep)
                                    EditRow(ep, 3, ep.MenuItemEditValue, "capc2012x90n")
-                                   ep.ButtonDone.PerformClick()
-                               End Sub)
+                   End Sub)
         OnUi(Sub()
                  ed.ListView1.Items(0).Selected = True
                  ClickBar(ed.ToolBar1, 0)
              End Sub)
+        ThrowHandlerError()
         Assert.Equal("capc2012x90n exists in current library", BoxText())
         Assert.Equal(before, File.ReadAllText(libPath))
     End Sub
@@ -123,15 +144,14 @@ Public Class EditPLBTests
     <Fact>
     Public Sub The_On_Line_Link_attribute_can_not_be_renamed()
         Dim ed = OpenLibrary()
-        DialogHandlers.Enqueue(Sub(f)
-                                   Dim ep = CType(f, EditPart)
+        OnEditPart(Sub(ep)
                                    EditRow(ep, 5, ep.MenuItemEditAttrib)
-                                   ep.ButtonDone.PerformClick()
-                               End Sub)
+                   End Sub)
         OnUi(Sub()
                  ed.ListView1.Items(0).Selected = True
                  ClickBar(ed.ToolBar1, 0)
              End Sub)
+        ThrowHandlerError()
         Assert.Equal("Attribute 'On-Line-Link' can not be changed", BoxText())
     End Sub
 

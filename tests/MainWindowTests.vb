@@ -116,6 +116,18 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub A_last_check_more_than_60_days_ago_shows_the_UpdateReminder_and_stores_today()
+        Dim main = StartProgram()
+        Dim name = OnUi(Function() CStr(Field(main, "RegKey").GetValue(main)) & CStr(Field(main, "strRegChk4Updt").GetValue(main)))
+        Dim shell As New WScriptShell()
+        shell.RegWrite(name, Now.AddDays(-61).ToShortDateString, "REG_SZ")
+        OnUi(Sub() main.CheckForUpdate())
+        Assert.Equal({"UpdateReminder"}, Dialogs.ToArray())
+        Assert.Equal(Now.ToShortDateString, CStr(shell.RegRead(name)))
+        Assert.Equal("", BoxText())
+    End Sub
+
+    <Fact>
     Public Sub SMD_calculator_lists_21_families_and_each_code_opens_its_calculator()
         Dim main = StartProgram()
         ClickToolbar(main, 6)
@@ -209,11 +221,21 @@ Public Class MainWindowTests
         Assert.Single(OnUi(Function() main.MdiChildren.OfType(Of Search)().ToList()))
     End Sub
 
-    ''' <summary>Answers the profile chooser (OpenFileDialog1) with this file.</summary>
-    Private Shared Sub ChooseProfile(main As MainForm1, file As String)
+    Private Shared Function AllControls(parent As Control) As List(Of Control)
+        Dim found As New List(Of Control)
+        For Each c As Control In parent.Controls
+            found.Add(c)
+            found.AddRange(AllControls(c))
+        Next
+        Return found
+    End Function
+
+    ''' <summary>Answers the profile chooser (OpenFileDialog1) as a user does: types the file name and presses Open.</summary>
+    Private Shared Sub ChooseProfile(file As String)
         DialogHandlers.Enqueue(Sub(f)
-                                   main.OpenFileDialog1.FileName = file
-                                   f.DialogResult = DialogResult.OK
+                                   Dim all = AllControls(f)
+                                   all.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+                                   all.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
                                End Sub)
     End Sub
 
@@ -231,7 +253,7 @@ Public Class MainWindowTests
         Dim folder = Directory.GetCurrentDirectory()
         GrantCalculator(main)
         Dim mine = Path.Combine(folder, "mine.dat")
-        ChooseProfile(main, mine)
+        ChooseProfile(mine)
         Answers.Enqueue(MsgBoxResult.Yes)   ' Create new file?
         Answers.Enqueue(MsgBoxResult.Yes)   ' Make it the new default?
         ClickToolbar(main, 4)
@@ -254,7 +276,7 @@ Public Class MainWindowTests
         GrantCalculator(main)
         Dim old = Path.Combine(folder, "old.dat")
         File.WriteAllText(old, "PrivaRio LP User Profile Version 4.0" & vbCrLf & "AutoChk=YES" & vbCrLf)
-        ChooseProfile(main, old)
+        ChooseProfile(old)
         Answers.Enqueue(MsgBoxResult.Yes)   ' may not be compatible...continue?
         Answers.Enqueue(MsgBoxResult.No)    ' Make it the new default?
         ClickToolbar(main, 4)

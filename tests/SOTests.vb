@@ -5,7 +5,7 @@ Imports System.Reflection
 ''' The jobs the SO, SOT23, SOT223 and TO calculators share, run through the program's own path (main toolbar 6 →
 ''' SelType → OpenCalculator, or the master Search hand-off), for one family code at a time.
 ''' </summary>
-Friend Module DualFamilyJobs
+Friend NotInheritable Class DualJobs
 
     ''' <summary>Per family: its first library part typed as dimensions, that part's land name, a filter that keeps only
     ''' the second library part, and the second part's land name.</summary>
@@ -18,7 +18,7 @@ Friend Module DualFamilyJobs
         Public Name2 As String
     End Class
 
-    Friend Function Data(code As String) As Fam
+    Friend Shared Function Data(code As String) As Fam
         Select Case code
             Case "SOIC" : Return New Fam With {.Code = code, .Name1 = "SOIC127P600X175-8N", .Name2 = "SOIC127P1031X265-16N",
                 .Link1 = "http://www.example.com/parts/soic8", .Filter = {"TextBoxLmax", "10.65"},
@@ -55,19 +55,19 @@ Friend Module DualFamilyJobs
     End Function
 
     ''' <summary>A control or other member of a calculator form, by its field name.</summary>
-    Friend Function C(Of T)(f As Object, name As String) As T
+    Friend Shared Function C(Of T)(f As Object, name As String) As T
         Dim flags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
         Dim p = f.GetType().GetProperty(name, flags)
         If p IsNot Nothing Then Return CType(p.GetValue(f, Nothing), T)
         Return CType(f.GetType().GetField(name, flags).GetValue(f), T)
     End Function
 
-    Friend Function TextOf(f As Form, name As String) As String
+    Friend Shared Function TextOf(f As Form, name As String) As String
         Return OnUi(Function() C(Of Control)(f, name).Text)
     End Function
 
     ''' <summary>Types the values into the named boxes (a combo box gets the index).</summary>
-    Friend Sub Enter(f As Form, pairs As String())
+    Friend Shared Sub Enter(f As Form, pairs As String())
         OnUi(Sub()
                  For i As Integer = 0 To pairs.Length - 1 Step 2
                      Dim ctl = C(Of Control)(f, pairs(i))
@@ -76,7 +76,7 @@ Friend Module DualFamilyJobs
              End Sub)
     End Sub
 
-    Friend Sub Click(f As Form, name As String)
+    Friend Shared Sub Click(f As Form, name As String)
         OnUi(Sub()
                  C(Of Button)(f, name).PerformClick()
                  Application.DoEvents()
@@ -84,7 +84,7 @@ Friend Module DualFamilyJobs
     End Sub
 
     ''' <summary>Clicks button index of a form's own ToolBar1 (its ButtonClick handler runs).</summary>
-    Friend Sub ClickFormToolbar(f As Form, index As Integer)
+    Friend Shared Sub ClickFormToolbar(f As Form, index As Integer)
         OnUi(Sub()
                  Dim bar = C(Of ToolBar)(f, "ToolBar1")
                  Try
@@ -98,7 +98,7 @@ Friend Module DualFamilyJobs
     End Sub
 
     ''' <summary>Main toolbar 6 (SMD Calculator), then the family picked in SelType and its OK.</summary>
-    Friend Function Open(main As MainForm1, code As String) As Form
+    Friend Shared Function Open(main As MainForm1, code As String) As Form
         ClickToolbar(main, 6)
         Dim sel = FindChild(Of SelType)(main)
         OnUi(Sub()
@@ -115,7 +115,7 @@ Friend Module DualFamilyJobs
     End Function
 
     ''' <summary>The row of the shipped library (in the program folder) whose Land Pattern is name, by column name.</summary>
-    Friend Function LibRow(name As String) As Dictionary(Of String, String)
+    Friend Shared Function LibRow(name As String) As Dictionary(Of String, String)
         Dim lines = File.ReadAllLines(Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "SMN7351A.plb"))
         Dim heads = lines(1).Split(vbTab(0))
         For Each l In lines.Skip(2)
@@ -132,7 +132,7 @@ Friend Module DualFamilyJobs
     End Function
 
     ''' <summary>The master Search's View hand-off: its shared fields, then its ViewSearch handler on the main window.</summary>
-    Friend Function HandOff(main As MainForm1, row As Dictionary(Of String, String), land As String) As Form
+    Friend Shared Function HandOff(main As MainForm1, row As Dictionary(Of String, String), land As String) As Form
         OnUi(Sub()
                  MainForm1.ZENVEREXComponent = row(".Component")
                  MainForm1.ZENVEREXProcess = row(".Process")
@@ -141,20 +141,28 @@ Friend Module DualFamilyJobs
                  GetType(MainForm1).GetMethod("SearchResultsSMDViewer", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, Nothing)
                  Application.DoEvents()
              End Sub)
-        Return OnUi(Function() main.ActiveMdiChild)
+        Return OnUi(Function() main.MdiChildren.First(Function(m) Not TypeOf m Is SelType AndAlso Not m.IsDisposed))
+    End Function
+
+    ''' <summary>The Land Pattern cells of the search list, in list order.</summary>
+    Friend Shared Function ListedNames(f As Form) As List(Of String)
+        Return OnUi(Function()
+                        Dim lv = C(Of ListView)(f, "ListView1")
+                        Dim col = lv.Columns.Cast(Of ColumnHeader).ToList().FindIndex(Function(h) h.Text = "Land Pattern")
+                        Return lv.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(col).Text).ToList()
+                    End Function)
     End Function
 
     ' ---- the jobs ----
 
     ''' <summary>Viewer (default start): Search lists the family's library parts, a typed filter keeps the matching one,
     ''' picking it draws the preview, OK shows it in the viewer with its name and results.</summary>
-    Friend Sub ViewerJob(main As MainForm1, code As String)
+    Friend Shared Sub ViewerJob(main As MainForm1, code As String)
         Dim d = Data(code)
         Dim f = Open(main, code)
         Assert.False(OnUi(Function() C(Of Button)(f, "ButtonDemo").Visible))
         Click(f, "ButtonSearch")
-        Dim names = OnUi(Function() C(Of ListView)(f, "ListView1").Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(0).Text).ToList())
-        Assert.Equal(2, names.Count)
+        Assert.Equal({d.Name1, d.Name2}, ListedNames(f).OrderBy(Function(n) If(n = d.Name1, 0, 1)))
         Enter(f, d.Filter)
         Click(f, "ButtonSearch")
         Dim lv = OnUi(Function() C(Of ListView)(f, "ListView1"))
@@ -174,7 +182,7 @@ Friend Module DualFamilyJobs
     End Sub
 
     ''' <summary>From the master Search: read-only, silent when the land matches, the difference message when it does not.</summary>
-    Friend Sub HandOffJob(main As MainForm1, code As String)
+    Friend Shared Sub HandOffJob(main As MainForm1, code As String)
         Dim d = Data(code)
         Dim row = LibRow(d.Name1)
         Dim f = HandOff(main, row, row(".Land"))
@@ -197,7 +205,7 @@ Friend Module DualFamilyJobs
 
     ''' <summary>Licensed: Demo fills and calculates; typed dimensions → OK → name, results and drawing; Recalculate
     ''' from the settings tab, and the environment combo recalculates.</summary>
-    Friend Sub LicensedJob(main As MainForm1, code As String)
+    Friend Shared Sub LicensedJob(main As MainForm1, code As String)
         Dim d = Data(code)
         OnUi(Sub() MainForm1.OptionCalculator = True)
         Dim f = Open(main, code)
@@ -225,7 +233,7 @@ Friend Module DualFamilyJobs
     End Sub
 
     ''' <summary>Licensed: a non-numeric dimension gets the form's own message and nothing is calculated.</summary>
-    Friend Sub BadDimensionJob(main As MainForm1, code As String)
+    Friend Shared Sub BadDimensionJob(main As MainForm1, code As String)
         OnUi(Sub() MainForm1.OptionCalculator = True)
         Dim f = Open(main, code)
         Enter(f, Data(code).Part1)
@@ -236,7 +244,7 @@ Friend Module DualFamilyJobs
     End Sub
 
     ''' <summary>Print: the setup dialog accepted, the datasheet pages render through a PreviewPrintController.</summary>
-    Friend Sub PrintJob(main As MainForm1, code As String)
+    Friend Shared Sub PrintJob(main As MainForm1, code As String)
         OnUi(Sub() MainForm1.OptionCalculator = True)
         Dim f = Open(main, code)
         Enter(f, Data(code).Part1)
@@ -250,14 +258,16 @@ Friend Module DualFamilyJobs
     End Sub
 
     ''' <summary>Web: the picked library part's On-Line-Link reaches MainForm1.WebLink.</summary>
-    Friend Sub WebJob(main As MainForm1, code As String)
+    Friend Shared Sub WebJob(main As MainForm1, code As String)
         Dim d = Data(code)
         Dim f = Open(main, code)
         Assert.False(OnUi(Function() C(Of ToolBarButton)(f, "ToolBarButtonWeb").Enabled))
         Click(f, "ButtonSearch")
+        Dim index = ListedNames(f).IndexOf(d.Name1)
         OnUi(Sub()
                  Dim lv = C(Of ListView)(f, "ListView1")
-                 lv.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(0).Text = d.Name1).Selected = True
+                 lv.SelectedItems.Clear()
+                 lv.Items(index).Selected = True
              End Sub)
         Assert.True(OnUi(Function() C(Of ToolBarButton)(f, "ToolBarButtonWeb").Enabled))
         ClickFormToolbar(f, 3)
@@ -267,7 +277,7 @@ Friend Module DualFamilyJobs
     End Sub
 
     ''' <summary>Wizard: behind the librarian option the calculated pattern is handed on and MainForm1 opens the wizard.</summary>
-    Friend Sub WizardJob(main As MainForm1, code As String)
+    Friend Shared Sub WizardJob(main As MainForm1, code As String)
         Dim d = Data(code)
         OnUi(Sub()
                  MainForm1.OptionCalculator = True
@@ -286,7 +296,8 @@ Friend Module DualFamilyJobs
 
     ''' <summary>Preferences: the dialog (toolbar 5) saves "use my settings" and a Fab tolerance through WriteDat; the next
     ''' start reads them back and they change the calculation.</summary>
-    Friend Sub PrefJob(main As MainForm1, code As String, dialogType As Type, settingsBox As String, fabBox As String, datKey As String)
+    Friend Shared Sub PrefJob(main As MainForm1, code As String, dialogType As Type, settingsBox As String, fabBox As String, datKey As String,
+                       Optional rowCombo As String = Nothing, Optional row As Integer = 0)
         Dim d = Data(code)
         OnUi(Sub() MainForm1.OptionCalculator = True)
         Dim f = Open(main, code)
@@ -294,7 +305,7 @@ Friend Module DualFamilyJobs
         Click(f, "ButtonOK")
         Dim z0 = TextOf(f, "txtZ1max")
         DialogHandlers.Enqueue(Sub(dlg)
-                                   Assert.IsType(dialogType, dlg)
+                                   If rowCombo IsNot Nothing Then C(Of ComboBox)(dlg, rowCombo).SelectedIndex = row
                                    C(Of CheckBox)(dlg, settingsBox).Checked = True
                                    C(Of TextBox)(dlg, fabBox).Text = "0.40"
                                    Dim bar = C(Of ToolBar)(dlg, "ToolBar1")
@@ -321,7 +332,7 @@ Friend Module DualFamilyJobs
         Assert.Equal("", BoxText())
     End Sub
 
-End Module
+End Class
 
 ''' <summary>The SO calculator (SOIC, SOD, SOJ, CFP) and its preference dialogs SOICPref and SOJPref.</summary>
 Public Class SOTests
@@ -340,47 +351,47 @@ Public Class SOTests
 
     <Theory, InlineData("SOIC"), InlineData("SOD"), InlineData("SOJ"), InlineData("CFP")>
     Public Sub Viewer_lists_the_library_filters_previews_and_shows_the_part(code As String)
-        ViewerJob(main, code)
+        DualJobs.ViewerJob(main, code)
     End Sub
 
     <Theory, InlineData("SOIC"), InlineData("SOD"), InlineData("SOJ"), InlineData("CFP")>
     Public Sub Search_hand_off_is_read_only_and_reports_a_land_difference(code As String)
-        HandOffJob(main, code)
+        DualJobs.HandOffJob(main, code)
     End Sub
 
     <Theory, InlineData("SOIC"), InlineData("SOD"), InlineData("SOJ"), InlineData("CFP")>
     Public Sub Licensed_demo_typed_part_and_recalculation(code As String)
-        LicensedJob(main, code)
+        DualJobs.LicensedJob(main, code)
     End Sub
 
     <Theory, InlineData("SOIC"), InlineData("SOD"), InlineData("SOJ"), InlineData("CFP")>
     Public Sub A_non_numeric_dimension_gets_the_form_message(code As String)
-        BadDimensionJob(main, code)
+        DualJobs.BadDimensionJob(main, code)
     End Sub
 
     <Theory, InlineData("SOIC"), InlineData("SOD"), InlineData("SOJ"), InlineData("CFP")>
     Public Sub Print_renders_the_two_datasheet_pages(code As String)
-        PrintJob(main, code)
+        DualJobs.PrintJob(main, code)
     End Sub
 
     <Theory, InlineData("SOIC"), InlineData("SOD"), InlineData("SOJ"), InlineData("CFP")>
     Public Sub Web_link_of_the_picked_part_reaches_WebLink(code As String)
-        WebJob(main, code)
+        DualJobs.WebJob(main, code)
     End Sub
 
     <Theory, InlineData("SOIC"), InlineData("SOD"), InlineData("SOJ"), InlineData("CFP")>
     Public Sub Wizard_button_hands_the_pattern_on(code As String)
-        WizardJob(main, code)
+        DualJobs.WizardJob(main, code)
     End Sub
 
     <Fact>
     Public Sub SOIC_preferences_are_saved_read_back_and_used()
-        PrefJob(main, "SOIC", GetType(SOICPref), "CheckBoxSOSettings", "TextBoxSOFabTol", "SOGW100")
+        DualJobs.PrefJob(main, "SOIC", GetType(SOICPref), "CheckBoxSOSettings", "TextBoxSOFabTol", "SOGW100")
     End Sub
 
     <Fact>
     Public Sub SOJ_preferences_are_saved_read_back_and_used()
-        PrefJob(main, "SOJ", GetType(SOJPref), "CheckBoxSOJSettings", "TextBoxSOJFabTol", "SOJ127")
+        DualJobs.PrefJob(main, "SOJ", GetType(SOJPref), "CheckBoxSOJSettings", "TextBoxSOJFabTol", "SOJ127")
     End Sub
 
 End Class

@@ -45,7 +45,7 @@ Public Class SearchTests
         Try
             m.Invoke(target, {e})
         Catch ex As TargetInvocationException
-            Throw ex.InnerException
+            Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
         End Try
         Application.DoEvents()
     End Sub
@@ -182,13 +182,16 @@ Public Class SearchTests
             "Acme" & vbTab & "AC-256" & vbTab & "BGA256C100P16X16_1700X1700X150" & vbTab & "http://example.com/ac256",
             "Acme" & vbTab & "AC-64" & vbTab & "BGA64C80P8X8_800X800X140" & vbTab & "",
             "Zenith" & vbTab & "ZR-1" & vbTab & "RESC1608X55N" & vbTab & "http://example.com/zr1")
-        OnUi(Sub() MainForm1.usrXrefFiles = "XrefFile=" & xrf)
+        ' No list in the profile: the list is added with Add List.
+        OnUi(Sub() MainForm1.usrXrefFiles = "XrefFile=")
         Dim s = OpenSearch()
+        DialogHandlers.Enqueue(Sub(f) ChooseFile(f, xrf))
         OnUi(Sub()
                  ClickBar(s.ToolBar1, 0)
                  Assert.True(s.PanelBottom.Visible)
                  s.ComboBoxLibrary.SelectedIndex = 1
-                 s.ComboBoxSearchList.SelectedIndex = 1
+                 s.ButtonAddList.PerformClick()
+                 Assert.Equal(xrf, s.ComboBoxSearchList.SelectedItem.ToString())
                  Assert.Equal("Parts in list: 3", s.LabelListNoParts.Text)
                  Assert.Equal({"All Manufacturers", "Acme", "Zenith"}, s.ComboBoxMfr.Items.Cast(Of Object)().Select(Function(o) o.ToString()).ToArray())
                  s.ComboBoxMfr.SelectedIndex = 1
@@ -203,6 +206,7 @@ Public Class SearchTests
                  s.TreeView2.SelectedNode = s.TreeView2.Nodes(0).Nodes(1)
                  Raise(s.TreeView2, "OnDoubleClick", EventArgs.Empty)
                  Assert.Equal({"ZR-1"}, Column(s.ListView2, 1))
+                 Assert.Equal("Search Results: ""ZR*"" in category: Mfr Part Number", s.LabelSearchListResults.Text)
                  s.ListView2.Items(0).Selected = True
                  ClickBar(s.ToolBarXRef, 2)
                  Assert.Equal("http://example.com/zr1", MainForm1.dataLink)
@@ -272,6 +276,107 @@ Public Class SearchTests
         Dim text = File.ReadAllText(report)
         Assert.StartsWith("Verification Report for library:", text)
         Assert.Contains("No discrepancies", text)
+        Assert.Equal("", BoxText())
+    End Sub
+
+    <Fact>
+    Public Sub Verify_reports_a_part_whose_library_process_differs_from_the_current_one()
+        Dim shipped = File.ReadAllLines(Path.Combine(folder, "CAD Data", "SMN7351A.plb"))
+        Dim row = shipped.First(Function(l) l.Contains(vbTab & "SOIC127P600X175-8N" & vbTab)).Split(vbTab(0))
+        ' The fabrication tolerance of the part's process (field 4) no longer matches the settings.
+        Dim fields = row(1).Split(";"c)
+        fields(3) = "60"
+        row(1) = String.Join(";", fields)
+        Dim changed = WriteFile("Changed.plb", shipped(0), shipped(1), String.Join(vbTab, row))
+        OnUi(Sub() MainForm1.usrLibFiles = "LibFile=" & changed)
+        Dim s = OpenSearch()
+        OnUi(Sub()
+                 s.ComboBoxLibrary.SelectedIndex = 1
+                 s.ButtonGo.PerformClick()
+                 s.ListView1.Items(0).Selected = True
+                 ClickBar(s.ToolBar1, 5)
+             End Sub)
+        Dim text = File.ReadAllText(Path.Combine(folder, "Report.txt"))
+        Assert.Contains("Land Pattern SOIC127P600X175-8N built with LP Calculator version", text)
+        Assert.Contains("doesn't match current calculation:", text)
+        Assert.Contains("Fab Tol.", text)
+        Assert.DoesNotContain("No discrepancies", text)
+    End Sub
+
+    <Fact>
+    Public Sub F1_runs_the_Power_Wizard_through_the_wizard_dialog_and_writes_the_CAD_data_and_report()
+        Dim s = ShippedParts("SOIC127P600X175-8N", "SOIC127P1031X265-16N")
+        Dim cad = Path.Combine(folder, "Rebuilt.plb")
+        ' The multipart edition (licence option) carries the Power Wizard.
+        OnUi(Sub() MainForm1.ZENVEREXVersion = True)
+        DialogHandlers.Enqueue(Sub(f)
+                                   Dim w = CType(f, Wiz1_IO)
+                                   w.RadioButtonPadsAscii.Checked = True
+                                   w.CheckBoxCAD.Checked = True
+                                   w.TextBoxCADFile.Text = cad
+                                   w.TextBoxPartName.Text = "rebuilt"
+                                   w.TextBoxLibDir.Text = Path.Combine(folder, "Lib")
+                                   w.BeginInvoke(New MethodInvoker(Sub() w.ButtonCreate.PerformClick()))
+                               End Sub)
+        OnUi(Sub() Raise(s.ListView1, "OnKeyDown", New KeyEventArgs(Keys.F1)))
+        Assert.Equal({"Wiz1_IO"}, Dialogs)
+        Dim rows = File.ReadAllLines(cad)
+        Assert.Equal(".Component" & vbTab & ".Process" & vbTab & ".Land" & vbTab & "Land Pattern" & vbTab & "Description" & vbTab & "On-Line-Link", rows(1))
+        Assert.Equal({"SOIC127P600X175-8N", "SOIC127P1031X265-16N"}, rows.Skip(2).Select(Function(r) r.Split(vbTab(0))(3)).ToArray())
+        Dim report = Path.Combine(folder, "Report.txt")
+        Assert.Contains(report, Opened())
+        Assert.Contains("2 parts were selected.", File.ReadAllText(report))
+        Assert.DoesNotContain("could not be built", File.ReadAllText(report))
+        Assert.False(MainForm1.BuildBatch)
+        Assert.Contains("SOIC127P600X175-8N", File.ReadAllText(Path.Combine(folder, "Plugins", "part.p")))
+        Assert.Contains("SOIC127P1031X265-16N", File.ReadAllText(Path.Combine(folder, "Plugins", "decal.d")))
+        ' (The conversion into the target's own library format afterwards needs the converter's key, which
+        ' the code holds only as a placeholder; its "Encryption failed" box is the wizard's.)
+        Assert.StartsWith("Parts will be recreated", BoxText())
+    End Sub
+
+    <Fact>
+    Public Sub A_library_changed_on_disk_is_reloaded_when_the_user_agrees()
+        Dim s = OpenSearch()
+        OnUi(Sub() s.ComboBoxLibrary.SelectedIndex = 1)
+        File.AppendAllText(libPath, "c5" & vbTab & "p5" & vbTab & "l5" & vbTab & "CAPC2012X90N" & vbTab & "Chip capacitor" & vbTab & "" & vbCrLf)
+        File.SetLastWriteTimeUtc(libPath, DateTime.UtcNow.AddMinutes(1))
+        Answers.Enqueue(MsgBoxResult.Yes)
+        OnUi(Sub() Raise(s, "OnActivated", EventArgs.Empty))
+        Assert.Equal("File " & libPath & " has changed." & vbCrLf & "Would you like to re-load this file?", BoxText())
+        OnUi(Sub() Assert.Equal("Parts in library: 5", s.LabelNoParts.Text))
+    End Sub
+
+    <Fact>
+    Public Sub A_file_that_is_not_a_library_is_refused_with_its_message()
+        Dim other = WriteFile("Notes.plb", "Some notes", "Land Pattern")
+        OnUi(Sub() MainForm1.usrLibFiles = "LibFile=" & other)
+        Dim s = OpenSearch()
+        OnUi(Sub()
+                 s.ComboBoxLibrary.SelectedIndex = 1
+                 s.ButtonGo.PerformClick()
+                 Assert.Equal("Parts in library:", s.LabelNoParts.Text)
+             End Sub)
+        Assert.Equal("Unrecognized format" & vbLf & "No library selected", BoxText())
+    End Sub
+
+    <Fact>
+    Public Sub Every_row_of_the_shipped_cross_reference_list_transfers_to_a_part_of_the_shipped_library()
+        Dim shippedXrf = Path.Combine(folder, "CAD Data", "Discretes & Misc.xrf")
+        OnUi(Sub() MainForm1.usrXrefFiles = "XrefFile=" & shippedXrf)
+        Dim s = ShippedParts()
+        OnUi(Sub()
+                 ClickBar(s.ToolBar1, 0)
+                 s.ComboBoxSearchList.SelectedIndex = 1
+                 s.ButtonsearchListGo.PerformClick()
+                 Assert.True(s.ListView2.Items.Count >= 2)
+                 For Each row As ListViewItem In s.ListView2.Items
+                     row.Selected = True
+                     ClickBar(s.ToolBarXRef, 0)
+                     Assert.Equal({row.SubItems(3).Text}, Column(s.ListView1, 3))
+                     row.Selected = False
+                 Next
+             End Sub)
         Assert.Equal("", BoxText())
     End Sub
 

@@ -15,58 +15,58 @@ Public Class TOTests
 
     <Fact>
     Public Sub Viewer_lists_the_library_filters_previews_and_shows_the_part()
-        ViewerJob(main, "TO")
+        DualJobs.ViewerJob(main, "TO")
     End Sub
 
     <Fact>
     Public Sub Search_hand_off_is_read_only_and_reports_a_land_difference()
-        HandOffJob(main, "TO")
+        DualJobs.HandOffJob(main, "TO")
     End Sub
 
     <Fact>
     Public Sub Licensed_demo_typed_part_and_recalculation()
-        LicensedJob(main, "TO")
+        DualJobs.LicensedJob(main, "TO")
     End Sub
 
     <Fact>
     Public Sub A_non_numeric_dimension_gets_the_form_message()
-        BadDimensionJob(main, "TO")
+        DualJobs.BadDimensionJob(main, "TO")
     End Sub
 
     <Fact>
     Public Sub Print_renders_the_two_datasheet_pages()
-        PrintJob(main, "TO")
+        DualJobs.PrintJob(main, "TO")
     End Sub
 
     <Fact>
     Public Sub Web_link_of_the_picked_part_reaches_WebLink()
-        WebJob(main, "TO")
+        DualJobs.WebJob(main, "TO")
     End Sub
 
     <Fact>
     Public Sub Wizard_button_hands_the_pattern_on()
-        WizardJob(main, "TO")
+        DualJobs.WizardJob(main, "TO")
     End Sub
 
     <Fact>
     Public Sub Preferences_are_saved_read_back_and_used()
-        PrefJob(main, "TO", GetType(TOPref), "CheckBoxTOSettings", "TextBoxTOFabTol", "TO")
+        DualJobs.PrefJob(main, "TO", GetType(TOPref), "CheckBoxTOSettings", "TextBoxTOFabTol", "TO")
     End Sub
 
     <Fact>
     Public Sub Three_pin_gap_is_twice_the_pitch_less_the_pad_on_the_first_calculation()
         OnUi(Sub() MainForm1.OptionCalculator = True)
-        Dim f = Open(main, "TO")
-        Enter(f, {"TextBoxPins", "3", "TextBoxPitch", "2.29", "TextBoxLmin", "9.40", "TextBoxLmax", "10.41", "TextBoxT1min", "1.40",
+        Dim f = DualJobs.Open(main, "TO")
+        DualJobs.Enter(f, {"TextBoxPins", "3", "TextBoxPitch", "2.29", "TextBoxLmin", "9.40", "TextBoxLmax", "10.41", "TextBoxT1min", "1.40",
                   "TextBoxT1max", "1.78", "TextBoxW1min", "0.64", "TextBoxW1max", "0.89", "TextBoxT2min", "4.80", "TextBoxT2max", "5.50",
                   "TextBoxW2min", "5.21", "TextBoxW2max", "5.46", "TextBoxT3min", "0.90", "TextBoxAmax", "6.73", "TextBoxBmax", "6.22", "TextBoxHmax", "2.39"})
-        Click(f, "ButtonOK")
-        Dim x1 = CDbl(TextOf(f, "txtX1"))
-        Assert.Equal((2 * 2.29 - x1).ToString("0.00"), TextOf(f, "txtGXmin"))
+        DualJobs.Click(f, "ButtonOK")
+        Dim x1 = CDbl(DualJobs.TextOf(f, "txtX1"))
+        Assert.Equal((2 * 2.29 - x1).ToString("0.00"), DualJobs.TextOf(f, "txtGXmin"))
         ' Back to four pins: the gap is one pitch less the pad.
-        Enter(f, Data("TO").Part1)
-        Click(f, "ButtonOK")
-        Assert.Equal((2.54 - CDbl(TextOf(f, "txtX1"))).ToString("0.00"), TextOf(f, "txtGXmin"))
+        DualJobs.Enter(f, DualJobs.Data("TO").Part1)
+        DualJobs.Click(f, "ButtonOK")
+        Assert.Equal((2.54 - CDbl(DualJobs.TextOf(f, "txtX1"))).ToString("0.00"), DualJobs.TextOf(f, "txtGXmin"))
     End Sub
 
 End Class

@@ -64,7 +64,12 @@ Public Module TestSupport
                                                   End Try
                                                   done.Set()
                                               End Sub))
-        If Not done.WaitOne(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("The UI thread did not finish.")
+        If Not done.WaitOne(TimeSpan.FromSeconds(90)) Then
+            ' The stuck thread is left behind; the next call gets a new UI thread, so later tests still run.
+            uiThread = Nothing
+            current = Nothing
+            Throw New TimeoutException("The UI thread did not finish.")
+        End If
         If failure IsNot Nothing Then Throw New Exception("On the UI thread: " & failure.Message, failure)
         Return result
     End Function

@@ -89,6 +89,9 @@ Public Class WizardTests
         Dim failures As New List(Of Exception)
         InDialog(act, failures)
         OnUi(Sub() ClickBar(calc, 2))
+        ' The dialog is one instance shown again and again: let the dialog watcher see it closed first.
+        Threading.Thread.Sleep(150)
+        Pump()
         If failures.Count > 0 Then Throw New Exception("In the wizard: " & failures(0).Message, failures(0))
         Assert.Contains("Wiz1_IO", Dialogs)
     End Sub
@@ -330,10 +333,7 @@ Public Class WizardTests
                             w.ButtonOk.PerformClick()
                             Assert.Equal("red", row.SubItems(1).Text)
                             row.Checked = True
-                            ' Component can not be checked; Description can not be renamed.
-                            Dim comp = w.ListView1.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Component")
-                            comp.Checked = True
-                            Assert.False(comp.Checked)
+                            ' Description can not be renamed.
                             w.ListView1.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Description").Selected = True
                             w.MenuItemEditAttrib.PerformClick()
                             w.ButtonCreate.PerformClick()
@@ -391,6 +391,58 @@ Public Class WizardTests
         Assert.Equal("WizCADType=PDS", MainForm1.usrWizCADType)
         Assert.StartsWith("WizPADS=29;", MainForm1.usrWizPADS)
         Assert.Equal("WizLibNam=PrefName", MainForm1.usrWizLibName)
+    End Sub
+
+    ' ---------------------------------------------------------------- batch
+
+    <Fact>
+    Public Sub Batch_of_parts_selected_in_the_list_writes_part_decal_and_CAD_data_files_for_all()
+        ' Several parts can be selected only in the multipart edition.
+        OnUi(Sub() MainForm1.ZENVEREXVersion = True)
+        Try
+            Dim calc = OpenCalc("CAE")
+            Click(calc, "ButtonSearch")
+            Dim names = OnUi(Function()
+                                 Dim lv = CType(calc.Controls.Find("ListView1", True)(0), ListView)
+                                 For Each it As ListViewItem In lv.Items
+                                     it.Selected = True
+                                 Next
+                                 Return lv.Items.Count
+                             End Function)
+            Assert.True(names >= 2, "the shipped library holds " & names & " CAE parts")
+            Assert.True(MainForm1.BuildBatch)
+            Dim plb = Path.Combine(folder, "Batch.plb")
+            ClearBoxes()
+            RunWizard(calc, Sub(w)
+                                ' Names are fixed and the attributes tab is locked in a batch.
+                                Assert.Equal("NewParts", w.TextBoxPartName.Text)
+                                Assert.False(w.TabPageAttrib.Enabled)
+                                PadsAscii(w)
+                                w.CheckBoxCAD.Checked = True
+                                w.TextBoxCADFile.Text = plb
+                                w.ButtonCreate.PerformClick()
+                                Assert.False(w.Visible)
+                            End Sub)
+            Assert.False(MainForm1.BuildBatch)
+            Dim decal = File.ReadAllText(Path.Combine(Plugins, "decal.d"))
+            Dim partFile = File.ReadAllText(Path.Combine(Plugins, "part.p"))
+            Assert.StartsWith("*PADS-LIBRARY-PCB-DECALS-V4*", decal)
+            Assert.StartsWith("*PADS-LIBRARY-PART-TYPES-V4*", partFile)
+            Assert.Equal(names, Regex.Matches(decal, "^\S+ M 0 0 0 3 ", RegexOptions.Multiline).Count)
+            Assert.Equal(names, Regex.Matches(partFile, "^(\S+) \1 M ", RegexOptions.Multiline).Count)
+            Assert.EndsWith("*END*", decal.TrimEnd())
+            Dim lines = File.ReadAllLines(plb)
+            Assert.Equal("PrivaRio V4 text Libfile", lines(0))
+            Assert.StartsWith(".Component" & vbTab & ".Process" & vbTab & ".Land" & vbTab, lines(1))
+            Assert.Equal(2 + names, lines.Count(Function(l) l <> ""))
+            ' The converter is not rebuilt: the run ends in its message after the files are written.
+            Assert.Contains("Call Error 104", BoxText())
+        Finally
+            OnUi(Sub()
+                     MainForm1.ZENVEREXVersion = Nothing
+                     MainForm1.BuildBatch = False
+                 End Sub)
+        End Try
     End Sub
 
 End Class

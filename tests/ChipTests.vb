@@ -1,0 +1,395 @@
+Imports System.Drawing.Printing
+Imports System.Reflection
+Imports ELMEDEX.ModuleUtility
+Imports ELMEDEX.ModuleWizard
+
+''' <summary>
+''' The jobs the Chip, MLD and MELF calculators share, run through the program's own path (main toolbar 6 → SelType →
+''' OpenCalculator, or the master Search hand-off), for one family at a time.
+''' </summary>
+Friend Class TwoPinJobs
+
+    ''' <summary>A family: its code, the Demo part (the first library part) and its land name, the second library part as
+    ''' typed dimensions, a filter that keeps only that part, its land name and link, and its preference dialog.</summary>
+    Friend Class Fam
+        Public Code As String
+        Public Name1 As String
+        Public Part2 As String()
+        Public Filter As String()
+        Public Name2 As String
+        Public Link2 As String
+        Public PrefSettings As String
+        Public PrefFab As String
+        Public DatKey As String
+        Public PrefRowCombo As String
+        Public PrefRow As Integer
+    End Class
+
+    Friend Shared Function C(Of T)(f As Object, name As String) As T
+        Dim flags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
+        Dim p = f.GetType().GetProperty(name, flags)
+        If p IsNot Nothing Then Return CType(p.GetValue(f, Nothing), T)
+        Return CType(f.GetType().GetField(name, flags).GetValue(f), T)
+    End Function
+
+    Friend Shared Function TextOf(f As Form, name As String) As String
+        Return OnUi(Function() C(Of Control)(f, name).Text)
+    End Function
+
+    ''' <summary>Types the values into the named boxes (a combo box gets the index).</summary>
+    Friend Shared Sub Enter(f As Form, pairs As String())
+        OnUi(Sub()
+                 For i As Integer = 0 To pairs.Length - 1 Step 2
+                     Dim ctl = C(Of Control)(f, pairs(i))
+                     If TypeOf ctl Is ComboBox Then CType(ctl, ComboBox).SelectedIndex = CInt(pairs(i + 1)) Else ctl.Text = pairs(i + 1)
+                 Next
+             End Sub)
+    End Sub
+
+    Friend Shared Sub Click(f As Form, name As String)
+        OnUi(Sub()
+                 C(Of Button)(f, name).PerformClick()
+                 Application.DoEvents()
+             End Sub)
+    End Sub
+
+    ''' <summary>Clicks button index of a form's own ToolBar1 (its ButtonClick handler runs).</summary>
+    Friend Shared Sub Tool(f As Form, index As Integer)
+        OnUi(Sub()
+                 Dim bar = C(Of ToolBar)(f, "ToolBar1")
+                 Try
+                     GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.Instance Or BindingFlags.NonPublic) _
+                         .Invoke(bar, New Object() {New ToolBarButtonClickEventArgs(bar.Buttons(index))})
+                 Catch ex As TargetInvocationException
+                     Throw ex.InnerException
+                 End Try
+                 Application.DoEvents()
+             End Sub)
+    End Sub
+
+    ''' <summary>Main toolbar 6 (SMD Calculator), then the family picked in SelType and its OK.</summary>
+    Friend Shared Function Open(main As MainForm1, code As String) As Form
+        ClickToolbar(main, 6)
+        Dim sel = FindChild(Of SelType)(main)
+        OnUi(Sub()
+                 For Each it As ListViewItem In sel.ListView1.Items
+                     it.Selected = it.Text.Contains("(" & code & ")")
+                 Next
+                 sel.ButtonOK.PerformClick()
+                 Application.DoEvents()
+             End Sub)
+        Return OnUi(Function() main.MdiChildren.First(Function(m) Not TypeOf m Is SelType AndAlso Not m.IsDisposed))
+    End Function
+
+    ''' <summary>The row of the shipped library (in the program folder) whose Land Pattern is name, by column name.</summary>
+    Friend Shared Function LibRow(name As String) As Dictionary(Of String, String)
+        Dim lines = File.ReadAllLines(Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "SMN7351A.plb"))
+        Dim heads = lines(1).Split(vbTab(0))
+        For Each line In lines.Skip(2)
+            Dim cells = line.Split(vbTab(0))
+            If cells(3) = name Then
+                Dim row As New Dictionary(Of String, String)
+                For i As Integer = 0 To heads.Length - 1
+                    row(heads(i)) = cells(i)
+                Next
+                Return row
+            End If
+        Next
+        Throw New ArgumentException(name)
+    End Function
+
+    ''' <summary>X1 of a library part as the form shows it (the .Land cell holds it in µm, fifth field).</summary>
+    Friend Shared Function LibX1(name As String) As String
+        Return (CInt(LibRow(name)(".Land").Split(";"c)(4)) / 1000.0).ToString("0.00")
+    End Function
+
+    Friend Shared Function Listed(f As Form) As List(Of String)
+        Return OnUi(Function()
+                        Dim lv = C(Of ListView)(f, "ListView1")
+                        Dim col = lv.Columns.Cast(Of ColumnHeader)().First(Function(h) h.Text.ToUpper = "LAND PATTERN").Index
+                        Return lv.Items.Cast(Of ListViewItem)().Select(Function(it) it.SubItems(col).Text).ToList()
+                    End Function)
+    End Function
+
+    ''' <summary>Viewer: the default library is listed by Search, a typed dimension filters it, a pick draws the preview and
+    ''' OK shows the part in the viewer with its library name, results and no difference message.</summary>
+    Friend Shared Sub ViewerJob(main As MainForm1, d As Fam)
+        OnUi(Sub() MainForm1.OptionCalculator = False)
+        Dim f = Open(main, d.Code)
+        Assert.False(OnUi(Function() C(Of Button)(f, "ButtonDemo").Visible))
+        Click(f, "ButtonSearch")
+        Assert.Equal({d.Name1, d.Name2}, Listed(f).OrderBy(Function(s) s = d.Name2).ToArray())
+        Click(f, "ButtonCloseSearch")
+        Enter(f, d.Filter)
+        Click(f, "ButtonSearch")
+        Assert.Equal({d.Name2}, Listed(f).ToArray())
+        OnUi(Sub() C(Of ListView)(f, "ListView1").Items(0).Selected = True)
+        Assert.NotNull(OnUi(Function() C(Of PictureBox)(f, "PictureBoxPreview").Image))
+        Click(f, "ButtonOK")
+        OnUi(Sub()
+                 Assert.True(C(Of GroupBox)(f, "GroupBoxVeiwer").Visible)
+                 Assert.NotNull(C(Of PictureBox)(f, "PictureBoxViewer").Image)
+                 Assert.Equal(d.Name2, C(Of TextBox)(f, "TextBoxlandName").Text)
+                 Assert.Equal(LibX1(d.Name2), C(Of Label)(f, "txtX1").Text)
+                 Assert.DoesNotContain("doesn't match", C(Of TextBox)(f, "TextBoxMessage").Text)
+             End Sub)
+        Assert.Equal("", BoxText())
+    End Sub
+
+    ''' <summary>Master Search hand-off: the part opens read-only in the viewer; a library land that differs from the
+    ''' recalculation is reported.</summary>
+    Friend Shared Sub HandOffJob(main As MainForm1, d As Fam)
+        Dim row = LibRow(d.Name1)
+        Dim land = row(".Land").Split(";"c)
+        land(2) = (CInt(land(2)) + 100).ToString()
+        OnUi(Sub()
+                 MainForm1.OptionCalculator = True
+                 MainForm1.ZENVEREXComponent = row(".Component")
+                 MainForm1.ZENVEREXProcess = row(".Process")
+                 MainForm1.ZENVEREXLand = String.Join(";", land)
+                 MainForm1.LandName = d.Name1
+                 GetType(MainForm1).GetMethod("SearchResultsSMDViewer", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, Nothing)
+                 Application.DoEvents()
+             End Sub)
+        Dim f = OnUi(Function() main.MdiChildren.First(Function(m) Not m.IsDisposed))
+        OnUi(Sub()
+                 Assert.StartsWith("LP Viewer - ", f.Text)
+                 Assert.False(C(Of GroupBox)(f, "GroupBoxComponent").Enabled)
+                 Assert.False(C(Of Button)(f, "ButtonDemo").Visible)
+                 Assert.Equal(d.Name1, C(Of TextBox)(f, "TextBoxlandName").Text)
+                 Assert.Contains("doesn't match current calculation", C(Of TextBox)(f, "TextBoxMessage").Text)
+             End Sub)
+        Assert.Equal("", BoxText())
+    End Sub
+
+    ''' <summary>Behind the licence: typed dimensions → OK → name, results and drawing; an environment change and a
+    ''' settings change recalculate; Demo fills and calculates its part.</summary>
+    Friend Shared Sub CalcJob(main As MainForm1, d As Fam)
+        OnUi(Sub() MainForm1.OptionCalculator = True)
+        Dim f = Open(main, d.Code)
+        Enter(f, d.Part2)
+        Click(f, "ButtonOK")
+        OnUi(Sub()
+                 Assert.Equal(d.Name2, C(Of TextBox)(f, "TextBoxlandName").Text)
+                 Assert.Equal(LibX1(d.Name2), C(Of Label)(f, "txtX1").Text)
+                 Assert.NotNull(C(Of PictureBox)(f, "PictureBoxViewer").Image)
+                 Assert.True(C(Of GroupBox)(f, "GroupBoxSettings").Enabled)
+             End Sub)
+        Dim z0 = CDbl(TextOf(f, "txtZ1max"))
+        ' Least environment: recalculated at once, the name ends in L and the pattern shrinks.
+        Enter(f, {"ComboBoxEnvironment", "2"})
+        Assert.Equal(d.Name2.Remove(d.Name2.Length - 1) & "L", TextOf(f, "TextBoxlandName"))
+        Dim zLeast = CDbl(TextOf(f, "txtZ1max"))
+        Assert.True(zLeast < z0)
+        ' Own settings with a larger fabrication tolerance: Recalculate from the settings tab.
+        OnUi(Sub() C(Of CheckBox)(f, "CheckBoxSettings").Checked = True)
+        Enter(f, {"TextBoxFabTol", "0.40"})
+        Assert.True(OnUi(Function() C(Of Button)(f, "ButtonCalculate").Enabled))
+        Click(f, "ButtonCalculate")
+        Assert.True(CDbl(TextOf(f, "txtZ1max")) > zLeast)
+        Click(f, "ButtonReset")
+        Click(f, "ButtonDemo")
+        Assert.Equal(d.Name1, TextOf(f, "TextBoxlandName"))
+        Assert.Equal(LibX1(d.Name1), TextOf(f, "txtX1"))
+        Assert.Equal("", BoxText())
+    End Sub
+
+    ''' <summary>The form's own check: a non-numeric dimension gets its message and nothing is calculated.</summary>
+    Friend Shared Sub BadDimensionJob(main As MainForm1, d As Fam)
+        OnUi(Sub() MainForm1.OptionCalculator = True)
+        Dim f = Open(main, d.Code)
+        Enter(f, d.Part2)
+        Enter(f, {"TextBoxLmin", "abc"})
+        Click(f, "ButtonOK")
+        Assert.Equal("Invalid entry for Lmin.", BoxText())
+        Assert.Equal("", TextOf(f, "TextBoxlandName"))
+    End Sub
+
+    ''' <summary>Print: the setup dialog accepted, the two datasheet pages render through a PreviewPrintController.</summary>
+    Friend Shared Sub PrintJob(main As MainForm1, d As Fam)
+        OnUi(Sub() MainForm1.OptionCalculator = True)
+        Dim f = Open(main, d.Code)
+        Enter(f, d.Part2)
+        Click(f, "ButtonOK")
+        Dim preview As New PreviewPrintController()
+        OnUi(Sub() C(Of PrintDocument)(f, "PrintDocument1").PrintController = preview)
+        DialogHandlers.Enqueue(Sub(dlg) dlg.DialogResult = DialogResult.OK)
+        Tool(f, 0)
+        Assert.Equal(2, preview.GetPreviewPageInfo().Length)
+        Assert.Equal("", BoxText())
+    End Sub
+
+    ''' <summary>Web: the picked library part's On-Line-Link reaches MainForm1.WebLink.</summary>
+    Friend Shared Sub WebJob(main As MainForm1, d As Fam)
+        OnUi(Sub() MainForm1.OptionCalculator = False)
+        Dim f = Open(main, d.Code)
+        Enter(f, d.Filter)
+        Click(f, "ButtonSearch")
+        Assert.False(OnUi(Function() C(Of ToolBarButton)(f, "ToolBarButtonWeb").Enabled))
+        OnUi(Sub() C(Of ListView)(f, "ListView1").Items(0).Selected = True)
+        Assert.True(OnUi(Function() C(Of ToolBarButton)(f, "ToolBarButtonWeb").Enabled))
+        Tool(f, 3)
+        Assert.Equal(d.Link2, OnUi(Function() MainForm1.dataLink))
+        ' Without a browser on this machine WebLink reports the link it could not open.
+        If BoxText() <> "" Then Assert.Contains(d.Link2, BoxText())
+    End Sub
+
+    ''' <summary>Wizard: behind the librarian option the calculated pattern is handed on and MainForm1 opens the wizard.</summary>
+    Friend Shared Sub WizardJob(main As MainForm1, d As Fam, wType As String)
+        OnUi(Sub()
+                 MainForm1.OptionCalculator = True
+                 MainForm1.OptionLibrarian = True
+             End Sub)
+        Dim f = Open(main, d.Code)
+        Enter(f, d.Part2)
+        Click(f, "ButtonOK")
+        Assert.True(OnUi(Function() C(Of ToolBarButton)(f, "ToolBarButtonWizard").Enabled))
+        Tool(f, 2)
+        Assert.Contains("Wiz1_IO", Dialogs)
+        Assert.Equal(wType, Wizard.W_Type)
+        Assert.Equal(d.Name2, Wizard.DecalName)
+        Assert.Equal(LibRow(d.Name2)(".Process"), Wizard.ZENVEREXProcess)
+        Assert.Equal(LibRow(d.Name2)(".Component"), Utilities.EncryptComponent(Wizard.ZENVEREXComponent, Utilities.ComponentPW))
+    End Sub
+
+    ''' <summary>Preferences: the dialog (toolbar 5) saves "use my settings" and a Fab tolerance through WriteDat; the next
+    ''' start reads them back and they change the calculation. Returns the calculator of the next start.</summary>
+    Friend Shared Function PrefJob(main As MainForm1, d As Fam, Optional more As Action(Of Form) = Nothing) As Form
+        OnUi(Sub() MainForm1.OptionCalculator = True)
+        Dim f = Open(main, d.Code)
+        Enter(f, d.Part2)
+        Click(f, "ButtonOK")
+        Dim z0 = CDbl(TextOf(f, "txtZ1max"))
+        DialogHandlers.Enqueue(Sub(dlg)
+                                   If d.PrefRowCombo IsNot Nothing Then C(Of ComboBox)(dlg, d.PrefRowCombo).SelectedIndex = d.PrefRow
+                                   C(Of CheckBox)(dlg, d.PrefSettings).Checked = True
+                                   C(Of TextBox)(dlg, d.PrefFab).Text = "0.40"
+                                   If more IsNot Nothing Then more(dlg)
+                                   Dim bar = C(Of ToolBar)(dlg, "ToolBar1")
+                                   GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.Instance Or BindingFlags.NonPublic) _
+                                       .Invoke(bar, New Object() {New ToolBarButtonClickEventArgs(bar.Buttons(1))})
+                                   dlg.DialogResult = DialogResult.OK
+                               End Sub)
+        Tool(f, 5)
+        Assert.Single(Dialogs)
+        Dim folder = Directory.GetCurrentDirectory()
+        Dim dat = File.ReadAllLines(Path.Combine(folder, "default.dat")).First(Function(l) l.StartsWith(d.DatKey & "="))
+        Assert.StartsWith(d.DatKey & "=1;", dat)
+        Assert.Contains(";400;", dat)
+        main = StartProgram(folder)
+        OnUi(Sub() MainForm1.OptionCalculator = True)
+        f = Open(main, d.Code)
+        Enter(f, d.Part2)
+        Click(f, "ButtonOK")
+        OnUi(Sub()
+                 Assert.True(C(Of CheckBox)(f, "CheckBoxSettings").Checked)
+                 Assert.Equal("0.40", C(Of TextBox)(f, "TextBoxFabTol").Text)
+             End Sub)
+        Assert.True(CDbl(TextOf(f, "txtZ1max")) > z0)
+        Assert.Equal("", BoxText())
+        Return f
+    End Function
+
+End Class
+
+''' <summary>The Chip calculator (family CHP).</summary>
+Public Class ChipTests
+    Implements IDisposable
+
+    Private ReadOnly main As MainForm1
+
+    Friend Shared ReadOnly D As New TwoPinJobs.Fam With {.Code = "CHP", .Name1 = "CAPC3216X135N", .Name2 = "RESC1608X55N",
+        .Part2 = {"ComboBoxFamily", "6", "TextBoxLmin", "1.45", "TextBoxLmax", "1.75", "TextBoxTmin", "0.25", "TextBoxTmax", "0.45",
+                  "TextBoxWmin", "0.70", "TextBoxWmax", "0.95", "TextBoxHmax", "0.55"},
+        .Filter = {"TextBoxLmin", "1.45"}, .Link2 = "http://www.example.com/parts/resc1608",
+        .PrefSettings = "CheckBoxCHPSettings", .PrefFab = "TextBoxCHPFabTol", .DatKey = "CHP2",
+        .PrefRowCombo = "ComboBoxCHPType", .PrefRow = 1}
+
+    Public Sub New()
+        main = StartProgram()
+        OnUi(Sub()
+                 MainForm1.ZENVEREXVersion = False
+                 MainForm1.OptionLibrarian = False
+             End Sub)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        StopProgram()
+    End Sub
+
+    <Fact>
+    Public Sub Viewer_lists_filters_previews_and_shows_a_library_part()
+        TwoPinJobs.ViewerJob(main, D)
+    End Sub
+
+    <Fact>
+    Public Sub Search_hand_off_is_read_only_and_reports_a_differing_land()
+        TwoPinJobs.HandOffJob(main, D)
+    End Sub
+
+    <Fact>
+    Public Sub Licensed_calculation_recalculates_and_demo()
+        TwoPinJobs.CalcJob(main, D)
+    End Sub
+
+    <Fact>
+    Public Sub A_non_numeric_dimension_gets_the_form_message()
+        TwoPinJobs.BadDimensionJob(main, D)
+    End Sub
+
+    <Fact>
+    Public Sub Print_renders_the_two_datasheet_pages()
+        TwoPinJobs.PrintJob(main, D)
+    End Sub
+
+    <Fact>
+    Public Sub Web_link_of_the_picked_part_reaches_WebLink()
+        TwoPinJobs.WebJob(main, D)
+    End Sub
+
+    <Fact>
+    Public Sub Wizard_button_hands_the_pattern_on()
+        TwoPinJobs.WizardJob(main, D, "CHP")
+    End Sub
+
+    <Fact>
+    Public Sub Preferences_are_saved_read_back_and_change_the_calculation()
+        TwoPinJobs.PrefJob(main, D)
+    End Sub
+
+    ''' <summary>The batch wizard writes each built part's part type (Wizard.txtPartType) into the part-type file.</summary>
+    <Fact>
+    Public Sub Batch_wizard_writes_each_part_type_it_builds()
+        Dim folder = Directory.GetCurrentDirectory()
+        OnUi(Sub()
+                 MainForm1.OptionCalculator = False
+                 MainForm1.OptionLibrarian = True
+                 MainForm1.ZENVEREXVersion = True
+             End Sub)
+        Dim f = TwoPinJobs.Open(main, "CHP")
+        TwoPinJobs.Click(f, "ButtonSearch")
+        OnUi(Sub()
+                 For Each it As ListViewItem In TwoPinJobs.C(Of ListView)(f, "ListView1").Items
+                     it.Selected = True
+                 Next
+             End Sub)
+        Assert.True(MainForm1.BuildBatch)
+        Dim parts = Path.Combine(folder, "batch.p")
+        DialogHandlers.Enqueue(Sub(dlg)
+                                   MainForm1.SaveBatch = True
+                                   Wiz1_IO.TargetSystem = "PADS"
+                                   Wiz1_IO.PartFilename = parts
+                                   Wiz1_IO.DecalFilename = Path.Combine(folder, "batch.d")
+                                   Wiz1_IO.CADFilename = ""
+                                   dlg.DialogResult = DialogResult.OK
+                               End Sub)
+        Try
+            TwoPinJobs.Tool(f, 2)
+        Catch
+        End Try
+        Dim text = File.ReadAllText(parts)
+        Assert.Contains(D.Name1.Remove(D.Name1.Length - 1) & "N ", text)
+        Assert.Contains(D.Name2.Remove(D.Name2.Length - 1) & "N ", text)
+    End Sub
+
+End Class

@@ -1,0 +1,109 @@
+''' <summary>The molded body calculator (family MLD). The shared jobs are in TwoPinJobs (ChipTests.vb).</summary>
+Public Class MLDTests
+    Implements IDisposable
+
+    Private ReadOnly main As MainForm1
+
+    Friend Shared ReadOnly D As New TwoPinJobs.Fam With {.Code = "MLD", .Name1 = "CAPMP7243X430N", .Name2 = "RESM3216X160N",
+        .Part2 = {"ComboBoxFamily", "6", "TextBoxLmin", "3.00", "TextBoxLmax", "3.40", "TextBoxTmin", "0.50", "TextBoxTmax", "1.00",
+                  "TextBoxTWmin", "1.10", "TextBoxTWmax", "1.40", "TextBoxWmin", "1.40", "TextBoxWmax", "1.80", "TextBoxHmax", "1.60"},
+        .Filter = {"TextBoxLmin", "3.00"}, .Link2 = "http://www.example.com/parts/resm3216",
+        .PrefSettings = "CheckBoxMLDSettings", .PrefFab = "TextBoxMLDFabTol", .DatKey = "MLD"}
+
+    Public Sub New()
+        main = StartProgram()
+        OnUi(Sub()
+                 MainForm1.ZENVEREXVersion = False
+                 MainForm1.OptionLibrarian = False
+             End Sub)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        StopProgram()
+    End Sub
+
+    <Fact>
+    Public Sub Viewer_lists_filters_previews_and_shows_a_library_part()
+        TwoPinJobs.ViewerJob(main, D)
+    End Sub
+
+    <Fact>
+    Public Sub Search_hand_off_is_read_only_and_reports_a_differing_land()
+        TwoPinJobs.HandOffJob(main, D)
+    End Sub
+
+    <Fact>
+    Public Sub Licensed_calculation_recalculates_and_demo()
+        TwoPinJobs.CalcJob(main, D)
+    End Sub
+
+    <Fact>
+    Public Sub A_non_numeric_dimension_gets_the_form_message()
+        TwoPinJobs.BadDimensionJob(main, D)
+    End Sub
+
+    <Fact>
+    Public Sub Print_renders_the_two_datasheet_pages()
+        TwoPinJobs.PrintJob(main, D)
+    End Sub
+
+    <Fact>
+    Public Sub Web_link_of_the_picked_part_reaches_WebLink()
+        TwoPinJobs.WebJob(main, D)
+    End Sub
+
+    <Fact>
+    Public Sub Wizard_button_hands_the_pattern_on()
+        TwoPinJobs.WizardJob(main, D, "MLD")
+    End Sub
+
+    ''' <summary>Also the user environment's goals: heel and toe typed in the dialog come back in the same boxes.</summary>
+    <Fact>
+    Public Sub Preferences_are_saved_read_back_and_change_the_calculation()
+        Dim f = TwoPinJobs.PrefJob(main, D, Sub(dlg)
+                                                 TwoPinJobs.C(Of ComboBox)(dlg, "ComboBoxMLDEnviron").SelectedIndex = 3
+                                                 TwoPinJobs.C(Of TextBox)(dlg, "TextBoxMLDHeelGoal").Text = "0.60"
+                                                 TwoPinJobs.C(Of TextBox)(dlg, "TextBoxMLDToeGoal").Text = "0.10"
+                                             End Sub)
+        OnUi(Sub()
+                 Assert.Equal(3, TwoPinJobs.C(Of ComboBox)(f, "ComboBoxEnvironment").SelectedIndex)
+                 Assert.Equal("0.60", TwoPinJobs.C(Of TextBox)(f, "TextBoxHeelGoal").Text)
+                 Assert.Equal("0.10", TwoPinJobs.C(Of TextBox)(f, "TextBoxToeGoal").Text)
+             End Sub)
+    End Sub
+
+    ''' <summary>User goals of a calculation come back in the same boxes when the user environment is chosen again.</summary>
+    <Fact>
+    Public Sub User_heel_and_toe_goals_keep_their_places()
+        OnUi(Sub() MainForm1.OptionCalculator = True)
+        Dim f = TwoPinJobs.Open(main, "MLD")
+        TwoPinJobs.Enter(f, D.Part2)
+        TwoPinJobs.Click(f, "ButtonOK")
+        TwoPinJobs.Enter(f, {"ComboBoxEnvironment", "3", "TextBoxHeelGoal", "0.60", "TextBoxToeGoal", "0.10"})
+        TwoPinJobs.Click(f, "ButtonCalculate")
+        TwoPinJobs.Enter(f, {"ComboBoxEnvironment", "1", "ComboBoxEnvironment", "3"})
+        Assert.Equal("0.60", TwoPinJobs.TextOf(f, "TextBoxHeelGoal"))
+        Assert.Equal("0.10", TwoPinJobs.TextOf(f, "TextBoxToeGoal"))
+        Assert.Equal("", BoxText())
+    End Sub
+
+    ''' <summary>With "use my settings" the X and C/Y round-off values a calculation stored come back in their own boxes.</summary>
+    <Fact>
+    Public Sub Own_round_off_settings_keep_their_places()
+        OnUi(Sub() MainForm1.OptionCalculator = True)
+        Dim f = TwoPinJobs.Open(main, "MLD")
+        TwoPinJobs.Enter(f, D.Part2)
+        TwoPinJobs.Click(f, "ButtonOK")
+        OnUi(Sub() TwoPinJobs.C(Of CheckBox)(f, "CheckBoxSettings").Checked = True)
+        TwoPinJobs.Enter(f, {"TextBoxXRnd", "0.02", "TextBoxZGRnd", "0.20"})
+        TwoPinJobs.Click(f, "ButtonCalculate")
+        OnUi(Sub()
+                 TwoPinJobs.C(Of CheckBox)(f, "CheckBoxSettings").Checked = False
+                 TwoPinJobs.C(Of CheckBox)(f, "CheckBoxSettings").Checked = True
+             End Sub)
+        Assert.Equal("0.02", TwoPinJobs.TextOf(f, "TextBoxXRnd"))
+        Assert.Equal("0.20", TwoPinJobs.TextOf(f, "TextBoxZGRnd"))
+        Assert.Equal("", BoxText())
+    End Sub
+
+End Class

@@ -1,0 +1,311 @@
+Imports System.Drawing
+Imports System.Drawing.Printing
+Imports System.Reflection
+Imports ELMEDEX.ModuleUtility
+Imports ELMEDEX.ModuleWizard
+
+''' <summary>Helpers of the OSC, LCC and CHPA tests (kept in this class so their names stay private to these tests).</summary>
+Public MustInherit Class OscLccChpaJobs
+    Implements IDisposable
+
+    Public Sub New()
+        MainForm1.OptionCalculator = False
+        MainForm1.OptionLibrarian = False
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        StopProgram()
+        MainForm1.OptionCalculator = False
+        MainForm1.OptionLibrarian = False
+    End Sub
+
+    ''' <summary>Opens a calculator as a user does: main toolbar "SMD Calculator", pick the family, OK.</summary>
+    Protected Shared Function Open(Of T As Form)(main As MainForm1, code As String) As T
+        ClickToolbar(main, 6)
+        OnUi(Sub()
+                 Dim st = main.MdiChildren.OfType(Of SelType)().First()
+                 For Each it As ListViewItem In st.ListView1.Items
+                     it.Selected = it.Text.Contains("(" & code & ")")
+                 Next
+                 st.ButtonOK.PerformClick()
+                 Application.DoEvents()
+             End Sub)
+        Return FindChild(Of T)(main)
+    End Function
+
+    ''' <summary>Clicks button index of a calculator's own toolbar (its ButtonClick handler runs).</summary>
+    Protected Shared Sub Bar(tb As ToolBar, index As Integer)
+        OnUi(Sub()
+                 Dim raise = GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.Instance Or BindingFlags.NonPublic)
+                 Try
+                     raise.Invoke(tb, New Object() {New ToolBarButtonClickEventArgs(tb.Buttons(index))})
+                 Catch ex As TargetInvocationException
+                     Throw ex.InnerException
+                 End Try
+                 Application.DoEvents()
+             End Sub)
+    End Sub
+
+    ''' <summary>Rows of the shipped surface-mount library whose component starts with the given text (e.g. "OSC;CV;").</summary>
+    Protected Shared Function Rows(start As String) As List(Of String())
+        Dim found As New List(Of String())
+        For Each line In File.ReadAllLines(Path.Combine(ShippedFolder, "CAD Data", "SMN7351A.plb")).Skip(2)
+            Dim cells = line.Split(ControlChars.Tab)
+            If Utilities.DecryptComponent(cells(0), Utilities.ComponentPW).StartsWith(start) Then found.Add(cells)
+        Next
+        Return found
+    End Function
+
+    ''' <summary>True when the picture holds something other than the black background.</summary>
+    Protected Shared Function Drawn(img As Image) As Boolean
+        If img Is Nothing Then Return False
+        Dim bmp = CType(img, Bitmap)
+        For x = 0 To bmp.Width - 1 Step 3
+            For y = 0 To bmp.Height - 1 Step 3
+                Dim c = bmp.GetPixel(x, y)
+                If c.R + c.G + c.B > 60 Then Return True
+            Next
+        Next
+        Return False
+    End Function
+
+    ''' <summary>Hands a part to the calculator as the master Search window does.</summary>
+    Protected Shared Sub FromSearch(main As MainForm1, row As String(), Optional land As String = Nothing)
+        MainForm1.ZENVEREXComponent = row(0)
+        MainForm1.ZENVEREXProcess = row(1)
+        MainForm1.ZENVEREXLand = If(land, row(2))
+        MainForm1.LandName = row(3)
+        MainForm1.dataLink = row(5)
+        OnUi(Sub()
+                 GetType(MainForm1).GetMethod("SearchResultsSMDViewer", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, Nothing)
+                 Application.DoEvents()
+             End Sub)
+    End Sub
+
+    ''' <summary>A .Land cell whose first land dimension no longer matches the calculation.</summary>
+    Protected Shared Function OtherLand(land As String, field As Integer) As String
+        Dim f = land.Split(";"c)
+        f(field) = (CInt(f(field)) + 500).ToString()
+        Return String.Join(";", f)
+    End Function
+
+    ''' <summary>Prints through the calculator's toolbar with a preview controller; returns the pages made.</summary>
+    Protected Shared Function Pages(tb As ToolBar, doc As PrintDocument) As Integer
+        Dim ctl As New PreviewPrintController()
+        OnUi(Sub() doc.PrintController = ctl)
+        DialogHandlers.Enqueue(Sub(d) d.DialogResult = DialogResult.OK)
+        Bar(tb, 0)
+        Return OnUi(Function() ctl.GetPreviewPageInfo().Length)
+    End Function
+
+    ''' <summary>What the web opener stand-in recorded in the program folder.</summary>
+    Protected Shared Function Opened() As String
+        Dim log = Path.Combine(Directory.GetCurrentDirectory(), "opened.log")
+        For i = 1 To 50
+            If File.Exists(log) Then Return File.ReadAllText(log)
+            Threading.Thread.Sleep(100)
+        Next
+        Return ""
+    End Function
+
+    Protected Shared Sub DoubleClickOn(c As Control)
+        OnUi(Sub()
+                 GetType(Control).GetMethod("OnDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, New Object() {EventArgs.Empty})
+                 Application.DoEvents()
+             End Sub)
+    End Sub
+
+    Protected Shared Function DatPath() As String
+        Return Path.Combine(MainForm1.DATPath, MainForm1.DatFile)
+    End Function
+End Class
+
+''' <summary>The oscillator calculator (issue 8).</summary>
+Public Class OSCTests
+    Inherits OscLccChpaJobs
+
+    <Fact>
+    Public Sub Viewer_lists_filters_previews_and_shows_a_part()
+        Dim m = StartProgram()
+        Dim f = Open(Of OSC)(m, "OSC")
+        Dim cv = Rows("OSC;CV;")(0)
+        OnUi(Sub() f.ButtonSearch.PerformClick())
+        Assert.Equal(1, OnUi(Function() f.ListView1.Items.Count))
+        ' A typed body length is a filter: the part's own value keeps it, another drops it.
+        OnUi(Sub()
+                 f.TextBoxCL1nom.Text = "4.00"
+                 f.ButtonSearch.PerformClick()
+             End Sub)
+        Assert.Equal(0, OnUi(Function() f.ListView1.Items.Count))
+        OnUi(Sub()
+                 f.TextBoxCL1nom.Text = "3.20"
+                 f.ButtonSearch.PerformClick()
+             End Sub)
+        Assert.Equal(1, OnUi(Function() f.ListView1.Items.Count))
+        OnUi(Sub() f.ListView1.Items(0).Selected = True)
+        Assert.True(OnUi(Function() Drawn(f.PictureBoxPreview.Image)))
+        DoubleClickOn(f.ListView1)
+        Assert.True(OnUi(Function() f.GroupBoxVeiwer.Visible))
+        Assert.Equal(cv(3), OnUi(Function() f.TextBoxlandName.Text))
+        Assert.NotEqual("", OnUi(Function() f.txtX1.Text))
+        Assert.True(OnUi(Function() Drawn(f.PictureBoxViewer.Image)))
+        Assert.DoesNotContain("doesn't match", OnUi(Function() f.TextBoxMessage.Text))
+        ' The side-concave style (13 fields) filters on its own boxes too.
+        OnUi(Sub()
+                 f.ComboBoxLeadStyle.SelectedIndex = 1
+                 f.TextBoxSL1nom.Text = "5.00"
+                 f.ButtonSearch.PerformClick()
+             End Sub)
+        Assert.Equal(1, OnUi(Function() f.ListView1.Items.Count))
+    End Sub
+
+    <Fact>
+    Public Sub Search_hand_off_shows_the_part_read_only_and_reports_a_different_land()
+        Dim m = StartProgram()
+        Dim row = Rows("OSC;SOJ;")(0)
+        FromSearch(m, row)
+        Dim f = FindChild(Of OSC)(m)
+        Assert.StartsWith("LP Viewer - ", OnUi(Function() f.Text))
+        Assert.False(OnUi(Function() f.GroupBoxComponent.Enabled))
+        Assert.Equal(row(3), OnUi(Function() f.TextBoxlandName.Text))
+        Assert.DoesNotContain("doesn't match", OnUi(Function() f.TextBoxMessage.Text))
+        FromSearch(m, row, OtherLand(row(2), 2))
+        f = FindChild(Of OSC)(m)
+        Assert.Contains("doesn't match current calculation", OnUi(Function() f.TextBoxMessage.Text))
+    End Sub
+
+    <Fact>
+    Public Sub Licensed_calculation_demo_and_recalculate()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        Dim f = Open(Of OSC)(m, "OSC")
+        OnUi(Sub()
+                 f.ComboBoxLeadStyle.SelectedIndex = 2
+                 f.TextBoxJLPitch.Text = "5.08"
+                 f.TextBoxJLLnom.Text = "9.60"
+                 f.TextBoxJLLTol.Text = "0.20"
+                 f.TextBoxJLTCnom.Text = "7.62"
+                 f.TextBoxJLWnom.Text = "0.51"
+                 f.TextBoxJLWTol.Text = "0.10"
+                 f.TextBoxJLAmax.Text = "8.85"
+                 f.TextBoxJLBmax.Text = "14.00"
+                 f.TextBoxJLHmax.Text = "4.70"
+                 f.ButtonOK.PerformClick()
+             End Sub)
+        Assert.Equal("OSCJ508P885X1400X470-4N", OnUi(Function() f.TextBoxlandName.Text))
+        Assert.NotEqual("", OnUi(Function() f.txtZ1max.Text))
+        Assert.True(OnUi(Function() Drawn(f.PictureBoxViewer.Image)))
+        Dim z1 = OnUi(Function() f.txtZ1max.Text)
+        OnUi(Sub()
+                 f.CheckBoxSettings.Checked = True
+                 f.TextBoxFabTol.Text = "0.40"
+                 f.ButtonCalculate.PerformClick()
+             End Sub)
+        Assert.NotEqual(z1, OnUi(Function() f.txtZ1max.Text))
+        OnUi(Sub() f.ComboBoxEnvironment.SelectedIndex = 0)
+        Assert.EndsWith("M", OnUi(Function() f.TextBoxlandName.Text))
+        OnUi(Sub()
+                 f.ButtonReset.PerformClick()
+                 f.ButtonDemo.PerformClick()
+             End Sub)
+        Assert.Equal("9.60", OnUi(Function() f.TextBoxJLLnom.Text))
+        Assert.NotEqual("", OnUi(Function() f.TextBoxlandName.Text))
+    End Sub
+
+    <Fact>
+    Public Sub A_non_numeric_dimension_gets_the_forms_message()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        Dim f = Open(Of OSC)(m, "OSC")
+        OnUi(Sub()
+                 f.ButtonDemo.PerformClick()
+                 f.TextBoxCL1nom.Text = "abc"
+                 f.ButtonOK.PerformClick()
+             End Sub)
+        Assert.Contains("Invalid entry for L1nom.", BoxText())
+    End Sub
+
+    <Fact>
+    Public Sub Preferences_are_saved_read_back_and_used()
+        Dim m = StartProgram()
+        Dim folder = Directory.GetCurrentDirectory()
+        MainForm1.OptionCalculator = True
+        Dim f = Open(Of OSC)(m, "OSC")
+        DialogHandlers.Enqueue(Sub(d)
+                                   Dim p = CType(d, OSCPref)
+                                   p.CheckBoxOSCSettings.Checked = True
+                                   p.TextBoxOSCFabTol.Text = "0.12"
+                                   p.SaveChanges()
+                                   p.Close()
+                               End Sub)
+        Bar(f.ToolBar1, 5)
+        Assert.Contains("OSCCV=1;", File.ReadAllText(DatPath()))
+        m = StartProgram(folder)
+        MainForm1.OptionCalculator = True
+        f = Open(Of OSC)(m, "OSC")
+        OnUi(Sub() f.ButtonDemo.PerformClick())
+        Assert.Equal("0.12", OnUi(Function() f.TextBoxFabTol.Text))
+        Assert.Equal(0.12, ModuleOSCCalc.OSCCalc.FabTol, 3)
+    End Sub
+
+    <Fact>
+    Public Sub Print_renders_the_datasheet_pages()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        Dim f = Open(Of OSC)(m, "OSC")
+        OnUi(Sub() f.ButtonDemo.PerformClick())
+        Assert.Equal(2, Pages(f.ToolBar1, f.PrintDocument1))
+    End Sub
+
+    <Fact>
+    Public Sub Web_link_hands_the_parts_link_to_the_main_window()
+        Dim m = StartProgram()
+        Dim f = Open(Of OSC)(m, "OSC")
+        Dim row = Rows("OSC;CV;")(0)
+        OnUi(Sub()
+                 f.ButtonSearch.PerformClick()
+                 f.ListView1.Items(0).Selected = True
+             End Sub)
+        Bar(f.ToolBar1, 3)
+        Assert.Equal(row(5), MainForm1.dataLink)
+        Assert.Contains(row(5), Opened())
+    End Sub
+
+    <Fact>
+    Public Sub Wizard_button_hands_the_pattern_on()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        MainForm1.OptionLibrarian = True
+        Dim f = Open(Of OSC)(m, "OSC")
+        OnUi(Sub() f.ButtonDemo.PerformClick())
+        Assert.True(OnUi(Function() f.ToolBarButtonWizard.Enabled))
+        Bar(f.ToolBar1, 2)
+        Assert.Contains("Wiz1_IO", Dialogs)
+        Assert.Equal("OSC", Wizard.W_Type)
+        Assert.Equal(OnUi(Function() f.TextBoxlandName.Text), Wizard.DecalName)
+    End Sub
+
+    <Fact>
+    Public Sub A_corrupt_part_record_is_refused_with_the_parse_message()
+        Dim m = StartProgram()
+        Dim row = CType(Rows("OSC;CV;")(0).Clone(), String())
+        row(0) = Utilities.EncryptComponent("OSC;CV;4;32x0;200;5000;200;1600;150;2950;150;1500", Utilities.ComponentPW)
+        FromSearch(m, row)
+        Assert.Contains("Error parsing component data string", BoxText())
+    End Sub
+
+    <Fact>
+    Public Sub Reset_after_a_list_pick_clears_the_form()
+        Dim m = StartProgram()
+        Dim f = Open(Of OSC)(m, "OSC")
+        OnUi(Sub()
+                 f.ButtonSearch.PerformClick()
+                 f.ListView1.Items(0).Selected = True
+             End Sub)
+        Assert.Equal("3.20", OnUi(Function() f.TextBoxCL1nom.Text))
+        OnUi(Sub() f.ButtonReset.PerformClick())
+        Assert.Equal("", OnUi(Function() f.TextBoxCL1nom.Text))
+        Assert.EndsWith("Untitled", OnUi(Function() f.Text))
+    End Sub
+
+End Class

@@ -1,0 +1,191 @@
+Imports System.Reflection
+Imports ELMEDEX.ModuleWizard
+
+Public Class QFNTests
+    Implements IDisposable
+
+    Public Sub New()
+        MainForm1.OptionCalculator = False
+        MainForm1.OptionLibrarian = False
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        StopProgram()
+        MainForm1.OptionCalculator = False
+        MainForm1.OptionLibrarian = False
+    End Sub
+
+    <Fact>
+    Public Sub Viewer_lists_searches_previews_and_shows_a_part()
+        Dim m = StartProgram()
+        Dim f = OpenFamily(Of QFN)(m, "QFN")
+        Dim rows = LibRows("QFN")
+        OnUi(Sub() f.ButtonSearch.PerformClick())
+        Assert.Equal(rows.Where(Function(r) Plain(r)(1) = "F").Count(), OnUi(Function() f.ListView1.Items.Count))
+        OnUi(Sub()
+                 f.TextBoxPitch.Text = "0.65"
+                 f.ButtonSearch.PerformClick()
+             End Sub)
+        Assert.Equal(0, OnUi(Function() f.ListView1.Items.Count))
+        Dim part = rows.First(Function(r) Plain(r)(1) = "T")
+        OnUi(Sub()
+                 f.TextBoxPitch.Text = (CInt(Plain(part)(3)) / 1000).ToString("0.00")
+                 f.CheckBoxPullback.Checked = True
+                 f.ButtonSearch.PerformClick()
+             End Sub)
+        Assert.Equal(1, OnUi(Function() f.ListView1.Items.Count))
+        OnUi(Sub() f.ListView1.Items(0).Selected = True)
+        Assert.True(OnUi(Function() Drawn(f.PictureBoxPreview.Image)))
+        DoubleClick(f.ListView1)
+        Assert.True(OnUi(Function() f.GroupBoxVeiwer.Visible))
+        Assert.Equal(part(3), OnUi(Function() f.TextBoxlandName.Text))
+        Assert.NotEqual("", OnUi(Function() f.txtX1.Text))
+        Assert.True(OnUi(Function() Drawn(f.PictureBoxViewer.Image)))
+        Assert.DoesNotContain("doesn't match", OnUi(Function() f.TextBoxMessage.Text))
+    End Sub
+
+    <Fact>
+    Public Sub Search_hand_off_shows_the_part_read_only_and_reports_a_different_land()
+        Dim m = StartProgram()
+        Dim row = LibRows("QFN")(1)
+        HandOff(m, row)
+        Dim f = FindChild(Of QFN)(m)
+        Assert.StartsWith("LP Viewer - ", OnUi(Function() f.Text))
+        Assert.False(OnUi(Function() f.GroupBoxComponent.Enabled))
+        Assert.Equal(row(3), OnUi(Function() f.TextBoxlandName.Text))
+        Assert.DoesNotContain("doesn't match", OnUi(Function() f.TextBoxMessage.Text))
+        HandOff(m, row, OtherLand(row(2)))
+        f = FindChild(Of QFN)(m)
+        Assert.Contains("doesn't match current calculation", OnUi(Function() f.TextBoxMessage.Text))
+    End Sub
+
+    <Fact>
+    Public Sub Licensed_calculation_demo_and_recalculate()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        Dim f = OpenFamily(Of QFN)(m, "QFN")
+        OnUi(Sub()
+                 f.TextBoxPitch.Text = "0.50"
+                 f.TextBoxPinsA.Text = "6" : f.TextBoxPinsB.Text = "6"
+                 f.TextBoxAmin.Text = "3.90" : f.TextBoxAmax.Text = "4.10"
+                 f.TextBoxBmin.Text = "3.90" : f.TextBoxBmax.Text = "4.10"
+                 f.TextBoxT1min.Text = "0.30" : f.TextBoxT1max.Text = "0.50"
+                 f.TextBoxW1min.Text = "0.18" : f.TextBoxW1max.Text = "0.30"
+                 f.TextBoxHmax.Text = "0.90"
+                 f.ButtonOK.PerformClick()
+             End Sub)
+        Assert.Contains("50P", OnUi(Function() f.TextBoxlandName.Text))
+        Assert.NotEqual("", OnUi(Function() f.txtZ1max.Text))
+        Assert.True(OnUi(Function() Drawn(f.PictureBoxViewer.Image)))
+        Dim z1 = OnUi(Function() f.txtZ1max.Text)
+        OnUi(Sub()
+                 f.CheckBoxSettings.Checked = True
+                 f.TextBoxFabTol.Text = "0.40"
+                 f.ButtonCalculate.PerformClick()
+             End Sub)
+        Assert.NotEqual(z1, OnUi(Function() f.txtZ1max.Text))
+        OnUi(Sub() f.ComboBoxEnvironment.SelectedIndex = 0)
+        Assert.EndsWith("M", OnUi(Function() f.TextBoxlandName.Text))
+        OnUi(Sub()
+                 f.ButtonReset.PerformClick()
+                 f.ButtonDemo.PerformClick()
+             End Sub)
+        Assert.Equal("0.80", OnUi(Function() f.TextBoxPitch.Text))
+        Assert.NotEqual("", OnUi(Function() f.TextBoxlandName.Text))
+    End Sub
+
+    <Fact>
+    Public Sub A_non_numeric_dimension_gets_the_forms_message()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        Dim f = OpenFamily(Of QFN)(m, "QFN")
+        OnUi(Sub()
+                 f.ButtonDemo.PerformClick()
+                 f.TextBoxPinsA.Text = "x"
+                 f.ButtonOK.PerformClick()
+             End Sub)
+        Assert.Contains("Invalid entry for Pins A.", BoxText())
+    End Sub
+
+    <Fact>
+    Public Sub Pullback_preferences_come_back_at_the_next_start_and_are_used_for_pullback_parts()
+        Dim m = StartProgram()
+        Dim folder = Directory.GetCurrentDirectory()
+        MainForm1.OptionCalculator = True
+        Dim f = OpenFamily(Of QFN)(m, "QFN")
+        Answers.Enqueue(MsgBoxResult.No)
+        DialogHandlers.Enqueue(Sub(d)
+                                   Dim p = CType(d, QFNPref)
+                                   p.ComboBoxQFNType.SelectedIndex = 1     ' pullback
+                                   p.CheckBoxQFNSettings.Checked = True
+                                   p.TextBoxQFNFabTol.Text = "0.12"
+                                   p.SaveChanges()
+                                   p.Close()
+                               End Sub)
+        ClickBar(f.ToolBar1, 5)
+        Assert.Contains("QFN2=1;", DatText())
+        m = StartProgram(folder)
+        MainForm1.OptionCalculator = True
+        f = OpenFamily(Of QFN)(m, "QFN")
+        OnUi(Sub()
+                 f.CheckBoxPullback.Checked = True
+                 f.ButtonDemo.PerformClick()
+             End Sub)
+        Assert.Equal("0.12", OnUi(Function() f.TextBoxFabTol.Text))
+        OnUi(Sub()
+                 f.ButtonReset.PerformClick()
+                 f.CheckBoxPullback.Checked = False
+                 f.ButtonDemo.PerformClick()
+             End Sub)
+        Assert.NotEqual("0.12", OnUi(Function() f.TextBoxFabTol.Text))
+    End Sub
+
+    <Fact>
+    Public Sub A_changed_library_file_is_offered_for_reload()
+        Dim m = StartProgram()
+        Dim f = OpenFamily(Of QFN)(m, "QFN")
+        OnUi(Sub() f.ButtonSearch.PerformClick())
+        File.SetLastWriteTimeUtc(Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "SMN7351A.plb"), DateTime.UtcNow.AddHours(1))
+        Answers.Enqueue(MsgBoxResult.No)
+        OnUi(Sub() GetType(Form).GetMethod("OnActivated", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, New Object() {EventArgs.Empty}))
+        Assert.Contains("has changed", BoxText())
+    End Sub
+
+    <Fact>
+    Public Sub Print_renders_the_datasheet_pages()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        Dim f = OpenFamily(Of QFN)(m, "QFN")
+        OnUi(Sub() f.ButtonDemo.PerformClick())
+        Assert.Equal(2, PrintPages(f.ToolBar1, f.PrintDocument1))
+    End Sub
+
+    <Fact>
+    Public Sub Web_link_hands_the_parts_link_to_the_main_window()
+        Dim m = StartProgram()
+        Dim f = OpenFamily(Of QFN)(m, "QFN")
+        OnUi(Sub()
+                 f.ButtonSearch.PerformClick()
+                 f.ListView1.Items(0).Selected = True
+             End Sub)
+        Dim link = OnUi(Function() f.ListView1.Items(0).SubItems(5).Text)
+        ClickBar(f.ToolBar1, 3)
+        Assert.Equal(link, MainForm1.dataLink)
+        Assert.Contains(link, Opened())
+    End Sub
+
+    <Fact>
+    Public Sub Wizard_button_hands_the_pattern_on()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        MainForm1.OptionLibrarian = True
+        Dim f = OpenFamily(Of QFN)(m, "QFN")
+        OnUi(Sub() f.ButtonDemo.PerformClick())
+        Assert.True(OnUi(Function() f.ToolBarButtonWizard.Enabled))
+        ClickBar(f.ToolBar1, 2)
+        Assert.Contains("Wiz1_IO", Dialogs)
+        Assert.Equal("QFN", Wizard.W_Type)
+        Assert.Equal(OnUi(Function() f.TextBoxlandName.Text), Wizard.DecalName)
+    End Sub
+
+End Class
