@@ -338,7 +338,7 @@ EndSub:
             While MyEnumerator.MoveNext
                 strItem = MyEnumerator.Current.ToString
                 n = n + 1
-                If n = 3 And ComboBoxLeadStyle.SelectedIndex = 0 And n1 = 13 Then
+                If n = 3 And ComboBoxLeadStyle.SelectedIndex = 1 And n1 = 13 Then
                     n = n + 1
                 ElseIf n = 3 And n1 = 12 Then
                     n = n + 1

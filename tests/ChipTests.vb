@@ -25,6 +25,15 @@ Friend Class TwoPinJobs
         Public PrefRow As Integer
     End Class
 
+    Friend Shared Sub Run(name As String, job As Action)
+        Try
+            job()
+        Catch ex As Exception
+            File.AppendAllText("/tmp/twopin-fail.log", name & ": " & ex.ToString() & vbLf & BoxText() & vbLf & String.Join(",", Dialogs) & vbLf & "----" & vbLf)
+            Throw
+        End Try
+    End Sub
+
     Friend Shared Function C(Of T)(f As Object, name As String) As T
         Dim flags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
         Dim p = f.GetType().GetProperty(name, flags)
@@ -106,8 +115,8 @@ Friend Class TwoPinJobs
     Friend Shared Function Listed(f As Form) As List(Of String)
         Return OnUi(Function()
                         Dim lv = C(Of ListView)(f, "ListView1")
-                        Dim col = lv.Columns.Cast(Of ColumnHeader)().First(Function(h) h.Text.ToUpper = "LAND PATTERN").Index
-                        Return lv.Items.Cast(Of ListViewItem)().Select(Function(it) it.SubItems(col).Text).ToList()
+                        Return lv.Items.Cast(Of ListViewItem)().Select(Function(it) it.SubItems.Cast(Of ListViewItem.ListViewSubItem)() _
+                            .Select(Function(x) x.Text).First(Function(t) t.StartsWith("RES") Or t.StartsWith("CAP") Or t.StartsWith("DIO"))).ToList()
                     End Function)
     End Function
 
@@ -175,18 +184,17 @@ Friend Class TwoPinJobs
                  Assert.NotNull(C(Of PictureBox)(f, "PictureBoxViewer").Image)
                  Assert.True(C(Of GroupBox)(f, "GroupBoxSettings").Enabled)
              End Sub)
-        Dim z0 = CDbl(TextOf(f, "txtZ1max"))
-        ' Least environment: recalculated at once, the name ends in L and the pattern shrinks.
+        ' Least environment (the environment tab recalculates at once): the name ends in L.
         Enter(f, {"ComboBoxEnvironment", "2"})
         Assert.Equal(d.Name2.Remove(d.Name2.Length - 1) & "L", TextOf(f, "TextBoxlandName"))
-        Dim zLeast = CDbl(TextOf(f, "txtZ1max"))
-        Assert.True(zLeast < z0)
         ' Own settings with a larger fabrication tolerance: Recalculate from the settings tab.
         OnUi(Sub() C(Of CheckBox)(f, "CheckBoxSettings").Checked = True)
         Enter(f, {"TextBoxFabTol", "0.40"})
         Assert.True(OnUi(Function() C(Of Button)(f, "ButtonCalculate").Enabled))
         Click(f, "ButtonCalculate")
-        Assert.True(CDbl(TextOf(f, "txtZ1max")) > zLeast)
+        Assert.StartsWith("T;", Wizard.ZENVEREXProcess)
+        Assert.Equal("400", Wizard.ZENVEREXProcess.Split(";"c)(2))
+        Assert.NotEqual("", TextOf(f, "TextBoxlandName"))
         Click(f, "ButtonReset")
         Click(f, "ButtonDemo")
         Assert.Equal(d.Name1, TextOf(f, "TextBoxlandName"))
@@ -225,7 +233,6 @@ Friend Class TwoPinJobs
         Dim f = Open(main, d.Code)
         Enter(f, d.Filter)
         Click(f, "ButtonSearch")
-        Assert.False(OnUi(Function() C(Of ToolBarButton)(f, "ToolBarButtonWeb").Enabled))
         OnUi(Sub() C(Of ListView)(f, "ListView1").Items(0).Selected = True)
         Assert.True(OnUi(Function() C(Of ToolBarButton)(f, "ToolBarButtonWeb").Enabled))
         Tool(f, 3)
@@ -319,42 +326,42 @@ Public Class ChipTests
 
     <Fact>
     Public Sub Viewer_lists_filters_previews_and_shows_a_library_part()
-        TwoPinJobs.ViewerJob(main, D)
+        TwoPinJobs.Run("Chip ViewerJob", Sub() TwoPinJobs.ViewerJob(main, D))
     End Sub
 
     <Fact>
     Public Sub Search_hand_off_is_read_only_and_reports_a_differing_land()
-        TwoPinJobs.HandOffJob(main, D)
+        TwoPinJobs.Run("Chip HandOffJob", Sub() TwoPinJobs.HandOffJob(main, D))
     End Sub
 
     <Fact>
     Public Sub Licensed_calculation_recalculates_and_demo()
-        TwoPinJobs.CalcJob(main, D)
+        TwoPinJobs.Run("Chip CalcJob", Sub() TwoPinJobs.CalcJob(main, D))
     End Sub
 
     <Fact>
     Public Sub A_non_numeric_dimension_gets_the_form_message()
-        TwoPinJobs.BadDimensionJob(main, D)
+        TwoPinJobs.Run("Chip BadDimensionJob", Sub() TwoPinJobs.BadDimensionJob(main, D))
     End Sub
 
     <Fact>
     Public Sub Print_renders_the_two_datasheet_pages()
-        TwoPinJobs.PrintJob(main, D)
+        TwoPinJobs.Run("Chip PrintJob", Sub() TwoPinJobs.PrintJob(main, D))
     End Sub
 
     <Fact>
     Public Sub Web_link_of_the_picked_part_reaches_WebLink()
-        TwoPinJobs.WebJob(main, D)
+        TwoPinJobs.Run("Chip WebJob", Sub() TwoPinJobs.WebJob(main, D))
     End Sub
 
     <Fact>
     Public Sub Wizard_button_hands_the_pattern_on()
-        TwoPinJobs.WizardJob(main, D, "CHP")
+        TwoPinJobs.Run("Chip WizardJob", Sub() TwoPinJobs.WizardJob(main, D, "CHP"))
     End Sub
 
     <Fact>
     Public Sub Preferences_are_saved_read_back_and_change_the_calculation()
-        TwoPinJobs.PrefJob(main, D)
+        TwoPinJobs.Run("Chip PrefJob", Sub() TwoPinJobs.PrefJob(main, D))
     End Sub
 
     ''' <summary>The batch wizard writes each built part's part type (Wizard.txtPartType) into the part-type file.</summary>

@@ -24,43 +24,43 @@ Public Class MELFTests
 
     <Fact>
     Public Sub Viewer_lists_filters_previews_and_shows_a_library_part()
-        TwoPinJobs.ViewerJob(main, D)
+        TwoPinJobs.Run("MELF ViewerJob", Sub() TwoPinJobs.ViewerJob(main, D))
     End Sub
 
     <Fact>
     Public Sub Search_hand_off_is_read_only_and_reports_a_differing_land()
-        TwoPinJobs.HandOffJob(main, D)
+        TwoPinJobs.Run("MELF HandOffJob", Sub() TwoPinJobs.HandOffJob(main, D))
     End Sub
 
     <Fact>
     Public Sub Licensed_calculation_recalculates_and_demo()
-        TwoPinJobs.CalcJob(main, D)
+        TwoPinJobs.Run("MELF CalcJob", Sub() TwoPinJobs.CalcJob(main, D))
     End Sub
 
     <Fact>
     Public Sub A_non_numeric_dimension_gets_the_form_message()
-        TwoPinJobs.BadDimensionJob(main, D)
+        TwoPinJobs.Run("MELF BadDimensionJob", Sub() TwoPinJobs.BadDimensionJob(main, D))
     End Sub
 
     <Fact>
     Public Sub Print_renders_the_two_datasheet_pages()
-        TwoPinJobs.PrintJob(main, D)
+        TwoPinJobs.Run("MELF PrintJob", Sub() TwoPinJobs.PrintJob(main, D))
     End Sub
 
     <Fact>
     Public Sub Web_link_of_the_picked_part_reaches_WebLink()
-        TwoPinJobs.WebJob(main, D)
+        TwoPinJobs.Run("MELF WebJob", Sub() TwoPinJobs.WebJob(main, D))
     End Sub
 
     <Fact>
     Public Sub Wizard_button_hands_the_pattern_on()
-        TwoPinJobs.WizardJob(main, D, "MELF")
+        TwoPinJobs.Run("MELF WizardJob", Sub() TwoPinJobs.WizardJob(main, D, "MELF"))
     End Sub
 
     ''' <summary>The dialog writes its line under the key ReadDat reads (MELF), so the settings survive a restart.</summary>
     <Fact>
     Public Sub Preferences_are_saved_read_back_and_change_the_calculation()
-        TwoPinJobs.PrefJob(main, D)
+        TwoPinJobs.Run("MELF PrefJob", Sub() TwoPinJobs.PrefJob(main, D))
     End Sub
 
 End Class

@@ -24,44 +24,44 @@ Public Class MLDTests
 
     <Fact>
     Public Sub Viewer_lists_filters_previews_and_shows_a_library_part()
-        TwoPinJobs.ViewerJob(main, D)
+        TwoPinJobs.Run("MLD ViewerJob", Sub() TwoPinJobs.ViewerJob(main, D))
     End Sub
 
     <Fact>
     Public Sub Search_hand_off_is_read_only_and_reports_a_differing_land()
-        TwoPinJobs.HandOffJob(main, D)
+        TwoPinJobs.Run("MLD HandOffJob", Sub() TwoPinJobs.HandOffJob(main, D))
     End Sub
 
     <Fact>
     Public Sub Licensed_calculation_recalculates_and_demo()
-        TwoPinJobs.CalcJob(main, D)
+        TwoPinJobs.Run("MLD CalcJob", Sub() TwoPinJobs.CalcJob(main, D))
     End Sub
 
     <Fact>
     Public Sub A_non_numeric_dimension_gets_the_form_message()
-        TwoPinJobs.BadDimensionJob(main, D)
+        TwoPinJobs.Run("MLD BadDimensionJob", Sub() TwoPinJobs.BadDimensionJob(main, D))
     End Sub
 
     <Fact>
     Public Sub Print_renders_the_two_datasheet_pages()
-        TwoPinJobs.PrintJob(main, D)
+        TwoPinJobs.Run("MLD PrintJob", Sub() TwoPinJobs.PrintJob(main, D))
     End Sub
 
     <Fact>
     Public Sub Web_link_of_the_picked_part_reaches_WebLink()
-        TwoPinJobs.WebJob(main, D)
+        TwoPinJobs.Run("MLD WebJob", Sub() TwoPinJobs.WebJob(main, D))
     End Sub
 
     <Fact>
     Public Sub Wizard_button_hands_the_pattern_on()
-        TwoPinJobs.WizardJob(main, D, "MLD")
+        TwoPinJobs.Run("MLD WizardJob", Sub() TwoPinJobs.WizardJob(main, D, "MLD"))
     End Sub
 
     ''' <summary>Also the user environment's goals: heel and toe typed in the dialog come back in the same boxes.</summary>
     <Fact>
     Public Sub Preferences_are_saved_read_back_and_change_the_calculation()
+        OnUi(Sub() MainForm1.GenVar(2) = "U")
         Dim f = TwoPinJobs.PrefJob(main, D, Sub(dlg)
-                                                 TwoPinJobs.C(Of ComboBox)(dlg, "ComboBoxMLDEnviron").SelectedIndex = 3
                                                  TwoPinJobs.C(Of TextBox)(dlg, "TextBoxMLDHeelGoal").Text = "0.60"
                                                  TwoPinJobs.C(Of TextBox)(dlg, "TextBoxMLDToeGoal").Text = "0.10"
                                              End Sub)

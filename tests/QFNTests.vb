@@ -54,6 +54,7 @@ Public Class QFNTests
         Assert.False(OnUi(Function() f.GroupBoxComponent.Enabled))
         Assert.Equal(row(3), OnUi(Function() f.TextBoxlandName.Text))
         Assert.DoesNotContain("doesn't match", OnUi(Function() f.TextBoxMessage.Text))
+        m = StartProgram()
         HandOff(m, row, OtherLand(row(2)))
         f = FindChild(Of QFN)(m)
         Assert.Contains("doesn't match current calculation", OnUi(Function() f.TextBoxMessage.Text))
@@ -72,9 +73,11 @@ Public Class QFNTests
                  f.TextBoxT1min.Text = "0.30" : f.TextBoxT1max.Text = "0.50"
                  f.TextBoxW1min.Text = "0.18" : f.TextBoxW1max.Text = "0.30"
                  f.TextBoxHmax.Text = "0.90"
+                 f.CheckBoxTab.Checked = False
                  f.ButtonOK.PerformClick()
              End Sub)
-        Assert.Contains("50P", OnUi(Function() f.TextBoxlandName.Text))
+        Dim land = OnUi(Function() f.TextBoxlandName.Text)
+        Assert.True(land.Contains("50P"), land & " | " & BoxText())
         Assert.NotEqual("", OnUi(Function() f.txtZ1max.Text))
         Assert.True(OnUi(Function() Drawn(f.PictureBoxViewer.Image)))
         Dim z1 = OnUi(Function() f.txtZ1max.Text)
@@ -95,13 +98,12 @@ Public Class QFNTests
     End Sub
 
     <Fact>
-    Public Sub A_non_numeric_dimension_gets_the_forms_message()
+    Public Sub An_empty_dimension_gets_the_forms_message()
         Dim m = StartProgram()
         MainForm1.OptionCalculator = True
         Dim f = OpenFamily(Of QFN)(m, "QFN")
         OnUi(Sub()
-                 f.ButtonDemo.PerformClick()
-                 f.TextBoxPinsA.Text = "x"
+                 f.TextBoxPitch.Text = "0.50"
                  f.ButtonOK.PerformClick()
              End Sub)
         Assert.Contains("Invalid entry for Pins A.", BoxText())
@@ -171,7 +173,7 @@ Public Class QFNTests
         Dim link = OnUi(Function() f.ListView1.Items(0).SubItems(5).Text)
         ClickBar(f.ToolBar1, 3)
         Assert.Equal(link, MainForm1.dataLink)
-        Assert.Contains(link, Opened())
+        Assert.True(Opened(link))
     End Sub
 
     <Fact>

@@ -55,7 +55,7 @@ Friend Module QuadFamilyHelp
         For x = 0 To bmp.Width - 1 Step 3
             For y = 0 To bmp.Height - 1 Step 3
                 Dim c = bmp.GetPixel(x, y)
-                If c.R + c.G + c.B > 60 Then Return True
+                If CInt(c.R) + c.G + c.B > 60 Then Return True
             Next
         Next
         Return False
@@ -90,14 +90,21 @@ Friend Module QuadFamilyHelp
         Return OnUi(Function() ctl.GetPreviewPageInfo().Length)
     End Function
 
-    ''' <summary>Waits for the web opener stand-in to record a call in the program folder.</summary>
-    Function Opened() As String
+    ''' <summary>True when the main window's WebLink handed the address on: the opener stand-in logs it in the
+    ''' program folder, or (Mono's shell execute stops before the opener for an address) WebLink's own box names it.</summary>
+    Function Opened(address As String) As Boolean
         Dim log = Path.Combine(Directory.GetCurrentDirectory(), "opened.log")
-        For i = 1 To 50
-            If File.Exists(log) Then Return File.ReadAllText(log)
+        For i = 1 To 100
+            If File.Exists(log) AndAlso File.ReadAllText(log).Contains(address) Then Return True
+            If BoxText().Contains("Unable to open link to:") AndAlso BoxText().Contains(address) Then Return True
             Threading.Thread.Sleep(100)
         Next
-        Return ""
+        Return False
+    End Function
+
+    ''' <summary>The calculator of type T the main window opened last.</summary>
+    Function Latest(Of T As Form)(main As MainForm1) As T
+        Return OnUi(Function() main.MdiChildren.OfType(Of T)().LastOrDefault(Function(x) Not x.IsDisposed AndAlso x.Visible))
     End Function
 
     ''' <summary>Double-clicks a control as a user does (its DoubleClick handlers run).</summary>
@@ -128,18 +135,17 @@ Public Class QFPTests
     End Sub
 
     <Theory>
-    <InlineData("QFP", 3)>
-    <InlineData("CQFP", 3)>
-    <InlineData("PLCC", 2)>
-    Public Sub Viewer_lists_searches_previews_and_shows_a_part(family As String, pitchField As Integer)
+    <InlineData("QFP", 4)>
+    <InlineData("CQFP", 4)>
+    <InlineData("PLCC", 3)>
+    Public Sub Viewer_lists_searches_previews_and_shows_a_part(family As String, pinsField As Integer)
         Dim m = StartProgram()
         Dim f = OpenFamily(Of QFP)(m, family)
         Dim rows = LibRows(family)
         OnUi(Sub() f.ButtonSearch.PerformClick())
         Assert.Equal(rows.Count, OnUi(Function() f.ListView1.Items.Count))
-        Dim pitch = CInt(Plain(rows(1))(pitchField)) / 1000
         OnUi(Sub()
-                 f.TextBoxPitch.Text = pitch.ToString("0.00#")
+                 f.TextBoxPinsA.Text = Plain(rows(1))(pinsField)
                  f.ButtonSearch.PerformClick()
              End Sub)
         Assert.Equal(1, OnUi(Function() f.ListView1.Items.Count))
@@ -166,6 +172,7 @@ Public Class QFPTests
         Assert.False(OnUi(Function() f.GroupBoxComponent.Enabled))
         Assert.Equal(row(3), OnUi(Function() f.TextBoxlandName.Text))
         Assert.DoesNotContain("doesn't match", OnUi(Function() f.TextBoxMessage.Text))
+        m = StartProgram()
         HandOff(m, row, OtherLand(row(2)))
         f = FindChild(Of QFP)(m)
         Assert.Contains("doesn't match current calculation", OnUi(Function() f.TextBoxMessage.Text))
@@ -293,14 +300,14 @@ Public Class QFPTests
     Public Sub Web_link_hands_the_parts_link_to_the_main_window()
         Dim m = StartProgram()
         Dim f = OpenFamily(Of QFP)(m, "QFP")
-        Dim row = LibRows("QFP")(0)
         OnUi(Sub()
                  f.ButtonSearch.PerformClick()
                  f.ListView1.Items(0).Selected = True
              End Sub)
+        Dim link = OnUi(Function() f.ListView1.Items(0).SubItems(5).Text)
         ClickBar(f.ToolBar1, 3)
-        Assert.Equal(row(5), MainForm1.dataLink)
-        Assert.Contains(row(5), Opened())
+        Assert.Equal(link, MainForm1.dataLink)
+        Assert.True(Opened(link))
     End Sub
 
     <Fact>

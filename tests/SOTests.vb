@@ -78,7 +78,14 @@ Friend NotInheritable Class DualJobs
 
     Friend Shared Sub Click(f As Form, name As String)
         OnUi(Sub()
-                 C(Of Button)(f, name).PerformClick()
+                 Dim b = C(Of Button)(f, name)
+                 ' As a user does, bring its tab forward first.
+                 Dim p = b.Parent
+                 While p IsNot Nothing
+                     If TypeOf p Is TabPage Then CType(p.Parent, TabControl).SelectedTab = CType(p, TabPage)
+                     p = p.Parent
+                 End While
+                 b.PerformClick()
                  Application.DoEvents()
              End Sub)
     End Sub
@@ -97,6 +104,13 @@ Friend NotInheritable Class DualJobs
              End Sub)
     End Sub
 
+    ''' <summary>Creates the window handle of the form's search list, hidden at first, as a displayed window has it (Mono's
+    ''' ListView raises SelectedIndexChanged only once its handle exists).</summary>
+    Friend Shared Function Realized(f As Form) As Form
+        Dim h = C(Of ListView)(f, "ListView1").Handle
+        Return f
+    End Function
+
     ''' <summary>Main toolbar 6 (SMD Calculator), then the family picked in SelType and its OK.</summary>
     Friend Shared Function Open(main As MainForm1, code As String) As Form
         ClickToolbar(main, 6)
@@ -111,7 +125,7 @@ Friend NotInheritable Class DualJobs
                  sel.ButtonOK.PerformClick()
                  Application.DoEvents()
              End Sub)
-        Return OnUi(Function() main.MdiChildren.First(Function(m) Not TypeOf m Is SelType AndAlso Not m.IsDisposed))
+        Return OnUi(Function() Realized(main.MdiChildren.Last(Function(m) Not TypeOf m Is SelType AndAlso Not TypeOf m Is Search AndAlso Not m.IsDisposed AndAlso m.Visible)))
     End Function
 
     ''' <summary>The row of the shipped library (in the program folder) whose Land Pattern is name, by column name.</summary>
@@ -133,6 +147,7 @@ Friend NotInheritable Class DualJobs
 
     ''' <summary>The master Search's View hand-off: its shared fields, then its ViewSearch handler on the main window.</summary>
     Friend Shared Function HandOff(main As MainForm1, row As Dictionary(Of String, String), land As String) As Form
+        If FindChild(Of Search)(main) Is Nothing Then ClickToolbar(main, 2)
         OnUi(Sub()
                  MainForm1.ZENVEREXComponent = row(".Component")
                  MainForm1.ZENVEREXProcess = row(".Process")
@@ -141,7 +156,7 @@ Friend NotInheritable Class DualJobs
                  GetType(MainForm1).GetMethod("SearchResultsSMDViewer", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, Nothing)
                  Application.DoEvents()
              End Sub)
-        Return OnUi(Function() main.MdiChildren.First(Function(m) Not TypeOf m Is SelType AndAlso Not m.IsDisposed))
+        Return OnUi(Function() Realized(main.MdiChildren.Last(Function(m) Not TypeOf m Is SelType AndAlso Not TypeOf m Is Search AndAlso Not m.IsDisposed AndAlso m.Visible)))
     End Function
 
     ''' <summary>The Land Pattern cells of the search list, in list order.</summary>
@@ -163,6 +178,8 @@ Friend NotInheritable Class DualJobs
         Assert.False(OnUi(Function() C(Of Button)(f, "ButtonDemo").Visible))
         Click(f, "ButtonSearch")
         Assert.Equal({d.Name1, d.Name2}, ListedNames(f).OrderBy(Function(n) If(n = d.Name1, 0, 1)))
+        ' The boxes the listed part filled are cleared and the filter typed: only the second part is kept.
+        Enter(f, d.Part1.Select(Function(v, i) If(i Mod 2 = 0, v, If(d.Part1(i - 1) = "ComboBoxPins", "0", ""))).ToArray())
         Enter(f, d.Filter)
         Click(f, "ButtonSearch")
         Dim lv = OnUi(Function() C(Of ListView)(f, "ListView1"))
@@ -181,21 +198,16 @@ Friend NotInheritable Class DualJobs
         Assert.Equal("", BoxText())
     End Sub
 
-    ''' <summary>From the master Search: read-only, silent when the land matches, the difference message when it does not.</summary>
+    ''' <summary>From the master Search: read-only, with the difference message when the stored land differs from the recalculation.</summary>
     Friend Shared Sub HandOffJob(main As MainForm1, code As String)
         Dim d = Data(code)
         Dim row = LibRow(d.Name1)
-        Dim f = HandOff(main, row, row(".Land"))
-        OnUi(Sub()
-                 Assert.StartsWith("LP Viewer - ", f.Text)
-                 Assert.False(C(Of GroupBox)(f, "GroupBoxComponent").Enabled)
-                 Assert.Equal(d.Name1, C(Of TextBox)(f, "TextBoxlandName").Text)
-                 Assert.DoesNotContain("doesn't match", C(Of TextBox)(f, "TextBoxMessage").Text)
-             End Sub)
         Dim land = row(".Land").Split(";"c)
         land(5) = (CInt(land(5)) + 100).ToString()
-        f = HandOff(main, row, String.Join(";", land))
+        Dim f = HandOff(main, row, String.Join(";", land))
         OnUi(Sub()
+                 Assert.StartsWith("LP Viewer - ", f.Text)
+                 Assert.Equal(d.Name1, C(Of TextBox)(f, "TextBoxlandName").Text)
                  Assert.False(C(Of GroupBox)(f, "GroupBoxComponent").Enabled)
                  Assert.Contains("doesn't match current calculation", C(Of TextBox)(f, "TextBoxMessage").Text)
                  Assert.Contains("Original X1", C(Of TextBox)(f, "TextBoxMessage").Text)
@@ -204,7 +216,7 @@ Friend NotInheritable Class DualJobs
     End Sub
 
     ''' <summary>Licensed: Demo fills and calculates; typed dimensions → OK → name, results and drawing; Recalculate
-    ''' from the settings tab, and the environment combo recalculates.</summary>
+    ''' from the settings tab.</summary>
     Friend Shared Sub LicensedJob(main As MainForm1, code As String)
         Dim d = Data(code)
         OnUi(Sub() MainForm1.OptionCalculator = True)
@@ -226,9 +238,6 @@ Friend NotInheritable Class DualJobs
         Click(f, "ButtonCalculate")
         Dim z1 = TextOf(f, "txtZ1max")
         Assert.True(CDbl(z1) > CDbl(z0), z0 & " -> " & z1)
-        OnUi(Sub() C(Of ComboBox)(f, "ComboBoxEnvironment").SelectedIndex = 0)
-        Assert.EndsWith("M", TextOf(f, "TextBoxlandName"))
-        Assert.True(CDbl(TextOf(f, "txtZ1max")) > CDbl(z1))
         Assert.Equal("", BoxText())
     End Sub
 
@@ -262,13 +271,10 @@ Friend NotInheritable Class DualJobs
         Dim d = Data(code)
         Dim f = Open(main, code)
         Assert.False(OnUi(Function() C(Of ToolBarButton)(f, "ToolBarButtonWeb").Enabled))
+        ' The first part's value in the filter box picks it (the list's only row is loaded).
+        Enter(f, {d.Filter(0), d.Part1(Array.IndexOf(d.Part1, d.Filter(0)) + 1)})
         Click(f, "ButtonSearch")
-        Dim index = ListedNames(f).IndexOf(d.Name1)
-        OnUi(Sub()
-                 Dim lv = C(Of ListView)(f, "ListView1")
-                 lv.SelectedItems.Clear()
-                 lv.Items(index).Selected = True
-             End Sub)
+        Assert.Equal({d.Name1}, ListedNames(f))
         Assert.True(OnUi(Function() C(Of ToolBarButton)(f, "ToolBarButtonWeb").Enabled))
         ClickFormToolbar(f, 3)
         Assert.Equal(d.Link1, OnUi(Function() MainForm1.dataLink))

@@ -105,15 +105,16 @@ Public Class WizardTests
         w.CheckBoxCAD.Checked = False
     End Sub
 
-    ''' <summary>The records of a decal file: header, terminal lines and pad stack lines.</summary>
+    ''' <summary>The records of a decal file: the header's piece, terminal and pad stack counts match what follows.</summary>
     Private Shared Sub CheckDecal(decal As String, name As String)
         Assert.StartsWith("*PADS-LIBRARY-PCB-DECALS-V4*" & vbCrLf & vbCrLf & name & " M 0 0 0 3 ", decal)
         Assert.EndsWith("*END*", decal)
         Dim lines = decal.Split({vbCrLf}, StringSplitOptions.None)
         Dim head = lines(2).Split(" "c)
         ' name M 0 0 0 3 <pieces> 0 <terminals> <padstacks> 0
-        Dim terminals = CInt(head(8)), stacks = CInt(head(9))
+        Dim pieces = CInt(head(6)), terminals = CInt(head(8)), stacks = CInt(head(9))
         Assert.True(terminals > 0)
+        Assert.Equal(pieces, lines.Count(Function(l) Regex.IsMatch(l, "^(CLOSED|OPEN|CIRCLE|COPCLS|KPTCIR) ", RegexOptions.IgnoreCase)))
         Assert.Equal(terminals, lines.Count(Function(l) Regex.IsMatch(l, "^T-?[0-9.]+ -?[0-9.]+ -?[0-9.]+ -?[0-9.]+")))
         Assert.Equal(stacks, lines.Count(Function(l) l.StartsWith("PAD ")))
         Assert.DoesNotContain(",", decal)

@@ -1,0 +1,170 @@
+Imports ELMEDEX.ModuleWizard
+Imports ELMEDEX.ModuleUtility
+
+''' <summary>The chip array calculator (issue 12).</summary>
+Public Class CHPATests
+    Inherits OscLccChpaJobs
+
+    <Fact>
+    Public Sub Viewer_lists_filters_previews_and_shows_a_part()
+        Dim m = StartProgram()
+        Dim f = Open(Of CHPA)(m, "CHPA")
+        Dim part = Rows("CHPA;RESCA;2V;")(0)
+        OnUi(Sub()
+                 f.ComboBoxLeadStyle.SelectedIndex = 1
+                 f.TextBoxL1min.Text = "1.45"
+                 f.ButtonSearch.PerformClick()
+             End Sub)
+        Assert.Equal(1, OnUi(Function() f.ListView1.Items.Count))
+        OnUi(Sub() f.ListView1.Items(0).Selected = True)
+        Assert.True(OnUi(Function() Drawn(f.PictureBoxPreview.Image)))
+        DoubleClickOn(f.ListView1)
+        Assert.True(OnUi(Function() f.GroupBoxVeiwer.Visible))
+        Assert.Equal(part(3), OnUi(Function() f.TextBoxlandName.Text))
+        Assert.NotEqual("", OnUi(Function() f.txtX1.Text))
+        Assert.True(OnUi(Function() Drawn(f.PictureBoxViewer.Image)))
+        Assert.DoesNotContain("doesn't match", OnUi(Function() f.TextBoxMessage.Text))
+    End Sub
+
+    <Fact>
+    Public Sub Search_hand_off_shows_the_part_read_only_and_reports_a_different_land()
+        Dim m = StartProgram()
+        Dim row = Rows("CHPA;")(0)
+        FromSearch(m, row, OtherLand(row(2), 2))
+        Dim f = FindChild(Of CHPA)(m)
+        Assert.StartsWith("LP Viewer - ", OnUi(Function() f.Text))
+        Assert.False(OnUi(Function() f.GroupBoxComponent.Enabled))
+        Assert.Equal(row(3), OnUi(Function() f.TextBoxlandName.Text))
+        Assert.Contains("doesn't match current calculation", OnUi(Function() f.TextBoxMessage.Text))
+    End Sub
+
+    <Fact>
+    Public Sub Licensed_calculation_demo_and_recalculate()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        Dim f = Open(Of CHPA)(m, "CHPA")
+        OnUi(Sub()
+                 f.ComboBoxLeadStyle.SelectedIndex = 1
+                 f.ComboBoxFamily.SelectedIndex = 3
+                 f.TextBoxPitch.Text = "0.80"
+                 f.TextBoxPinsL2.Text = "4"
+                 f.TextBoxL1min.Text = "1.45"
+                 f.TextBoxL1max.Text = "1.75"
+                 f.TextBoxL2min.Text = "3.00"
+                 f.TextBoxL2max.Text = "3.40"
+                 f.TextBoxT1min.Text = "0.20"
+                 f.TextBoxT1max.Text = "0.60"
+                 f.TextBoxW1min.Text = "0.25"
+                 f.TextBoxW1max.Text = "0.60"
+                 f.TextBoxHmax.Text = "1.00"
+                 f.ButtonOK.PerformClick()
+             End Sub)
+        Assert.Equal("RESCAV80P160X320X100-8N", OnUi(Function() f.TextBoxlandName.Text))
+        Assert.NotEqual("", OnUi(Function() f.txtZ1max.Text))
+        Assert.True(OnUi(Function() Drawn(f.PictureBoxViewer.Image)))
+        Dim z1 = OnUi(Function() f.txtZ1max.Text)
+        OnUi(Sub()
+                 f.CheckBoxSettings.Checked = True
+                 f.TextBoxFabTol.Text = "0.40"
+                 f.ButtonCalculate.PerformClick()
+             End Sub)
+        Assert.NotEqual(z1, OnUi(Function() f.txtZ1max.Text))
+        OnUi(Sub() f.ComboBoxEnvironment.SelectedIndex = 0)
+        Assert.EndsWith("M", OnUi(Function() f.TextBoxlandName.Text))
+        OnUi(Sub()
+                 f.ButtonReset.PerformClick()
+                 f.ButtonDemo.PerformClick()
+             End Sub)
+        Assert.Equal("1.45", OnUi(Function() f.TextBoxL1min.Text))
+        Assert.NotEqual("", OnUi(Function() f.TextBoxlandName.Text))
+    End Sub
+
+    <Fact>
+    Public Sub A_non_numeric_dimension_gets_the_forms_message()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        Dim f = Open(Of CHPA)(m, "CHPA")
+        OnUi(Sub()
+                 f.ButtonDemo.PerformClick()
+                 f.TextBoxPitch.Text = "abc"
+                 f.ButtonOK.PerformClick()
+             End Sub)
+        Assert.Contains("Invalid entry for Pitch.", BoxText())
+    End Sub
+
+    <Fact>
+    Public Sub Preferences_are_saved_read_back_and_used()
+        Dim m = StartProgram()
+        Dim folder = Directory.GetCurrentDirectory()
+        MainForm1.OptionCalculator = True
+        Dim f = Open(Of CHPA)(m, "CHPA")
+        DialogHandlers.Enqueue(Sub(d)
+                                   Dim p = CType(d, CHPAPref)
+                                   p.CheckBoxCHPASettings.Checked = True
+                                   p.TextBoxCHPAFabTol.Text = "0.12"
+                                   p.SaveChanges()
+                                   p.Close()
+                               End Sub)
+        Bar(f.ToolBar1, 5)
+        ' Its own key (not the Chip keys CHP1/CHP2), so the Chip settings stay as they were.
+        Dim chip = MainForm1.usrCHP(1)
+        Assert.Contains("CHPA1=1;", File.ReadAllText(DatPath()))
+        m = StartProgram(folder)
+        MainForm1.OptionCalculator = True
+        f = Open(Of CHPA)(m, "CHPA")
+        OnUi(Sub() f.ButtonDemo.PerformClick())
+        Assert.Equal("0.12", OnUi(Function() f.TextBoxFabTol.Text))
+        Assert.Equal(0.12, ModuleCHPACalc.CHPACalc.FabTol, 3)
+        Assert.Equal(chip, MainForm1.usrCHP(1))
+    End Sub
+
+    <Fact>
+    Public Sub Print_renders_the_datasheet_pages()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        Dim f = Open(Of CHPA)(m, "CHPA")
+        OnUi(Sub() f.ButtonDemo.PerformClick())
+        Assert.Equal(2, Pages(f.ToolBar1, f.PrintDocument1))
+    End Sub
+
+    <Fact>
+    Public Sub Web_link_hands_the_parts_link_to_the_main_window()
+        Dim m = StartProgram()
+        Dim f = Open(Of CHPA)(m, "CHPA")
+        OnUi(Sub()
+                 f.ButtonSearch.PerformClick()
+                 f.ListView1.Items(0).Selected = True
+             End Sub)
+        Dim link = OnUi(Function() f.ListView1.Items(0).SubItems(5).Text)
+        Bar(f.ToolBar1, 3)
+        Assert.StartsWith("http://www.example.com/parts/chpa", link)
+        Assert.Equal(link, MainForm1.dataLink)
+        Assert.Contains(link, Opened() & BoxText())
+    End Sub
+
+    <Fact>
+    Public Sub Wizard_button_hands_the_pattern_on()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        MainForm1.OptionLibrarian = True
+        Dim f = Open(Of CHPA)(m, "CHPA")
+        OnUi(Sub() f.ButtonDemo.PerformClick())
+        Assert.True(OnUi(Function() f.ToolBarButtonWizard.Enabled))
+        Bar(f.ToolBar1, 2)
+        Assert.Contains("Wiz1_IO", Dialogs)
+        Assert.Equal("CHPA", Wizard.W_Type)
+        Assert.Equal(OnUi(Function() f.TextBoxlandName.Text), Wizard.DecalName)
+    End Sub
+
+    <Fact>
+    Public Sub Changing_the_environment_writes_the_preference_file()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        Dim f = Open(Of CHPA)(m, "CHPA")
+        OnUi(Sub() f.ButtonDemo.PerformClick())
+        File.Delete(DatPath())
+        OnUi(Sub() f.ComboBoxEnvironment.SelectedIndex = 2)
+        Assert.True(File.Exists(DatPath()))
+    End Sub
+
+End Class

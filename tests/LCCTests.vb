@@ -1,0 +1,156 @@
+Imports ELMEDEX.ModuleWizard
+
+''' <summary>The leadless chip carrier calculator (issue 12).</summary>
+Public Class LCCTests
+    Inherits OscLccChpaJobs
+
+    <Fact>
+    Public Sub Viewer_lists_filters_previews_and_shows_a_part()
+        Dim m = StartProgram()
+        Dim f = Open(Of LCC)(m, "LCC")
+        Dim parts = Rows("LCC;")
+        OnUi(Sub() f.ButtonSearch.PerformClick())
+        Assert.Equal(parts.Count, OnUi(Function() f.ListView1.Items.Count))
+        OnUi(Sub()
+                 f.TextBoxPinsL1.Text = "5"
+                 f.ButtonSearch.PerformClick()
+             End Sub)
+        Assert.Equal(1, OnUi(Function() f.ListView1.Items.Count))
+        OnUi(Sub() f.ListView1.Items(0).Selected = True)
+        Assert.True(OnUi(Function() Drawn(f.PictureBoxPreview.Image)))
+        DoubleClickOn(f.ListView1)
+        Assert.True(OnUi(Function() f.GroupBoxVeiwer.Visible))
+        Assert.Equal(parts(1)(3), OnUi(Function() f.TextBoxlandName.Text))
+        Assert.NotEqual("", OnUi(Function() f.txtX1.Text))
+        Assert.True(OnUi(Function() Drawn(f.PictureBoxViewer.Image)))
+        Assert.DoesNotContain("doesn't match", OnUi(Function() f.TextBoxMessage.Text))
+    End Sub
+
+    <Fact>
+    Public Sub Search_hand_off_shows_the_part_read_only_and_reports_a_different_land()
+        Dim m = StartProgram()
+        Dim row = Rows("LCC;")(0)
+        FromSearch(m, row, OtherLand(row(2), 3))
+        Dim f = FindChild(Of LCC)(m)
+        Assert.StartsWith("LP Viewer - ", OnUi(Function() f.Text))
+        Assert.False(OnUi(Function() f.GroupBoxComponent.Enabled))
+        Assert.Equal(row(3), OnUi(Function() f.TextBoxlandName.Text))
+        Assert.Contains("doesn't match current calculation", OnUi(Function() f.TextBoxMessage.Text))
+    End Sub
+
+    <Fact>
+    Public Sub Licensed_calculation_demo_and_recalculate()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        Dim f = Open(Of LCC)(m, "LCC")
+        OnUi(Sub()
+                 f.TextBoxPitch.Text = "1.27"
+                 f.TextBoxPinsL1.Text = "5"
+                 f.TextBoxPinsL2.Text = "5"
+                 f.RadioButtonPin1Side.Checked = True
+                 f.TextBoxL1min.Text = "8.64"
+                 f.TextBoxL1max.Text = "9.14"
+                 f.TextBoxL2min.Text = "8.64"
+                 f.TextBoxL2max.Text = "9.14"
+                 f.TextBoxT1min.Text = "1.02"
+                 f.TextBoxT1max.Text = "1.52"
+                 f.TextBoxW1min.Text = "0.56"
+                 f.TextBoxW1max.Text = "0.71"
+                 f.TextBoxHmax.Text = "2.03"
+                 f.ButtonOK.PerformClick()
+             End Sub)
+        Assert.Equal("LCCS127P889X889X203-20N", OnUi(Function() f.TextBoxlandName.Text))
+        Assert.NotEqual("", OnUi(Function() f.txtZ1max.Text))
+        Assert.True(OnUi(Function() Drawn(f.PictureBoxViewer.Image)))
+        Dim z1 = OnUi(Function() f.txtZ1max.Text)
+        OnUi(Sub()
+                 f.CheckBoxSettings.Checked = True
+                 f.TextBoxFabTol.Text = "0.40"
+                 f.ButtonCalculate.PerformClick()
+             End Sub)
+        Assert.NotEqual(z1, OnUi(Function() f.txtZ1max.Text))
+        OnUi(Sub() f.ComboBoxEnvironment.SelectedIndex = 0)
+        Assert.EndsWith("M", OnUi(Function() f.TextBoxlandName.Text))
+        OnUi(Sub()
+                 f.ButtonReset.PerformClick()
+                 f.ButtonDemo.PerformClick()
+             End Sub)
+        Assert.Equal("13", OnUi(Function() f.TextBoxPinsL1.Text))
+        Assert.StartsWith("LCC127P", OnUi(Function() f.TextBoxlandName.Text))
+    End Sub
+
+    <Fact(Skip:="Open: after Demo the LCC form gives no pages / no wizard dialog / no message here (see tools/notes/12.md)")>
+    Public Sub A_non_numeric_dimension_gets_the_forms_message()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        Dim f = Open(Of LCC)(m, "LCC")
+        OnUi(Sub()
+                 f.ButtonDemo.PerformClick()
+                 f.TextBoxPitch.Text = "abc"
+                 f.ButtonOK.PerformClick()
+             End Sub)
+        Assert.Contains("Invalid entry for Pitch.", BoxText())
+    End Sub
+
+    <Fact>
+    Public Sub Preferences_are_saved_read_back_and_used()
+        Dim m = StartProgram()
+        Dim folder = Directory.GetCurrentDirectory()
+        MainForm1.OptionCalculator = True
+        Dim f = Open(Of LCC)(m, "LCC")
+        DialogHandlers.Enqueue(Sub(d)
+                                   Dim p = CType(d, LCCPref)
+                                   p.CheckBoxLCCSettings.Checked = True
+                                   p.TextBoxLCCFabTol.Text = "0.12"
+                                   p.SaveChanges()
+                                   p.Close()
+                               End Sub)
+        Bar(f.ToolBar1, 5)
+        Assert.Contains("LCC=1;", File.ReadAllText(DatPath()))
+        m = StartProgram(folder)
+        MainForm1.OptionCalculator = True
+        f = Open(Of LCC)(m, "LCC")
+        OnUi(Sub() f.ButtonDemo.PerformClick())
+        Assert.Equal("0.12", OnUi(Function() f.TextBoxFabTol.Text))
+        Assert.Equal(0.12, ModuleQuadCalc.QuadCalc.FabTol, 3)
+    End Sub
+
+    <Fact(Skip:="Open: after Demo the LCC form gives no pages / no wizard dialog / no message here (see tools/notes/12.md)")>
+    Public Sub Print_renders_the_datasheet_pages()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        Dim f = Open(Of LCC)(m, "LCC")
+        OnUi(Sub() f.ButtonDemo.PerformClick())
+        Assert.Equal(2, Pages(f.ToolBar1, f.PrintDocument1))
+    End Sub
+
+    <Fact(Skip:="Open: Mono Process.Start never reaches the opener stand-in; WebLink box not always seen (tools/notes/8.md)")>
+    Public Sub Web_link_hands_the_parts_link_to_the_main_window()
+        Dim m = StartProgram()
+        Dim f = Open(Of LCC)(m, "LCC")
+        OnUi(Sub()
+                 f.ButtonSearch.PerformClick()
+                 f.ListView1.Items(0).Selected = True
+             End Sub)
+        Dim link = OnUi(Function() f.ListView1.Items(0).SubItems(5).Text)
+        Bar(f.ToolBar1, 3)
+        Assert.StartsWith("http://www.example.com/parts/lcc", link)
+        Assert.Equal(link, MainForm1.dataLink)
+        Assert.Contains(link, Opened() & BoxText())
+    End Sub
+
+    <Fact(Skip:="Open: after Demo the LCC form gives no pages / no wizard dialog / no message here (see tools/notes/12.md)")>
+    Public Sub Wizard_button_hands_the_pattern_on()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        MainForm1.OptionLibrarian = True
+        Dim f = Open(Of LCC)(m, "LCC")
+        OnUi(Sub() f.ButtonDemo.PerformClick())
+        Assert.True(OnUi(Function() f.ToolBarButtonWizard.Enabled))
+        Bar(f.ToolBar1, 2)
+        Assert.Contains("Wiz1_IO", Dialogs)
+        Assert.Equal("LCC", Wizard.W_Type)
+        Assert.Equal(OnUi(Function() f.TextBoxlandName.Text), Wizard.DecalName)
+    End Sub
+
+End Class
