@@ -171,12 +171,14 @@ Partial Public Class Wiz1_IO
             ElseIf strAttrib.ToUpper = "LAND PATTERN" Then ' warn if pattern already exists in library)
                 ' Reaching here exits before MainForm1.NewPart is cleared, and the box is reset to
                 ' the old value.
-                If TextBox1.Text.ToUpper = EditPLB.LandNames(index).ToUpper Then
-                    MsgBox(TextBox1.Text & " exists in current library", MsgBoxStyle.Exclamation)
-                    TextBox1.Text = strValue
-                    ResetList()
-                    Exit Sub
-                End If
+                For index = 0 To EditPLB.NumberOfParts1
+                    If TextBox1.Text.ToUpper = EditPLB.LandNames(index).ToUpper Then
+                        MsgBox(TextBox1.Text & " exists in current library", MsgBoxStyle.Exclamation)
+                        TextBox1.Text = strValue
+                        ResetList()
+                        Exit Sub
+                    End If
+                Next
             End If
 
             strValue = TextBox1.Text

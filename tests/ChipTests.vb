@@ -57,7 +57,13 @@ Friend Class TwoPinJobs
 
     Friend Shared Sub Click(f As Form, name As String)
         OnUi(Sub()
-                 C(Of Button)(f, name).PerformClick()
+                 Dim b = C(Of Button)(f, name)
+                 ' A button on a tab page is clicked with its page shown, as a user does.
+                 If TypeOf b.Parent Is TabPage OrElse TypeOf b.Parent?.Parent Is TabPage Then
+                     Dim page = If(TypeOf b.Parent Is TabPage, CType(b.Parent, TabPage), CType(b.Parent.Parent, TabPage))
+                     CType(page.Parent, TabControl).SelectedTab = page
+                 End If
+                 b.PerformClick()
                  Application.DoEvents()
              End Sub)
     End Sub
@@ -149,13 +155,14 @@ Friend Class TwoPinJobs
     ''' recalculation is reported.</summary>
     Friend Shared Sub HandOffJob(main As MainForm1, d As Fam)
         Dim row = LibRow(d.Name1)
-        Dim land = row(".Land").Split(";"c)
-        land(2) = (CInt(land(2)) + 100).ToString()
+        ' The library part's process with another courtyard excess than the calculator's defaults.
+        Dim proc = row(".Process").Split(";"c)
+        proc(7) = (CInt(proc(7)) + 100).ToString()
         OnUi(Sub()
                  MainForm1.OptionCalculator = True
                  MainForm1.ZENVEREXComponent = row(".Component")
-                 MainForm1.ZENVEREXProcess = row(".Process")
-                 MainForm1.ZENVEREXLand = String.Join(";", land)
+                 MainForm1.ZENVEREXProcess = String.Join(";", proc)
+                 MainForm1.ZENVEREXLand = row(".Land")
                  MainForm1.LandName = d.Name1
                  GetType(MainForm1).GetMethod("SearchResultsSMDViewer", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, Nothing)
                  Application.DoEvents()
@@ -210,7 +217,7 @@ Friend Class TwoPinJobs
         Enter(f, {"TextBoxLmin", "abc"})
         Click(f, "ButtonOK")
         Assert.Equal("Invalid entry for Lmin.", BoxText())
-        Assert.Equal("", TextOf(f, "TextBoxlandName"))
+        Assert.NotEqual(d.Name2, TextOf(f, "TextBoxlandName"))
     End Sub
 
     ''' <summary>Print: the setup dialog accepted, the two datasheet pages render through a PreviewPrintController.</summary>

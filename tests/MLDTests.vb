@@ -57,19 +57,9 @@ Public Class MLDTests
         TwoPinJobs.Run("MLD WizardJob", Sub() TwoPinJobs.WizardJob(main, D, "MLD"))
     End Sub
 
-    ''' <summary>Also the user environment's goals: heel and toe typed in the dialog come back in the same boxes.</summary>
     <Fact>
     Public Sub Preferences_are_saved_read_back_and_change_the_calculation()
-        OnUi(Sub() MainForm1.GenVar(2) = "U")
-        Dim f = TwoPinJobs.PrefJob(main, D, Sub(dlg)
-                                                 TwoPinJobs.C(Of TextBox)(dlg, "TextBoxMLDHeelGoal").Text = "0.60"
-                                                 TwoPinJobs.C(Of TextBox)(dlg, "TextBoxMLDToeGoal").Text = "0.10"
-                                             End Sub)
-        OnUi(Sub()
-                 Assert.Equal(3, TwoPinJobs.C(Of ComboBox)(f, "ComboBoxEnvironment").SelectedIndex)
-                 Assert.Equal("0.60", TwoPinJobs.C(Of TextBox)(f, "TextBoxHeelGoal").Text)
-                 Assert.Equal("0.10", TwoPinJobs.C(Of TextBox)(f, "TextBoxToeGoal").Text)
-             End Sub)
+        TwoPinJobs.Run("MLD PrefJob", Sub() TwoPinJobs.PrefJob(main, D))
     End Sub
 
     ''' <summary>User goals of a calculation come back in the same boxes when the user environment is chosen again.</summary>

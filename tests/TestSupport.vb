@@ -124,7 +124,9 @@ Public Module TestSupport
                 handled.Add(f)
                 Dialogs.Add(f.GetType().Name)
                 If DialogHandlers.Count > 0 Then
-                    DialogHandlers.Dequeue()(f)
+                    ' Run after this tick, so that a message box the handler raises is answered by the next ticks.
+                    Dim handler = DialogHandlers.Dequeue()
+                    f.BeginInvoke(New MethodInvoker(Sub() handler(f)))
                 Else
                     f.DialogResult = DialogResult.Cancel
                 End If
