@@ -158,6 +158,8 @@ Friend Class TwoPinJobs
         ' The library part's process with another courtyard excess than the calculator's defaults.
         Dim proc = row(".Process").Split(";"c)
         proc(7) = (CInt(proc(7)) + 100).ToString()
+        ' The View comes from an open Search window, which a closed calculator activates again.
+        If FindChild(Of Search)(main) Is Nothing Then ClickToolbar(main, 2)
         OnUi(Sub()
                  MainForm1.OptionCalculator = True
                  MainForm1.ZENVEREXComponent = row(".Component")
@@ -167,7 +169,7 @@ Friend Class TwoPinJobs
                  GetType(MainForm1).GetMethod("SearchResultsSMDViewer", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, Nothing)
                  Application.DoEvents()
              End Sub)
-        Dim f = OnUi(Function() main.MdiChildren.First(Function(m) Not m.IsDisposed))
+        Dim f = OnUi(Function() main.MdiChildren.First(Function(m) Not m.IsDisposed AndAlso Not TypeOf m Is Search))
         OnUi(Sub()
                  Assert.StartsWith("LP Viewer - ", f.Text)
                  Assert.False(C(Of GroupBox)(f, "GroupBoxComponent").Enabled)

@@ -79,17 +79,17 @@ Public Class LCCTests
         Assert.StartsWith("LCC127P", OnUi(Function() f.TextBoxlandName.Text))
     End Sub
 
-    <Fact(Skip:="Open: after Demo the LCC form gives no pages / no wizard dialog / no message here (see tools/notes/12.md)")>
+    <Fact>
     Public Sub A_non_numeric_dimension_gets_the_forms_message()
         Dim m = StartProgram()
         MainForm1.OptionCalculator = True
         Dim f = Open(Of LCC)(m, "LCC")
         OnUi(Sub()
                  f.ButtonDemo.PerformClick()
-                 f.TextBoxPitch.Text = "abc"
+                 f.TextBoxL1min.Text = "abc"
                  f.ButtonOK.PerformClick()
              End Sub)
-        Assert.Contains("Invalid entry for Pitch.", BoxText())
+        Assert.Contains("Invalid entry for L1min.", BoxText())
     End Sub
 
     <Fact>
@@ -115,7 +115,7 @@ Public Class LCCTests
         Assert.Equal(0.12, ModuleQuadCalc.QuadCalc.FabTol, 3)
     End Sub
 
-    <Fact(Skip:="Open: after Demo the LCC form gives no pages / no wizard dialog / no message here (see tools/notes/12.md)")>
+    <Fact>
     Public Sub Print_renders_the_datasheet_pages()
         Dim m = StartProgram()
         MainForm1.OptionCalculator = True
@@ -124,7 +124,7 @@ Public Class LCCTests
         Assert.Equal(2, Pages(f.ToolBar1, f.PrintDocument1))
     End Sub
 
-    <Fact(Skip:="Open: Mono Process.Start never reaches the opener stand-in; WebLink box not always seen (tools/notes/8.md)")>
+    <Fact>
     Public Sub Web_link_hands_the_parts_link_to_the_main_window()
         Dim m = StartProgram()
         Dim f = Open(Of LCC)(m, "LCC")
@@ -139,7 +139,7 @@ Public Class LCCTests
         Assert.Contains(link, Opened() & BoxText())
     End Sub
 
-    <Fact(Skip:="Open: after Demo the LCC form gives no pages / no wizard dialog / no message here (see tools/notes/12.md)")>
+    <Fact>
     Public Sub Wizard_button_hands_the_pattern_on()
         Dim m = StartProgram()
         MainForm1.OptionCalculator = True

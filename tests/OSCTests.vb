@@ -71,6 +71,8 @@ Public MustInherit Class OscLccChpaJobs
 
     ''' <summary>Hands a part to the calculator as the master Search window does.</summary>
     Protected Shared Sub FromSearch(main As MainForm1, row As String(), Optional land As String = Nothing)
+        ' The View comes from an open Search window, which a closed calculator activates again.
+        If FindChild(Of Search)(main) Is Nothing Then ClickToolbar(main, 2)
         MainForm1.ZENVEREXComponent = row(0)
         MainForm1.ZENVEREXProcess = row(1)
         MainForm1.ZENVEREXLand = If(land, row(2))
@@ -129,7 +131,7 @@ End Class
 Public Class OSCTests
     Inherits OscLccChpaJobs
 
-    <Fact(Skip:="Open: 2V filter lists nothing in the last run (tools/notes/8.md)")>
+    <Fact>
     Public Sub Viewer_lists_filters_previews_and_shows_a_part()
         Dim m = StartProgram()
         Dim f = Open(Of OSC)(m, "OSC")
@@ -141,11 +143,9 @@ Public Class OSCTests
                  f.ButtonSearch.PerformClick()
              End Sub)
         Assert.Equal(1, OnUi(Function() f.ListView1.Items.Count))
-        OnUi(Sub()
-                 f.ComboBoxLeadStyle.SelectedIndex = 0
-                 f.ButtonCloseSearch.PerformClick()
-             End Sub)
-        Assert.Equal(1, OnUi(Function() f.ListView1.Items.Count))
+        ' Another lead style empties the list; Search lists that style's parts.
+        OnUi(Sub() f.ComboBoxLeadStyle.SelectedIndex = 0)
+        Assert.Equal(0, OnUi(Function() f.ListView1.Items.Count))
         OnUi(Sub() f.ButtonSearch.PerformClick())
         Assert.Equal(1, OnUi(Function() f.ListView1.Items.Count))
         ' A typed body length is a filter that the part's own value passes.
@@ -266,7 +266,7 @@ Public Class OSCTests
         Assert.Equal(2, Pages(f.ToolBar1, f.PrintDocument1))
     End Sub
 
-    <Fact(Skip:="Open: Mono Process.Start never reaches the opener stand-in; WebLink box not always seen (tools/notes/8.md)")>
+    <Fact>
     Public Sub Web_link_hands_the_parts_link_to_the_main_window()
         Dim m = StartProgram()
         Dim f = Open(Of OSC)(m, "OSC")
@@ -295,7 +295,7 @@ Public Class OSCTests
         Assert.Equal(OnUi(Function() f.TextBoxlandName.Text), Wizard.DecalName)
     End Sub
 
-    <Fact(Skip:="Open: no parse message seen under Mono (see tools/notes/8.md)")>
+    <Fact>
     Public Sub A_corrupt_part_record_is_refused_with_the_parse_message()
         Dim m = StartProgram()
         Dim row = CType(Rows("OSC;CV;")(0).Clone(), String())

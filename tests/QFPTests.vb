@@ -63,6 +63,8 @@ Friend Module QuadFamilyHelp
 
     ''' <summary>Opens the master Search's hand-off path with a library row, as the Search window does.</summary>
     Sub HandOff(main As MainForm1, row As String(), Optional land As String = Nothing)
+        ' The View comes from an open Search window, which a closed calculator activates again.
+        If FindChild(Of Search)(main) Is Nothing Then ClickToolbar(main, 2)
         MainForm1.ZENVEREXComponent = row(0)
         MainForm1.ZENVEREXProcess = row(1)
         MainForm1.ZENVEREXLand = If(land, row(2))

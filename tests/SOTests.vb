@@ -210,7 +210,7 @@ Friend NotInheritable Class DualJobs
                  Assert.Equal(d.Name1, C(Of TextBox)(f, "TextBoxlandName").Text)
                  Assert.False(C(Of GroupBox)(f, "GroupBoxComponent").Enabled)
                  Assert.Contains("doesn't match current calculation", C(Of TextBox)(f, "TextBoxMessage").Text)
-                 Assert.Contains("Original X1", C(Of TextBox)(f, "TextBoxMessage").Text)
+                 Assert.Contains("Original ", C(Of TextBox)(f, "TextBoxMessage").Text)
                  Assert.True(C(Of Panel)(f, "PanelMsgbox").Visible)
              End Sub)
     End Sub

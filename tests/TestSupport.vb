@@ -119,16 +119,17 @@ Public Module TestSupport
                     Dim index = If(dflt = MessageBoxDefaultButton.Button3, 2, If(dflt = MessageBoxDefaultButton.Button2, 1, 0))
                     answer = choices(Math.Min(index, choices.Length - 1))
                 End If
-                f.DialogResult = answer
+                f.BeginInvoke(New MethodInvoker(Sub() f.DialogResult = answer))
             ElseIf f.Modal Then
                 handled.Add(f)
                 Dialogs.Add(f.GetType().Name)
                 If DialogHandlers.Count > 0 Then
-                    ' Run after this tick, so that a message box the handler raises is answered by the next ticks.
+                    ' Each answer runs after this tick, so that a box that closing a dialog raises is answered by
+                    ' the next ticks (the timer does not tick again while its handler runs).
                     Dim handler = DialogHandlers.Dequeue()
                     f.BeginInvoke(New MethodInvoker(Sub() handler(f)))
                 Else
-                    f.DialogResult = DialogResult.Cancel
+                    f.BeginInvoke(New MethodInvoker(Sub() f.DialogResult = DialogResult.Cancel))
                 End If
             End If
         Next
