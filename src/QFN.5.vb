@@ -915,8 +915,8 @@ ProcError:
         'To the component page
         TabControl1.SelectedIndex = 0
 
-        ' A part loaded from a library keeps its fields, so clearing stops here.
-        If StrComp(ZENVEREXComponent, "") <> 0 Then
+        ' A part handed on from the master Search keeps its fields, so clearing stops here.
+        If StrComp(MainForm1.ZENVEREXComponent, "") <> 0 Then
             Exit Sub
         End If
 

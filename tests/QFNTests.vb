@@ -15,22 +15,25 @@ Public Class QFNTests
         MainForm1.OptionLibrarian = False
     End Sub
 
-    <Fact(Skip:="Open: after the pullback box is checked in the viewer (its handler runs Demo, Reset and ListView1.Clear), Search lists no part here; not traced in time (tools/notes/10.md)")>
+    <Fact>
     Public Sub Viewer_lists_searches_previews_and_shows_a_part()
         Dim m = StartProgram()
         Dim f = OpenFamily(Of QFN)(m, "QFN")
         Dim rows = LibRows("QFN")
         OnUi(Sub() f.ButtonSearch.PerformClick())
         Assert.Equal(rows.Where(Function(r) Plain(r)(1) = "F").Count(), OnUi(Function() f.ListView1.Items.Count))
+        ' The listed part fills the dimension boxes; Reset clears them for a filter.
+        OnUi(Sub() f.ButtonReset.PerformClick())
         OnUi(Sub()
                  f.TextBoxPitch.Text = "0.65"
                  f.ButtonSearch.PerformClick()
              End Sub)
         Assert.Equal(0, OnUi(Function() f.ListView1.Items.Count))
         Dim part = rows.First(Function(r) Plain(r)(1) = "T")
+        ' Ticking pullback runs Demo and Reset, which leaves the boxes clear for the filter.
+        OnUi(Sub() f.CheckBoxPullback.Checked = True)
         OnUi(Sub()
                  f.TextBoxPitch.Text = (CInt(Plain(part)(3)) / 1000).ToString("0.00")
-                 f.CheckBoxPullback.Checked = True
                  f.ButtonSearch.PerformClick()
              End Sub)
         Assert.Equal(1, OnUi(Function() f.ListView1.Items.Count))

@@ -139,13 +139,15 @@ Public Class QFPTests
     <Theory>
     <InlineData("QFP", 4)>
     <InlineData("CQFP", 4)>
-    <InlineData("PLCC", 3, Skip:="Open: the viewer filter on Pins A lists no PLCC part here; not traced in time (tools/notes/10.md)")>
+    <InlineData("PLCC", 3)>
     Public Sub Viewer_lists_searches_previews_and_shows_a_part(family As String, pinsField As Integer)
         Dim m = StartProgram()
         Dim f = OpenFamily(Of QFP)(m, family)
         Dim rows = LibRows(family)
         OnUi(Sub() f.ButtonSearch.PerformClick())
         Assert.Equal(rows.Count, OnUi(Function() f.ListView1.Items.Count))
+        ' The listed part fills the dimension boxes (for CQFP and PLCC also locks them): Reset clears them for a filter.
+        OnUi(Sub() f.ButtonReset.PerformClick())
         OnUi(Sub()
                  f.TextBoxPinsA.Text = Plain(rows(1))(pinsField)
                  f.ButtonSearch.PerformClick()
