@@ -954,7 +954,7 @@ Partial Public Class BGA : Inherits System.Windows.Forms.Form
         Me.txtPinsTotal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtPinsTotal.Location = New System.Drawing.Point(168, 64)
         Me.txtPinsTotal.Name = "txtPinsTotal"
-        Me.txtPinsTotal.Size = New System.Drawing.Size(48, 14)
+        Me.txtPinsTotal.Size = New System.Drawing.Size(48, 16)
         Me.txtPinsTotal.TabIndex = 4
         Me.txtPinsTotal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1115,7 +1115,7 @@ Partial Public Class BGA : Inherits System.Windows.Forms.Form
         Me.txtC2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtC2.Location = New System.Drawing.Point(144, 80)
         Me.txtC2.Name = "txtC2"
-        Me.txtC2.Size = New System.Drawing.Size(48, 14)
+        Me.txtC2.Size = New System.Drawing.Size(48, 16)
         Me.txtC2.TabIndex = 202
         Me.txtC2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1125,7 +1125,7 @@ Partial Public Class BGA : Inherits System.Windows.Forms.Form
         Me.txtR2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtR2.Location = New System.Drawing.Point(144, 144)
         Me.txtR2.Name = "txtR2"
-        Me.txtR2.Size = New System.Drawing.Size(48, 14)
+        Me.txtR2.Size = New System.Drawing.Size(48, 16)
         Me.txtR2.TabIndex = 206
         Me.txtR2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1135,7 +1135,7 @@ Partial Public Class BGA : Inherits System.Windows.Forms.Form
         Me.txtR1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtR1.Location = New System.Drawing.Point(144, 128)
         Me.txtR1.Name = "txtR1"
-        Me.txtR1.Size = New System.Drawing.Size(48, 14)
+        Me.txtR1.Size = New System.Drawing.Size(48, 16)
         Me.txtR1.TabIndex = 205
         Me.txtR1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1145,7 +1145,7 @@ Partial Public Class BGA : Inherits System.Windows.Forms.Form
         Me.txtV2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtV2.Location = New System.Drawing.Point(144, 112)
         Me.txtV2.Name = "txtV2"
-        Me.txtV2.Size = New System.Drawing.Size(48, 14)
+        Me.txtV2.Size = New System.Drawing.Size(48, 16)
         Me.txtV2.TabIndex = 204
         Me.txtV2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1155,7 +1155,7 @@ Partial Public Class BGA : Inherits System.Windows.Forms.Form
         Me.txtV1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtV1.Location = New System.Drawing.Point(144, 96)
         Me.txtV1.Name = "txtV1"
-        Me.txtV1.Size = New System.Drawing.Size(48, 14)
+        Me.txtV1.Size = New System.Drawing.Size(48, 16)
         Me.txtV1.TabIndex = 203
         Me.txtV1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1165,7 +1165,7 @@ Partial Public Class BGA : Inherits System.Windows.Forms.Form
         Me.txtC1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtC1.Location = New System.Drawing.Point(144, 64)
         Me.txtC1.Name = "txtC1"
-        Me.txtC1.Size = New System.Drawing.Size(48, 14)
+        Me.txtC1.Size = New System.Drawing.Size(48, 16)
         Me.txtC1.TabIndex = 201
         Me.txtC1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1175,7 +1175,7 @@ Partial Public Class BGA : Inherits System.Windows.Forms.Form
         Me.txtX1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtX1.Location = New System.Drawing.Point(144, 48)
         Me.txtX1.Name = "txtX1"
-        Me.txtX1.Size = New System.Drawing.Size(48, 14)
+        Me.txtX1.Size = New System.Drawing.Size(48, 16)
         Me.txtX1.TabIndex = 200
         Me.txtX1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1540,7 +1540,7 @@ Partial Public Class BGA : Inherits System.Windows.Forms.Form
         Me.txtMMC.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtMMC.Location = New System.Drawing.Point(144, 16)
         Me.txtMMC.Name = "txtMMC"
-        Me.txtMMC.Size = New System.Drawing.Size(48, 14)
+        Me.txtMMC.Size = New System.Drawing.Size(48, 16)
         Me.txtMMC.TabIndex = 497
         Me.txtMMC.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1550,7 +1550,7 @@ Partial Public Class BGA : Inherits System.Windows.Forms.Form
         Me.txtLMC.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtLMC.Location = New System.Drawing.Point(144, 32)
         Me.txtLMC.Name = "txtLMC"
-        Me.txtLMC.Size = New System.Drawing.Size(48, 14)
+        Me.txtLMC.Size = New System.Drawing.Size(48, 16)
         Me.txtLMC.TabIndex = 304
         Me.txtLMC.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1569,7 +1569,7 @@ Partial Public Class BGA : Inherits System.Windows.Forms.Form
         Me.txtPeriphery.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtPeriphery.Location = New System.Drawing.Point(144, 48)
         Me.txtPeriphery.Name = "txtPeriphery"
-        Me.txtPeriphery.Size = New System.Drawing.Size(48, 14)
+        Me.txtPeriphery.Size = New System.Drawing.Size(48, 16)
         Me.txtPeriphery.TabIndex = 459
         Me.txtPeriphery.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1599,7 +1599,7 @@ Partial Public Class BGA : Inherits System.Windows.Forms.Form
         Me.txtGXmin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtGXmin.Location = New System.Drawing.Point(144, 16)
         Me.txtGXmin.Name = "txtGXmin"
-        Me.txtGXmin.Size = New System.Drawing.Size(48, 14)
+        Me.txtGXmin.Size = New System.Drawing.Size(48, 16)
         Me.txtGXmin.TabIndex = 457
         Me.txtGXmin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1666,7 +1666,7 @@ Partial Public Class BGA : Inherits System.Windows.Forms.Form
         Me.txtPitchE2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtPitchE2.Location = New System.Drawing.Point(144, 32)
         Me.txtPitchE2.Name = "txtPitchE2"
-        Me.txtPitchE2.Size = New System.Drawing.Size(48, 14)
+        Me.txtPitchE2.Size = New System.Drawing.Size(48, 16)
         Me.txtPitchE2.TabIndex = 502
         Me.txtPitchE2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1748,7 +1748,7 @@ Partial Public Class BGA : Inherits System.Windows.Forms.Form
         Me.txtPitchE1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtPitchE1.Location = New System.Drawing.Point(144, 16)
         Me.txtPitchE1.Name = "txtPitchE1"
-        Me.txtPitchE1.Size = New System.Drawing.Size(48, 14)
+        Me.txtPitchE1.Size = New System.Drawing.Size(48, 16)
         Me.txtPitchE1.TabIndex = 500
         Me.txtPitchE1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '

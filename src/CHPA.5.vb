@@ -249,7 +249,7 @@ Partial Public Class CHPA
         Me.txtC2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtC2.Location = New System.Drawing.Point(128, 112)
         Me.txtC2.Name = "txtC2"
-        Me.txtC2.Size = New System.Drawing.Size(48, 14)
+        Me.txtC2.Size = New System.Drawing.Size(48, 16)
         Me.txtC2.TabIndex = 413
         Me.txtC2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -259,7 +259,7 @@ Partial Public Class CHPA
         Me.txtZ2max.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtZ2max.Location = New System.Drawing.Point(128, 64)
         Me.txtZ2max.Name = "txtZ2max"
-        Me.txtZ2max.Size = New System.Drawing.Size(48, 14)
+        Me.txtZ2max.Size = New System.Drawing.Size(48, 16)
         Me.txtZ2max.TabIndex = 407
         Me.txtZ2max.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -305,7 +305,7 @@ Partial Public Class CHPA
         Me.txtGYmin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtGYmin.Location = New System.Drawing.Point(128, 96)
         Me.txtGYmin.Name = "txtGYmin"
-        Me.txtGYmin.Size = New System.Drawing.Size(48, 14)
+        Me.txtGYmin.Size = New System.Drawing.Size(48, 16)
         Me.txtGYmin.TabIndex = 403
         Me.txtGYmin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -315,7 +315,7 @@ Partial Public Class CHPA
         Me.txtGXmin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtGXmin.Location = New System.Drawing.Point(128, 80)
         Me.txtGXmin.Name = "txtGXmin"
-        Me.txtGXmin.Size = New System.Drawing.Size(48, 14)
+        Me.txtGXmin.Size = New System.Drawing.Size(48, 16)
         Me.txtGXmin.TabIndex = 402
         Me.txtGXmin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -325,7 +325,7 @@ Partial Public Class CHPA
         Me.txtG2min.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtG2min.Location = New System.Drawing.Point(128, 48)
         Me.txtG2min.Name = "txtG2min"
-        Me.txtG2min.Size = New System.Drawing.Size(48, 14)
+        Me.txtG2min.Size = New System.Drawing.Size(48, 16)
         Me.txtG2min.TabIndex = 405
         Me.txtG2min.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -353,7 +353,7 @@ Partial Public Class CHPA
         Me.txtE.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtE.Location = New System.Drawing.Point(128, 16)
         Me.txtE.Name = "txtE"
-        Me.txtE.Size = New System.Drawing.Size(48, 14)
+        Me.txtE.Size = New System.Drawing.Size(48, 16)
         Me.txtE.TabIndex = 418
         Me.txtE.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -363,7 +363,7 @@ Partial Public Class CHPA
         Me.txtR2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtR2.Location = New System.Drawing.Point(128, 176)
         Me.txtR2.Name = "txtR2"
-        Me.txtR2.Size = New System.Drawing.Size(48, 14)
+        Me.txtR2.Size = New System.Drawing.Size(48, 16)
         Me.txtR2.TabIndex = 417
         Me.txtR2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -373,7 +373,7 @@ Partial Public Class CHPA
         Me.txtR1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtR1.Location = New System.Drawing.Point(128, 160)
         Me.txtR1.Name = "txtR1"
-        Me.txtR1.Size = New System.Drawing.Size(48, 14)
+        Me.txtR1.Size = New System.Drawing.Size(48, 16)
         Me.txtR1.TabIndex = 416
         Me.txtR1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -383,7 +383,7 @@ Partial Public Class CHPA
         Me.txtV2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtV2.Location = New System.Drawing.Point(128, 144)
         Me.txtV2.Name = "txtV2"
-        Me.txtV2.Size = New System.Drawing.Size(48, 14)
+        Me.txtV2.Size = New System.Drawing.Size(48, 16)
         Me.txtV2.TabIndex = 415
         Me.txtV2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -393,7 +393,7 @@ Partial Public Class CHPA
         Me.txtV1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtV1.Location = New System.Drawing.Point(128, 128)
         Me.txtV1.Name = "txtV1"
-        Me.txtV1.Size = New System.Drawing.Size(48, 14)
+        Me.txtV1.Size = New System.Drawing.Size(48, 16)
         Me.txtV1.TabIndex = 414
         Me.txtV1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -403,7 +403,7 @@ Partial Public Class CHPA
         Me.txtC1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtC1.Location = New System.Drawing.Point(128, 64)
         Me.txtC1.Name = "txtC1"
-        Me.txtC1.Size = New System.Drawing.Size(48, 14)
+        Me.txtC1.Size = New System.Drawing.Size(48, 16)
         Me.txtC1.TabIndex = 412
         Me.txtC1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -413,7 +413,7 @@ Partial Public Class CHPA
         Me.txtY1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtY1.Location = New System.Drawing.Point(128, 48)
         Me.txtY1.Name = "txtY1"
-        Me.txtY1.Size = New System.Drawing.Size(48, 14)
+        Me.txtY1.Size = New System.Drawing.Size(48, 16)
         Me.txtY1.TabIndex = 410
         Me.txtY1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -423,7 +423,7 @@ Partial Public Class CHPA
         Me.txtX1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtX1.Location = New System.Drawing.Point(128, 32)
         Me.txtX1.Name = "txtX1"
-        Me.txtX1.Size = New System.Drawing.Size(48, 14)
+        Me.txtX1.Size = New System.Drawing.Size(48, 16)
         Me.txtX1.TabIndex = 408
         Me.txtX1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -433,7 +433,7 @@ Partial Public Class CHPA
         Me.txtZ1max.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtZ1max.Location = New System.Drawing.Point(128, 32)
         Me.txtZ1max.Name = "txtZ1max"
-        Me.txtZ1max.Size = New System.Drawing.Size(48, 14)
+        Me.txtZ1max.Size = New System.Drawing.Size(48, 16)
         Me.txtZ1max.TabIndex = 406
         Me.txtZ1max.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -443,7 +443,7 @@ Partial Public Class CHPA
         Me.txtG1min.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtG1min.Location = New System.Drawing.Point(128, 16)
         Me.txtG1min.Name = "txtG1min"
-        Me.txtG1min.Size = New System.Drawing.Size(48, 14)
+        Me.txtG1min.Size = New System.Drawing.Size(48, 16)
         Me.txtG1min.TabIndex = 404
         Me.txtG1min.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -894,7 +894,7 @@ Partial Public Class CHPA
         Me.txtPinsTotal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtPinsTotal.Location = New System.Drawing.Point(168, 96)
         Me.txtPinsTotal.Name = "txtPinsTotal"
-        Me.txtPinsTotal.Size = New System.Drawing.Size(48, 14)
+        Me.txtPinsTotal.Size = New System.Drawing.Size(48, 16)
         Me.txtPinsTotal.TabIndex = 626
         Me.txtPinsTotal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1796,7 +1796,7 @@ Partial Public Class CHPA
         Me.txtSideMin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSideMin.Location = New System.Drawing.Point(128, 128)
         Me.txtSideMin.Name = "txtSideMin"
-        Me.txtSideMin.Size = New System.Drawing.Size(48, 14)
+        Me.txtSideMin.Size = New System.Drawing.Size(48, 16)
         Me.txtSideMin.TabIndex = 309
         Me.txtSideMin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1806,7 +1806,7 @@ Partial Public Class CHPA
         Me.txtSideMax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSideMax.Location = New System.Drawing.Point(128, 144)
         Me.txtSideMax.Name = "txtSideMax"
-        Me.txtSideMax.Size = New System.Drawing.Size(48, 14)
+        Me.txtSideMax.Size = New System.Drawing.Size(48, 16)
         Me.txtSideMax.TabIndex = 310
         Me.txtSideMax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1816,7 +1816,7 @@ Partial Public Class CHPA
         Me.txtHeelMax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtHeelMax.Location = New System.Drawing.Point(128, 96)
         Me.txtHeelMax.Name = "txtHeelMax"
-        Me.txtHeelMax.Size = New System.Drawing.Size(48, 14)
+        Me.txtHeelMax.Size = New System.Drawing.Size(48, 16)
         Me.txtHeelMax.TabIndex = 307
         Me.txtHeelMax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1826,7 +1826,7 @@ Partial Public Class CHPA
         Me.txtHeelMin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtHeelMin.Location = New System.Drawing.Point(128, 80)
         Me.txtHeelMin.Name = "txtHeelMin"
-        Me.txtHeelMin.Size = New System.Drawing.Size(48, 14)
+        Me.txtHeelMin.Size = New System.Drawing.Size(48, 16)
         Me.txtHeelMin.TabIndex = 306
         Me.txtHeelMin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1836,7 +1836,7 @@ Partial Public Class CHPA
         Me.txtToeMin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtToeMin.Location = New System.Drawing.Point(128, 32)
         Me.txtToeMin.Name = "txtToeMin"
-        Me.txtToeMin.Size = New System.Drawing.Size(48, 14)
+        Me.txtToeMin.Size = New System.Drawing.Size(48, 16)
         Me.txtToeMin.TabIndex = 303
         Me.txtToeMin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1846,7 +1846,7 @@ Partial Public Class CHPA
         Me.txtToeMax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtToeMax.Location = New System.Drawing.Point(128, 48)
         Me.txtToeMax.Name = "txtToeMax"
-        Me.txtToeMax.Size = New System.Drawing.Size(48, 14)
+        Me.txtToeMax.Size = New System.Drawing.Size(48, 16)
         Me.txtToeMax.TabIndex = 304
         Me.txtToeMax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2105,7 +2105,7 @@ Partial Public Class CHPA
         Me.txtToeGoal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtToeGoal.Location = New System.Drawing.Point(128, 16)
         Me.txtToeGoal.Name = "txtToeGoal"
-        Me.txtToeGoal.Size = New System.Drawing.Size(48, 14)
+        Me.txtToeGoal.Size = New System.Drawing.Size(48, 16)
         Me.txtToeGoal.TabIndex = 480
         Me.txtToeGoal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2115,7 +2115,7 @@ Partial Public Class CHPA
         Me.txtHeelGoal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtHeelGoal.Location = New System.Drawing.Point(128, 64)
         Me.txtHeelGoal.Name = "txtHeelGoal"
-        Me.txtHeelGoal.Size = New System.Drawing.Size(48, 14)
+        Me.txtHeelGoal.Size = New System.Drawing.Size(48, 16)
         Me.txtHeelGoal.TabIndex = 478
         Me.txtHeelGoal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2125,7 +2125,7 @@ Partial Public Class CHPA
         Me.txtSideGoal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSideGoal.Location = New System.Drawing.Point(128, 112)
         Me.txtSideGoal.Name = "txtSideGoal"
-        Me.txtSideGoal.Size = New System.Drawing.Size(48, 14)
+        Me.txtSideGoal.Size = New System.Drawing.Size(48, 16)
         Me.txtSideGoal.TabIndex = 476
         Me.txtSideGoal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2184,7 +2184,7 @@ Partial Public Class CHPA
         Me.txtX2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtX2.Location = New System.Drawing.Point(128, 80)
         Me.txtX2.Name = "txtX2"
-        Me.txtX2.Size = New System.Drawing.Size(48, 14)
+        Me.txtX2.Size = New System.Drawing.Size(48, 16)
         Me.txtX2.TabIndex = 490
         Me.txtX2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2194,7 +2194,7 @@ Partial Public Class CHPA
         Me.txtY2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtY2.Location = New System.Drawing.Point(128, 96)
         Me.txtY2.Name = "txtY2"
-        Me.txtY2.Size = New System.Drawing.Size(48, 14)
+        Me.txtY2.Size = New System.Drawing.Size(48, 16)
         Me.txtY2.TabIndex = 491
         Me.txtY2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '

@@ -254,7 +254,7 @@ Partial Public Class LCC
         Me.txtZ2max.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtZ2max.Location = New System.Drawing.Point(128, 64)
         Me.txtZ2max.Name = "txtZ2max"
-        Me.txtZ2max.Size = New System.Drawing.Size(48, 14)
+        Me.txtZ2max.Size = New System.Drawing.Size(48, 16)
         Me.txtZ2max.TabIndex = 407
         Me.txtZ2max.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -264,7 +264,7 @@ Partial Public Class LCC
         Me.txtGYmin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtGYmin.Location = New System.Drawing.Point(128, 96)
         Me.txtGYmin.Name = "txtGYmin"
-        Me.txtGYmin.Size = New System.Drawing.Size(48, 14)
+        Me.txtGYmin.Size = New System.Drawing.Size(48, 16)
         Me.txtGYmin.TabIndex = 403
         Me.txtGYmin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -274,7 +274,7 @@ Partial Public Class LCC
         Me.txtGXmin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtGXmin.Location = New System.Drawing.Point(128, 80)
         Me.txtGXmin.Name = "txtGXmin"
-        Me.txtGXmin.Size = New System.Drawing.Size(48, 14)
+        Me.txtGXmin.Size = New System.Drawing.Size(48, 16)
         Me.txtGXmin.TabIndex = 402
         Me.txtGXmin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -284,7 +284,7 @@ Partial Public Class LCC
         Me.txtG2min.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtG2min.Location = New System.Drawing.Point(128, 48)
         Me.txtG2min.Name = "txtG2min"
-        Me.txtG2min.Size = New System.Drawing.Size(48, 14)
+        Me.txtG2min.Size = New System.Drawing.Size(48, 16)
         Me.txtG2min.TabIndex = 405
         Me.txtG2min.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -374,7 +374,7 @@ Partial Public Class LCC
         Me.txtZ1max.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtZ1max.Location = New System.Drawing.Point(128, 32)
         Me.txtZ1max.Name = "txtZ1max"
-        Me.txtZ1max.Size = New System.Drawing.Size(48, 14)
+        Me.txtZ1max.Size = New System.Drawing.Size(48, 16)
         Me.txtZ1max.TabIndex = 406
         Me.txtZ1max.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -384,7 +384,7 @@ Partial Public Class LCC
         Me.txtG1min.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtG1min.Location = New System.Drawing.Point(128, 16)
         Me.txtG1min.Name = "txtG1min"
-        Me.txtG1min.Size = New System.Drawing.Size(48, 14)
+        Me.txtG1min.Size = New System.Drawing.Size(48, 16)
         Me.txtG1min.TabIndex = 404
         Me.txtG1min.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -574,7 +574,7 @@ Partial Public Class LCC
         Me.txtS2max.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtS2max.Location = New System.Drawing.Point(96, 64)
         Me.txtS2max.Name = "txtS2max"
-        Me.txtS2max.Size = New System.Drawing.Size(48, 14)
+        Me.txtS2max.Size = New System.Drawing.Size(48, 16)
         Me.txtS2max.TabIndex = 14
         Me.txtS2max.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -584,7 +584,7 @@ Partial Public Class LCC
         Me.txtS2min.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtS2min.Location = New System.Drawing.Point(40, 64)
         Me.txtS2min.Name = "txtS2min"
-        Me.txtS2min.Size = New System.Drawing.Size(48, 14)
+        Me.txtS2min.Size = New System.Drawing.Size(48, 16)
         Me.txtS2min.TabIndex = 13
         Me.txtS2min.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -594,7 +594,7 @@ Partial Public Class LCC
         Me.txtS1max.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtS1max.Location = New System.Drawing.Point(96, 48)
         Me.txtS1max.Name = "txtS1max"
-        Me.txtS1max.Size = New System.Drawing.Size(48, 14)
+        Me.txtS1max.Size = New System.Drawing.Size(48, 16)
         Me.txtS1max.TabIndex = 12
         Me.txtS1max.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -604,7 +604,7 @@ Partial Public Class LCC
         Me.txtS1min.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtS1min.Location = New System.Drawing.Point(40, 48)
         Me.txtS1min.Name = "txtS1min"
-        Me.txtS1min.Size = New System.Drawing.Size(48, 14)
+        Me.txtS1min.Size = New System.Drawing.Size(48, 16)
         Me.txtS1min.TabIndex = 11
         Me.txtS1min.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -733,7 +733,7 @@ Partial Public Class LCC
         Me.txtPinsTotal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtPinsTotal.Location = New System.Drawing.Point(168, 56)
         Me.txtPinsTotal.Name = "txtPinsTotal"
-        Me.txtPinsTotal.Size = New System.Drawing.Size(48, 14)
+        Me.txtPinsTotal.Size = New System.Drawing.Size(48, 16)
         Me.txtPinsTotal.TabIndex = 636
         Me.txtPinsTotal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1621,7 +1621,7 @@ Partial Public Class LCC
         Me.txtSideMin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSideMin.Location = New System.Drawing.Point(128, 128)
         Me.txtSideMin.Name = "txtSideMin"
-        Me.txtSideMin.Size = New System.Drawing.Size(48, 14)
+        Me.txtSideMin.Size = New System.Drawing.Size(48, 16)
         Me.txtSideMin.TabIndex = 309
         Me.txtSideMin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1631,7 +1631,7 @@ Partial Public Class LCC
         Me.txtSideMax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSideMax.Location = New System.Drawing.Point(128, 144)
         Me.txtSideMax.Name = "txtSideMax"
-        Me.txtSideMax.Size = New System.Drawing.Size(48, 14)
+        Me.txtSideMax.Size = New System.Drawing.Size(48, 16)
         Me.txtSideMax.TabIndex = 310
         Me.txtSideMax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1641,7 +1641,7 @@ Partial Public Class LCC
         Me.txtHeelMax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtHeelMax.Location = New System.Drawing.Point(128, 96)
         Me.txtHeelMax.Name = "txtHeelMax"
-        Me.txtHeelMax.Size = New System.Drawing.Size(48, 14)
+        Me.txtHeelMax.Size = New System.Drawing.Size(48, 16)
         Me.txtHeelMax.TabIndex = 307
         Me.txtHeelMax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1651,7 +1651,7 @@ Partial Public Class LCC
         Me.txtHeelMin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtHeelMin.Location = New System.Drawing.Point(128, 80)
         Me.txtHeelMin.Name = "txtHeelMin"
-        Me.txtHeelMin.Size = New System.Drawing.Size(48, 14)
+        Me.txtHeelMin.Size = New System.Drawing.Size(48, 16)
         Me.txtHeelMin.TabIndex = 306
         Me.txtHeelMin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1661,7 +1661,7 @@ Partial Public Class LCC
         Me.txtToeMin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtToeMin.Location = New System.Drawing.Point(128, 32)
         Me.txtToeMin.Name = "txtToeMin"
-        Me.txtToeMin.Size = New System.Drawing.Size(48, 14)
+        Me.txtToeMin.Size = New System.Drawing.Size(48, 16)
         Me.txtToeMin.TabIndex = 303
         Me.txtToeMin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1671,7 +1671,7 @@ Partial Public Class LCC
         Me.txtToeMax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtToeMax.Location = New System.Drawing.Point(128, 48)
         Me.txtToeMax.Name = "txtToeMax"
-        Me.txtToeMax.Size = New System.Drawing.Size(48, 14)
+        Me.txtToeMax.Size = New System.Drawing.Size(48, 16)
         Me.txtToeMax.TabIndex = 304
         Me.txtToeMax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1942,7 +1942,7 @@ Partial Public Class LCC
         Me.txtOutSideGoal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtOutSideGoal.Location = New System.Drawing.Point(128, 16)
         Me.txtOutSideGoal.Name = "txtOutSideGoal"
-        Me.txtOutSideGoal.Size = New System.Drawing.Size(48, 14)
+        Me.txtOutSideGoal.Size = New System.Drawing.Size(48, 16)
         Me.txtOutSideGoal.TabIndex = 497
         Me.txtOutSideGoal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1952,7 +1952,7 @@ Partial Public Class LCC
         Me.txtInsideGoal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtInsideGoal.Location = New System.Drawing.Point(128, 64)
         Me.txtInsideGoal.Name = "txtInsideGoal"
-        Me.txtInsideGoal.Size = New System.Drawing.Size(48, 14)
+        Me.txtInsideGoal.Size = New System.Drawing.Size(48, 16)
         Me.txtInsideGoal.TabIndex = 496
         Me.txtInsideGoal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1962,7 +1962,7 @@ Partial Public Class LCC
         Me.txtSideGoal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSideGoal.Location = New System.Drawing.Point(128, 112)
         Me.txtSideGoal.Name = "txtSideGoal"
-        Me.txtSideGoal.Size = New System.Drawing.Size(48, 14)
+        Me.txtSideGoal.Size = New System.Drawing.Size(48, 16)
         Me.txtSideGoal.TabIndex = 495
         Me.txtSideGoal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '

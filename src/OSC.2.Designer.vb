@@ -290,7 +290,7 @@ Partial Class OSC
         Me.txtGXmin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtGXmin.Location = New System.Drawing.Point(128, 80)
         Me.txtGXmin.Name = "txtGXmin"
-        Me.txtGXmin.Size = New System.Drawing.Size(48, 14)
+        Me.txtGXmin.Size = New System.Drawing.Size(48, 16)
         Me.txtGXmin.TabIndex = 402
         Me.txtGXmin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -309,7 +309,7 @@ Partial Class OSC
         Me.txtE.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtE.Location = New System.Drawing.Point(128, 16)
         Me.txtE.Name = "txtE"
-        Me.txtE.Size = New System.Drawing.Size(48, 14)
+        Me.txtE.Size = New System.Drawing.Size(48, 16)
         Me.txtE.TabIndex = 418
         Me.txtE.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -319,7 +319,7 @@ Partial Class OSC
         Me.txtR2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtR2.Location = New System.Drawing.Point(128, 128)
         Me.txtR2.Name = "txtR2"
-        Me.txtR2.Size = New System.Drawing.Size(48, 14)
+        Me.txtR2.Size = New System.Drawing.Size(48, 16)
         Me.txtR2.TabIndex = 417
         Me.txtR2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -329,7 +329,7 @@ Partial Class OSC
         Me.txtR1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtR1.Location = New System.Drawing.Point(128, 112)
         Me.txtR1.Name = "txtR1"
-        Me.txtR1.Size = New System.Drawing.Size(48, 14)
+        Me.txtR1.Size = New System.Drawing.Size(48, 16)
         Me.txtR1.TabIndex = 416
         Me.txtR1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -339,7 +339,7 @@ Partial Class OSC
         Me.txtV2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtV2.Location = New System.Drawing.Point(128, 96)
         Me.txtV2.Name = "txtV2"
-        Me.txtV2.Size = New System.Drawing.Size(48, 14)
+        Me.txtV2.Size = New System.Drawing.Size(48, 16)
         Me.txtV2.TabIndex = 415
         Me.txtV2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -349,7 +349,7 @@ Partial Class OSC
         Me.txtV1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtV1.Location = New System.Drawing.Point(128, 80)
         Me.txtV1.Name = "txtV1"
-        Me.txtV1.Size = New System.Drawing.Size(48, 14)
+        Me.txtV1.Size = New System.Drawing.Size(48, 16)
         Me.txtV1.TabIndex = 414
         Me.txtV1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -359,7 +359,7 @@ Partial Class OSC
         Me.txtC1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtC1.Location = New System.Drawing.Point(128, 64)
         Me.txtC1.Name = "txtC1"
-        Me.txtC1.Size = New System.Drawing.Size(48, 14)
+        Me.txtC1.Size = New System.Drawing.Size(48, 16)
         Me.txtC1.TabIndex = 412
         Me.txtC1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -369,7 +369,7 @@ Partial Class OSC
         Me.txtY1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtY1.Location = New System.Drawing.Point(128, 48)
         Me.txtY1.Name = "txtY1"
-        Me.txtY1.Size = New System.Drawing.Size(48, 14)
+        Me.txtY1.Size = New System.Drawing.Size(48, 16)
         Me.txtY1.TabIndex = 410
         Me.txtY1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -379,7 +379,7 @@ Partial Class OSC
         Me.txtX1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtX1.Location = New System.Drawing.Point(128, 32)
         Me.txtX1.Name = "txtX1"
-        Me.txtX1.Size = New System.Drawing.Size(48, 14)
+        Me.txtX1.Size = New System.Drawing.Size(48, 16)
         Me.txtX1.TabIndex = 408
         Me.txtX1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -389,7 +389,7 @@ Partial Class OSC
         Me.txtZ1max.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtZ1max.Location = New System.Drawing.Point(128, 32)
         Me.txtZ1max.Name = "txtZ1max"
-        Me.txtZ1max.Size = New System.Drawing.Size(48, 14)
+        Me.txtZ1max.Size = New System.Drawing.Size(48, 16)
         Me.txtZ1max.TabIndex = 406
         Me.txtZ1max.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -399,7 +399,7 @@ Partial Class OSC
         Me.txtG1min.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtG1min.Location = New System.Drawing.Point(128, 16)
         Me.txtG1min.Name = "txtG1min"
-        Me.txtG1min.Size = New System.Drawing.Size(48, 14)
+        Me.txtG1min.Size = New System.Drawing.Size(48, 16)
         Me.txtG1min.TabIndex = 404
         Me.txtG1min.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2034,7 +2034,7 @@ Partial Class OSC
         Me.txtSideMin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSideMin.Location = New System.Drawing.Point(128, 128)
         Me.txtSideMin.Name = "txtSideMin"
-        Me.txtSideMin.Size = New System.Drawing.Size(48, 14)
+        Me.txtSideMin.Size = New System.Drawing.Size(48, 16)
         Me.txtSideMin.TabIndex = 309
         Me.txtSideMin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2044,7 +2044,7 @@ Partial Class OSC
         Me.txtSideMax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSideMax.Location = New System.Drawing.Point(128, 144)
         Me.txtSideMax.Name = "txtSideMax"
-        Me.txtSideMax.Size = New System.Drawing.Size(48, 14)
+        Me.txtSideMax.Size = New System.Drawing.Size(48, 16)
         Me.txtSideMax.TabIndex = 310
         Me.txtSideMax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2054,7 +2054,7 @@ Partial Class OSC
         Me.txtInsideMax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtInsideMax.Location = New System.Drawing.Point(128, 96)
         Me.txtInsideMax.Name = "txtInsideMax"
-        Me.txtInsideMax.Size = New System.Drawing.Size(48, 14)
+        Me.txtInsideMax.Size = New System.Drawing.Size(48, 16)
         Me.txtInsideMax.TabIndex = 307
         Me.txtInsideMax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2064,7 +2064,7 @@ Partial Class OSC
         Me.txtInsideMin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtInsideMin.Location = New System.Drawing.Point(128, 80)
         Me.txtInsideMin.Name = "txtInsideMin"
-        Me.txtInsideMin.Size = New System.Drawing.Size(48, 14)
+        Me.txtInsideMin.Size = New System.Drawing.Size(48, 16)
         Me.txtInsideMin.TabIndex = 306
         Me.txtInsideMin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2074,7 +2074,7 @@ Partial Class OSC
         Me.txtOutsideMin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtOutsideMin.Location = New System.Drawing.Point(128, 32)
         Me.txtOutsideMin.Name = "txtOutsideMin"
-        Me.txtOutsideMin.Size = New System.Drawing.Size(48, 14)
+        Me.txtOutsideMin.Size = New System.Drawing.Size(48, 16)
         Me.txtOutsideMin.TabIndex = 303
         Me.txtOutsideMin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2084,7 +2084,7 @@ Partial Class OSC
         Me.txtoutsideMax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtoutsideMax.Location = New System.Drawing.Point(128, 48)
         Me.txtoutsideMax.Name = "txtoutsideMax"
-        Me.txtoutsideMax.Size = New System.Drawing.Size(48, 14)
+        Me.txtoutsideMax.Size = New System.Drawing.Size(48, 16)
         Me.txtoutsideMax.TabIndex = 304
         Me.txtoutsideMax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2412,7 +2412,7 @@ Partial Class OSC
         Me.txtInsideGoal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtInsideGoal.Location = New System.Drawing.Point(128, 64)
         Me.txtInsideGoal.Name = "txtInsideGoal"
-        Me.txtInsideGoal.Size = New System.Drawing.Size(48, 14)
+        Me.txtInsideGoal.Size = New System.Drawing.Size(48, 16)
         Me.txtInsideGoal.TabIndex = 478
         Me.txtInsideGoal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2422,7 +2422,7 @@ Partial Class OSC
         Me.txtSideGoal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSideGoal.Location = New System.Drawing.Point(128, 112)
         Me.txtSideGoal.Name = "txtSideGoal"
-        Me.txtSideGoal.Size = New System.Drawing.Size(48, 14)
+        Me.txtSideGoal.Size = New System.Drawing.Size(48, 16)
         Me.txtSideGoal.TabIndex = 476
         Me.txtSideGoal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2432,7 +2432,7 @@ Partial Class OSC
         Me.txtOutsideGoal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtOutsideGoal.Location = New System.Drawing.Point(128, 16)
         Me.txtOutsideGoal.Name = "txtOutsideGoal"
-        Me.txtOutsideGoal.Size = New System.Drawing.Size(48, 14)
+        Me.txtOutsideGoal.Size = New System.Drawing.Size(48, 16)
         Me.txtOutsideGoal.TabIndex = 480
         Me.txtOutsideGoal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2544,7 +2544,7 @@ Partial Class OSC
         Me.txtG2min.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtG2min.Location = New System.Drawing.Point(128, 48)
         Me.txtG2min.Name = "txtG2min"
-        Me.txtG2min.Size = New System.Drawing.Size(48, 14)
+        Me.txtG2min.Size = New System.Drawing.Size(48, 16)
         Me.txtG2min.TabIndex = 490
         Me.txtG2min.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2554,7 +2554,7 @@ Partial Class OSC
         Me.txtZ2max.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtZ2max.Location = New System.Drawing.Point(128, 64)
         Me.txtZ2max.Name = "txtZ2max"
-        Me.txtZ2max.Size = New System.Drawing.Size(48, 14)
+        Me.txtZ2max.Size = New System.Drawing.Size(48, 16)
         Me.txtZ2max.TabIndex = 491
         Me.txtZ2max.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '

@@ -287,7 +287,7 @@ Partial Class QFN
         Me.txtGmin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtGmin.Location = New System.Drawing.Point(128, 80)
         Me.txtGmin.Name = "txtGmin"
-        Me.txtGmin.Size = New System.Drawing.Size(48, 14)
+        Me.txtGmin.Size = New System.Drawing.Size(48, 16)
         Me.txtGmin.TabIndex = 401
         Me.txtGmin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -297,7 +297,7 @@ Partial Class QFN
         Me.txtY2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtY2.Location = New System.Drawing.Point(128, 112)
         Me.txtY2.Name = "txtY2"
-        Me.txtY2.Size = New System.Drawing.Size(48, 14)
+        Me.txtY2.Size = New System.Drawing.Size(48, 16)
         Me.txtY2.TabIndex = 411
         Me.txtY2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -307,7 +307,7 @@ Partial Class QFN
         Me.txtX2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtX2.Location = New System.Drawing.Point(128, 96)
         Me.txtX2.Name = "txtX2"
-        Me.txtX2.Size = New System.Drawing.Size(48, 14)
+        Me.txtX2.Size = New System.Drawing.Size(48, 16)
         Me.txtX2.TabIndex = 408
         Me.txtX2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -335,7 +335,7 @@ Partial Class QFN
         Me.txtC2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtC2.Location = New System.Drawing.Point(128, 80)
         Me.txtC2.Name = "txtC2"
-        Me.txtC2.Size = New System.Drawing.Size(48, 14)
+        Me.txtC2.Size = New System.Drawing.Size(48, 16)
         Me.txtC2.TabIndex = 413
         Me.txtC2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -345,7 +345,7 @@ Partial Class QFN
         Me.txtZ2max.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtZ2max.Location = New System.Drawing.Point(128, 64)
         Me.txtZ2max.Name = "txtZ2max"
-        Me.txtZ2max.Size = New System.Drawing.Size(48, 14)
+        Me.txtZ2max.Size = New System.Drawing.Size(48, 16)
         Me.txtZ2max.TabIndex = 407
         Me.txtZ2max.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -391,7 +391,7 @@ Partial Class QFN
         Me.txtGYmin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtGYmin.Location = New System.Drawing.Point(128, 112)
         Me.txtGYmin.Name = "txtGYmin"
-        Me.txtGYmin.Size = New System.Drawing.Size(48, 14)
+        Me.txtGYmin.Size = New System.Drawing.Size(48, 16)
         Me.txtGYmin.TabIndex = 403
         Me.txtGYmin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -401,7 +401,7 @@ Partial Class QFN
         Me.txtGXmin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtGXmin.Location = New System.Drawing.Point(128, 96)
         Me.txtGXmin.Name = "txtGXmin"
-        Me.txtGXmin.Size = New System.Drawing.Size(48, 14)
+        Me.txtGXmin.Size = New System.Drawing.Size(48, 16)
         Me.txtGXmin.TabIndex = 402
         Me.txtGXmin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -411,7 +411,7 @@ Partial Class QFN
         Me.txtG2min.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtG2min.Location = New System.Drawing.Point(128, 48)
         Me.txtG2min.Name = "txtG2min"
-        Me.txtG2min.Size = New System.Drawing.Size(48, 14)
+        Me.txtG2min.Size = New System.Drawing.Size(48, 16)
         Me.txtG2min.TabIndex = 405
         Me.txtG2min.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -439,7 +439,7 @@ Partial Class QFN
         Me.txtE.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtE.Location = New System.Drawing.Point(128, 16)
         Me.txtE.Name = "txtE"
-        Me.txtE.Size = New System.Drawing.Size(48, 14)
+        Me.txtE.Size = New System.Drawing.Size(48, 16)
         Me.txtE.TabIndex = 418
         Me.txtE.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -449,7 +449,7 @@ Partial Class QFN
         Me.txtR2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtR2.Location = New System.Drawing.Point(128, 176)
         Me.txtR2.Name = "txtR2"
-        Me.txtR2.Size = New System.Drawing.Size(48, 14)
+        Me.txtR2.Size = New System.Drawing.Size(48, 16)
         Me.txtR2.TabIndex = 417
         Me.txtR2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -459,7 +459,7 @@ Partial Class QFN
         Me.txtR1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtR1.Location = New System.Drawing.Point(128, 160)
         Me.txtR1.Name = "txtR1"
-        Me.txtR1.Size = New System.Drawing.Size(48, 14)
+        Me.txtR1.Size = New System.Drawing.Size(48, 16)
         Me.txtR1.TabIndex = 416
         Me.txtR1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -469,7 +469,7 @@ Partial Class QFN
         Me.txtV2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtV2.Location = New System.Drawing.Point(128, 144)
         Me.txtV2.Name = "txtV2"
-        Me.txtV2.Size = New System.Drawing.Size(48, 14)
+        Me.txtV2.Size = New System.Drawing.Size(48, 16)
         Me.txtV2.TabIndex = 415
         Me.txtV2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -479,7 +479,7 @@ Partial Class QFN
         Me.txtV1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtV1.Location = New System.Drawing.Point(128, 128)
         Me.txtV1.Name = "txtV1"
-        Me.txtV1.Size = New System.Drawing.Size(48, 14)
+        Me.txtV1.Size = New System.Drawing.Size(48, 16)
         Me.txtV1.TabIndex = 414
         Me.txtV1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -489,7 +489,7 @@ Partial Class QFN
         Me.txtC1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtC1.Location = New System.Drawing.Point(128, 64)
         Me.txtC1.Name = "txtC1"
-        Me.txtC1.Size = New System.Drawing.Size(48, 14)
+        Me.txtC1.Size = New System.Drawing.Size(48, 16)
         Me.txtC1.TabIndex = 412
         Me.txtC1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -499,7 +499,7 @@ Partial Class QFN
         Me.txtY1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtY1.Location = New System.Drawing.Point(128, 48)
         Me.txtY1.Name = "txtY1"
-        Me.txtY1.Size = New System.Drawing.Size(48, 14)
+        Me.txtY1.Size = New System.Drawing.Size(48, 16)
         Me.txtY1.TabIndex = 410
         Me.txtY1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -509,7 +509,7 @@ Partial Class QFN
         Me.txtX1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtX1.Location = New System.Drawing.Point(128, 32)
         Me.txtX1.Name = "txtX1"
-        Me.txtX1.Size = New System.Drawing.Size(48, 14)
+        Me.txtX1.Size = New System.Drawing.Size(48, 16)
         Me.txtX1.TabIndex = 408
         Me.txtX1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -519,7 +519,7 @@ Partial Class QFN
         Me.txtZ1max.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtZ1max.Location = New System.Drawing.Point(128, 32)
         Me.txtZ1max.Name = "txtZ1max"
-        Me.txtZ1max.Size = New System.Drawing.Size(48, 14)
+        Me.txtZ1max.Size = New System.Drawing.Size(48, 16)
         Me.txtZ1max.TabIndex = 406
         Me.txtZ1max.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -529,7 +529,7 @@ Partial Class QFN
         Me.txtG1min.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtG1min.Location = New System.Drawing.Point(128, 16)
         Me.txtG1min.Name = "txtG1min"
-        Me.txtG1min.Size = New System.Drawing.Size(48, 14)
+        Me.txtG1min.Size = New System.Drawing.Size(48, 16)
         Me.txtG1min.TabIndex = 404
         Me.txtG1min.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -772,7 +772,7 @@ Partial Class QFN
         Me.txtS2max.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtS2max.Location = New System.Drawing.Point(96, 64)
         Me.txtS2max.Name = "txtS2max"
-        Me.txtS2max.Size = New System.Drawing.Size(48, 14)
+        Me.txtS2max.Size = New System.Drawing.Size(48, 16)
         Me.txtS2max.TabIndex = 16
         Me.txtS2max.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -800,7 +800,7 @@ Partial Class QFN
         Me.txtS2min.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtS2min.Location = New System.Drawing.Point(40, 64)
         Me.txtS2min.Name = "txtS2min"
-        Me.txtS2min.Size = New System.Drawing.Size(48, 14)
+        Me.txtS2min.Size = New System.Drawing.Size(48, 16)
         Me.txtS2min.TabIndex = 15
         Me.txtS2min.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -810,7 +810,7 @@ Partial Class QFN
         Me.txtS1max.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtS1max.Location = New System.Drawing.Point(96, 48)
         Me.txtS1max.Name = "txtS1max"
-        Me.txtS1max.Size = New System.Drawing.Size(48, 14)
+        Me.txtS1max.Size = New System.Drawing.Size(48, 16)
         Me.txtS1max.TabIndex = 14
         Me.txtS1max.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -820,7 +820,7 @@ Partial Class QFN
         Me.txtS1min.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtS1min.Location = New System.Drawing.Point(40, 48)
         Me.txtS1min.Name = "txtS1min"
-        Me.txtS1min.Size = New System.Drawing.Size(48, 14)
+        Me.txtS1min.Size = New System.Drawing.Size(48, 16)
         Me.txtS1min.TabIndex = 13
         Me.txtS1min.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1194,7 +1194,7 @@ Partial Class QFN
         Me.txtPinsTotal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtPinsTotal.Location = New System.Drawing.Point(168, 48)
         Me.txtPinsTotal.Name = "txtPinsTotal"
-        Me.txtPinsTotal.Size = New System.Drawing.Size(48, 14)
+        Me.txtPinsTotal.Size = New System.Drawing.Size(48, 16)
         Me.txtPinsTotal.TabIndex = 5
         Me.txtPinsTotal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2015,7 +2015,7 @@ Partial Class QFN
         Me.txtSideMin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSideMin.Location = New System.Drawing.Point(128, 128)
         Me.txtSideMin.Name = "txtSideMin"
-        Me.txtSideMin.Size = New System.Drawing.Size(48, 14)
+        Me.txtSideMin.Size = New System.Drawing.Size(48, 16)
         Me.txtSideMin.TabIndex = 309
         Me.txtSideMin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2025,7 +2025,7 @@ Partial Class QFN
         Me.txtSideMax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSideMax.Location = New System.Drawing.Point(128, 144)
         Me.txtSideMax.Name = "txtSideMax"
-        Me.txtSideMax.Size = New System.Drawing.Size(48, 14)
+        Me.txtSideMax.Size = New System.Drawing.Size(48, 16)
         Me.txtSideMax.TabIndex = 310
         Me.txtSideMax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2035,7 +2035,7 @@ Partial Class QFN
         Me.txtHeelMax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtHeelMax.Location = New System.Drawing.Point(128, 96)
         Me.txtHeelMax.Name = "txtHeelMax"
-        Me.txtHeelMax.Size = New System.Drawing.Size(48, 14)
+        Me.txtHeelMax.Size = New System.Drawing.Size(48, 16)
         Me.txtHeelMax.TabIndex = 307
         Me.txtHeelMax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2045,7 +2045,7 @@ Partial Class QFN
         Me.txtHeelMin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtHeelMin.Location = New System.Drawing.Point(128, 80)
         Me.txtHeelMin.Name = "txtHeelMin"
-        Me.txtHeelMin.Size = New System.Drawing.Size(48, 14)
+        Me.txtHeelMin.Size = New System.Drawing.Size(48, 16)
         Me.txtHeelMin.TabIndex = 306
         Me.txtHeelMin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2055,7 +2055,7 @@ Partial Class QFN
         Me.txtToeMin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtToeMin.Location = New System.Drawing.Point(128, 32)
         Me.txtToeMin.Name = "txtToeMin"
-        Me.txtToeMin.Size = New System.Drawing.Size(48, 14)
+        Me.txtToeMin.Size = New System.Drawing.Size(48, 16)
         Me.txtToeMin.TabIndex = 303
         Me.txtToeMin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2065,7 +2065,7 @@ Partial Class QFN
         Me.txtToeMax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtToeMax.Location = New System.Drawing.Point(128, 48)
         Me.txtToeMax.Name = "txtToeMax"
-        Me.txtToeMax.Size = New System.Drawing.Size(48, 14)
+        Me.txtToeMax.Size = New System.Drawing.Size(48, 16)
         Me.txtToeMax.TabIndex = 304
         Me.txtToeMax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2447,7 +2447,7 @@ Partial Class QFN
         Me.txtHeelGoal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtHeelGoal.Location = New System.Drawing.Point(128, 64)
         Me.txtHeelGoal.Name = "txtHeelGoal"
-        Me.txtHeelGoal.Size = New System.Drawing.Size(48, 14)
+        Me.txtHeelGoal.Size = New System.Drawing.Size(48, 16)
         Me.txtHeelGoal.TabIndex = 478
         Me.txtHeelGoal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2457,7 +2457,7 @@ Partial Class QFN
         Me.txtToeGoal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtToeGoal.Location = New System.Drawing.Point(128, 16)
         Me.txtToeGoal.Name = "txtToeGoal"
-        Me.txtToeGoal.Size = New System.Drawing.Size(48, 14)
+        Me.txtToeGoal.Size = New System.Drawing.Size(48, 16)
         Me.txtToeGoal.TabIndex = 480
         Me.txtToeGoal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2467,7 +2467,7 @@ Partial Class QFN
         Me.txtSideGoal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSideGoal.Location = New System.Drawing.Point(128, 112)
         Me.txtSideGoal.Name = "txtSideGoal"
-        Me.txtSideGoal.Size = New System.Drawing.Size(48, 14)
+        Me.txtSideGoal.Size = New System.Drawing.Size(48, 16)
         Me.txtSideGoal.TabIndex = 476
         Me.txtSideGoal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '

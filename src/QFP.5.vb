@@ -256,7 +256,7 @@ Partial Public Class QFP
         Me.txtC2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtC2.Location = New System.Drawing.Point(128, 80)
         Me.txtC2.Name = "txtC2"
-        Me.txtC2.Size = New System.Drawing.Size(48, 14)
+        Me.txtC2.Size = New System.Drawing.Size(48, 16)
         Me.txtC2.TabIndex = 410
         Me.txtC2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -266,7 +266,7 @@ Partial Public Class QFP
         Me.txtZ2max.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtZ2max.Location = New System.Drawing.Point(128, 64)
         Me.txtZ2max.Name = "txtZ2max"
-        Me.txtZ2max.Size = New System.Drawing.Size(48, 14)
+        Me.txtZ2max.Size = New System.Drawing.Size(48, 16)
         Me.txtZ2max.TabIndex = 406
         Me.txtZ2max.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -276,7 +276,7 @@ Partial Public Class QFP
         Me.txtGYmin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtGYmin.Location = New System.Drawing.Point(128, 112)
         Me.txtGYmin.Name = "txtGYmin"
-        Me.txtGYmin.Size = New System.Drawing.Size(48, 14)
+        Me.txtGYmin.Size = New System.Drawing.Size(48, 16)
         Me.txtGYmin.TabIndex = 402
         Me.txtGYmin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -286,7 +286,7 @@ Partial Public Class QFP
         Me.txtGXmin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtGXmin.Location = New System.Drawing.Point(128, 96)
         Me.txtGXmin.Name = "txtGXmin"
-        Me.txtGXmin.Size = New System.Drawing.Size(48, 14)
+        Me.txtGXmin.Size = New System.Drawing.Size(48, 16)
         Me.txtGXmin.TabIndex = 401
         Me.txtGXmin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -296,7 +296,7 @@ Partial Public Class QFP
         Me.txtG2min.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtG2min.Location = New System.Drawing.Point(128, 48)
         Me.txtG2min.Name = "txtG2min"
-        Me.txtG2min.Size = New System.Drawing.Size(48, 14)
+        Me.txtG2min.Size = New System.Drawing.Size(48, 16)
         Me.txtG2min.TabIndex = 404
         Me.txtG2min.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -306,7 +306,7 @@ Partial Public Class QFP
         Me.txtE.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtE.Location = New System.Drawing.Point(128, 16)
         Me.txtE.Name = "txtE"
-        Me.txtE.Size = New System.Drawing.Size(48, 14)
+        Me.txtE.Size = New System.Drawing.Size(48, 16)
         Me.txtE.TabIndex = 415
         Me.txtE.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -316,7 +316,7 @@ Partial Public Class QFP
         Me.txtR2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtR2.Location = New System.Drawing.Point(128, 176)
         Me.txtR2.Name = "txtR2"
-        Me.txtR2.Size = New System.Drawing.Size(48, 14)
+        Me.txtR2.Size = New System.Drawing.Size(48, 16)
         Me.txtR2.TabIndex = 414
         Me.txtR2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -326,7 +326,7 @@ Partial Public Class QFP
         Me.txtR1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtR1.Location = New System.Drawing.Point(128, 160)
         Me.txtR1.Name = "txtR1"
-        Me.txtR1.Size = New System.Drawing.Size(48, 14)
+        Me.txtR1.Size = New System.Drawing.Size(48, 16)
         Me.txtR1.TabIndex = 413
         Me.txtR1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -336,7 +336,7 @@ Partial Public Class QFP
         Me.txtV2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtV2.Location = New System.Drawing.Point(128, 144)
         Me.txtV2.Name = "txtV2"
-        Me.txtV2.Size = New System.Drawing.Size(48, 14)
+        Me.txtV2.Size = New System.Drawing.Size(48, 16)
         Me.txtV2.TabIndex = 412
         Me.txtV2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -346,7 +346,7 @@ Partial Public Class QFP
         Me.txtV1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtV1.Location = New System.Drawing.Point(128, 128)
         Me.txtV1.Name = "txtV1"
-        Me.txtV1.Size = New System.Drawing.Size(48, 14)
+        Me.txtV1.Size = New System.Drawing.Size(48, 16)
         Me.txtV1.TabIndex = 411
         Me.txtV1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -356,7 +356,7 @@ Partial Public Class QFP
         Me.txtC1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtC1.Location = New System.Drawing.Point(128, 64)
         Me.txtC1.Name = "txtC1"
-        Me.txtC1.Size = New System.Drawing.Size(48, 14)
+        Me.txtC1.Size = New System.Drawing.Size(48, 16)
         Me.txtC1.TabIndex = 409
         Me.txtC1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -366,7 +366,7 @@ Partial Public Class QFP
         Me.txtY1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtY1.Location = New System.Drawing.Point(128, 48)
         Me.txtY1.Name = "txtY1"
-        Me.txtY1.Size = New System.Drawing.Size(48, 14)
+        Me.txtY1.Size = New System.Drawing.Size(48, 16)
         Me.txtY1.TabIndex = 408
         Me.txtY1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -376,7 +376,7 @@ Partial Public Class QFP
         Me.txtX1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtX1.Location = New System.Drawing.Point(128, 32)
         Me.txtX1.Name = "txtX1"
-        Me.txtX1.Size = New System.Drawing.Size(48, 14)
+        Me.txtX1.Size = New System.Drawing.Size(48, 16)
         Me.txtX1.TabIndex = 407
         Me.txtX1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -386,7 +386,7 @@ Partial Public Class QFP
         Me.txtZ1max.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtZ1max.Location = New System.Drawing.Point(128, 32)
         Me.txtZ1max.Name = "txtZ1max"
-        Me.txtZ1max.Size = New System.Drawing.Size(48, 14)
+        Me.txtZ1max.Size = New System.Drawing.Size(48, 16)
         Me.txtZ1max.TabIndex = 405
         Me.txtZ1max.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -396,7 +396,7 @@ Partial Public Class QFP
         Me.txtG1min.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtG1min.Location = New System.Drawing.Point(128, 16)
         Me.txtG1min.Name = "txtG1min"
-        Me.txtG1min.Size = New System.Drawing.Size(48, 14)
+        Me.txtG1min.Size = New System.Drawing.Size(48, 16)
         Me.txtG1min.TabIndex = 403
         Me.txtG1min.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -613,7 +613,7 @@ Partial Public Class QFP
         Me.txtS2max.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtS2max.Location = New System.Drawing.Point(96, 48)
         Me.txtS2max.Name = "txtS2max"
-        Me.txtS2max.Size = New System.Drawing.Size(48, 14)
+        Me.txtS2max.Size = New System.Drawing.Size(48, 16)
         Me.txtS2max.TabIndex = 14
         Me.txtS2max.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -623,7 +623,7 @@ Partial Public Class QFP
         Me.txtS2min.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtS2min.Location = New System.Drawing.Point(40, 48)
         Me.txtS2min.Name = "txtS2min"
-        Me.txtS2min.Size = New System.Drawing.Size(48, 14)
+        Me.txtS2min.Size = New System.Drawing.Size(48, 16)
         Me.txtS2min.TabIndex = 13
         Me.txtS2min.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -814,7 +814,7 @@ Partial Public Class QFP
         Me.txtS1min.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtS1min.Location = New System.Drawing.Point(40, 32)
         Me.txtS1min.Name = "txtS1min"
-        Me.txtS1min.Size = New System.Drawing.Size(48, 14)
+        Me.txtS1min.Size = New System.Drawing.Size(48, 16)
         Me.txtS1min.TabIndex = 11
         Me.txtS1min.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -833,7 +833,7 @@ Partial Public Class QFP
         Me.txtS1max.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtS1max.Location = New System.Drawing.Point(96, 32)
         Me.txtS1max.Name = "txtS1max"
-        Me.txtS1max.Size = New System.Drawing.Size(48, 14)
+        Me.txtS1max.Size = New System.Drawing.Size(48, 16)
         Me.txtS1max.TabIndex = 12
         Me.txtS1max.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1047,7 +1047,7 @@ Partial Public Class QFP
         Me.txtPinsTotal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtPinsTotal.Location = New System.Drawing.Point(168, 48)
         Me.txtPinsTotal.Name = "txtPinsTotal"
-        Me.txtPinsTotal.Size = New System.Drawing.Size(48, 14)
+        Me.txtPinsTotal.Size = New System.Drawing.Size(48, 16)
         Me.txtPinsTotal.TabIndex = 625
         Me.txtPinsTotal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1619,7 +1619,7 @@ Partial Public Class QFP
         Me.txtSideMax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSideMax.Location = New System.Drawing.Point(128, 144)
         Me.txtSideMax.Name = "txtSideMax"
-        Me.txtSideMax.Size = New System.Drawing.Size(48, 14)
+        Me.txtSideMax.Size = New System.Drawing.Size(48, 16)
         Me.txtSideMax.TabIndex = 311
         Me.txtSideMax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1629,7 +1629,7 @@ Partial Public Class QFP
         Me.txtSideMin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSideMin.Location = New System.Drawing.Point(128, 128)
         Me.txtSideMin.Name = "txtSideMin"
-        Me.txtSideMin.Size = New System.Drawing.Size(48, 14)
+        Me.txtSideMin.Size = New System.Drawing.Size(48, 16)
         Me.txtSideMin.TabIndex = 310
         Me.txtSideMin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1639,7 +1639,7 @@ Partial Public Class QFP
         Me.txtInsideMax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtInsideMax.Location = New System.Drawing.Point(128, 96)
         Me.txtInsideMax.Name = "txtInsideMax"
-        Me.txtInsideMax.Size = New System.Drawing.Size(48, 14)
+        Me.txtInsideMax.Size = New System.Drawing.Size(48, 16)
         Me.txtInsideMax.TabIndex = 308
         Me.txtInsideMax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1649,7 +1649,7 @@ Partial Public Class QFP
         Me.txtInsideMin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtInsideMin.Location = New System.Drawing.Point(128, 80)
         Me.txtInsideMin.Name = "txtInsideMin"
-        Me.txtInsideMin.Size = New System.Drawing.Size(48, 14)
+        Me.txtInsideMin.Size = New System.Drawing.Size(48, 16)
         Me.txtInsideMin.TabIndex = 307
         Me.txtInsideMin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1659,7 +1659,7 @@ Partial Public Class QFP
         Me.txtOutsideMin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtOutsideMin.Location = New System.Drawing.Point(128, 32)
         Me.txtOutsideMin.Name = "txtOutsideMin"
-        Me.txtOutsideMin.Size = New System.Drawing.Size(48, 14)
+        Me.txtOutsideMin.Size = New System.Drawing.Size(48, 16)
         Me.txtOutsideMin.TabIndex = 304
         Me.txtOutsideMin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1669,7 +1669,7 @@ Partial Public Class QFP
         Me.txtOutsideMax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtOutsideMax.Location = New System.Drawing.Point(128, 48)
         Me.txtOutsideMax.Name = "txtOutsideMax"
-        Me.txtOutsideMax.Size = New System.Drawing.Size(48, 14)
+        Me.txtOutsideMax.Size = New System.Drawing.Size(48, 16)
         Me.txtOutsideMax.TabIndex = 305
         Me.txtOutsideMax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2160,7 +2160,7 @@ Partial Public Class QFP
         Me.txtOutSideGoal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtOutSideGoal.Location = New System.Drawing.Point(128, 16)
         Me.txtOutSideGoal.Name = "txtOutSideGoal"
-        Me.txtOutSideGoal.Size = New System.Drawing.Size(48, 14)
+        Me.txtOutSideGoal.Size = New System.Drawing.Size(48, 16)
         Me.txtOutSideGoal.TabIndex = 497
         Me.txtOutSideGoal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2170,7 +2170,7 @@ Partial Public Class QFP
         Me.txtInsideGoal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtInsideGoal.Location = New System.Drawing.Point(128, 64)
         Me.txtInsideGoal.Name = "txtInsideGoal"
-        Me.txtInsideGoal.Size = New System.Drawing.Size(48, 14)
+        Me.txtInsideGoal.Size = New System.Drawing.Size(48, 16)
         Me.txtInsideGoal.TabIndex = 496
         Me.txtInsideGoal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2180,7 +2180,7 @@ Partial Public Class QFP
         Me.txtSideGoal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSideGoal.Location = New System.Drawing.Point(128, 112)
         Me.txtSideGoal.Name = "txtSideGoal"
-        Me.txtSideGoal.Size = New System.Drawing.Size(48, 14)
+        Me.txtSideGoal.Size = New System.Drawing.Size(48, 16)
         Me.txtSideGoal.TabIndex = 495
         Me.txtSideGoal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2320,7 +2320,7 @@ Partial Public Class QFP
         Me.txtY2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtY2.Location = New System.Drawing.Point(128, 112)
         Me.txtY2.Name = "txtY2"
-        Me.txtY2.Size = New System.Drawing.Size(48, 14)
+        Me.txtY2.Size = New System.Drawing.Size(48, 16)
         Me.txtY2.TabIndex = 501
         Me.txtY2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2330,7 +2330,7 @@ Partial Public Class QFP
         Me.txtX2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtX2.Location = New System.Drawing.Point(128, 96)
         Me.txtX2.Name = "txtX2"
-        Me.txtX2.Size = New System.Drawing.Size(48, 14)
+        Me.txtX2.Size = New System.Drawing.Size(48, 16)
         Me.txtX2.TabIndex = 500
         Me.txtX2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2426,7 +2426,7 @@ Partial Public Class QFP
         Me.txtGmin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtGmin.Location = New System.Drawing.Point(128, 80)
         Me.txtGmin.Name = "txtGmin"
-        Me.txtGmin.Size = New System.Drawing.Size(48, 14)
+        Me.txtGmin.Size = New System.Drawing.Size(48, 16)
         Me.txtGmin.TabIndex = 502
         Me.txtGmin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '

@@ -223,7 +223,7 @@ Partial Class SO
         Me.txtY2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtY2.Location = New System.Drawing.Point(128, 96)
         Me.txtY2.Name = "txtY2"
-        Me.txtY2.Size = New System.Drawing.Size(48, 14)
+        Me.txtY2.Size = New System.Drawing.Size(48, 16)
         Me.txtY2.TabIndex = 464
         Me.txtY2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -233,7 +233,7 @@ Partial Class SO
         Me.txtX2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtX2.Location = New System.Drawing.Point(128, 80)
         Me.txtX2.Name = "txtX2"
-        Me.txtX2.Size = New System.Drawing.Size(48, 14)
+        Me.txtX2.Size = New System.Drawing.Size(48, 16)
         Me.txtX2.TabIndex = 463
         Me.txtX2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -243,7 +243,7 @@ Partial Class SO
         Me.txtGXmin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtGXmin.Location = New System.Drawing.Point(128, 64)
         Me.txtGXmin.Name = "txtGXmin"
-        Me.txtGXmin.Size = New System.Drawing.Size(48, 14)
+        Me.txtGXmin.Size = New System.Drawing.Size(48, 16)
         Me.txtGXmin.TabIndex = 401
         Me.txtGXmin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -253,7 +253,7 @@ Partial Class SO
         Me.txtE.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtE.Location = New System.Drawing.Point(128, 16)
         Me.txtE.Name = "txtE"
-        Me.txtE.Size = New System.Drawing.Size(48, 14)
+        Me.txtE.Size = New System.Drawing.Size(48, 16)
         Me.txtE.TabIndex = 411
         Me.txtE.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -263,7 +263,7 @@ Partial Class SO
         Me.txtR2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtR2.Location = New System.Drawing.Point(128, 160)
         Me.txtR2.Name = "txtR2"
-        Me.txtR2.Size = New System.Drawing.Size(48, 14)
+        Me.txtR2.Size = New System.Drawing.Size(48, 16)
         Me.txtR2.TabIndex = 410
         Me.txtR2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -273,7 +273,7 @@ Partial Class SO
         Me.txtR1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtR1.Location = New System.Drawing.Point(128, 144)
         Me.txtR1.Name = "txtR1"
-        Me.txtR1.Size = New System.Drawing.Size(48, 14)
+        Me.txtR1.Size = New System.Drawing.Size(48, 16)
         Me.txtR1.TabIndex = 409
         Me.txtR1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -283,7 +283,7 @@ Partial Class SO
         Me.txtV2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtV2.Location = New System.Drawing.Point(128, 128)
         Me.txtV2.Name = "txtV2"
-        Me.txtV2.Size = New System.Drawing.Size(48, 14)
+        Me.txtV2.Size = New System.Drawing.Size(48, 16)
         Me.txtV2.TabIndex = 408
         Me.txtV2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -293,7 +293,7 @@ Partial Class SO
         Me.txtV1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtV1.Location = New System.Drawing.Point(128, 112)
         Me.txtV1.Name = "txtV1"
-        Me.txtV1.Size = New System.Drawing.Size(48, 14)
+        Me.txtV1.Size = New System.Drawing.Size(48, 16)
         Me.txtV1.TabIndex = 407
         Me.txtV1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -303,7 +303,7 @@ Partial Class SO
         Me.txtC1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtC1.Location = New System.Drawing.Point(128, 64)
         Me.txtC1.Name = "txtC1"
-        Me.txtC1.Size = New System.Drawing.Size(48, 14)
+        Me.txtC1.Size = New System.Drawing.Size(48, 16)
         Me.txtC1.TabIndex = 406
         Me.txtC1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -313,7 +313,7 @@ Partial Class SO
         Me.txtY1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtY1.Location = New System.Drawing.Point(128, 48)
         Me.txtY1.Name = "txtY1"
-        Me.txtY1.Size = New System.Drawing.Size(48, 14)
+        Me.txtY1.Size = New System.Drawing.Size(48, 16)
         Me.txtY1.TabIndex = 405
         Me.txtY1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -323,7 +323,7 @@ Partial Class SO
         Me.txtX1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtX1.Location = New System.Drawing.Point(128, 32)
         Me.txtX1.Name = "txtX1"
-        Me.txtX1.Size = New System.Drawing.Size(48, 14)
+        Me.txtX1.Size = New System.Drawing.Size(48, 16)
         Me.txtX1.TabIndex = 404
         Me.txtX1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -333,7 +333,7 @@ Partial Class SO
         Me.txtZ1max.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtZ1max.Location = New System.Drawing.Point(128, 32)
         Me.txtZ1max.Name = "txtZ1max"
-        Me.txtZ1max.Size = New System.Drawing.Size(48, 14)
+        Me.txtZ1max.Size = New System.Drawing.Size(48, 16)
         Me.txtZ1max.TabIndex = 403
         Me.txtZ1max.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -343,7 +343,7 @@ Partial Class SO
         Me.txtG1min.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtG1min.Location = New System.Drawing.Point(128, 16)
         Me.txtG1min.Name = "txtG1min"
-        Me.txtG1min.Size = New System.Drawing.Size(48, 14)
+        Me.txtG1min.Size = New System.Drawing.Size(48, 16)
         Me.txtG1min.TabIndex = 402
         Me.txtG1min.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -481,7 +481,7 @@ Partial Class SO
         Me.txtSmin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSmin.Location = New System.Drawing.Point(48, 88)
         Me.txtSmin.Name = "txtSmin"
-        Me.txtSmin.Size = New System.Drawing.Size(48, 14)
+        Me.txtSmin.Size = New System.Drawing.Size(48, 16)
         Me.txtSmin.TabIndex = 5
         Me.txtSmin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -669,7 +669,7 @@ Partial Class SO
         Me.txtSmax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSmax.Location = New System.Drawing.Point(104, 88)
         Me.txtSmax.Name = "txtSmax"
-        Me.txtSmax.Size = New System.Drawing.Size(48, 14)
+        Me.txtSmax.Size = New System.Drawing.Size(48, 16)
         Me.txtSmax.TabIndex = 6
         Me.txtSmax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1359,7 +1359,7 @@ Partial Class SO
         Me.txtSideMax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSideMax.Location = New System.Drawing.Point(128, 144)
         Me.txtSideMax.Name = "txtSideMax"
-        Me.txtSideMax.Size = New System.Drawing.Size(48, 14)
+        Me.txtSideMax.Size = New System.Drawing.Size(48, 16)
         Me.txtSideMax.TabIndex = 311
         Me.txtSideMax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1369,7 +1369,7 @@ Partial Class SO
         Me.txtSideMin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSideMin.Location = New System.Drawing.Point(128, 128)
         Me.txtSideMin.Name = "txtSideMin"
-        Me.txtSideMin.Size = New System.Drawing.Size(48, 14)
+        Me.txtSideMin.Size = New System.Drawing.Size(48, 16)
         Me.txtSideMin.TabIndex = 310
         Me.txtSideMin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1380,7 +1380,7 @@ Partial Class SO
         Me.txtInsideMax.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtInsideMax.Location = New System.Drawing.Point(128, 96)
         Me.txtInsideMax.Name = "txtInsideMax"
-        Me.txtInsideMax.Size = New System.Drawing.Size(48, 14)
+        Me.txtInsideMax.Size = New System.Drawing.Size(48, 16)
         Me.txtInsideMax.TabIndex = 308
         Me.txtInsideMax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1390,7 +1390,7 @@ Partial Class SO
         Me.txtInsideMin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtInsideMin.Location = New System.Drawing.Point(128, 80)
         Me.txtInsideMin.Name = "txtInsideMin"
-        Me.txtInsideMin.Size = New System.Drawing.Size(48, 14)
+        Me.txtInsideMin.Size = New System.Drawing.Size(48, 16)
         Me.txtInsideMin.TabIndex = 307
         Me.txtInsideMin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1400,7 +1400,7 @@ Partial Class SO
         Me.txtOutsideMin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtOutsideMin.Location = New System.Drawing.Point(128, 32)
         Me.txtOutsideMin.Name = "txtOutsideMin"
-        Me.txtOutsideMin.Size = New System.Drawing.Size(48, 14)
+        Me.txtOutsideMin.Size = New System.Drawing.Size(48, 16)
         Me.txtOutsideMin.TabIndex = 304
         Me.txtOutsideMin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1410,7 +1410,7 @@ Partial Class SO
         Me.txtOutsideMax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtOutsideMax.Location = New System.Drawing.Point(128, 48)
         Me.txtOutsideMax.Name = "txtOutsideMax"
-        Me.txtOutsideMax.Size = New System.Drawing.Size(48, 14)
+        Me.txtOutsideMax.Size = New System.Drawing.Size(48, 16)
         Me.txtOutsideMax.TabIndex = 305
         Me.txtOutsideMax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1887,7 +1887,7 @@ Partial Class SO
         Me.txtOutSideGoal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtOutSideGoal.Location = New System.Drawing.Point(128, 16)
         Me.txtOutSideGoal.Name = "txtOutSideGoal"
-        Me.txtOutSideGoal.Size = New System.Drawing.Size(48, 14)
+        Me.txtOutSideGoal.Size = New System.Drawing.Size(48, 16)
         Me.txtOutSideGoal.TabIndex = 497
         Me.txtOutSideGoal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1897,7 +1897,7 @@ Partial Class SO
         Me.txtInsideGoal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtInsideGoal.Location = New System.Drawing.Point(128, 64)
         Me.txtInsideGoal.Name = "txtInsideGoal"
-        Me.txtInsideGoal.Size = New System.Drawing.Size(48, 14)
+        Me.txtInsideGoal.Size = New System.Drawing.Size(48, 16)
         Me.txtInsideGoal.TabIndex = 496
         Me.txtInsideGoal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1907,7 +1907,7 @@ Partial Class SO
         Me.txtSideGoal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSideGoal.Location = New System.Drawing.Point(128, 112)
         Me.txtSideGoal.Name = "txtSideGoal"
-        Me.txtSideGoal.Size = New System.Drawing.Size(48, 14)
+        Me.txtSideGoal.Size = New System.Drawing.Size(48, 16)
         Me.txtSideGoal.TabIndex = 495
         Me.txtSideGoal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2089,7 +2089,7 @@ Partial Class SO
         Me.txtGmin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtGmin.Location = New System.Drawing.Point(128, 48)
         Me.txtGmin.Name = "txtGmin"
-        Me.txtGmin.Size = New System.Drawing.Size(48, 14)
+        Me.txtGmin.Size = New System.Drawing.Size(48, 16)
         Me.txtGmin.TabIndex = 501
         Me.txtGmin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '

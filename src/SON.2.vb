@@ -244,7 +244,7 @@ Partial Public Class SON
         Me.txtGmin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtGmin.Location = New System.Drawing.Point(128, 48)
         Me.txtGmin.Name = "txtGmin"
-        Me.txtGmin.Size = New System.Drawing.Size(48, 14)
+        Me.txtGmin.Size = New System.Drawing.Size(48, 16)
         Me.txtGmin.TabIndex = 401
         Me.txtGmin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -254,7 +254,7 @@ Partial Public Class SON
         Me.txtY2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtY2.Location = New System.Drawing.Point(128, 96)
         Me.txtY2.Name = "txtY2"
-        Me.txtY2.Size = New System.Drawing.Size(48, 14)
+        Me.txtY2.Size = New System.Drawing.Size(48, 16)
         Me.txtY2.TabIndex = 411
         Me.txtY2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -264,7 +264,7 @@ Partial Public Class SON
         Me.txtX2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtX2.Location = New System.Drawing.Point(128, 80)
         Me.txtX2.Name = "txtX2"
-        Me.txtX2.Size = New System.Drawing.Size(48, 14)
+        Me.txtX2.Size = New System.Drawing.Size(48, 16)
         Me.txtX2.TabIndex = 408
         Me.txtX2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -274,7 +274,7 @@ Partial Public Class SON
         Me.txtGXmin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtGXmin.Location = New System.Drawing.Point(128, 64)
         Me.txtGXmin.Name = "txtGXmin"
-        Me.txtGXmin.Size = New System.Drawing.Size(48, 14)
+        Me.txtGXmin.Size = New System.Drawing.Size(48, 16)
         Me.txtGXmin.TabIndex = 402
         Me.txtGXmin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -284,7 +284,7 @@ Partial Public Class SON
         Me.txtE.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtE.Location = New System.Drawing.Point(128, 16)
         Me.txtE.Name = "txtE"
-        Me.txtE.Size = New System.Drawing.Size(48, 14)
+        Me.txtE.Size = New System.Drawing.Size(48, 16)
         Me.txtE.TabIndex = 418
         Me.txtE.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -294,7 +294,7 @@ Partial Public Class SON
         Me.txtR2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtR2.Location = New System.Drawing.Point(128, 160)
         Me.txtR2.Name = "txtR2"
-        Me.txtR2.Size = New System.Drawing.Size(48, 14)
+        Me.txtR2.Size = New System.Drawing.Size(48, 16)
         Me.txtR2.TabIndex = 417
         Me.txtR2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -304,7 +304,7 @@ Partial Public Class SON
         Me.txtR1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtR1.Location = New System.Drawing.Point(128, 144)
         Me.txtR1.Name = "txtR1"
-        Me.txtR1.Size = New System.Drawing.Size(48, 14)
+        Me.txtR1.Size = New System.Drawing.Size(48, 16)
         Me.txtR1.TabIndex = 416
         Me.txtR1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -314,7 +314,7 @@ Partial Public Class SON
         Me.txtV2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtV2.Location = New System.Drawing.Point(128, 128)
         Me.txtV2.Name = "txtV2"
-        Me.txtV2.Size = New System.Drawing.Size(48, 14)
+        Me.txtV2.Size = New System.Drawing.Size(48, 16)
         Me.txtV2.TabIndex = 415
         Me.txtV2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -324,7 +324,7 @@ Partial Public Class SON
         Me.txtV1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtV1.Location = New System.Drawing.Point(128, 112)
         Me.txtV1.Name = "txtV1"
-        Me.txtV1.Size = New System.Drawing.Size(48, 14)
+        Me.txtV1.Size = New System.Drawing.Size(48, 16)
         Me.txtV1.TabIndex = 414
         Me.txtV1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -334,7 +334,7 @@ Partial Public Class SON
         Me.txtC1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtC1.Location = New System.Drawing.Point(128, 64)
         Me.txtC1.Name = "txtC1"
-        Me.txtC1.Size = New System.Drawing.Size(48, 14)
+        Me.txtC1.Size = New System.Drawing.Size(48, 16)
         Me.txtC1.TabIndex = 412
         Me.txtC1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -344,7 +344,7 @@ Partial Public Class SON
         Me.txtY1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtY1.Location = New System.Drawing.Point(128, 48)
         Me.txtY1.Name = "txtY1"
-        Me.txtY1.Size = New System.Drawing.Size(48, 14)
+        Me.txtY1.Size = New System.Drawing.Size(48, 16)
         Me.txtY1.TabIndex = 410
         Me.txtY1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -354,7 +354,7 @@ Partial Public Class SON
         Me.txtX1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtX1.Location = New System.Drawing.Point(128, 32)
         Me.txtX1.Name = "txtX1"
-        Me.txtX1.Size = New System.Drawing.Size(48, 14)
+        Me.txtX1.Size = New System.Drawing.Size(48, 16)
         Me.txtX1.TabIndex = 408
         Me.txtX1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -364,7 +364,7 @@ Partial Public Class SON
         Me.txtZ1max.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtZ1max.Location = New System.Drawing.Point(128, 32)
         Me.txtZ1max.Name = "txtZ1max"
-        Me.txtZ1max.Size = New System.Drawing.Size(48, 14)
+        Me.txtZ1max.Size = New System.Drawing.Size(48, 16)
         Me.txtZ1max.TabIndex = 406
         Me.txtZ1max.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -374,7 +374,7 @@ Partial Public Class SON
         Me.txtG1min.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtG1min.Location = New System.Drawing.Point(128, 16)
         Me.txtG1min.Name = "txtG1min"
-        Me.txtG1min.Size = New System.Drawing.Size(48, 14)
+        Me.txtG1min.Size = New System.Drawing.Size(48, 16)
         Me.txtG1min.TabIndex = 404
         Me.txtG1min.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -512,7 +512,7 @@ Partial Public Class SON
         Me.txtSmax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSmax.Location = New System.Drawing.Point(88, 32)
         Me.txtSmax.Name = "txtSmax"
-        Me.txtSmax.Size = New System.Drawing.Size(48, 14)
+        Me.txtSmax.Size = New System.Drawing.Size(48, 16)
         Me.txtSmax.TabIndex = 8
         Me.txtSmax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -693,7 +693,7 @@ Partial Public Class SON
         Me.txtSmin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSmin.Location = New System.Drawing.Point(32, 32)
         Me.txtSmin.Name = "txtSmin"
-        Me.txtSmin.Size = New System.Drawing.Size(48, 14)
+        Me.txtSmin.Size = New System.Drawing.Size(48, 16)
         Me.txtSmin.TabIndex = 7
         Me.txtSmin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1606,7 +1606,7 @@ Partial Public Class SON
         Me.txtSideMin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSideMin.Location = New System.Drawing.Point(128, 128)
         Me.txtSideMin.Name = "txtSideMin"
-        Me.txtSideMin.Size = New System.Drawing.Size(48, 14)
+        Me.txtSideMin.Size = New System.Drawing.Size(48, 16)
         Me.txtSideMin.TabIndex = 309
         Me.txtSideMin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1616,7 +1616,7 @@ Partial Public Class SON
         Me.txtSideMax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSideMax.Location = New System.Drawing.Point(128, 144)
         Me.txtSideMax.Name = "txtSideMax"
-        Me.txtSideMax.Size = New System.Drawing.Size(48, 14)
+        Me.txtSideMax.Size = New System.Drawing.Size(48, 16)
         Me.txtSideMax.TabIndex = 310
         Me.txtSideMax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1626,7 +1626,7 @@ Partial Public Class SON
         Me.txtHeelMax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtHeelMax.Location = New System.Drawing.Point(128, 96)
         Me.txtHeelMax.Name = "txtHeelMax"
-        Me.txtHeelMax.Size = New System.Drawing.Size(48, 14)
+        Me.txtHeelMax.Size = New System.Drawing.Size(48, 16)
         Me.txtHeelMax.TabIndex = 307
         Me.txtHeelMax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1636,7 +1636,7 @@ Partial Public Class SON
         Me.txtHeelMin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtHeelMin.Location = New System.Drawing.Point(128, 80)
         Me.txtHeelMin.Name = "txtHeelMin"
-        Me.txtHeelMin.Size = New System.Drawing.Size(48, 14)
+        Me.txtHeelMin.Size = New System.Drawing.Size(48, 16)
         Me.txtHeelMin.TabIndex = 306
         Me.txtHeelMin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1646,7 +1646,7 @@ Partial Public Class SON
         Me.txtToeMin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtToeMin.Location = New System.Drawing.Point(128, 32)
         Me.txtToeMin.Name = "txtToeMin"
-        Me.txtToeMin.Size = New System.Drawing.Size(48, 14)
+        Me.txtToeMin.Size = New System.Drawing.Size(48, 16)
         Me.txtToeMin.TabIndex = 303
         Me.txtToeMin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1656,7 +1656,7 @@ Partial Public Class SON
         Me.txtToeMax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtToeMax.Location = New System.Drawing.Point(128, 48)
         Me.txtToeMax.Name = "txtToeMax"
-        Me.txtToeMax.Size = New System.Drawing.Size(48, 14)
+        Me.txtToeMax.Size = New System.Drawing.Size(48, 16)
         Me.txtToeMax.TabIndex = 304
         Me.txtToeMax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2047,7 +2047,7 @@ Partial Public Class SON
         Me.txtOutSideGoal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtOutSideGoal.Location = New System.Drawing.Point(128, 16)
         Me.txtOutSideGoal.Name = "txtOutSideGoal"
-        Me.txtOutSideGoal.Size = New System.Drawing.Size(48, 14)
+        Me.txtOutSideGoal.Size = New System.Drawing.Size(48, 16)
         Me.txtOutSideGoal.TabIndex = 497
         Me.txtOutSideGoal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2057,7 +2057,7 @@ Partial Public Class SON
         Me.txtInsideGoal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtInsideGoal.Location = New System.Drawing.Point(128, 64)
         Me.txtInsideGoal.Name = "txtInsideGoal"
-        Me.txtInsideGoal.Size = New System.Drawing.Size(48, 14)
+        Me.txtInsideGoal.Size = New System.Drawing.Size(48, 16)
         Me.txtInsideGoal.TabIndex = 496
         Me.txtInsideGoal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -2067,7 +2067,7 @@ Partial Public Class SON
         Me.txtSideGoal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSideGoal.Location = New System.Drawing.Point(128, 112)
         Me.txtSideGoal.Name = "txtSideGoal"
-        Me.txtSideGoal.Size = New System.Drawing.Size(48, 14)
+        Me.txtSideGoal.Size = New System.Drawing.Size(48, 16)
         Me.txtSideGoal.TabIndex = 495
         Me.txtSideGoal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '

@@ -218,7 +218,7 @@ Partial Class SOT223
         Me.txtX2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtX2.Location = New System.Drawing.Point(128, 80)
         Me.txtX2.Name = "txtX2"
-        Me.txtX2.Size = New System.Drawing.Size(48, 14)
+        Me.txtX2.Size = New System.Drawing.Size(48, 16)
         Me.txtX2.TabIndex = 463
         Me.txtX2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -228,7 +228,7 @@ Partial Class SOT223
         Me.txtGXmin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtGXmin.Location = New System.Drawing.Point(128, 48)
         Me.txtGXmin.Name = "txtGXmin"
-        Me.txtGXmin.Size = New System.Drawing.Size(48, 14)
+        Me.txtGXmin.Size = New System.Drawing.Size(48, 16)
         Me.txtGXmin.TabIndex = 401
         Me.txtGXmin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -238,7 +238,7 @@ Partial Class SOT223
         Me.txtE.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtE.Location = New System.Drawing.Point(128, 16)
         Me.txtE.Name = "txtE"
-        Me.txtE.Size = New System.Drawing.Size(48, 14)
+        Me.txtE.Size = New System.Drawing.Size(48, 16)
         Me.txtE.TabIndex = 411
         Me.txtE.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -248,7 +248,7 @@ Partial Class SOT223
         Me.txtR2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtR2.Location = New System.Drawing.Point(128, 144)
         Me.txtR2.Name = "txtR2"
-        Me.txtR2.Size = New System.Drawing.Size(48, 14)
+        Me.txtR2.Size = New System.Drawing.Size(48, 16)
         Me.txtR2.TabIndex = 410
         Me.txtR2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -258,7 +258,7 @@ Partial Class SOT223
         Me.txtR1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtR1.Location = New System.Drawing.Point(128, 128)
         Me.txtR1.Name = "txtR1"
-        Me.txtR1.Size = New System.Drawing.Size(48, 14)
+        Me.txtR1.Size = New System.Drawing.Size(48, 16)
         Me.txtR1.TabIndex = 409
         Me.txtR1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -268,7 +268,7 @@ Partial Class SOT223
         Me.txtV2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtV2.Location = New System.Drawing.Point(128, 112)
         Me.txtV2.Name = "txtV2"
-        Me.txtV2.Size = New System.Drawing.Size(48, 14)
+        Me.txtV2.Size = New System.Drawing.Size(48, 16)
         Me.txtV2.TabIndex = 408
         Me.txtV2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -278,7 +278,7 @@ Partial Class SOT223
         Me.txtV1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtV1.Location = New System.Drawing.Point(128, 96)
         Me.txtV1.Name = "txtV1"
-        Me.txtV1.Size = New System.Drawing.Size(48, 14)
+        Me.txtV1.Size = New System.Drawing.Size(48, 16)
         Me.txtV1.TabIndex = 407
         Me.txtV1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -288,7 +288,7 @@ Partial Class SOT223
         Me.txtC1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtC1.Location = New System.Drawing.Point(128, 64)
         Me.txtC1.Name = "txtC1"
-        Me.txtC1.Size = New System.Drawing.Size(48, 14)
+        Me.txtC1.Size = New System.Drawing.Size(48, 16)
         Me.txtC1.TabIndex = 406
         Me.txtC1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -298,7 +298,7 @@ Partial Class SOT223
         Me.txtY1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtY1.Location = New System.Drawing.Point(128, 48)
         Me.txtY1.Name = "txtY1"
-        Me.txtY1.Size = New System.Drawing.Size(48, 14)
+        Me.txtY1.Size = New System.Drawing.Size(48, 16)
         Me.txtY1.TabIndex = 405
         Me.txtY1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -308,7 +308,7 @@ Partial Class SOT223
         Me.txtX1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtX1.Location = New System.Drawing.Point(128, 32)
         Me.txtX1.Name = "txtX1"
-        Me.txtX1.Size = New System.Drawing.Size(48, 14)
+        Me.txtX1.Size = New System.Drawing.Size(48, 16)
         Me.txtX1.TabIndex = 404
         Me.txtX1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -318,7 +318,7 @@ Partial Class SOT223
         Me.txtZ1max.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtZ1max.Location = New System.Drawing.Point(128, 32)
         Me.txtZ1max.Name = "txtZ1max"
-        Me.txtZ1max.Size = New System.Drawing.Size(48, 14)
+        Me.txtZ1max.Size = New System.Drawing.Size(48, 16)
         Me.txtZ1max.TabIndex = 403
         Me.txtZ1max.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -328,7 +328,7 @@ Partial Class SOT223
         Me.txtG1min.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtG1min.Location = New System.Drawing.Point(128, 16)
         Me.txtG1min.Name = "txtG1min"
-        Me.txtG1min.Size = New System.Drawing.Size(48, 14)
+        Me.txtG1min.Size = New System.Drawing.Size(48, 16)
         Me.txtG1min.TabIndex = 402
         Me.txtG1min.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -597,7 +597,7 @@ Partial Class SOT223
         Me.txtSmax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSmax.Location = New System.Drawing.Point(104, 80)
         Me.txtSmax.Name = "txtSmax"
-        Me.txtSmax.Size = New System.Drawing.Size(48, 14)
+        Me.txtSmax.Size = New System.Drawing.Size(48, 16)
         Me.txtSmax.TabIndex = 6
         Me.txtSmax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -607,7 +607,7 @@ Partial Class SOT223
         Me.txtSmin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSmin.Location = New System.Drawing.Point(48, 80)
         Me.txtSmin.Name = "txtSmin"
-        Me.txtSmin.Size = New System.Drawing.Size(48, 14)
+        Me.txtSmin.Size = New System.Drawing.Size(48, 16)
         Me.txtSmin.TabIndex = 5
         Me.txtSmin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1301,7 +1301,7 @@ Partial Class SOT223
         Me.txtSideMax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSideMax.Location = New System.Drawing.Point(128, 144)
         Me.txtSideMax.Name = "txtSideMax"
-        Me.txtSideMax.Size = New System.Drawing.Size(48, 14)
+        Me.txtSideMax.Size = New System.Drawing.Size(48, 16)
         Me.txtSideMax.TabIndex = 311
         Me.txtSideMax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1311,7 +1311,7 @@ Partial Class SOT223
         Me.txtSideMin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSideMin.Location = New System.Drawing.Point(128, 128)
         Me.txtSideMin.Name = "txtSideMin"
-        Me.txtSideMin.Size = New System.Drawing.Size(48, 14)
+        Me.txtSideMin.Size = New System.Drawing.Size(48, 16)
         Me.txtSideMin.TabIndex = 310
         Me.txtSideMin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1321,7 +1321,7 @@ Partial Class SOT223
         Me.txtHeelMax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtHeelMax.Location = New System.Drawing.Point(128, 96)
         Me.txtHeelMax.Name = "txtHeelMax"
-        Me.txtHeelMax.Size = New System.Drawing.Size(48, 14)
+        Me.txtHeelMax.Size = New System.Drawing.Size(48, 16)
         Me.txtHeelMax.TabIndex = 308
         Me.txtHeelMax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1331,7 +1331,7 @@ Partial Class SOT223
         Me.txtHeelMin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtHeelMin.Location = New System.Drawing.Point(128, 80)
         Me.txtHeelMin.Name = "txtHeelMin"
-        Me.txtHeelMin.Size = New System.Drawing.Size(48, 14)
+        Me.txtHeelMin.Size = New System.Drawing.Size(48, 16)
         Me.txtHeelMin.TabIndex = 307
         Me.txtHeelMin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1341,7 +1341,7 @@ Partial Class SOT223
         Me.txtToeMin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtToeMin.Location = New System.Drawing.Point(128, 32)
         Me.txtToeMin.Name = "txtToeMin"
-        Me.txtToeMin.Size = New System.Drawing.Size(48, 14)
+        Me.txtToeMin.Size = New System.Drawing.Size(48, 16)
         Me.txtToeMin.TabIndex = 304
         Me.txtToeMin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1351,7 +1351,7 @@ Partial Class SOT223
         Me.txtToeMax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtToeMax.Location = New System.Drawing.Point(128, 48)
         Me.txtToeMax.Name = "txtToeMax"
-        Me.txtToeMax.Size = New System.Drawing.Size(48, 14)
+        Me.txtToeMax.Size = New System.Drawing.Size(48, 16)
         Me.txtToeMax.TabIndex = 305
         Me.txtToeMax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1828,7 +1828,7 @@ Partial Class SOT223
         Me.txtOutSideGoal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtOutSideGoal.Location = New System.Drawing.Point(128, 16)
         Me.txtOutSideGoal.Name = "txtOutSideGoal"
-        Me.txtOutSideGoal.Size = New System.Drawing.Size(48, 14)
+        Me.txtOutSideGoal.Size = New System.Drawing.Size(48, 16)
         Me.txtOutSideGoal.TabIndex = 497
         Me.txtOutSideGoal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1838,7 +1838,7 @@ Partial Class SOT223
         Me.txtInsideGoal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtInsideGoal.Location = New System.Drawing.Point(128, 64)
         Me.txtInsideGoal.Name = "txtInsideGoal"
-        Me.txtInsideGoal.Size = New System.Drawing.Size(48, 14)
+        Me.txtInsideGoal.Size = New System.Drawing.Size(48, 16)
         Me.txtInsideGoal.TabIndex = 496
         Me.txtInsideGoal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1848,7 +1848,7 @@ Partial Class SOT223
         Me.txtSideGoal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSideGoal.Location = New System.Drawing.Point(128, 112)
         Me.txtSideGoal.Name = "txtSideGoal"
-        Me.txtSideGoal.Size = New System.Drawing.Size(48, 14)
+        Me.txtSideGoal.Size = New System.Drawing.Size(48, 16)
         Me.txtSideGoal.TabIndex = 495
         Me.txtSideGoal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '

@@ -210,7 +210,7 @@ Partial Public Class SOT23
         Me.txtGXmin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtGXmin.Location = New System.Drawing.Point(128, 48)
         Me.txtGXmin.Name = "txtGXmin"
-        Me.txtGXmin.Size = New System.Drawing.Size(48, 14)
+        Me.txtGXmin.Size = New System.Drawing.Size(48, 16)
         Me.txtGXmin.TabIndex = 401
         Me.txtGXmin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -220,7 +220,7 @@ Partial Public Class SOT23
         Me.txtE.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtE.Location = New System.Drawing.Point(128, 16)
         Me.txtE.Name = "txtE"
-        Me.txtE.Size = New System.Drawing.Size(48, 14)
+        Me.txtE.Size = New System.Drawing.Size(48, 16)
         Me.txtE.TabIndex = 411
         Me.txtE.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -230,7 +230,7 @@ Partial Public Class SOT23
         Me.txtR2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtR2.Location = New System.Drawing.Point(128, 128)
         Me.txtR2.Name = "txtR2"
-        Me.txtR2.Size = New System.Drawing.Size(48, 14)
+        Me.txtR2.Size = New System.Drawing.Size(48, 16)
         Me.txtR2.TabIndex = 410
         Me.txtR2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -240,7 +240,7 @@ Partial Public Class SOT23
         Me.txtR1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtR1.Location = New System.Drawing.Point(128, 112)
         Me.txtR1.Name = "txtR1"
-        Me.txtR1.Size = New System.Drawing.Size(48, 14)
+        Me.txtR1.Size = New System.Drawing.Size(48, 16)
         Me.txtR1.TabIndex = 409
         Me.txtR1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -250,7 +250,7 @@ Partial Public Class SOT23
         Me.txtV2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtV2.Location = New System.Drawing.Point(128, 96)
         Me.txtV2.Name = "txtV2"
-        Me.txtV2.Size = New System.Drawing.Size(48, 14)
+        Me.txtV2.Size = New System.Drawing.Size(48, 16)
         Me.txtV2.TabIndex = 408
         Me.txtV2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -260,7 +260,7 @@ Partial Public Class SOT23
         Me.txtV1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtV1.Location = New System.Drawing.Point(128, 80)
         Me.txtV1.Name = "txtV1"
-        Me.txtV1.Size = New System.Drawing.Size(48, 14)
+        Me.txtV1.Size = New System.Drawing.Size(48, 16)
         Me.txtV1.TabIndex = 407
         Me.txtV1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -270,7 +270,7 @@ Partial Public Class SOT23
         Me.txtC1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtC1.Location = New System.Drawing.Point(128, 64)
         Me.txtC1.Name = "txtC1"
-        Me.txtC1.Size = New System.Drawing.Size(48, 14)
+        Me.txtC1.Size = New System.Drawing.Size(48, 16)
         Me.txtC1.TabIndex = 406
         Me.txtC1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -280,7 +280,7 @@ Partial Public Class SOT23
         Me.txtY1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtY1.Location = New System.Drawing.Point(128, 48)
         Me.txtY1.Name = "txtY1"
-        Me.txtY1.Size = New System.Drawing.Size(48, 14)
+        Me.txtY1.Size = New System.Drawing.Size(48, 16)
         Me.txtY1.TabIndex = 405
         Me.txtY1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -290,7 +290,7 @@ Partial Public Class SOT23
         Me.txtX1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtX1.Location = New System.Drawing.Point(128, 32)
         Me.txtX1.Name = "txtX1"
-        Me.txtX1.Size = New System.Drawing.Size(48, 14)
+        Me.txtX1.Size = New System.Drawing.Size(48, 16)
         Me.txtX1.TabIndex = 404
         Me.txtX1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -300,7 +300,7 @@ Partial Public Class SOT23
         Me.txtZ1max.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtZ1max.Location = New System.Drawing.Point(128, 32)
         Me.txtZ1max.Name = "txtZ1max"
-        Me.txtZ1max.Size = New System.Drawing.Size(48, 14)
+        Me.txtZ1max.Size = New System.Drawing.Size(48, 16)
         Me.txtZ1max.TabIndex = 403
         Me.txtZ1max.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -310,7 +310,7 @@ Partial Public Class SOT23
         Me.txtG1min.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtG1min.Location = New System.Drawing.Point(128, 16)
         Me.txtG1min.Name = "txtG1min"
-        Me.txtG1min.Size = New System.Drawing.Size(48, 14)
+        Me.txtG1min.Size = New System.Drawing.Size(48, 16)
         Me.txtG1min.TabIndex = 402
         Me.txtG1min.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -545,7 +545,7 @@ Partial Public Class SOT23
         Me.txtSmax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSmax.Location = New System.Drawing.Point(104, 96)
         Me.txtSmax.Name = "txtSmax"
-        Me.txtSmax.Size = New System.Drawing.Size(48, 14)
+        Me.txtSmax.Size = New System.Drawing.Size(48, 16)
         Me.txtSmax.TabIndex = 6
         Me.txtSmax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -566,7 +566,7 @@ Partial Public Class SOT23
         Me.txtSmin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSmin.Location = New System.Drawing.Point(48, 96)
         Me.txtSmin.Name = "txtSmin"
-        Me.txtSmin.Size = New System.Drawing.Size(48, 14)
+        Me.txtSmin.Size = New System.Drawing.Size(48, 16)
         Me.txtSmin.TabIndex = 5
         Me.txtSmin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '

@@ -217,7 +217,7 @@ Partial Class _TO
         Me.txtC2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtC2.Location = New System.Drawing.Point(128, 80)
         Me.txtC2.Name = "txtC2"
-        Me.txtC2.Size = New System.Drawing.Size(48, 14)
+        Me.txtC2.Size = New System.Drawing.Size(48, 16)
         Me.txtC2.TabIndex = 465
         Me.txtC2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -227,7 +227,7 @@ Partial Class _TO
         Me.txtY2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtY2.Location = New System.Drawing.Point(128, 112)
         Me.txtY2.Name = "txtY2"
-        Me.txtY2.Size = New System.Drawing.Size(48, 14)
+        Me.txtY2.Size = New System.Drawing.Size(48, 16)
         Me.txtY2.TabIndex = 464
         Me.txtY2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -237,7 +237,7 @@ Partial Class _TO
         Me.txtX2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtX2.Location = New System.Drawing.Point(128, 96)
         Me.txtX2.Name = "txtX2"
-        Me.txtX2.Size = New System.Drawing.Size(48, 14)
+        Me.txtX2.Size = New System.Drawing.Size(48, 16)
         Me.txtX2.TabIndex = 463
         Me.txtX2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -247,7 +247,7 @@ Partial Class _TO
         Me.txtGXmin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtGXmin.Location = New System.Drawing.Point(128, 48)
         Me.txtGXmin.Name = "txtGXmin"
-        Me.txtGXmin.Size = New System.Drawing.Size(48, 14)
+        Me.txtGXmin.Size = New System.Drawing.Size(48, 16)
         Me.txtGXmin.TabIndex = 401
         Me.txtGXmin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -257,7 +257,7 @@ Partial Class _TO
         Me.txtE.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtE.Location = New System.Drawing.Point(128, 16)
         Me.txtE.Name = "txtE"
-        Me.txtE.Size = New System.Drawing.Size(48, 14)
+        Me.txtE.Size = New System.Drawing.Size(48, 16)
         Me.txtE.TabIndex = 411
         Me.txtE.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -267,7 +267,7 @@ Partial Class _TO
         Me.txtR2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtR2.Location = New System.Drawing.Point(128, 176)
         Me.txtR2.Name = "txtR2"
-        Me.txtR2.Size = New System.Drawing.Size(48, 14)
+        Me.txtR2.Size = New System.Drawing.Size(48, 16)
         Me.txtR2.TabIndex = 410
         Me.txtR2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -277,7 +277,7 @@ Partial Class _TO
         Me.txtR1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtR1.Location = New System.Drawing.Point(128, 160)
         Me.txtR1.Name = "txtR1"
-        Me.txtR1.Size = New System.Drawing.Size(48, 14)
+        Me.txtR1.Size = New System.Drawing.Size(48, 16)
         Me.txtR1.TabIndex = 409
         Me.txtR1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -287,7 +287,7 @@ Partial Class _TO
         Me.txtV2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtV2.Location = New System.Drawing.Point(128, 144)
         Me.txtV2.Name = "txtV2"
-        Me.txtV2.Size = New System.Drawing.Size(48, 14)
+        Me.txtV2.Size = New System.Drawing.Size(48, 16)
         Me.txtV2.TabIndex = 408
         Me.txtV2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -297,7 +297,7 @@ Partial Class _TO
         Me.txtV1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtV1.Location = New System.Drawing.Point(128, 128)
         Me.txtV1.Name = "txtV1"
-        Me.txtV1.Size = New System.Drawing.Size(48, 14)
+        Me.txtV1.Size = New System.Drawing.Size(48, 16)
         Me.txtV1.TabIndex = 407
         Me.txtV1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -307,7 +307,7 @@ Partial Class _TO
         Me.txtC1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtC1.Location = New System.Drawing.Point(128, 64)
         Me.txtC1.Name = "txtC1"
-        Me.txtC1.Size = New System.Drawing.Size(48, 14)
+        Me.txtC1.Size = New System.Drawing.Size(48, 16)
         Me.txtC1.TabIndex = 406
         Me.txtC1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -317,7 +317,7 @@ Partial Class _TO
         Me.txtY1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtY1.Location = New System.Drawing.Point(128, 48)
         Me.txtY1.Name = "txtY1"
-        Me.txtY1.Size = New System.Drawing.Size(48, 14)
+        Me.txtY1.Size = New System.Drawing.Size(48, 16)
         Me.txtY1.TabIndex = 405
         Me.txtY1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -327,7 +327,7 @@ Partial Class _TO
         Me.txtX1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtX1.Location = New System.Drawing.Point(128, 32)
         Me.txtX1.Name = "txtX1"
-        Me.txtX1.Size = New System.Drawing.Size(48, 14)
+        Me.txtX1.Size = New System.Drawing.Size(48, 16)
         Me.txtX1.TabIndex = 404
         Me.txtX1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -337,7 +337,7 @@ Partial Class _TO
         Me.txtZ1max.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtZ1max.Location = New System.Drawing.Point(128, 32)
         Me.txtZ1max.Name = "txtZ1max"
-        Me.txtZ1max.Size = New System.Drawing.Size(48, 14)
+        Me.txtZ1max.Size = New System.Drawing.Size(48, 16)
         Me.txtZ1max.TabIndex = 403
         Me.txtZ1max.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -347,7 +347,7 @@ Partial Class _TO
         Me.txtG1min.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtG1min.Location = New System.Drawing.Point(128, 16)
         Me.txtG1min.Name = "txtG1min"
-        Me.txtG1min.Size = New System.Drawing.Size(48, 14)
+        Me.txtG1min.Size = New System.Drawing.Size(48, 16)
         Me.txtG1min.TabIndex = 402
         Me.txtG1min.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1249,7 +1249,7 @@ Partial Class _TO
         Me.txtSideMax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSideMax.Location = New System.Drawing.Point(128, 144)
         Me.txtSideMax.Name = "txtSideMax"
-        Me.txtSideMax.Size = New System.Drawing.Size(48, 14)
+        Me.txtSideMax.Size = New System.Drawing.Size(48, 16)
         Me.txtSideMax.TabIndex = 311
         Me.txtSideMax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1259,7 +1259,7 @@ Partial Class _TO
         Me.txtSideMin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSideMin.Location = New System.Drawing.Point(128, 128)
         Me.txtSideMin.Name = "txtSideMin"
-        Me.txtSideMin.Size = New System.Drawing.Size(48, 14)
+        Me.txtSideMin.Size = New System.Drawing.Size(48, 16)
         Me.txtSideMin.TabIndex = 310
         Me.txtSideMin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1269,7 +1269,7 @@ Partial Class _TO
         Me.txtHeelMax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtHeelMax.Location = New System.Drawing.Point(128, 96)
         Me.txtHeelMax.Name = "txtHeelMax"
-        Me.txtHeelMax.Size = New System.Drawing.Size(48, 14)
+        Me.txtHeelMax.Size = New System.Drawing.Size(48, 16)
         Me.txtHeelMax.TabIndex = 308
         Me.txtHeelMax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1279,7 +1279,7 @@ Partial Class _TO
         Me.txtHeelMin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtHeelMin.Location = New System.Drawing.Point(128, 80)
         Me.txtHeelMin.Name = "txtHeelMin"
-        Me.txtHeelMin.Size = New System.Drawing.Size(48, 14)
+        Me.txtHeelMin.Size = New System.Drawing.Size(48, 16)
         Me.txtHeelMin.TabIndex = 307
         Me.txtHeelMin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1289,7 +1289,7 @@ Partial Class _TO
         Me.txtToeMin.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtToeMin.Location = New System.Drawing.Point(128, 32)
         Me.txtToeMin.Name = "txtToeMin"
-        Me.txtToeMin.Size = New System.Drawing.Size(48, 14)
+        Me.txtToeMin.Size = New System.Drawing.Size(48, 16)
         Me.txtToeMin.TabIndex = 304
         Me.txtToeMin.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1299,7 +1299,7 @@ Partial Class _TO
         Me.txtToeMax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtToeMax.Location = New System.Drawing.Point(128, 48)
         Me.txtToeMax.Name = "txtToeMax"
-        Me.txtToeMax.Size = New System.Drawing.Size(48, 14)
+        Me.txtToeMax.Size = New System.Drawing.Size(48, 16)
         Me.txtToeMax.TabIndex = 305
         Me.txtToeMax.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1748,7 +1748,7 @@ Partial Class _TO
         Me.txtOutSideGoal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtOutSideGoal.Location = New System.Drawing.Point(128, 16)
         Me.txtOutSideGoal.Name = "txtOutSideGoal"
-        Me.txtOutSideGoal.Size = New System.Drawing.Size(48, 14)
+        Me.txtOutSideGoal.Size = New System.Drawing.Size(48, 16)
         Me.txtOutSideGoal.TabIndex = 497
         Me.txtOutSideGoal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1758,7 +1758,7 @@ Partial Class _TO
         Me.txtInsideGoal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtInsideGoal.Location = New System.Drawing.Point(128, 64)
         Me.txtInsideGoal.Name = "txtInsideGoal"
-        Me.txtInsideGoal.Size = New System.Drawing.Size(48, 14)
+        Me.txtInsideGoal.Size = New System.Drawing.Size(48, 16)
         Me.txtInsideGoal.TabIndex = 496
         Me.txtInsideGoal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -1768,7 +1768,7 @@ Partial Class _TO
         Me.txtSideGoal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.txtSideGoal.Location = New System.Drawing.Point(128, 112)
         Me.txtSideGoal.Name = "txtSideGoal"
-        Me.txtSideGoal.Size = New System.Drawing.Size(48, 14)
+        Me.txtSideGoal.Size = New System.Drawing.Size(48, 16)
         Me.txtSideGoal.TabIndex = 495
         Me.txtSideGoal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '

@@ -9,6 +9,7 @@ Public Class MainWindowTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         StopProgram()
+        MainForm1.OptionCalculator = False
     End Sub
 
     Private Shared Function Field(main As MainForm1, name As String) As FieldInfo
@@ -147,6 +148,28 @@ Public Class MainWindowTests
             Assert.Equal(pair.Key, MainForm1.UseCalculator)
             Assert.Equal({pair.Value}, OpenCalculators(main).ToArray())
         Next
+    End Sub
+
+    ''' <summary>Issue 22: Mono draws no text in a label whose line does not fit its client area, so every result
+    ''' box (a Fixed3D label) that a calculator's Demo fills is high enough for its font.</summary>
+    <Fact>
+    Public Sub Each_calculator_shows_its_result_boxes_after_Demo()
+        Dim main = StartProgram()
+        MainForm1.OptionCalculator = True
+        ClickToolbar(main, 6)
+        Dim sel = FindChild(Of SelType)(main)
+        Dim low As New List(Of String)
+        For Each code In {"BGA", "CAE", "CHP", "CHPA", "LCC", "MELF", "MLD", "OSC", "QFN", "QFP", "SOIC", "SON", "SOT23", "SOT223", "TO"}
+            ChooseFamily(sel, code)
+            low.AddRange(OnUi(Function()
+                                  Dim calc = main.MdiChildren.First(Function(c) Not TypeOf c Is SelType AndAlso Not c.IsDisposed)
+                                  Dim all As Func(Of Control, IEnumerable(Of Control)) = Function(c) {c}.Concat(c.Controls.Cast(Of Control)().SelectMany(all))
+                                  all(calc).OfType(Of Button)().First(Function(b) b.Name.ToLower() = "buttondemo").PerformClick()
+                                  Return all(calc).OfType(Of Label)().Where(Function(l) l.BorderStyle = BorderStyle.Fixed3D AndAlso l.Text <> "" AndAlso
+                                      l.ClientSize.Height < l.Font.Height).Select(Function(l) code & "." & l.Name).ToList()
+                              End Function))
+        Next
+        Assert.Empty(low)
     End Sub
 
     <Fact>
