@@ -149,7 +149,6 @@ Public Class EditPLB
         '
         'EditPLB
         '
-        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.ClientSize = New System.Drawing.Size(792, 573)
         Me.Controls.Add(Me.ListView1)
         Me.Controls.Add(Me.LabelNoParts)

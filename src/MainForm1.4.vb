@@ -427,6 +427,8 @@ Partial Public Class MainForm1
                             Exit Sub
                         End If
                     Else
+                        Dim keepDatFile As String = DatFile
+                        Dim keepDatFileHeader As String = DatFileHeader
                         DatFile = OpenFileDialog1.FileName
                         ' Only the first line is read here. ReadDat loads the rest once the
                         ' version check passes.
@@ -452,6 +454,8 @@ Partial Public Class MainForm1
                                                                    DatFile & vbCrLf & _
                                                                    "may not be compatable with the current software...continue?")
                             If msg <> "Y" Then
+                                DatFile = keepDatFile
+                                DatFileHeader = keepDatFileHeader
                                 OpenFileDialog1.CheckFileExists = True
                                 Exit Sub
                             End If

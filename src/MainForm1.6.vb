@@ -638,7 +638,7 @@ Partial Public Class MainForm1
             sr = New System.IO.StreamReader(fs)
 
             str = sr.ReadLine
-            If Not str = DatFileHeader Then
+            If Not str = DfltDatFileHeader Then
                 Throw New ArgumentOutOfRangeException
             End If
             str2 = str & vbCrLf

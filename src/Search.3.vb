@@ -222,14 +222,14 @@ Partial Public Class Search
 
             Me.Cursor = Cursors.WaitCursor
             ProgressBar1.Visible = True
-            ' j counts report entries and NumberInList counts items processed for the progress
+            ' j counts report entries and i counts items processed for the progress
             ' bar. Both restart with each run.
             j = 0
-            NumberInList = 0
+            i = 0
 
             Dim PatternName As String
             For Each LItem In LItems
-                NumberInList += 1
+                i += 1
                 ZENVEREXComponent = LItem.SubItems(ComponentCol).Text
                 ' With no Land column the land value is cleared, so the build version and date are
                 ' left out of the report.
@@ -246,7 +246,7 @@ Partial Public Class Search
                     ' Progress is the share of selected items reached so far, e.g. item 3 of 4
                     ' gives CInt(75) = 75 and the last item gives 100. CInt rounds halves to even,
                     ' so item 1 of 8 (12.5) shows 12.
-                    ProgressBar1.Value = CInt(100 * (NumberInList / Count))
+                    ProgressBar1.Value = CInt(100 * (i / Count))
 
                     Wizard.ZENVEREXComponent = ZENVEREXComponent
                     ' Element 0 of the decrypted text, split on '=' and ';', names the calculator.

@@ -96,6 +96,18 @@ Public Class EditPLBTests
     End Sub
 
     <Fact>
+    Public Sub Maximized_the_editor_shows_Add_File_the_part_count_and_the_list_inside_its_window()
+        Dim ed = OpenLibrary()
+        Pump()
+        OnUi(Sub()
+                 Assert.Equal(FormWindowState.Maximized, ed.WindowState)
+                 Assert.InRange(ed.ButtonlibList.Right, 1, ed.ClientSize.Width)
+                 Assert.InRange(ed.LabelNoParts.Right, 1, ed.ClientSize.Width)
+                 Assert.InRange(ed.ListView1.Right, 1, ed.ClientSize.Width)
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Editing_a_part_rewrites_the_file_with_the_change_for_every_part()
         Dim ed = OpenLibrary()
         OnEditPart(Sub(ep)

@@ -270,7 +270,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub User_profile_older_than_4_1_asks_first_then_reads_it()
+    Public Sub User_profile_older_than_4_1_asks_first_then_reads_it_and_makes_it_the_default()
         Dim main = StartProgram()
         Dim folder = Directory.GetCurrentDirectory()
         GrantCalculator(main)
@@ -278,12 +278,36 @@ Public Class MainWindowTests
         File.WriteAllText(old, "PrivaRio LP User Profile Version 4.0" & vbCrLf & "AutoChk=YES" & vbCrLf)
         ChooseProfile(old)
         Answers.Enqueue(MsgBoxResult.Yes)   ' may not be compatible...continue?
-        Answers.Enqueue(MsgBoxResult.No)    ' Make it the new default?
+        Answers.Enqueue(MsgBoxResult.Yes)   ' Make it the new default?
         ClickToolbar(main, 4)
         Assert.Contains("may not be compatable with the current software...continue?", BoxText())
         Assert.Equal("old.dat", MainForm1.DatFile)
         Assert.Equal("AutoChk=YES", MainForm1.DfltAutoChk)
-        Assert.Equal("DfltDat=" & Path.Combine(folder, "default.dat"), File.ReadAllLines(Path.Combine(folder, "default.dat"))(1))
+        Assert.Equal("DfltDat=" & old, File.ReadAllLines(Path.Combine(folder, "default.dat"))(1))
+    End Sub
+
+    <Fact>
+    Public Sub User_profile_older_than_4_1_declined_keeps_the_profile_in_use_for_the_next_save()
+        Dim main = StartProgram()
+        Dim folder = Directory.GetCurrentDirectory()
+        GrantCalculator(main)
+        Dim old = Path.Combine(folder, "old.dat")
+        File.WriteAllText(old, "PrivaRio LP User Profile Version 4.05" & vbCrLf & "AutoChk=YES" & vbCrLf)
+        ChooseProfile(old)
+        Answers.Enqueue(MsgBoxResult.No)    ' may not be compatible...continue?
+        ClickToolbar(main, 4)
+        Assert.Equal("default.dat", MainForm1.DatFile)
+        ' A preference save (Search's Preferences, Save) writes the profile in use, with its own header.
+        ClickToolbar(main, 2)
+        Dim search = FindChild(Of Search)(main)
+        DialogHandlers.Enqueue(Sub(f)
+                                   CType(f, SearchPref).SaveChanges()
+                                   f.Close()
+                               End Sub)
+        OnUi(Sub() GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(search.ToolBar1, {New ToolBarButtonClickEventArgs(search.ToolBar1.Buttons(7))}))
+        Assert.Contains("SearchPref", Dialogs)
+        Assert.Equal("PrivaRio LP User Profile Version 4.20", File.ReadAllLines(Path.Combine(folder, "default.dat"))(0))
+        Assert.Equal({"PrivaRio LP User Profile Version 4.05", "AutoChk=YES"}, File.ReadAllLines(old))
     End Sub
 
     <Fact>

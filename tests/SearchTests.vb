@@ -280,6 +280,23 @@ Public Class SearchTests
     End Sub
 
     <Fact>
+    Public Sub Cross_reference_search_after_Verify_lists_every_row_of_the_list()
+        Dim shippedXrf = Path.Combine(folder, "CAD Data", "Discretes & Misc.xrf")
+        OnUi(Sub() MainForm1.usrXrefFiles = "XrefFile=" & shippedXrf)
+        Dim s = ShippedParts("SOIC127P600X175-8N", "SOIC127P1031X265-16N")
+        OnUi(Sub()
+                 ClickBar(s.ToolBar1, 0)
+                 s.ComboBoxSearchList.SelectedIndex = 1
+                 ClickBar(s.ToolBar1, 5)
+                 s.ButtonsearchListGo.PerformClick()
+                 Assert.Equal(File.ReadAllLines(shippedXrf).Length - 2, s.ListView2.Items.Count)
+                 Assert.Equal(100, s.ProgressBar2.Value)
+             End Sub)
+        Assert.Contains(Path.Combine(folder, "Report.txt"), Opened())
+        Assert.Equal("", BoxText())
+    End Sub
+
+    <Fact>
     Public Sub Verify_reports_a_part_whose_library_process_differs_from_the_current_one()
         Dim shipped = File.ReadAllLines(Path.Combine(folder, "CAD Data", "SMN7351A.plb"))
         Dim row = shipped.First(Function(l) l.Contains(vbTab & "SOIC127P600X175-8N" & vbTab)).Split(vbTab(0))
