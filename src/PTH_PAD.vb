@@ -451,7 +451,7 @@ Public Class PTH_PAD
         TempAreaDbl = PourAreaDbl - CompAredDbl
 
         If RadioButtonRectSlot.Checked Then
-            CircumLengthDbl = AntiPadY - AntiPadX
+            CircumLengthDbl = (AntiPadY - AntiPadX) * 0.03937007874015748 / 0.002
             SpokeAreaDbl = 2 * CircumLengthDbl * ThicknessInch
             TempAreaDbl = TempAreaDbl + SpokeAreaDbl
         End If

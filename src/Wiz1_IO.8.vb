@@ -403,7 +403,7 @@ skipmail:
             'Removes the last tab on each line
             strDir = strNewColumnContents
             intLastPos = strDir.LastIndexOf(Chr(9))
-            strDir = strDir.Remove(intLastPos, 1)
+            strNewColumnContents = strDir.Remove(intLastPos, 1)
             strDir = strNewColumnLabels
             intLastPos = strDir.LastIndexOf(Chr(9))
             strDir = strDir.Remove(intLastPos, 1)

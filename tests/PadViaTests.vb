@@ -65,6 +65,13 @@ Public Class PadViaTests
                               {pad.txtHoleX.Text, pad.txtHoleY.Text, pad.txtPadX.Text, pad.txtPadY.Text})
                  Assert.StartsWith("MTG130X330H215X415", pad.txtName.Text)
              End Sub)
+        ' Slot 0.80 x 2.40, excess 0.20: the slot's wall adds to the ring area; the spokes then set the current.
+        OnUi(Sub()
+                 pad.TextBoxExcess.Text = "0.20"
+                 pad.TextBoxX.Text = "0.80"
+                 pad.TextBoxY.Text = "2.40"
+             End Sub)
+        Assert.Equal("4260", OnUi(Function() pad.txtPower.Text.Split(" "c)(0)))
     End Sub
 
     <Fact>

@@ -235,6 +235,7 @@ Public Class WizardTests
         lines = File.ReadAllLines(plb)
         Assert.Equal(4, lines.Length)
         Assert.StartsWith(component & vbTab & process & vbTab & land & vbTab & "OTHER-PART", lines(3))
+        Assert.Equal(lines(1).Split(vbTab(0)).Length, lines(3).Split(vbTab(0)).Length)
 
         ' The same name again: asked, No leaves the file as it was, Yes replaces the row.
         Dim before = File.ReadAllText(plb)
@@ -249,6 +250,7 @@ Public Class WizardTests
         lines = File.ReadAllLines(plb)
         Assert.Equal(4, lines.Length)
         Assert.StartsWith(component & vbTab & process & vbTab & land & vbTab & "other-part", lines(3))
+        Assert.Equal(lines(1).Split(vbTab(0)).Length, lines(3).Split(vbTab(0)).Length)
         Assert.Equal(0, Directory.GetFiles(Path.GetDirectoryName(plb), "$TempFile$*").Length)
     End Sub
 
