@@ -574,6 +574,7 @@ Partial Public Class CAE
 
         Me.Text = TitleCalc & TitleType & "Untitled"
         ButtonOK.Enabled = False
+        EnableFirstDraw = True
         TextBoxLmin.Select()
     End Sub
 

@@ -658,6 +658,7 @@ Partial Public Class Chip
 		
 		Me.Text = TitleCalc & TitleType & "Untitled"
 		ButtonOK.Enabled = False 'Had to move this BELOW the title change or will reset to DxBase
+		EnableFirstDraw = True
 		TextBoxLmin.Select()
 		
 	End Sub

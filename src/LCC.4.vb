@@ -483,7 +483,7 @@ ErrHandlerr:
         End If
     End Sub
 
-    Private Sub ComboBoxPitch_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ComboBoxPitch_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxPitch.TextChanged
 
         Call ComponentChanged()
 

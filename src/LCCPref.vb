@@ -315,7 +315,7 @@ Public Class LCCPref
         Dim x As Integer
         Dim lccarr(LCCProcessStart - 1) As Double
 
-        ' With own settings off, the flag is cleared, and slots 3 and 8 to 13 carry the earlier
+        ' With own settings off, the flag is cleared, and slots 3 and 8 to 14 carry the earlier
         ' user values forward.
         If CheckBoxLCCSettings.Checked = False Then
             lccarr(1) = 0
@@ -326,8 +326,10 @@ Public Class LCCPref
             lccarr(11) = valLCC(11)
             lccarr(12) = valLCC(12)
             lccarr(13) = valLCC(13)
+            lccarr(14) = valLCC(14)
         Else
             lccarr(1) = 1
+            lccarr(12) = valLCC(12)
             If RadioButtonOval.Checked = True Then lccarr(3) = 0 Else lccarr(3) = 1
             If IsNumeric(TextBoxLCCFabTol.Text) Then
                 lccarr(8) = CDbl(TextBoxLCCFabTol.Text)

@@ -11,8 +11,8 @@ Partial Public Class MELF
 		EntryOK = False
 		Polarity = False
 
-		' Index 0 counts as no family chosen. EntryOK stays False, with no field focused.
-		If ComboBoxFamily.SelectedIndex = 0 Then
+		' Index 0 or -1 counts as no family chosen. EntryOK stays False, with no field focused.
+		If ComboBoxFamily.SelectedIndex < 1 Then
 			Call ModuleMessages.Messages.MessageInvalidInput("Family")
 			ComboBoxFamily.Select()
 		Else

@@ -90,6 +90,7 @@ Partial Public Class MLD
         txtV2.Text = ""
         txtR1.Text = ""
         txtR2.Text = ""
+        TextBoxlandName.Text = ""
         ' A land opened from a search keeps its ZENVEREXLand reference, which only a locally
         ' entered part drops.
         If MainForm1.InputFromSearch = False Then

@@ -510,7 +510,7 @@ closefile:
                     printString &= "G Min._____________" & txtGmin.Text & vbCrLf
                 End If
                 printString &= "GX Min.____________" & txtGXmin.Text & vbCrLf
-                printString &= "GY Max.____________" & txtGYmin.Text & vbCrLf
+                printString &= "GY Min.____________" & txtGYmin.Text & vbCrLf
 
                 ' Each block line is allowed 20 hundredths of an inch. With no pullback and no
                 ' tabs, ComptLines is 19, giving 380, so the goals block is clamped to 456. With

@@ -524,9 +524,9 @@ ErrHandler:
                 strPrint += "Heel Goal__________" & txtInsideGoal.Text & vbCrLf
                 strPrint += "Heel Min.__________" & txtInsideMin.Text & vbCrLf
                 strPrint += "Heel max.__________" & txtInsideMax.Text & vbCrLf
-                strPrint += "Heel Goal__________" & txtSideGoal.Text & vbCrLf
-                strPrint += "Heel Min.__________" & txtSideMin.Text & vbCrLf
-                strPrint += "Heel max.__________" & txtSideMax.Text & vbCrLf
+                strPrint += "Side Goal__________" & txtSideGoal.Text & vbCrLf
+                strPrint += "Side Min.__________" & txtSideMin.Text & vbCrLf
+                strPrint += "Side max.__________" & txtSideMax.Text & vbCrLf
                 strPrint += "G1 Min.____________" & txtG1min.Text & vbCrLf
                 strPrint += "Z1 Max.____________" & txtZ1max.Text & vbCrLf
                 strPrint += "G2 Min.____________" & txtG2min.Text & vbCrLf
@@ -539,7 +539,7 @@ ErrHandler:
                     intTextHeight += 1
                 End If
                 strPrint += "GX Min.____________" & txtGXmin.Text & vbCrLf
-                strPrint += "GY Max.____________" & txtGYmin.Text
+                strPrint += "GY Min.____________" & txtGYmin.Text
                 intTextHeight += 2
                 e.Graphics.DrawString(strPrint, DataSheetFont2, Brushes.Black, XCoordinate, YCoordinate)
 

@@ -464,7 +464,7 @@ ExitSub:
   txtY1.Text = ""
   txtC1.Text = ""
   txtC2.Text = ""
-  txtX1.Text = ""
+  txtX2.Text = ""
   txtY2.Text = ""
   txtV1.Text = ""
   txtV2.Text = ""

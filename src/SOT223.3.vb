@@ -477,10 +477,10 @@ Err_PrintSOT:
     Private Sub TextBoxLmax_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxLmax.TextChanged
         ComponentChanged()
     End Sub
-    Private Sub TextBoxWmin_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxW1min.TextChanged
+    Private Sub TextBoxWmin_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxW1min.TextChanged, TextBoxW2min.TextChanged
         ComponentChanged()
     End Sub
-    Private Sub TextBoxWmax_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxW1max.TextChanged
+    Private Sub TextBoxWmax_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxW1max.TextChanged, TextBoxW2max.TextChanged
         ComponentChanged()
     End Sub
     Private Sub TextBoxTmin_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxTmin.TextChanged

@@ -191,9 +191,9 @@ EndSearch:
                 PrintText = PrintText & "Heel Goal__________" & txtInsideGoal.Text & vbCrLf
                 PrintText = PrintText & "Heel Min.__________" & txtHeelMin.Text & vbCrLf
                 PrintText = PrintText & "Heel max.__________" & txtHeelMax.Text & vbCrLf
-                PrintText = PrintText & "Heel Goal__________" & txtSideGoal.Text & vbCrLf
-                PrintText = PrintText & "Heel Min.__________" & txtSideMin.Text & vbCrLf
-                PrintText = PrintText & "Heel max.__________" & txtSideMax.Text & vbCrLf
+                PrintText = PrintText & "Side Goal__________" & txtSideGoal.Text & vbCrLf
+                PrintText = PrintText & "Side Min.__________" & txtSideMin.Text & vbCrLf
+                PrintText = PrintText & "Side max.__________" & txtSideMax.Text & vbCrLf
                 PrintText = PrintText & "G1 Min.____________" & txtG1min.Text & vbCrLf
                 PrintText = PrintText & "Z1 Max.____________" & txtZ1max.Text & vbCrLf
                 PrintText = PrintText & "GX Min.____________" & txtGXmin.Text

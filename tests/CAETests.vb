@@ -175,11 +175,14 @@ Public Class CAETests
         Assert.Equal("Invalid entry for Hmax.", BoxText())
     End Sub
 
+    ''' <summary>Saved for the tall class (CAE10), while the Demo part that Reset calculates is of the other: the first OK of
+    ''' a typed tall part still reads that class's "use my settings".</summary>
     <Fact>
     Public Sub Preferences_save_my_settings_to_the_profile_and_the_next_start_calculates_with_them()
         Dim c = Open(True)
         DialogHandlers.Enqueue(Sub(f) f.BeginInvoke(New MethodInvoker(Sub()
                                                                           Dim d = CType(f, CAEPref)
+                                                                          d.ComboBoxCAEType.SelectedIndex = 1
                                                                           d.CheckBoxCAESettings.Checked = True
                                                                           d.TextBoxCAEFabTol.Text = "0.30"
                                                                           ClickBar(d.ToolBar1, 1)
@@ -188,17 +191,19 @@ Public Class CAETests
         OnUi(Sub() ClickBar(c.ToolBar1, 5))
         Assert.Equal({"CAEPref"}, Dialogs.ToArray())
         Assert.Equal("", BoxText())
-        Assert.Contains("CAE=1;1;500;-100;400;500;300;50;", File.ReadAllText(Path.Combine(folder, "default.dat")))
+        Assert.Contains("CAE10=1;1;700;-50;500;500;300;50;", File.ReadAllText(Path.Combine(folder, "default.dat")))
 
         main = StartProgram(folder)
         c = Open(True)
         OnUi(Sub()
-                 c.Buttondemo.PerformClick()
+                 c.TextBoxLmin.Text = "10.00" : c.TextBoxLmax.Text = "10.60" : c.TextBoxSmin.Text = "4.00" : c.TextBoxSmax.Text = "4.60"
+                 c.TextBoxWmin.Text = "0.90" : c.TextBoxWmax.Text = "1.20" : c.TextBoxABmax.Text = "10.30" : c.TextBoxHmax.Text = "10.50"
+                 c.ButtonOK.PerformClick()
                  Assert.True(c.CheckBoxSettings.Checked)
                  Assert.Equal("0.30", c.TextBoxFabTol.Text)
-                 Assert.Equal("CAPAE660X550N", c.TextBoxlandName.Text)
-                 Assert.NotEqual("3.30", c.txtY1.Text)
+                 Assert.Equal("CAPAE1030X1050N", c.TextBoxlandName.Text)
              End Sub)
+        Assert.Equal("300", Wizard.ZENVEREXProcess.Split(";"c)(2))
     End Sub
 
     <Fact>

@@ -368,9 +368,15 @@ Public Class ChipTests
         TwoPinJobs.Run("Chip WizardJob", Sub() TwoPinJobs.WizardJob(main, D, "CHP"))
     End Sub
 
+    ''' <summary>Saved for the small size class (CHP1), while the Demo part that Reset calculates is of the other: the first
+    ''' OK of a typed 1005 capacitor still reads that class's "use my settings".</summary>
     <Fact>
     Public Sub Preferences_are_saved_read_back_and_change_the_calculation()
-        TwoPinJobs.Run("Chip PrefJob", Sub() TwoPinJobs.PrefJob(main, D))
+        Dim small As New TwoPinJobs.Fam With {.Code = "CHP", .PrefSettings = D.PrefSettings, .PrefFab = D.PrefFab, .DatKey = "CHP1",
+            .PrefRowCombo = D.PrefRowCombo, .PrefRow = 0,
+            .Part2 = {"ComboBoxFamily", "1", "TextBoxLmin", "0.95", "TextBoxLmax", "1.05", "TextBoxTmin", "0.10", "TextBoxTmax", "0.30",
+                      "TextBoxWmin", "0.45", "TextBoxWmax", "0.55", "TextBoxHmax", "0.55"}}
+        TwoPinJobs.Run("Chip PrefJob", Sub() TwoPinJobs.PrefJob(main, small))
     End Sub
 
     ''' <summary>The batch wizard writes each built part's part type (Wizard.txtPartType) into the part-type file.</summary>

@@ -115,6 +115,42 @@ Public Class LCCTests
         Assert.Equal(0.12, ModuleQuadCalc.QuadCalc.FabTol, 3)
     End Sub
 
+    ''' <summary>Saved with own settings off, the user's MinGy (slot 14) is carried forward; saved with them on, so is
+    ''' MinG (slot 12, which has no box).</summary>
+    <Fact>
+    Public Sub Preferences_keep_MinG_and_MinGy_whether_own_settings_are_off_or_on()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        Dim f = Open(Of LCC)(m, "LCC")
+        For Each own In {False, True}
+            DialogHandlers.Enqueue(Sub(d)
+                                       Dim p = CType(d, LCCPref)
+                                       p.CheckBoxLCCSettings.Checked = own
+                                       p.SaveChanges()
+                                       p.Close()
+                                   End Sub)
+            Bar(f.ToolBar1, 5)
+            ' The dialog watcher forgets a closed dialog on its next tick, so that it answers the same dialog again.
+            Threading.Thread.Sleep(200)
+            Assert.Contains(If(own, "LCC=1;", "LCC=0;") & "1;1;550;-150;-140;250;50;50;50;100;200;200;200" & vbCrLf, File.ReadAllText(DatPath()))
+        Next
+    End Sub
+
+    ''' <summary>A new pitch after Demo drops the pattern, and OK calculates with it.</summary>
+    <Fact>
+    Public Sub A_new_pitch_is_taken()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        Dim f = Open(Of LCC)(m, "LCC")
+        OnUi(Sub()
+                 f.ButtonDemo.PerformClick()
+                 f.TextBoxPitch.Text = "1.00"
+             End Sub)
+        Assert.Equal("", OnUi(Function() f.TextBoxlandName.Text))
+        OnUi(Sub() f.ButtonOK.PerformClick())
+        Assert.StartsWith("LCC100P", OnUi(Function() f.TextBoxlandName.Text))
+    End Sub
+
     <Fact>
     Public Sub Print_renders_the_datasheet_pages()
         Dim m = StartProgram()

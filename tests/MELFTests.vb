@@ -57,6 +57,17 @@ Public Class MELFTests
         TwoPinJobs.Run("MELF WizardJob", Sub() TwoPinJobs.WizardJob(main, D, "MELF"))
     End Sub
 
+    ''' <summary>After Reset no family is chosen (index -1): OK refuses with the form's message and calculates nothing.</summary>
+    <Fact>
+    Public Sub OK_without_a_family_gets_the_forms_message()
+        OnUi(Sub() MainForm1.OptionCalculator = True)
+        Dim f = TwoPinJobs.Open(main, "MELF")
+        TwoPinJobs.Enter(f, D.Part2.Skip(2).ToArray())
+        TwoPinJobs.Click(f, "ButtonOK")
+        Assert.Equal("Invalid entry for Family.", BoxText())
+        Assert.Equal("", TwoPinJobs.TextOf(f, "TextBoxlandName"))
+    End Sub
+
     ''' <summary>The dialog writes its line under the key ReadDat reads (MELF), so the settings survive a restart.</summary>
     <Fact>
     Public Sub Preferences_are_saved_read_back_and_change_the_calculation()

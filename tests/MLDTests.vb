@@ -62,6 +62,21 @@ Public Class MLDTests
         TwoPinJobs.Run("MLD PrefJob", Sub() TwoPinJobs.PrefJob(main, D))
     End Sub
 
+    ''' <summary>The form opens "Untitled" with no land name left from Reset's Demo, and an edited dimension drops the name
+    ''' with the results.</summary>
+    <Fact>
+    Public Sub No_land_name_is_left_beside_cleared_results()
+        OnUi(Sub() MainForm1.OptionCalculator = True)
+        Dim f = TwoPinJobs.Open(main, "MLD")
+        Assert.Equal("", TwoPinJobs.TextOf(f, "TextBoxlandName"))
+        TwoPinJobs.Enter(f, D.Part2)
+        TwoPinJobs.Click(f, "ButtonOK")
+        Assert.Equal(D.Name2, TwoPinJobs.TextOf(f, "TextBoxlandName"))
+        TwoPinJobs.Enter(f, {"TextBoxHmax", "1.70"})
+        Assert.Equal("", TwoPinJobs.TextOf(f, "txtX1"))
+        Assert.Equal("", TwoPinJobs.TextOf(f, "TextBoxlandName"))
+    End Sub
+
     ''' <summary>User goals of a calculation come back in the same boxes when the user environment is chosen again.</summary>
     <Fact>
     Public Sub User_heel_and_toe_goals_keep_their_places()

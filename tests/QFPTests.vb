@@ -234,6 +234,18 @@ Public Class QFPTests
         Assert.Contains("Invalid entry for Pitch.", BoxText())
     End Sub
 
+    ''' <summary>An edited dimension clears every result, the tab width X2 too.</summary>
+    <Fact>
+    Public Sub An_edited_dimension_clears_the_results()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        Dim f = OpenFamily(Of QFP)(m, "QFP")
+        OnUi(Sub() f.ButtonDemo.PerformClick())
+        Assert.NotEqual("", OnUi(Function() f.txtX2.Text))
+        OnUi(Sub() f.TextBoxHmax.Text = "1.50")
+        Assert.Equal({"", "", ""}, OnUi(Function() {f.TextBoxlandName.Text, f.txtX1.Text, f.txtX2.Text}))
+    End Sub
+
     <Fact>
     Public Sub QFP_preferences_are_saved_read_back_and_used()
         Dim m = StartProgram()

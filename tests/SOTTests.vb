@@ -58,6 +58,21 @@ Public Class SOTTests
         End If
     End Sub
 
+    ''' <summary>SOT223: a new tab width W2 after a calculation drops the name, and OK calculates with it.</summary>
+    <Fact>
+    Public Sub SOT223_a_new_tab_width_is_taken()
+        OnUi(Sub() MainForm1.OptionCalculator = True)
+        Dim f = DualJobs.Open(main, "SOT223")
+        DualJobs.Enter(f, DualJobs.Data("SOT223").Part1)
+        DualJobs.Click(f, "ButtonOK")
+        Dim x2 = DualJobs.TextOf(f, "txtX2")
+        DualJobs.Enter(f, {"TextBoxW2min", "2.50", "TextBoxW2max", "2.70"})
+        Assert.Equal("", DualJobs.TextOf(f, "TextBoxlandName"))
+        DualJobs.Click(f, "ButtonOK")
+        Assert.NotEqual(x2, DualJobs.TextOf(f, "txtX2"))
+        Assert.Equal("", BoxText())
+    End Sub
+
     <Fact>
     Public Sub Saving_preferences_keeps_the_SOT_library()
         OnUi(Sub() MainForm1.OptionCalculator = True)
