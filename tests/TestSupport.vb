@@ -234,6 +234,10 @@ Public Module TestSupport
                      f.Dispose()
                  Catch
                  End Try
+                 ' What the closed program leaves (forms, fonts, bitmaps, graphics) is finalized now, while this thread
+                 ' waits: Mono's finalizer thread freeing them while the next test draws corrupted the native heap.
+                 GC.Collect()
+                 GC.WaitForPendingFinalizers()
              End Sub)
     End Sub
 
