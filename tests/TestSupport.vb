@@ -234,8 +234,8 @@ Public Module TestSupport
                      f.Dispose()
                  Catch
                  End Try
-                 ' What the closed program leaves (forms, fonts, bitmaps, graphics) is finalized now, while this thread
-                 ' waits: Mono's finalizer thread freeing them while the next test draws corrupted the native heap.
+                 ' What the closed program leaves (forms, fonts, bitmaps) is finalized now, while this thread waits, not by
+                 ' Mono's finalizer thread during the next tests: there GdipDeleteFont ended in "double free or corruption".
                  GC.Collect()
                  GC.WaitForPendingFinalizers()
              End Sub)
