@@ -234,6 +234,10 @@ Public Module TestSupport
                      f.Dispose()
                  Catch
                  End Try
+                 ' What the closed program leaves (forms, fonts, bitmaps) is finalized now, while this thread waits, not by
+                 ' Mono's finalizer thread during the next tests: there GdipDeleteFont ended in "double free or corruption".
+                 GC.Collect()
+                 GC.WaitForPendingFinalizers()
              End Sub)
     End Sub
 
