@@ -130,8 +130,6 @@ Public Class LCCTests
                                        p.Close()
                                    End Sub)
             Bar(f.ToolBar1, 5)
-            ' The dialog watcher forgets a closed dialog on its next tick, so that it answers the same dialog again.
-            Threading.Thread.Sleep(200)
             Assert.Contains(If(own, "LCC=1;", "LCC=0;") & "1;1;550;-150;-140;250;50;50;50;100;200;200;200" & vbCrLf, File.ReadAllText(DatPath()))
         Next
     End Sub

@@ -39,7 +39,10 @@ Public Module TestSupport
         uiThread.SetApartmentState(ApartmentState.STA)
         uiThread.IsBackground = True
         uiThread.Start()
-        ready.WaitOne()
+        If Not ready.WaitOne(TimeSpan.FromSeconds(90)) Then
+            uiThread = Nothing
+            Throw New TimeoutException("The UI thread did not start.")
+        End If
     End Sub
 
     ''' <summary>Runs the action on the UI thread and waits for it; its exception is thrown here.</summary>
@@ -103,7 +106,7 @@ Public Module TestSupport
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If handled.Contains(f) OrElse Not f.Visible Then Continue For
             If f.GetType().Name = "MessageBoxForm" Then
-                handled.Add(f)
+                Remember(f)
                 Dim flags = BindingFlags.Instance Or BindingFlags.NonPublic
                 Dim text = CStr(f.GetType().GetField("msgbox_text", flags).GetValue(f))
                 Dim buttons = CType(f.GetType().GetField("msgbox_buttons", flags).GetValue(f), MessageBoxButtons)
@@ -121,7 +124,7 @@ Public Module TestSupport
                 End If
                 f.BeginInvoke(New MethodInvoker(Sub() f.DialogResult = answer))
             ElseIf f.Modal Then
-                handled.Add(f)
+                Remember(f)
                 Dialogs.Add(f.GetType().Name)
                 If DialogHandlers.Count > 0 Then
                     ' Each answer runs after this tick, so that a box that closing a dialog raises is answered by
@@ -134,6 +137,20 @@ Public Module TestSupport
             End If
         Next
         handled.RemoveAll(Function(f) f.IsDisposed OrElse Not f.Visible)
+    End Sub
+
+    ''' <summary>Marks a form as answered until it hides: a dialog that is closed and shown again between two ticks
+    ''' (the program shows one instance again and again) is answered again.</summary>
+    Private Sub Remember(f As Form)
+        handled.Add(f)
+        AddHandler f.VisibleChanged, AddressOf Forget
+    End Sub
+
+    Private Sub Forget(sender As Object, e As EventArgs)
+        Dim f = CType(sender, Form)
+        If f.Visible Then Return
+        handled.Remove(f)
+        RemoveHandler f.VisibleChanged, AddressOf Forget
     End Sub
 
     Private Function ButtonResults(buttons As MessageBoxButtons) As DialogResult()

@@ -89,8 +89,6 @@ Public Class WizardTests
         Dim failures As New List(Of Exception)
         InDialog(act, failures)
         OnUi(Sub() ClickBar(calc, 2))
-        ' The dialog is one instance shown again and again: let the dialog watcher see it closed first.
-        Threading.Thread.Sleep(150)
         Pump()
         If failures.Count > 0 Then Throw New Exception("In the wizard: " & failures(0).Message, failures(0))
         Assert.Contains("Wiz1_IO", Dialogs)
