@@ -206,7 +206,8 @@ LocalError:
 					If MainForm1.SaveBatch = False Then Exit Sub
 
 					ModuleWizard.Wizard.PartFileName = PFileName
-					On Error Resume Next
+					Dim BatchErrors As String = ""
+					On Error GoTo BatchError
 					Dim FPartType As FileStream
 					Dim psrPartType As StreamWriter
 					Dim FDecal As FileStream
@@ -383,6 +384,10 @@ LocalError:
 						Call Translate()
 					End If
 
+					If BatchErrors <> "" Then
+						MsgBox("Batch export incomplete: " & BatchErrors, MsgBoxStyle.Exclamation)
+					End If
+
 					On Error Resume Next
 					Call SetUpForSearch()
 					ListView1.Select()
@@ -390,6 +395,10 @@ LocalError:
 					Me.Cursor = Cursors.Default
 					ProgressBar1.Visible = False
 					ToolBarButtonWizard.Enabled = True
+					Exit Sub
+BatchError:
+					If BatchErrors = "" Then BatchErrors = Err.Description
+					Resume Next
 				Else
 					RaiseEvent OpenBGAWizard()
 					Exit Sub
@@ -442,9 +451,9 @@ LocalError:
 		ComboBoxLibrary.Items.Add("Select a library")
 
 		While LibraryEnum.MoveNext()
-			Count += 1
 			tempstr = LibraryEnum.Current.ToString
 			If tempstr <> "" Then
+				Count += 1
 				ComboBoxLibrary.Items.Add(LibraryEnum.Current)
 				If tempstr = LibraryStr Then
 					SelectIdx = Count
@@ -482,9 +491,9 @@ LocalError:
 		ComboBoxLibrary.Items.Clear()
 		ComboBoxLibrary.Items.Add("Select a library")
 		While LibraryEnum.MoveNext()
-			Count += 1
 			tempstr = LibraryEnum.Current.ToString
 			If tempstr <> "" Then
+				Count += 1
 				ComboBoxLibrary.Items.Add(LibraryEnum.Current)
 				If tempstr = LibraryStr Then
 					SelectIdx = Count
@@ -645,11 +654,11 @@ LocalError:
 						j += 1
 					End If
 
-					RowStr = MainForm1.RowNumber(j) & MainForm1.RowNumber(XVal)
-					If RowCounter > 10000 Then
+					If j > 20 Then
 						MsgBox("Illegal BGA size", MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical)
 						Exit Sub
 					End If
+					RowStr = MainForm1.RowNumber(j) & MainForm1.RowNumber(XVal)
 				End While
 			Else
 				intRow = CInt(tempstr)
