@@ -31,7 +31,7 @@ Partial Public Class BGA
         If ComboBoxLibrary.SelectedIndex > 0 Then
             OldSearchStr = NewSearchStr
             GetSearchStr()
-            If FatalError Then Exit Sub
+            If FatalError Then Enableload = True : Exit Sub
 
             ' Search again when the sizing fields or the library changed, when no library was
             ' searched before, or when CheckFileStatus returns 1 for the part file; otherwise keep
@@ -636,11 +636,11 @@ Partial Public Class BGA
                 r = 1
                 RowLetter = RowLetter + 1
             End If
-            SearchID = MainForm1.RowNumber(RowLetter) & MainForm1.RowNumber(r)
-            If i > 10000 Then
+            If RowLetter > 20 Then
                 MsgBox("Illegal BGA size", MsgBoxStyle.Critical)
                 Exit Sub
             End If
+            SearchID = MainForm1.RowNumber(RowLetter) & MainForm1.RowNumber(r)
         Loop
         EntryOK = True
     End Sub
