@@ -195,6 +195,7 @@ Partial Public Class BGA
 
         ' The first pass draws every enabled layer except the one chosen as top, in this fixed
         ' order. That layer is drawn last below so it overlays the rest.
+        ComponentIsTop = False : GoalIsTop = False : AssemblyIsTop = False : SilkIsTop = False : CourtyardIsTop = False : LandIsTop = False
         If CheckBoxCompOn.Checked = True And RadioButtonCompTop.Checked = False Then DrawCompStd()  'DRAW COMPONENT IF CheckBoxed
         If CheckBoxGoalsOn.Checked = True And RadioButtonGoalsTop.Checked = False Then DrawGoalsStd()
         If CheckBoxAsyOn.Checked = True And RadioButtonAsyTop.Checked = False Then DrawAsyStd()
@@ -252,14 +253,19 @@ Partial Public Class BGA
     ''' </summary>
     Public Function GetGRaphicsObject() As Drawing.Graphics
         Dim NewPicture As System.Drawing.Bitmap
+        Dim OldPicture As System.Drawing.Image
         '**********************************************************************************
+        If Gr IsNot Nothing Then Gr.Dispose()
         If EnablePreview = False Then
             NewPicture = New System.Drawing.Bitmap(PictureBoxViewer.Width, PictureBoxViewer.Height)
+            OldPicture = PictureBoxViewer.Image
             PictureBoxViewer.Image = NewPicture
         Else
             NewPicture = New System.Drawing.Bitmap(PictureBoxPreview.Width, PictureBoxPreview.Height)
+            OldPicture = PictureBoxPreview.Image
             PictureBoxPreview.Image = NewPicture
         End If
+        If OldPicture IsNot Nothing Then OldPicture.Dispose()
         Return System.Drawing.Graphics.FromImage(NewPicture)
     End Function
     Public Sub DrawCompStd()
