@@ -340,7 +340,9 @@ Partial Public Class BGA
 
     'draws the land pattern
     Public Sub DrawCalculatedLand()
+        If Br IsNot Nothing Then Br.Dispose()
         Br = New SolidBrush(grLand)
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grLand)
 
         Dim i As Integer
@@ -351,6 +353,7 @@ Partial Public Class BGA
         ' labels grow with the pads.
         Dim Rad As Integer = PadD / 2
         If Rad < 5 Then Rad = 5
+        If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New Font("System", Rad) 'set the font size to same size as pins
 
         'write the text on the halfway down the pad
@@ -374,7 +377,9 @@ Partial Public Class BGA
                     TextW = Tsize.Width / 2 'finds 1/2 of string length
                     TextH = Tsize.Height / 2 'finds 1/2 of string height
 
-                    Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), StartW - TextW, StartH - TextH)
+                    Using tBr As New SolidBrush(grText)
+                        Gr.DrawString(TextStr, TextFont, tBr, StartW - TextW, StartH - TextH)
+                    End Using
                 End If
             End If
         Next
@@ -980,26 +985,26 @@ Partial Public Class BGA
     End Sub
 
     Public Sub ZoomIn()
+        'move up attempt
+        OffsetH = OffsetH + (CInt(WindowH / 2) - MouseY) / DrawScale
+        ' The shift is the mouse's pixel distance from the window centre, divided by the scale
+        ' before the zoom step to give drawing units.
+        OffsetW = OffsetW + (CInt(WindowW / 2) - MouseX) / DrawScale
+
         ' 1.25 and 0.75 are not inverses: one step in followed by one step out leaves 0.9375 of
         ' the scale.
         DrawScale = DrawScale * 1.25
-
-        'move up attempt
-        OffsetH = OffsetH - (MouseY) + CInt(WindowH / 2)
-        ' The shift is the mouse's pixel distance from the window centre, added without dividing
-        ' by DrawScale.
-        OffsetW = OffsetW - (MouseX) + CInt(WindowW / 2)
         ResetOrigin()
         DrawObject()
         PictureBoxViewer.Select()
     End Sub
 
     Public Sub ZoomOut()
-        DrawScale = DrawScale * 0.75
-
         'move up attempt
-        OffsetH = OffsetH - (MouseY) + CInt(WindowH / 2)
-        OffsetW = OffsetW - (MouseX) + CInt(WindowW / 2)
+        OffsetH = OffsetH + (CInt(WindowH / 2) - MouseY) / DrawScale
+        OffsetW = OffsetW + (CInt(WindowW / 2) - MouseX) / DrawScale
+
+        DrawScale = DrawScale * 0.75
         ResetOrigin()
         DrawObject()
         PictureBoxViewer.Select()
