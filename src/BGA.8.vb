@@ -99,9 +99,8 @@ Partial Public Class BGA
 
             ColumnText = buffer_metin.Split(vbTab)
             ColumnCollection = ColumnText.GetEnumerator()
-            ' From here on, errors are no longer trapped in this method and propagate to the
-            ' caller. The streams are then left open.
-            On Error GoTo 0
+            ' From here on, errors go to L1, which reports them and then closes the streams at L2.
+            On Error GoTo L1
             'Write the section header labels to the list view columns
 
             While ColumnCollection.MoveNext()
@@ -161,7 +160,7 @@ Partial Public Class BGA
                 Dim item As New ListViewItem
 
                 ' Each data line must have at least as many tab cells as there are header columns.
-                ' A shorter line makes ColumnData(TabCount) raise an error out of this method.
+                ' A shorter line makes ColumnData(TabCount) raise an error, reported as a read error.
                 For TabCount = 0 To ListView1.Columns.Count - 1
                     'Transfer the data associated with each tab to the data array
                     If TabCount = 0 Then 'the first column gets put in the item
@@ -204,9 +203,10 @@ L0:
         Cursor = Cursors.Default
         Exit Sub
 
-' Falls through into L2, so the streams are still closed after a read error.
+' Resumes at L2, so the streams are still closed after a read error.
 L1:
         Call ModuleMessages.Messages.MessageErrFileRead
+        Resume L2
 
 L2:
         delta_akim.Close()
@@ -573,6 +573,7 @@ L2:
                 ScaledGrW = GrRatio * GrPrint.Width
                 Dim GrDest As New Rectangle(GReadX, FromOriginY, ScaledGrW, GrWriteHeight)
                 e.Graphics.DrawImage(GrPrint, GrDest)
+                Gr.Dispose()
                 ' Requesting another page makes the print engine raise PrintPage again, and that
                 ' call takes the second-page branch.
                 e.HasMorePages = True
@@ -621,6 +622,7 @@ L2:
                 ScaledGrW = GrRatio * GrPrint.Width
                 Dim GrDest As New Rectangle(GReadX, FromOriginY, ScaledGrW, GrWriteHeight)
                 e.Graphics.DrawImage(GrPrint, GrDest)
+                Gr.Dispose()
                 e.HasMorePages = False
 
             End If
@@ -628,6 +630,11 @@ L2:
         Catch ex As Exception
 
             MsgBox("Print failed", MsgBoxStyle.Exclamation)
+
+        Finally
+            If ProjectFont IsNot Nothing Then ProjectFont.Dispose()
+            If CodeFont IsNot Nothing Then CodeFont.Dispose()
+            If UlineFont IsNot Nothing Then UlineFont.Dispose()
 
         End Try
 
@@ -807,6 +814,7 @@ L2:
         ' 3.25 window heights hold the three stacked panels, which end at 3.2 heights at most.
         HeightP = CInt(3.25 * WindowH)
 
+        If GrPrint IsNot Nothing Then GrPrint.Dispose()
         GrPrint = New Bitmap(WidthP, HeightP)
 
         espace = Graphics.FromImage(GrPrint)
