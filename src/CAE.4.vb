@@ -167,6 +167,7 @@ Partial Public Class CAE
 				PrintDocument1.DefaultPageSettings = PageSetupDialog1.PageSettings
 				PrintDocument1.Print()
 PrintSetupExit:
+				If Err.Number <> 0 Then MsgBox("Printing failed." & vbCrLf & Err.Description, MsgBoxStyle.Exclamation)
 				Home()
 			Case 1 'Print Preview
 			Case 2 'Create Batch Execution File
@@ -180,9 +181,8 @@ PrintSetupExit:
 					If MainForm1.SaveBatch = False Then Exit Sub
 					Wizard.PartFileName = PFileName
 					Dim TargetString As String
-					' From here on, a failing statement is skipped and execution continues with
-					' the next one.
-					On Error Resume Next
+					' From here on, a failing statement jumps to SaveErrors.
+					On Error GoTo SaveErrors
 					' With an empty TargetSystem, no decal or part-type file is produced.
 					If TargetSystem <> "" Then 'Not Agile
 						fs = CreateObject("scripting.filesystemobject")
@@ -223,8 +223,8 @@ PrintSetupExit:
 							LandColumn = i
 						End If
 					Next i
-					If ComponentColumn > -1 Then TargetString = ".Component" & vbTab
-					If SolderColumn > -1 Then TargetString = TargetString & ".Process" & vbTab
+					TargetString = ".Component" & vbTab
+					TargetString = TargetString & ".Process" & vbTab
 					' The header always contains ".Land" plus a tab, so the LastIndexOf below
 					' never returns -1. For example, columns ".Component", ".Process", "Land
 					' Pattern" and "Comments" give ".Component .Process .Land Land Pattern
@@ -252,7 +252,11 @@ PrintSetupExit:
 						ProgressBar1.Value = 100 * (NumberOfParts / TotalParts)
 
 						' Find the component column
-						ZENVEREXComponent = LItem.SubItems(ComponentColumn).Text
+						If ComponentColumn > -1 Then
+							ZENVEREXComponent = LItem.SubItems(ComponentColumn).Text
+						Else
+							ZENVEREXComponent = ""
+						End If
 
 						' Parse the component and land information
 						ExtractZENVEREXPart()
@@ -351,12 +355,13 @@ PrintSetupExit:
 
 SaveErrors: 'If there's a problem saving the file
 					If TargetSystem <> "" Then
-						NewDF.close()
-						NewCF.close()
+						If Not NewDF Is Nothing Then NewDF.close()
+						If Not NewCF Is Nothing Then NewCF.close()
 					End If
-					If CADFilename <> "" Then NewCADfile.close()
+					If CADFilename <> "" And Not NewCADfile Is Nothing Then NewCADfile.close()
 					Refresh()
 					MessageErrorFileSave()
+					Resume NormalReturn
 
 NormalReturn:
 					' This cleanup runs after both the normal path and SaveErrors.
@@ -413,9 +418,9 @@ NormalReturn:
 		ComboBoxLibrary.Items.Add("Select a library")
 
 		Do While MyEnumerator.MoveNext()
-			i = i + 1
 			LibPath = CStr(MyEnumerator.Current)
 			If LibPath <> "" Then 'It always seem to return a null as the 1st one
+				i = i + 1
 				ComboBoxLibrary.Items.Add(MyEnumerator.Current)
 				If LibPath = CAELib Then
 					CurrentLibIndex = i
@@ -471,19 +476,19 @@ NormalReturn:
 	End Sub
 	Public Sub ComponentChanged()
 		If IsNumeric(TextBoxLmin.Text) And IsNumeric(TextBoxLmax.Text) Then
-			' If both values are numeric but either is zero or negative, InputL keeps its previous
-			' value. The same holds for S and T.
-			If CDbl(TextBoxLmin.Text) > 0 And CDbl(TextBoxLmax.Text) > 0 Then InputL = True
+			' If both values are numeric, InputL is True only when both are positive. The same
+			' holds for S and T.
+			InputL = CDbl(TextBoxLmin.Text) > 0 And CDbl(TextBoxLmax.Text) > 0
 		ElseIf Not IsNumeric(TextBoxLmin.Text) Or Not IsNumeric(TextBoxLmax.Text) Then
 			InputL = False
 		End If
 		If IsNumeric(TextBoxSmin.Text) And IsNumeric(TextBoxSmax.Text) Then
-			If CDbl(TextBoxSmin.Text) > 0 And CDbl(TextBoxSmax.Text) > 0 Then InputS = True
+			InputS = CDbl(TextBoxSmin.Text) > 0 And CDbl(TextBoxSmax.Text) > 0
 		ElseIf Not IsNumeric(TextBoxSmin.Text) Or Not IsNumeric(TextBoxSmax.Text) Then
 			InputS = False
 		End If
 		If IsNumeric(TextBoxTmin.Text) And IsNumeric(TextBoxTmax.Text) Then
-			If CDbl(TextBoxTmin.Text) > 0 And CDbl(TextBoxTmax.Text) > 0 Then InputT = True
+			InputT = CDbl(TextBoxTmin.Text) > 0 And CDbl(TextBoxTmax.Text) > 0
 		ElseIf Not IsNumeric(TextBoxTmin.Text) Or Not IsNumeric(TextBoxTmax.Text) Then
 			InputT = False
 		End If
@@ -614,7 +619,7 @@ NormalReturn:
 		End If
 		' This string only serves to detect whether the filter inputs changed since the last
 		' search.
-		NewSearchStr = TextBoxLmin.Text & TextBoxLmax.Text & TextBoxSmin.Text & TextBoxSmax.Text & TextBoxTmin.Text & TextBoxTmax.Text & TextBoxTmin.Text & TextBoxWmax.Text & TextBoxWmin.Text & TextBoxABmax.Text & TextBoxHmax.Text
+		NewSearchStr = TextBoxLmin.Text & vbTab & TextBoxLmax.Text & vbTab & TextBoxSmin.Text & vbTab & TextBoxSmax.Text & vbTab & TextBoxTmin.Text & vbTab & TextBoxTmax.Text & vbTab & TextBoxTmin.Text & vbTab & TextBoxWmax.Text & vbTab & TextBoxWmin.Text & vbTab & TextBoxABmax.Text & vbTab & TextBoxHmax.Text
 	End Sub
 
 	Private Sub ButtonCloseSearch_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonCloseSearch.Click
