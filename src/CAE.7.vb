@@ -164,16 +164,21 @@ Partial Public Class CAE
     Function GetGRaphicsObject() As Graphics
         ' Dimension any needed variables.
         Dim GrBitMap As Bitmap
+        Dim OldImage As Image
 
         ' Check which object we are working with.
         If EnablePreview = False Then                                                   ' If Viewer or Preview Picture Box.
             ' Get the viewer to place the drawing into.
             GrBitMap = New Bitmap(PictureBoxViewer.Width, PictureBoxViewer.Height)
+            OldImage = PictureBoxViewer.Image
             PictureBoxViewer.Image = GrBitMap
         Else
             GrBitMap = New Bitmap(PictureBoxPreview.Width, PictureBoxPreview.Height)
+            OldImage = PictureBoxPreview.Image
             PictureBoxPreview.Image = GrBitMap
         End If
+        If Gr IsNot Nothing Then Gr.Dispose()
+        If OldImage IsNot Nothing Then OldImage.Dispose()
 
         ' Get the graphic object from the picture box to perform the draw onto.
         Dim GrTemp As Graphics                                                          ' Graphics is provided by the Imports System.Drawing.
@@ -236,7 +241,7 @@ Partial Public Class CAE
         grGrid = scrGrid
 
         Gr = GetGRaphicsObject()                                                    ' If gr is not a Graphics Object, this will make it one. 
-        Gr.Clear(Color.Black)                                                       ' Or it gets passed to the getGraphicsObject and passs one back.
+        Gr.Clear(grBackcolor)                                                       ' Or it gets passed to the getGraphicsObject and passs one back.
         ' GetGRaphicsObject returns a new Graphics with no transform, so this scale does not
         ' compound across redraws. Every draw sub then works in drawing units, which are the
         ' calculated sizes times 100.
@@ -292,6 +297,7 @@ Partial Public Class CAE
         ' ** Draws the Component shape. 
 
         ' Sets up the pen for the shape outline.
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grComponentLine)
         Pn.Width = 10
 
@@ -339,6 +345,7 @@ Partial Public Class CAE
         ' Draws the heel fill for being thinner than the pad on a J lead.
         Gr.FillRectangle(PenFill, OriginW - LeadSpace2, TopH + BodyZ - 20, TermT, 20)
         Gr.FillRectangle(PenFill, OriginW + LeadSpace2 - TermT, TopH + BodyZ - 20, TermT, 20)
+        PenFill.Dispose()
 
         ' ******************************************************************************************************************
         ' ****   Draw the dimension lines for the object, if box is checked.
@@ -426,6 +433,7 @@ Partial Public Class CAE
         ' ** Draws the Lead contact area.
 
         ' Sets up the pen for drawing the lines.
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grGoal)
         Pn.Width = 1
 
@@ -471,31 +479,35 @@ Partial Public Class CAE
         ' *****  Draw the dimension lines for the object, if box is checked.
         If (DrawDimens = True) And (GoalIsTop = True) Then
             ' Sets name of pen.
+            Pn.Dispose()
             Pn = New Pen(grText)
             Pn.Width = 5
 
             ' Sets the font size and such for the text.
+            If TextFont IsNot Nothing Then TextFont.Dispose()
             TextFont = New Font("System", 48, FontStyle.Regular)
+            Dim TextBrush As New SolidBrush(grText)
 
             ' Draw the tow legs of the TOE text name.
             Gr.DrawLine(Pn, OriginW - (HalfC + PadW2) + 20, OriginH, OriginCYW - 40, OriginH)
             ' Text is drawn after the scale is restored, so the 48-point font and the offsets grow
             ' with DrawScale like the shapes.
-            Gr.DrawString("TOE", TextFont, New SolidBrush(grText), OriginCYW - 200, OriginH - 35)
+            Gr.DrawString("TOE", TextFont, TextBrush, OriginCYW - 200, OriginH - 35)
             Dim Points(2) As Point                                                          ' Array for three lines from the fixed points. 
             ' Draw the tow legs of the HEEL  text name.
             Points(0) = New Point(OriginW + (HalfC - PadW2) + 20, OriginH)
             Points(1) = New Point((OriginW + (HalfC - PadW2)) - PadH2 + 20, OriginH - PadH2 - 20)
             Points(2) = New Point(OriginCYW + CYW + 40, OriginH - PadH2 - 20)
             Gr.DrawLines(Pn, Points)
-            Gr.DrawString("HEEL", TextFont, New SolidBrush(grText), CSng(OriginCYW + CYW + 40), CSng(OriginH - PadH2 - 55))
+            Gr.DrawString("HEEL", TextFont, TextBrush, CSng(OriginCYW + CYW + 40), CSng(OriginH - PadH2 - 55))
 
             ' Draw the tow legs of the SIDE text name.
             Points(0) = New Point(OriginW - (HalfC), OriginH - PadH2)
             Points(1) = New Point(OriginW - (HalfC + 80), OriginH - PadH2 - 85)
             Points(2) = New Point(OriginCYW - 40, OriginH - PadH2 - 85)
             Gr.DrawLines(Pn, Points)
-            Gr.DrawString("SIDE", TextFont, New SolidBrush(grText), CSng(OriginCYW - 210), CSng(OriginH - PadH2 - 120))
+            Gr.DrawString("SIDE", TextFont, TextBrush, CSng(OriginCYW - 210), CSng(OriginH - PadH2 - 120))
+            TextBrush.Dispose()
 
             ' G - Goal end to end Horizonal, Bottom.
             StartW = OriginW + (HalfC - PadW2)
@@ -512,6 +524,7 @@ Partial Public Class CAE
             StartW = OriginW - (HalfC + PadW2)
             StartH = OriginH + PadH2 + 20
             EndWFit = OriginW + (HalfC + (PadW2))
+            EndWExtend = EndWFit + 40
             EndHFit = StartH
             EndHExtend = EndHFit + 40
             ' 140 below the courtyard is 80 beyond G at 60, so Z and G do not overlap. Z spans the
@@ -525,6 +538,7 @@ Partial Public Class CAE
     Sub DrawAsyStd()
         ' ** Draws Assembly symmetrical diamond shape.
         ' Sets up the pen for the shape outline.
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grAssembly)
         Pn.Width = 20
 
@@ -569,6 +583,7 @@ Partial Public Class CAE
 
     Sub DrawSilkStd()
         ' ** Draw the symmetrical Gull wing Silk part.
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grSilk)
         Pn.Width = 20
 
@@ -636,6 +651,7 @@ Partial Public Class CAE
         ' The 50-unit dot sits 40 to 90 left of the body and 30 to 80 above the pad top, keeping
         ' it off both.
         Gr.FillEllipse(Dot, OriginBodyW - 90, OriginH - PadH2 - 80, 50, 50)
+        Dot.Dispose()
 
         ' ******************************************************************************************************************
         ' *****  Draw the dimension lines for the object.
@@ -666,6 +682,7 @@ Partial Public Class CAE
     Sub DrawCYStd()
         ' ** Draws the Courtyard shape.
         ' Sets up the pen for the shape outline.
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grCourtyard)
         Pn.Width = 5
 
@@ -717,16 +734,20 @@ Partial Public Class CAE
         ' Pads are centred at plus or minus HalfC, so their centres are PadC apart, which is the C
         ' dimension; each is PadW across and PadH tall.
         Gr.FillRectangle(PenFill, OriginW + (HalfC - PadW2), OriginH - PadH2, PadW, PadH)       ' Right pad, pin 2.
+        PenFill.Dispose()
 
         ' ******************************************************************************************************************
         ' Makes the Font size for the Pin 1, and 2 lead pin names.
         If DrawPinNumbers = True Then
             ' Draws the pin 1 & 2 lead names on the landing area.
+            If TextFont IsNot Nothing Then TextFont.Dispose()
             TextFont = New Font("System", 48, FontStyle.Regular)                                                ' Set the Font type, size, and style for the Text.
+            Dim TextBrush As New SolidBrush(grText)
             ' lead 1 near the center of the left pad.
-            Gr.DrawString("1", TextFont, New SolidBrush(grText), OriginW - HalfC - 30, OriginH - 35)
+            Gr.DrawString("1", TextFont, TextBrush, OriginW - HalfC - 30, OriginH - 35)
             ' lead 2 near the center of the right pad.
-            Gr.DrawString("2", TextFont, New SolidBrush(grText), OriginW + HalfC - 25, OriginH - 35)
+            Gr.DrawString("2", TextFont, TextBrush, OriginW + HalfC - 25, OriginH - 35)
+            TextBrush.Dispose()
         End If                                                                                                  ' EndIf Pin Numbers.
 
         ' Draws the dimension lines for the object, if box is checked.
