@@ -42,6 +42,7 @@ Partial Public Class CAE
         'restrict grid to zoom within limits
 
         If myGridStep > 2000 Then
+            Gr.ScaleTransform(DrawScale, DrawScale)
             Exit Sub
         ElseIf myGridStep > 1000 Then
             myGridStep = 1000
@@ -149,6 +150,7 @@ Partial Public Class CAE
             Else
                 Gr.DrawRectangle(Pn, StartZoomX, StartZoomY, SizeX, SizeY)
             End If
+            Pn.Dispose()
             ' The drag only counts as a zoom once both sides exceed 10 pixels, so a click or a
             ' thin drag just redraws.
             If (SizeX > 10 Or SizeX < -10) And (SizeY > 10 Or SizeY < -10) Then
@@ -248,18 +250,18 @@ Partial Public Class CAE
     Public Sub ZoomIn()
         ' ZoomIn and ZoomOut are not inverses. Doing 1.25 then 0.75 leaves the scale at 0.9375 of
         ' where it started. With the mouse at the window centre, the offsets are unchanged.
+        OffsetH += CInt((CInt(WindowH / 2) - MouseY) / DrawScale)
+        OffsetW += CInt((CInt(WindowW / 2) - MouseX) / DrawScale)
         DrawScale = DrawScale * 1.25
-        OffsetH = OffsetH - MouseY + CInt(WindowH / 2)
-        OffsetW = OffsetW - MouseX + CInt(WindowW / 2)
         Call ResetOrigin()
         Call DrawObject()
         PictureBoxViewer.Select()
     End Sub
 
     Public Sub ZoomOut()
+        OffsetH += CInt((CInt(WindowH / 2) - MouseY) / DrawScale)
+        OffsetW += CInt((CInt(WindowW / 2) - MouseX) / DrawScale)
         DrawScale = DrawScale * 0.75
-        OffsetH = OffsetH - MouseY + CInt(WindowH / 2)
-        OffsetW = OffsetW - MouseX + CInt(WindowW / 2)
         Call ResetOrigin()
         Call DrawObject()
         PictureBoxViewer.Select()
@@ -515,7 +517,7 @@ Partial Public Class CAE
         Dim myColName As String
         Dim strRdLine As String
         On Error GoTo fileerrorcae
-        Dim myFS As New System.IO.FileStream(PFileName, IO.FileMode.Open)
+        Dim myFS As New System.IO.FileStream(PFileName, IO.FileMode.Open, IO.FileAccess.Read)
         Dim mySR As New System.IO.StreamReader(myFS)
         PFileLastWriteTime = System.IO.File.GetLastWriteTimeUtc(PFileName)
         On Error GoTo readerrorcae
@@ -580,6 +582,7 @@ Partial Public Class CAE
                         If ListView1.Columns(n).Text.StartsWith(".Component") Then
                             strComponent = myColArrayList.Item(n).ToString
                             CompareCAE()
+                            If FatalError Then GoTo exit_path
                         End If
                     End If
                 Next
