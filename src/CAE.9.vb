@@ -29,9 +29,9 @@ Partial Public Class CAE
 
             ' Set Area for print
             Dim grPrintTop As Integer = Top + 24
-            ' This is the printable height of an 11-inch page in hundredths of an inch, and it is
-            ' used as the graphic's height. With margins of 100 each it is 900.
-            Dim grPrintLeft As Integer = 1100 - Top - Bottom
+            ' This is the printable height of the page in hundredths of an inch, and it is
+            ' used as the graphic's height. On an 11-inch page with margins of 100 each it is 900.
+            Dim grPrintLeft As Integer = Height - Top - Bottom
             Dim grPrintRight As Integer = 450
 
             ' Setup fonts for datasheet
@@ -58,8 +58,8 @@ Partial Public Class CAE
             ' increments it. Every page number other than 1 gets the page 2 layout.
             If PageNumber = 1 Then
                 e.Graphics.DrawString("Datasheet for: " & TextBoxlandName.Text & " (1 of 2)" & vbCrLf & sDatasheet, f4, Brushes.Black, Left, Top)
-                ' The footer's bottom edge sits on the bottom margin of an 11-inch page.
-                strT = 1100 - Bottom - f2.Height
+                ' The footer's bottom edge sits on the bottom margin of the page.
+                strT = Height - Bottom - f2.Height
                 e.Graphics.DrawString(strFooter1, f4, Brushes.Black, Left, strT)
                 ' The fixed 128 offset places the link after footer1 as measured in f4, so
                 ' changing either text or font means adjusting it.
@@ -133,12 +133,13 @@ Partial Public Class CAE
                 Dim rh As Integer = ld * GrPrint.Width
                 Dim rc As New Rectangle(grPrintRight, grPrintTop, rh, grPrintLeft)
                 e.Graphics.DrawImage(GrPrint, rc)
+                Gr.Dispose()
 
                 ' This requests one more call, which then prints page 2.
                 e.HasMorePages = True
             Else
                 e.Graphics.DrawString("Datasheet for: " & TextBoxlandName.Text & " (2 of 2)" & vbCrLf & sDatasheet, f4, Brushes.Black, Left, Top)
-                strT = 1100 - Bottom - f2.Height
+                strT = Height - Bottom - f2.Height
                 e.Graphics.DrawString(strFooter1, f4, Brushes.Black, Left, strT)
                 e.Graphics.DrawString(strFooter2, f2, Brushes.Black, Left + 128, strT)
 
@@ -171,9 +172,11 @@ Partial Public Class CAE
                 Dim rh As Integer = ld * GrPrint.Width
                 Dim rc As New Rectangle(grPrintRight, grPrintTop, rh, grPrintLeft)
                 e.Graphics.DrawImage(GrPrint, rc)
+                Gr.Dispose()
 
                 e.HasMorePages = False
             End If
+            f4.Dispose() : f1.Dispose() : f2.Dispose()
         Catch ex As Exception
             ' An exception leaves HasMorePages False, so the job ends after the current page.
             MsgBox("Print failed", MsgBoxStyle.Exclamation)
@@ -397,6 +400,7 @@ Partial Public Class CAE
         ' The bitmap is tall enough for three drawings stacked at offsets 0, 660 to 720, and 1320
         ' pixels. The last drawing is centred at 1620 of 1950.
         H = 3.25 * WindowH
+        If GrPrint IsNot Nothing Then GrPrint.Dispose()
         GrPrint = New Bitmap(W, H)
         g = System.Drawing.Graphics.FromImage(GrPrint)
         Return g
