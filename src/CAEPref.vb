@@ -94,7 +94,12 @@ Public Class CAEPref
             txtMsg = ModuleMessages.Messages.MessageSaveChanges()
             If txtMsg = "Y" Then
                 SaveChanges()
-
+                If Saved = False Then
+                    RemoveHandler ComboBoxCAEType.SelectedIndexChanged, AddressOf ComboBoxCAEType_SelectedIndexChanged_1
+                    ComboBoxCAEType.SelectedIndex = CAETypeIndex - 1
+                    AddHandler ComboBoxCAEType.SelectedIndexChanged, AddressOf ComboBoxCAEType_SelectedIndexChanged_1
+                    Exit Sub
+                End If
             End If
             ToolBarButtonSave.Enabled = False
         End If
@@ -292,10 +297,10 @@ Public Class CAEPref
         ComboBoxLibrary.Items.Clear()
         ComboBoxLibrary.Items.Add("Select a library")
         While p.MoveNext
-            l = l + 1
             tempref = p.Current.ToString()
             If tempref = "" Then
             Else
+                l = l + 1
                 ComboBoxLibrary.Items.Add(p.Current)
                 If tempref = sessionref Then libfound = l
             End If
