@@ -405,6 +405,7 @@ Partial Public Class CHPA
 
         Gr = GetGRaphicsObject()
         Gr.Clear(Color.Black)
+        If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New Font("System", 18, FontStyle.Regular)
 
         Dim Centerh As Integer
@@ -421,7 +422,9 @@ Partial Public Class CHPA
         Centerh = CType(PictureBoxPreview.Width / 2, Integer)
         Centerv = CType(PictureBoxPreview.Height / 2, Integer)
 
-        Gr.DrawString(txtPreview, TextFont, New SolidBrush(Color.LightGray), CSng(Centerh - TEXTWidth), CSng(Centerv - TEXTHeight))
+        Using TextBrush As New SolidBrush(Color.LightGray)
+            Gr.DrawString(txtPreview, TextFont, TextBrush, CSng(Centerh - TEXTWidth), CSng(Centerv - TEXTHeight))
+        End Using
 
         Invalidate()
 
@@ -633,13 +636,18 @@ Partial Public Class CHPA
 
         ' A new bitmap matching the box's current size replaces the previous image on every call.
         Dim bmp As Bitmap
+        Dim oldImage As Image
+        If Gr IsNot Nothing Then Gr.Dispose()
         If Not EnablePreview Then
             bmp = New Bitmap(PictureBoxViewer.Width, PictureBoxViewer.Height)
+            oldImage = PictureBoxViewer.Image
             PictureBoxViewer.Image = bmp
         Else
             bmp = New Bitmap(PictureBoxPreview.Width, PictureBoxPreview.Height)
+            oldImage = PictureBoxPreview.Image
             PictureBoxPreview.Image = bmp
         End If
+        If oldImage IsNot Nothing Then oldImage.Dispose()
 
         Dim gxx As Graphics
         gxx = Graphics.FromImage(bmp)
