@@ -100,9 +100,9 @@ Partial Public Class CHPA
             Gr.DrawLines(Pn, points)
 
             ArcPen = New Pen(grComponentTermB)
-            ' Example: TermW 100 and TermW2 60 give a pen width of CInt(30.2 + 5) = 35, and
-            ' QuadArc = 39.6 + 17.5 + 2.5, stored as 60.
-            ArcPen.Width = CInt((TermW - 0.66 * TermW2) / 2 + 5)
+            ' Example: TermW2 60 gives a pen width of CInt(10.2 + 5) = 15, and
+            ' QuadArc = 39.6 + 7.5 + 2.5, stored as 50.
+            ArcPen.Width = CInt((TermW2 - 0.66 * TermW2) / 2 + 5)
 
             QuadArc = 0.66 * TermW2 + (ArcPen.Width / 2) + 2.5
             d1 = CInt((TermW2 - QuadArc + 2.5) / 2)
@@ -116,7 +116,7 @@ Partial Public Class CHPA
 
                 'Outline Arcs ************************************************************************************
                 StartH = CInt(OriginBodyH - (QuadArc / 2) - (Pn.Width / 2))
-                XSq = OriginW - (QuadArc / 2)
+                XSq = StartW + d1
                 ' GDI+ measures angles clockwise from the x-axis with y pointing down, so 0 to 180
                 ' is the lower half, bulging into the terminal.
                 Gr.DrawArc(ArcPen, XSq, StartH, QuadArc, QuadArc, 0, 180)
@@ -280,7 +280,7 @@ Partial Public Class CHPA
                 Gr.DrawLine(Pn, StartW, StartH, StartW, StartH + BodyZ + 10)
 
                 Pn = New Pen(grComponentTermA)
-                Pn.Width = CInt(0.6 * TermW)
+                Pn.Width = CInt(0.6 * TermW2)
                 Gr.DrawLine(Pn, StartW, StartH, StartW, StartH + BodyZ + 10)
                 StartW = StartW + drawPitch
             Next
