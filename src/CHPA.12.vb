@@ -303,6 +303,7 @@ Partial Public Class CHPA
 
     Sub DrawGoalsFandV()
         'Subroutine to draw goals to an accurate scale
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grGoal)
         Pn.Width = 1
         ' This local brush hides the field Br, so the component brush is left unchanged.
@@ -453,6 +454,7 @@ Partial Public Class CHPA
 
         'reset scale
         Gr.ScaleTransform(DrawScale, DrawScale)
+        Br.Dispose()
 
         'Draw Goals Dimensions
         'StartW & StartH holds the start point for the dim line
@@ -463,15 +465,18 @@ Partial Public Class CHPA
         'Offset used to define which side of the measured item the dimension lines appeare
         'Draw optional toe, heel & side goals
         If DrawDimens = True And GoalIsTop = True Then
+            Pn.Dispose()
             Pn = New Pen(grText)
             Pn.Width = 5
+            If TextFont IsNot Nothing Then TextFont.Dispose()
             TextFont = New Font("System", 48, FontStyle.Regular)
+            Dim TextBr As New SolidBrush(grText)
 
             'Toe
             StartH = OriginLeadnAH + HalfTermW
             Gr.DrawLine(Pn, CSng(OriginW + HalfLeadSpanW + 10), StartH, OriginCYVW + CYVW + 40, StartH)
             ' Each label starts 20 units past the end of its leader line.
-            Gr.DrawString("TOE", TextFont, New SolidBrush(grText), CSng(OriginCYVW + CYVW + 60), StartH - 35)
+            Gr.DrawString("TOE", TextFont, TextBr, CSng(OriginCYVW + CYVW + 60), StartH - 35)
 
             'Side
             StartW = OriginW + HalfLeadSpanW - HalfTermT
@@ -481,7 +486,7 @@ Partial Public Class CHPA
             p(1) = New Point(StartW + 40, StartH - 50)
             p(2) = New Point(OriginCYVW + CYVW + 40, StartH - 50)
             Gr.DrawLines(Pn, p)
-            Gr.DrawString("SIDE", TextFont, New SolidBrush(grText), CSng(OriginCYVW + CYVW + 60), StartH - 85)
+            Gr.DrawString("SIDE", TextFont, TextBr, CSng(OriginCYVW + CYVW + 60), StartH - 85)
 
             'Heel
             StartW = OriginW + HalfLeadSpanW - TermT - 10
@@ -490,7 +495,7 @@ Partial Public Class CHPA
             p(1) = New Point(StartW - 70, StartH + 70)
             p(2) = New Point(OriginCYVW + CYVW + 40, StartH + 70)
             Gr.DrawLines(Pn, p)
-            Gr.DrawString("HEEL", TextFont, New SolidBrush(grText), CSng(OriginCYVW + CYVW + 60), StartH + 35)
+            Gr.DrawString("HEEL", TextFont, TextBr, CSng(OriginCYVW + CYVW + 60), StartH + 35)
 
             'Draw Horizontal Dimensions
             'Pad Spacing in X Direction (G1)
@@ -521,12 +526,12 @@ Partial Public Class CHPA
             'at bottom of drawing
             StartW = OriginCYVW - 400 - BodyZ
             StartH = OriginCYVH + CYVH + 60
-            Gr.DrawString("GX = Side Pad to Pad", TextFont, New SolidBrush(grText), StartW, StartH)
+            Gr.DrawString("GX = Side Pad to Pad", TextFont, TextBr, StartW, StartH)
             ' The corner-pad text and the G2 and Z2 dimensions only apply when there are pins
             ' along the width.
             If PinCountW > 0 Then
                 StartH = StartH + 80
-                Gr.DrawString("GY = Corner Pad to Pad", TextFont, New SolidBrush(grText), StartW, StartH)
+                Gr.DrawString("GY = Corner Pad to Pad", TextFont, TextBr, StartW, StartH)
 
                 'G2 Dimension Corner Pad Spacing
                 StartW = OriginPad1BW - 20
@@ -552,6 +557,7 @@ Partial Public Class CHPA
                 TextStr = "Z2"
                 DrawDimensV()
             End If
+            TextBr.Dispose()
         End If
     End Sub
 
