@@ -170,13 +170,16 @@ Partial Public Class CHPA
         ' StartW/StartH/EndWFit/EndWExtend/EndHFit/EndHExtend/AlignTo/Offset/TextStr fields. Every
         ' field a call needs must be set first, or values from the previous call carry over.
         If DrawDimens And GoalIsTop Then
+            Pn.Dispose()
             Pn = New Pen(grText)
             Pn.Width = 5
+            Dim TextBrush As New SolidBrush(grText)
 
+            If TextFont IsNot Nothing Then TextFont.Dispose()
             TextFont = New Font("System", 48, FontStyle.Regular)
             StartH = OriginLeadnAH + HalfTermW2
             Gr.DrawLine(Pn, OriginW + HalfLeadSpanW + 10, StartH, OriginCYVW + CYVW + 40, StartH)
-            Gr.DrawString("TOE", TextFont, New SolidBrush(grText), OriginCYVW + CYVW + 60, StartH - 35)
+            Gr.DrawString("TOE", TextFont, TextBrush, OriginCYVW + CYVW + 60, StartH - 35)
             StartW = OriginW + HalfLeadSpanW - HalfTermT
             StartH = OriginLeadnAH
             ReDim Pt(2)
@@ -184,7 +187,7 @@ Partial Public Class CHPA
             Pt(1) = New Point(StartW + 40, StartH - 50)
             Pt(2) = New Point(OriginCYVW + CYVW + 40, StartH - 50)
             Gr.DrawLines(Pn, Pt)
-            Gr.DrawString("SIDE", TextFont, New SolidBrush(grText), OriginCYVW + CYVW + 60, StartH - 85)
+            Gr.DrawString("SIDE", TextFont, TextBrush, OriginCYVW + CYVW + 60, StartH - 85)
 
             StartW = OriginW + HalfLeadSpanW - TermT - 10
             StartH = OriginLeadnAH + HalfTermW2
@@ -192,7 +195,7 @@ Partial Public Class CHPA
             Pt(1) = New Point(StartW - 70, StartH + 70)
             Pt(2) = New Point(OriginCYVW + CYVW + 40, StartH + 70)
             Gr.DrawLines(Pn, Pt)
-            Gr.DrawString("HEEL", TextFont, New SolidBrush(grText), OriginCYVW + CYVW + 60, StartH + 35)
+            Gr.DrawString("HEEL", TextFont, TextBrush, OriginCYVW + CYVW + 60, StartH + 35)
 
             StartW = OriginPadnAW
             StartH = OriginH - HalfLeadH - 20
@@ -214,12 +217,12 @@ Partial Public Class CHPA
 
             StartW = OriginCYVW - 400 - BodyZ
             StartH = OriginCYVH + CYVH + 60
-            Gr.DrawString("GX = Side Pad to Pad", TextFont, New SolidBrush(grText), StartW, StartH)
+            Gr.DrawString("GX = Side Pad to Pad", TextFont, TextBrush, StartW, StartH)
 
             ' The GY text and the G2/Z2 dimensions apply only when PinCountW is above zero.
             If PinCountW > 0 Then
                 StartH += 80
-                Gr.DrawString("GY = Corner Pad to Pad", TextFont, New SolidBrush(grText), StartW, StartH)
+                Gr.DrawString("GY = Corner Pad to Pad", TextFont, TextBrush, StartW, StartH)
 
                 StartW = OriginPad1BW - 20
                 StartH = OriginH - HalfCH + HalfPadY
@@ -241,10 +244,13 @@ Partial Public Class CHPA
                 TextStr = "Z2"
                 DrawDimensV()
             End If
+            TextBrush.Dispose()
         End If
 
 #End Region
 
+        Pn.Dispose()
+        Brush.Dispose()
     End Sub
 
 #End Region
@@ -320,6 +326,8 @@ Partial Public Class CHPA
 
 #End Region
 
+        Pn.Dispose()
+        Brush.Dispose()
     End Sub
 
 #End Region
@@ -425,6 +433,7 @@ Partial Public Class CHPA
         End If
 
         'DOT
+        Brush.Dispose()
         Brush = New SolidBrush(grDot)
         ' The 50-unit dot is moved back by its radius of 25, so the dot location is its centre. Y
         ' is subtracted because screen Y grows downward.
@@ -432,6 +441,8 @@ Partial Public Class CHPA
         StartH = OriginH - CInt(ModuleCHPACalc.CHPACalc.PostAssyDotLocation(1) * 100) - 25
         Gr.FillEllipse(Brush, StartW, StartH, 50, 50)
 
+        Brush.Dispose()
+        Pn.Dispose()
     End Sub
 
 #End Region
@@ -475,6 +486,7 @@ Partial Public Class CHPA
 
 #End Region
 
+        Pn.Dispose()
     End Sub
 
 #End Region
