@@ -17,9 +17,12 @@ Partial Public Class CHPA
         ' The font size follows the pad width, with a floor of 5.
         FontSize = PadX
         If FontSize < 5 Then FontSize = 5
+        If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New Font("System", FontSize)
 
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grLand)
+        Dim TextBrush As New SolidBrush(grText)
         Dim PinNbr, TextHt, TextWdth As Int32
         Dim TextSize As SizeF
         For PinNbr = 1 To CHPACalc.PinsTotal
@@ -51,9 +54,11 @@ Partial Public Class CHPA
                 ' Half the measured size is subtracted so the number is centred on the pad.
                 TextWdth = CInt(TextSize.Width / 2)
                 TextHt = CInt(TextSize.Height / 2)
-                Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), StartW - TextWdth, StartH - TextHt)
+                Gr.DrawString(TextStr, TextFont, TextBrush, StartW - TextWdth, StartH - TextHt)
             End If
         Next PinNbr
+        TextBrush.Dispose()
+        GrBrush.Dispose()
 
         ' Dimensions are drawn only when the land is on top. Every DrawDimensH and DrawDimensV
         ' call reads the shared fields set just before it, so each block must set every field that
@@ -183,8 +188,11 @@ Partial Public Class CHPA
         'Land is completely defined PadX,PadY calculated in ReadPackageData
         'Calculate Pad Locations on page
         Dim GrBrush As New SolidBrush(grLand)
+        If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New Font("System", 48, FontStyle.Regular)
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grLand)
+        Dim TextBrush As New SolidBrush(grText)
 
         'draw pads
         Dim PinNbr, TextHt, TextWdth As Int32
@@ -212,8 +220,10 @@ Partial Public Class CHPA
                 End If
             End If
             'Draw the Pin number
-            If DrawPinNumbers And CHPACalc.DrawPinNumber(PinNbr) Then Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), StartW - TextWdth, StartH - TextHt)
+            If DrawPinNumbers And CHPACalc.DrawPinNumber(PinNbr) Then Gr.DrawString(TextStr, TextFont, TextBrush, StartW - TextWdth, StartH - TextHt)
         Next PinNbr
+        TextBrush.Dispose()
+        GrBrush.Dispose()
 
         If DrawDimens Then
             'draw Horizontal Dimension for Pad HC1
@@ -318,7 +328,11 @@ Partial Public Class CHPA
         GridSize = 50 / DrawScale
 
         'do not draw grid if too small
-        If GridSize > 2000 Then Exit Sub
+        If GridSize > 2000 Then
+            Gr.ScaleTransform(DrawScale, DrawScale)
+            GridBrush.Dispose()
+            Exit Sub
+        End If
 
         If GridSize > 1000 Then
             GridSpacing = 1000
@@ -383,6 +397,7 @@ Partial Public Class CHPA
             iy = iy + GridSpacing
         Loop
         Gr.ScaleTransform(DrawScale, DrawScale)
+        GridBrush.Dispose()
 
     End Sub
 
@@ -395,9 +410,12 @@ Partial Public Class CHPA
         If DrawDimens = True Then
             Dim TextSize As SizeF
             Dim TextHt As Int32
+            If Pn IsNot Nothing Then Pn.Dispose()
             Pn = New Pen(grText)
             Pn.Width = 5
+            If TextFont IsNot Nothing Then TextFont.Dispose()
             TextFont = New Font("System", 48, FontStyle.Regular)
+            Dim TextBrush As New SolidBrush(grText)
             Dim StartHorW = CInt(StartW)
             Dim EndHorW = CInt(EndWFit)
             Dim TextOffset, TextHorW, TextHorH, TextHorWE, DrawOffsetHD, DimArrow, ExtLineW As Int32
@@ -431,13 +449,15 @@ Partial Public Class CHPA
                 TextHorW = CInt((StartW + 0.5 * (EndWFit - StartW)))
                 Gr.DrawLine(Pn, CType(StartHorW, Int32), CType(AlignTo, Int32), CType(TextHorW - DimArrow, Int32), CType(AlignTo, Int32))
                 Gr.DrawLine(Pn, CType(EndHorW, Int32), CType(AlignTo, Int32), CType(TextHorW + DimArrow, Int32), CType(AlignTo, Int32))
-                Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), TextHorW - TextOffset, TextHt)
+                Gr.DrawString(TextStr, TextFont, TextBrush, TextHorW - TextOffset, TextHt)
+                TextBrush.Dispose()
                 Exit Sub
             End If
 
             'draw one large line and text Draw in corner the perpendicular text offset line
             Gr.DrawLine(Pn, StartW, AlignTo, EndWExtend, AlignTo)
-            Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), ExtLineW, TextHt)
+            Gr.DrawString(TextStr, TextFont, TextBrush, ExtLineW, TextHt)
+            TextBrush.Dispose()
         End If
     End Sub
 
@@ -463,9 +483,12 @@ Partial Public Class CHPA
         If DrawDimens = True Then
             Dim TextSize As SizeF
             Dim TextVerH As Int32
+            If Pn IsNot Nothing Then Pn.Dispose()
             Pn = New Pen(grText)
             Pn.Width = 5
+            If TextFont IsNot Nothing Then TextFont.Dispose()
             TextFont = New Font("System", 48, FontStyle.Regular)
+            Dim TextBrush As New SolidBrush(grText)
 
             Dim StartVerH As Int32 = CInt(StartH)
             Dim EndVerH As Int32 = CInt(EndHFit)
@@ -494,7 +517,7 @@ Partial Public Class CHPA
                 TextVerH = CInt(StartH + 0.5 * (EndHFit - StartH))
                 Gr.DrawLine(Pn, CType(AlignTo, Int32), CType(StartVerH, Int32), CType(AlignTo, Int32), CType(TextVerH - DimArrow, Int32))
                 Gr.DrawLine(Pn, CType(AlignTo, Int32), CType(EndVerH, Int32), CType(AlignTo, Int32), CType(TextVerH + DimArrow, Int32))
-                Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), AlignTo - HalfTextVerWL, TextVerH - TextOffset)
+                Gr.DrawString(TextStr, TextFont, TextBrush, AlignTo - HalfTextVerWL, TextVerH - TextOffset)
             Else
                 ' When the span is too short to split, one line runs from StartH to EndHExtend,
                 ' followed by a 40-unit leader.
@@ -504,15 +527,16 @@ Partial Public Class CHPA
                     DimLine(1) = New Point(AlignTo, EndHExtend)
                     DimLine(2) = New Point(AlignTo - 40, EndHExtend)
                     Gr.DrawLines(Pn, DimLine)
-                    Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), AlignTo - 60 - TextVerWL, EndHExtend - TextOffset)
+                    Gr.DrawString(TextStr, TextFont, TextBrush, AlignTo - 60 - TextVerWL, EndHExtend - TextOffset)
                 Else
                     DimLine(0) = New Point(AlignTo, CType(StartH, Int32))
                     DimLine(1) = New Point(AlignTo, EndHExtend)
                     DimLine(2) = New Point(AlignTo + 40, EndHExtend)
                     Gr.DrawLines(Pn, DimLine)
-                    Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), AlignTo + 60, EndHExtend - TextOffset)
+                    Gr.DrawString(TextStr, TextFont, TextBrush, AlignTo + 60, EndHExtend - TextOffset)
                 End If
             End If
+            TextBrush.Dispose()
         End If
     End Sub
 
@@ -569,6 +593,7 @@ Partial Public Class CHPA
             ' then drawn with scaling removed, because mouse positions are in pixels.
             DrawObject()
             Gr.ScaleTransform(1 / DrawScale, 1 / DrawScale)
+            If Pn IsNot Nothing Then Pn.Dispose()
             Pn = New Pen(Color.White)
             Pn.Width = 1
             SizeX = e.X - StartZoomX
@@ -586,7 +611,7 @@ Partial Public Class CHPA
             Else 'normal YX direction
                 Gr.DrawRectangle(Pn, StartZoomX, StartZoomY, SizeX, SizeY)
             End If
-            If (SizeX > 10 Or SizeX < 10) And (SizeY > 10 Or SizeY < 10) Then MouseMoved = True
+            If (SizeX > 10 Or SizeX < -10) And (SizeY > 10 Or SizeY < -10) Then MouseMoved = True
             Gr.ScaleTransform(DrawScale, DrawScale)
             Refresh()
         End If
@@ -611,8 +636,8 @@ Partial Public Class CHPA
             OffsetH = OffsetH + CInt(WindowCenterH - ZoomCenterH) / DrawScale
 
             'Set scale so that drawing fits into a window
-            Dim ScaleH As Single = CInt(Math.Abs(WindowW / SizeX))
-            Dim ScaleW As Single = CInt(Math.Abs(WindowH / SizeY))
+            Dim ScaleH As Single = CSng(Math.Abs(WindowW / SizeX))
+            Dim ScaleW As Single = CSng(Math.Abs(WindowH / SizeY))
 
             If ScaleW < ScaleH Then
                 DrawScale = DrawScale * ScaleW
@@ -685,13 +710,14 @@ Partial Public Class CHPA
 
     Public Sub ZoomIn()
         'Scales image by 125%
+        ' Shifts the view by the mouse's distance from the window centre, divided by the scale
+        ' before the zoom step to give drawing units, so zooming heads toward the mouse; after
+        ' MouseLeave that distance is zero. WindowW and WindowH are the stored fields, not the box
+        ' size read here. One zoom in followed by one zoom out leaves 1.25 x 0.75 = 0.9375 of the
+        ' scale.
+        OffsetH = OffsetH + (CInt(WindowH / 2) - MouseY) / DrawScale  'zoom into center of window
+        OffsetW = OffsetW + (CInt(WindowW / 2) - MouseX) / DrawScale
         DrawScale = DrawScale * 1.25
-        ' Shifts the view by the mouse's distance from the window centre so zooming heads toward
-        ' the mouse; after MouseLeave that distance is zero. WindowW and WindowH are the stored
-        ' fields, not the box size read here. One zoom in followed by one zoom out leaves 1.25 x
-        ' 0.75 = 0.9375 of the scale.
-        OffsetH = OffsetH - MouseY + CInt(WindowH / 2)  'zoom into center of window
-        OffsetW = OffsetW - MouseX + CInt(WindowW / 2)
         ResetOrigin()
         DrawObject()
         PictureBoxViewer.Select()
@@ -699,9 +725,9 @@ Partial Public Class CHPA
 
     Public Sub ZoomOut()
         'Scales image by 75%
+        OffsetH = OffsetH + (CInt(WindowH / 2) - MouseY) / DrawScale
+        OffsetW = OffsetW + (CInt(WindowW / 2) - MouseX) / DrawScale
         DrawScale = DrawScale * 0.75
-        OffsetH = OffsetH - MouseY + CInt(WindowH / 2)
-        OffsetW = OffsetW - MouseX + CInt(WindowW / 2)
         ResetOrigin()
         DrawObject()
         PictureBoxViewer.Select()
