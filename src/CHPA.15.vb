@@ -12,10 +12,14 @@ Partial Public Class CHPA
     Public Delegate Sub CHPAWebEventHandler()
     Public Delegate Sub OpenCHPAPrefEventHandler()
     Public Delegate Sub OpenCHPAWizardEventHandler()
+
+    Private GrPrintGraphics As Graphics
 	
     Sub GoSearch()
         Dim I As Integer
         Dim HowMany2 As Long
+        Dim ColumnField As New ArrayList
+        Dim FieldNo As Integer = -1
 
         LastLibIndex = ComboBoxLibrary.SelectedIndex  '7/24
 
@@ -34,7 +38,7 @@ Partial Public Class CHPA
 
 
         On Error GoTo NoOpen
-        Dim FS As New System.IO.FileStream(PFileName, System.IO.FileMode.Open)
+        Dim FS As New System.IO.FileStream(PFileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
         Dim SR As New System.IO.StreamReader(FS)
 
         PFileLastWriteTime = System.IO.File.GetLastWriteTimeUtc(PFileName)   '7/24/07
@@ -51,10 +55,12 @@ Partial Public Class CHPA
 
 
             'This is the new code that will allow any number of number of columns
-            On Error GoTo 0
+            On Error GoTo NoRead
             For Each columnheader As String In line.Split(vbTab)
+                FieldNo += 1
                 columnheader = columnheader.Trim
                 If columnheader <> "" Then
+                    ColumnField.Add(FieldNo)
                     ' Columns whose names start with "." are given width 0, so they stay hidden
                     ' but still hold their token.
                     If columnheader.ToUpper.StartsWith(".") Then
@@ -88,7 +94,7 @@ Partial Public Class CHPA
 
 
             ' Display the lines
-            Do While line IsNot Nothing
+            Do While line IsNot Nothing And Not FatalError
                 countL += 1
                 ProgressBar1.Value = CInt(100 * countL / HowMany2)
 
@@ -102,16 +108,18 @@ Partial Public Class CHPA
 
                 Dim lvi As New ListViewItem
                 For I = 0 To ListView1.Columns.Count - 1
+                    Dim FieldText As String = ""
+                    If CInt(ColumnField.Item(I)) < ListItems.Count Then FieldText = ListItems.Item(CInt(ColumnField.Item(I))).ToString
                     If I = 0 Then
-                        lvi.Text = ListItems.Item(I).ToString
+                        lvi.Text = FieldText
                     Else
-                        lvi.SubItems.Add(ListItems.Item(I).ToString)
+                        lvi.SubItems.Add(FieldText)
                     End If
                     ' Once a .COMPONENT column has matched, any later .COMPONENT column in the
                     ' same row is not compared.
                     If Not Found Then 'to not waste compare time once it is found
                         If ListView1.Columns.Item(I).Text.ToUpper.StartsWith(".COMPONENT") Then
-                            strComponent = ListItems.Item(I).ToString
+                            strComponent = FieldText
                             CompareCHPA() 'compare to see if it is in the search range
                         End If
                     End If
@@ -141,6 +149,7 @@ NoOpen:
         Exit Sub
 NoRead:
         ModuleMessages.Messages.MessageErrFileRead()
+        Resume CloseSR1
 CloseSR1:
         SR.Close()
         FS.Close()
@@ -323,7 +332,7 @@ CloseSR1:
         Try
             Dim pts As System.Drawing.Printing.PaperSize = PrintDocument1.DefaultPageSettings.PaperSize
             Dim w As Integer = pts.Width
-            Dim h As Integer = pts.Height
+            Dim h As Integer = e.PageBounds.Height
             pts = Nothing
 
             Dim margin As System.Drawing.Printing.Margins = PrintDocument1.DefaultPageSettings.Margins
@@ -335,9 +344,9 @@ CloseSR1:
 
             'will print graphic into box below to automap text and graphic
             Dim pntX As Integer = top + 24
-            ' 1100 hundredths of an inch is an 11-inch page height. This is the height of the
+            ' h is the page height in hundredths of an inch. This is the height of the
             ' drawing box. pntX, despite its name, is the box's top edge.
-            Dim pntY As Integer = 1100 - top - bottom
+            Dim pntY As Integer = h - top - bottom
             Dim pntDestWidth As Integer = 450
             Dim sysFont As New System.Drawing.Font("Times New Roman", 10)
             Dim noformatFont As New System.Drawing.Font("Courier New", 10)
@@ -359,7 +368,7 @@ CloseSR1:
                 e.Graphics.DrawString("Datasheet for: " & TextBoxlandName.Text & " (1 of 2)" & vbCrLf & text, sysFont, Brushes.Black, left, top)
                 ' The footer sits one font height above the bottom margin. textsmallB starts 128
                 ' units to the right so it follows textsmallA.
-                pntTXTY = 1100 - bottom - aFont.Height 'was 54 4-3
+                pntTXTY = h - bottom - aFont.Height 'was 54 4-3
                 e.Graphics.DrawString(textsmallA, sysFont, Brushes.Black, left, pntTXTY)
                 e.Graphics.DrawString(textsmallB, aFont, Brushes.Black, left + 128, pntTXTY)
 
@@ -455,7 +464,7 @@ CloseSR1:
             Else 'page 2
 
                 e.Graphics.DrawString("Datasheet for: " & TextBoxlandName.Text & " (2 of 2)" & vbCrLf & text, sysFont, Brushes.Black, left, top)
-                pntTXTY = 1100 - bottom - aFont.Height 'was 54 4-3
+                pntTXTY = h - bottom - aFont.Height 'was 54 4-3
                 e.Graphics.DrawString(textsmallA, sysFont, Brushes.Black, left, pntTXTY)
                 e.Graphics.DrawString(textsmallB, aFont, Brushes.Black, left + 128, pntTXTY)
 
@@ -496,6 +505,9 @@ CloseSR1:
                 e.Graphics.DrawImage(GrPrint, pntDestin)
                 e.HasMorePages = False
             End If
+            sysFont.Dispose()
+            noformatFont.Dispose()
+            aFont.Dispose()
 
         Catch ex As Exception
             MsgBox("Print failed", MsgBoxStyle.Exclamation)
@@ -667,8 +679,11 @@ CloseSR1:
 
         ' Each call replaces GrPrint with a new blank bitmap. PrintPage then draws whichever
         ' bitmap was created last.
+        If GrPrintGraphics IsNot Nothing Then GrPrintGraphics.Dispose()
+        If GrPrint IsNot Nothing Then GrPrint.Dispose()
         GrPrint = New Bitmap(Scale_2, Scale_3)
         Dim objGraphics As Graphics = Graphics.FromImage(GrPrint)
+        GrPrintGraphics = objGraphics
         GetPrintGRaphicsObject = objGraphics
     End Function
 
