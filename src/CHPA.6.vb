@@ -241,7 +241,7 @@ PrintDone:
 
                     'Make the header for the CAD Dataun file
                     If CompIndex > -1 Then CADline = ".Component" & Chr(9)
-                    If ProcIndex > -1 Then CADline = CADline & ".Process" & Chr(9)
+                    CADline = CADline & ".Process" & Chr(9)
                     CADline = CADline & ".Land" & Chr(9)
                     For I = 0 To ListView1.Columns.Count - 1
                         AttribName = ListView1.Columns.Item(I).Text
@@ -406,10 +406,9 @@ NextLoop1:
 
 
         While LibEnumerator.MoveNext
-            I = I + 1 'Increment id number
-
             [Lib] = LibEnumerator.Current.ToString
             If Not [Lib] = "" Then
+                I = I + 1 'Increment id number
                 ComboBoxLibrary.Items.Add(LibEnumerator.Current)
                 If [Lib] = CHPALib Then
                     T = I
