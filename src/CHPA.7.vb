@@ -33,7 +33,7 @@ Partial Public Class CHPA
         If ComboBoxLibrary.SelectedIndex > 0 Then
             OldSearchStr = NewSearchStr
             GetSearchStr()
-            If FatalError Then Exit Sub
+            If FatalError Then Enableload = True : Exit Sub
             ' Search again only when the criteria key changed, another library was picked, no
             ' library was searched yet (-1), or CheckFileStatus returns 1 for the part-list file.
             ' Otherwise the current list is kept and the row with the last loaded land name is
@@ -48,7 +48,9 @@ Partial Public Class CHPA
                 ' loaded.
                 For I = 0 To ListView1.Items.Count - 1
                     If ListView1.Items.Item(I).SubItems.Item(LandNameColumn).Text = SearchLandName Then
+                        ListView1.SelectedItems.Clear()
                         ListView1.Items.Item(I).Selected = True
+                        LItem = ListView1.Items.Item(I)
                         GetOnePart()
                         Exit For
                     End If
