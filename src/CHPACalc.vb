@@ -355,7 +355,7 @@ Module ModuleCHPACalc
                 End If
                 ' The courtyard width covers the larger of the body width L2max and the pad column
                 ' extent.
-                If L2max + 2 * CYExcess > PadExtentsB Then
+                If L2max > PadExtentsB Then
                     ValueToRound = L2max + 2 * CYExcess
                 Else
                     ValueToRound = PadExtentsB + 2 * CYExcess
