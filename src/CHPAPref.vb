@@ -157,7 +157,7 @@ Public Class CHPAPref
 			TextBoxCHPAminGY.Enabled = False
 
 			' With own settings off the boxes show the process settings from columns 26 to 32, and
-			' SaveChanges stores whatever the boxes hold into columns 7 to 13.
+			' SaveChanges keeps the stored columns 7 to 13.
 			TextBoxCHPAFabTol.Text = valCHPA(x, CHPAProcessStart + 12).ToString("#.00")
 			TextBoxCHPAAsyTol.Text = valCHPA(x, CHPAProcessStart + 13).ToString("#.00")
 			TextBoxCHPAXRnd.Text = valCHPA(x, CHPAProcessStart + 14).ToString("#.00")
@@ -299,9 +299,9 @@ Public Class CHPAPref
 		Me.ComboBoxLibrary.Items.Clear()
 		Me.ComboBoxLibrary.Items.Add("Select a library")
 		For Each tmpS In strDat
-			CHPAMessage += 1
 			dat = tmpS.ToString
 			If dat = "" Then Continue For
+			CHPAMessage += 1
 
 			Me.ComboBoxLibrary.Items.Add(tmpS)
 			If dat = locCHPALib Then x = CHPAMessage
@@ -419,6 +419,13 @@ Public Class CHPAPref
 			Return
 		End If
 
+		' A preset environment shows its own goals, so the stored user goals are kept.
+		If ComboBoxCHPAEnviron.SelectedIndex >= 0 And ComboBoxCHPAEnviron.SelectedIndex <= 2 Then
+			For y = 3 To 6
+				valCHPA1(y) = MainForm1.ConvFactor_mm2u * valCHPA(sw, y)
+			Next
+		End If
+
 		If IsNumeric(TextBoxCHPAFabTol.Text) Then
 			valCHPA1(7) = MainForm1.ConvFactor_mm2u * CSng(TextBoxCHPAFabTol.Text)
 		Else
@@ -498,6 +505,13 @@ Public Class CHPAPref
 			TextBoxCHPAminGY.SelectAll()
 			TextBoxCHPAminGY.Select()
 			Return
+		End If
+
+		' With own settings off the boxes show the process settings, so the stored user settings are kept.
+		If CheckBoxCHPASettings.Checked = False Then
+			For y = 7 To CHPAProcessStart - 1
+				valCHPA1(y) = MainForm1.ConvFactor_mm2u * valCHPA(sw, y)
+			Next
 		End If
 
 		' Index 0 of valCHPA1 is never filled; only 1 to 13 are joined, giving "CHP1=" or "CHP2="
