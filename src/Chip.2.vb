@@ -187,7 +187,7 @@ PrintFailed:
 
           ' Open new files for Decal file and part Type file
 
-          On Error Resume Next ' Perhaps the file already exists
+          On Error GoTo SaveErrors ' A failure while creating or writing the files is reported and skips to the cleanup
 
           If TargetSystem <> "" Then
             Dim objFSO15, objFSOa As Object
@@ -238,9 +238,7 @@ PrintFailed:
             WizardCADDataLine = ".Component" & vbTab
           End If
 
-          If ProcessColumn > -1 Then
-            WizardCADDataLine = WizardCADDataLine & ".Process" & vbTab
-          End If
+          WizardCADDataLine = WizardCADDataLine & ".Process" & vbTab
           ' The header always starts with .Land, and every data line starts with three fields
           ' (component, process, land); keep these two in step.
           WizardCADDataLine = WizardCADDataLine & ".Land" & vbTab
@@ -355,6 +353,10 @@ PrintFailed:
             PartTypeFile.close()
             Translate()
           End If
+          GoTo 2
+SaveErrors:
+          MessageErrorFileSave()
+          Resume 2
 
 2:
           ' The cleanup below always runs, even if one of its steps fails.
@@ -399,9 +401,9 @@ PrintFailed:
     ' Entries may be separated by ";" or "=", and empty entries are not listed; entry 0 of the
     ' combo is always the "Select a library" placeholder.
     For Each Lin As Object In SessionFiles.Split(seps)
-      I = I + 1
       SessionFiles = Lin.ToString
       If (SessionFiles <> "") Then
+        I = I + 1
         ComboBoxLibrary.Items.Add(Lin)
 
         If SessionFiles = FileName Then
@@ -452,6 +454,7 @@ PrintFailed:
     OldSearchStr = NewSearchStr ' Set the old search string
     GetSearchStr()  ' Get the search constraints ... set the NewSearchStr
     If FatalError = True Then    ' An error has occured
+      Enableload = True
       Exit Sub
     End If
 
