@@ -846,7 +846,7 @@ Partial Public Class Chip
 	
 	Public Sub SelectTop()
 		'Select top item based on the on settings. Land last resort.
-		If RadioButtonCompTop.Checked = False Then
+		If RadioButtonCompTop.Checked = False And RadioButtonGoalsTop.Checked = False And RadioButtonAsyTop.Checked = False And RadioButtonSilkTop.Checked = False And RadioButtonCYTop.Checked = False And RadioButtonLandTop.Checked = False Then
 			If CheckBoxGoalsOn.Checked = True Then
 				RadioButtonGoalsTop.Checked = True
 			ElseIf CheckBoxAsyOn.Checked = True Then 
