@@ -84,19 +84,11 @@ Partial Public Class Chip
 
         grGrid = scrGrid
         Gr = GetGRaphicsObject()
-        Gr.Clear(Color.Black)
+        Gr.Clear(grBackcolor)
         ' Everything drawn after this is in drawing units, where 100 stands for one unit of the
         ' tabular values.
         Gr.ScaleTransform(DrawScale, DrawScale)
 
-
-        'The following lines draw all object to the graphics object as indicated by the user check boxes
-        If CheckBoxCompOn.Checked And Not RadioButtonCompTop.Checked Then DrawCompStd()
-        If CheckBoxGoalsOn.Checked And Not RadioButtonGoalsTop.Checked Then DrawGoalsStd()
-        If CheckBoxAsyOn.Checked And Not RadioButtonAsyTop.Checked Then DrawAsyStd()
-        If CheckBoxSilkOn.Checked And Not RadioButtonSilkTop.Checked Then DrawSilkStd()
-        If CheckBoxCYOn.Checked And Not RadioButtonCYTop.Checked Then DrawCYStd()
-        If CheckBoxLandOn.Checked And Not RadioButtonLandTop.Checked Then DrawCalculatedLand()
 
         'These flags need to be set false everytime DrawObject is used
         ComponentIsTop = False
@@ -105,6 +97,14 @@ Partial Public Class Chip
         SilkIsTop = False
         CourtyardIsTop = False
         LandIsTop = False
+
+        'The following lines draw all object to the graphics object as indicated by the user check boxes
+        If CheckBoxCompOn.Checked And Not RadioButtonCompTop.Checked Then DrawCompStd()
+        If CheckBoxGoalsOn.Checked And Not RadioButtonGoalsTop.Checked Then DrawGoalsStd()
+        If CheckBoxAsyOn.Checked And Not RadioButtonAsyTop.Checked Then DrawAsyStd()
+        If CheckBoxSilkOn.Checked And Not RadioButtonSilkTop.Checked Then DrawSilkStd()
+        If CheckBoxCYOn.Checked And Not RadioButtonCYTop.Checked Then DrawCYStd()
+        If CheckBoxLandOn.Checked And Not RadioButtonLandTop.Checked Then DrawCalculatedLand()
 
         'These lines draw objects received by user radio button
         If RadioButtonCompTop.Checked Then
@@ -242,16 +242,22 @@ Partial Public Class Chip
 
     Public Function GetGRaphicsObject() As Graphics
         Dim MyBitmap As Bitmap
+        Dim OldImage As Image = Nothing
 
         ' Each call makes a fresh bitmap, which discards whatever was drawn before. A box with
         ' zero width or height makes the Bitmap constructor throw.
         If EnablePreview = False Then
             MyBitmap = New Bitmap(PictureBoxViewer.Width, PictureBoxViewer.Height)
+            OldImage = PictureBoxViewer.Image
             PictureBoxViewer.Image = MyBitmap
         Else
             MyBitmap = New Bitmap(PictureBoxPreview.Width, PictureBoxPreview.Height)
+            OldImage = PictureBoxPreview.Image
             PictureBoxPreview.Image = MyBitmap
         End If
+
+        If Gr IsNot Nothing Then Gr.Dispose()
+        If OldImage IsNot Nothing Then OldImage.Dispose()
 
         Dim DetailsGr As Graphics
         DetailsGr = Graphics.FromImage(MyBitmap)
@@ -703,6 +709,7 @@ Partial Public Class Chip
         ' TestSp is how many drawing units 50 pixels cover, and the step is the largest listed
         ' value under it. Scales below about 0.025 push TestSp over 2000, and no grid is drawn.
         If TestSp > 2000 Then
+            Gr.ScaleTransform(DrawScale, DrawScale)
             Exit Sub
         ElseIf TestSp > 1000 Then
             GridSpace = 1000
