@@ -66,9 +66,12 @@ Partial Public Class Chip
 
             ' Pen and font are rebuilt on every call with width 5 and size 48, sized for the
             ' scaled drawing units.
+            If Pn IsNot Nothing Then Pn.Dispose()
             Pn = New Pen(grText)
             Pn.Width = 5
+            If TextFont IsNot Nothing Then TextFont.Dispose()
             TextFont = New System.Drawing.Font("System", 48)
+            Dim TextBrush As New System.Drawing.SolidBrush(grText)
 
             'Store intial constants
             Dim StartY As Integer = StartH
@@ -113,7 +116,7 @@ Partial Public Class Chip
                 Gr.DrawLine(Pn, AlignTo, EndY, AlignTo, txtc + LineA)
 
                 'Draw text for dimension
-                Gr.DrawString(TextStr, TextFont, New System.Drawing.SolidBrush(grText), AlignTo - txtWt2, txtc - txtHt2)
+                Gr.DrawString(TextStr, TextFont, TextBrush, AlignTo - txtWt2, txtc - txtHt2)
             Else
                 ' Without room, a leader runs to EndHExtend and turns 40 units sideways. The text
                 ' goes to the left when Offset is 0 and to the right otherwise.
@@ -121,14 +124,15 @@ Partial Public Class Chip
                     Dim TriY() As Point = New Point() {New Point(AlignTo, StartH), New Point(AlignTo, EndHExtend), New Point(AlignTo - 40, EndHExtend)}
                     Gr.DrawLines(Pn, TriY)
                     'Draw text for dimension
-                    Gr.DrawString(TextStr, TextFont, New System.Drawing.SolidBrush(grText), AlignTo - 60 - textW, EndHExtend - txtHt2)
+                    Gr.DrawString(TextStr, TextFont, TextBrush, AlignTo - 60 - textW, EndHExtend - txtHt2)
                 Else
                     Dim TriY() As Point = New Point() {New Point(AlignTo, StartH), New Point(AlignTo, EndHExtend), New Point(AlignTo + 40, EndHExtend)}
                     Gr.DrawLines(Pn, TriY)
                     'Draw text for dimension
-                    Gr.DrawString(TextStr, TextFont, New System.Drawing.SolidBrush(grText), AlignTo + 60, EndHExtend - txtHt2)
+                    Gr.DrawString(TextStr, TextFont, TextBrush, AlignTo + 60, EndHExtend - txtHt2)
                 End If
             End If
+            TextBrush.Dispose()
         End If
 
     End Sub
@@ -181,6 +185,7 @@ Partial Public Class Chip
             Gr.ScaleTransform(1 / DrawScale, 1 / DrawScale)
 
             'Create pen.
+            If Pn IsNot Nothing Then Pn.Dispose()
             Pn = New Pen(Color.White)
             Pn.Width = 1
 
@@ -313,9 +318,9 @@ FinishZoom1:
         PictureBoxViewer.Select()
     End Sub
     Public Sub ZoomIn()
+        OffsetH += CInt((-MouseY + CInt(WindowH / 2)) / DrawScale)
+        OffsetW += CInt((-MouseX + CInt(WindowW / 2)) / DrawScale)
         DrawScale *= 1.25
-        OffsetH += -MouseY + CInt(WindowH / 2)
-        OffsetW += -MouseX + CInt(WindowW / 2)
         ResetOrigin()
         DrawObject()
         PictureBoxViewer.Select()
@@ -323,9 +328,9 @@ FinishZoom1:
     Public Sub ZoomOut()
         ' The zoom steps are not reciprocal. Zooming in then out leaves the scale at 0.9375 of its
         ' start.
+        OffsetH += CInt((-MouseY + CInt(WindowH / 2)) / DrawScale)
+        OffsetW += CInt((-MouseX + CInt(WindowW / 2)) / DrawScale)
         DrawScale *= 0.75
-        OffsetH += -MouseY + CInt(WindowH / 2)
-        OffsetW += -MouseX + CInt(WindowW / 2)
         ResetOrigin()
         DrawObject()
         PictureBoxViewer.Select()
@@ -428,7 +433,7 @@ FinishZoom1:
         ' DESCRIPTION gets 340 and all others get 140.
         Records = Colname.Split(vbTab)
         Record = Records.GetEnumerator
-        On Error GoTo 0
+        On Error GoTo ReadError
         While Record.MoveNext
             Field = Record.Current.ToString
             Field = Field.Trim
@@ -492,6 +497,7 @@ FinishZoom1:
             Next I
             ' Only rows whose component passed every check are listed.
             If Found Then ListView1.Items.Add(item)
+            If FatalError Then GoTo EndRead
             Colname = sr.ReadLine
         End While
         GoTo EndRead
@@ -505,6 +511,7 @@ FileFormatError:
         GoTo EndRead
 ReadError:
         MessageErrFileRead()
+        On Error GoTo -1
 EndRead:
         'Close the text file
         sr.Close()
