@@ -43,6 +43,8 @@ Partial Public Class Chip
 
     'print document object
     Dim GrPrint As Bitmap
+    ' graphics object drawing on GrPrint
+    Dim GrPrintGraphics As Graphics
     ' Printer page number
     Dim PageNumber As Integer     ' Current page of printing
 
@@ -98,9 +100,8 @@ Partial Public Class Chip
             rightMargin = CInt(pgMargin.Right)
             bottomMargin = CInt(pgMargin.Bottom)
             Gtop = topMargin + 24
-            ' Height is fixed at 1100 print units, which is 11 inches in hundredths of an inch,
-            ' rather than taken from the selected paper size.
-            GHeight = 1100 - topMargin - bottomMargin
+            ' Height is the selected paper's height in hundredths of an inch, 1100 on letter paper.
+            GHeight = Hpg - topMargin - bottomMargin
             GWidth = 450
 
             myFont = New Font("Times New Roman", 10)
@@ -122,7 +123,7 @@ Partial Public Class Chip
 
                 e.Graphics.DrawString("Datasheet for: " & Me.TextBoxlandName.Text & " (1 of 2)" & ControlChars.NewLine & myText, myFont, Brushes.Black, leftMargin, topMargin)
                 ' The footer sits one underlined-font line height above the bottom margin.
-                Ftop = 1100 - bottomMargin - printFont3.Height
+                Ftop = Hpg - bottomMargin - printFont3.Height
                 e.Graphics.DrawString(DataSheetSource, myFont, Brushes.Black, leftMargin, Ftop)
                 e.Graphics.DrawString(siteURL, printFont3, Brushes.Black, leftMargin + 128, Ftop)
 
@@ -192,7 +193,7 @@ Partial Public Class Chip
             Else
                 ' Print Page 2 of the printjob
                 e.Graphics.DrawString("Datasheet for: " & Me.TextBoxlandName.Text & " (2 of 2)" & ControlChars.NewLine & myText, myFont, Brushes.Black, leftMargin, topMargin)
-                Ftop = 1100 - bottomMargin - printFont3.Height
+                Ftop = Hpg - bottomMargin - printFont3.Height
                 e.Graphics.DrawString(DataSheetSource, myFont, Brushes.Black, leftMargin, Ftop)
                 e.Graphics.DrawString(siteURL, printFont3, Brushes.Black, leftMargin + 128, Ftop)
 
@@ -249,6 +250,9 @@ Partial Public Class Chip
                 e.Graphics.DrawImage(GrPrint, Grect2)
                 e.HasMorePages = False
             End If
+            myFont.Dispose()
+            myFont2.Dispose()
+            printFont3.Dispose()
         Catch ex As Exception
             MsgBox("Print failed", MsgBoxStyle.Exclamation)
         End Try
@@ -412,8 +416,11 @@ Partial Public Class Chip
         ' windows. A 600 window gives 1950 pixels.
         ImageHeight = CInt(3.25 * WindowH)
         ' Each call replaces GrPrint, so PrintPage reads the bitmap of the page just drawn.
+        If GrPrintGraphics IsNot Nothing Then GrPrintGraphics.Dispose()
+        If GrPrint IsNot Nothing Then GrPrint.Dispose()
         GrPrint = New Bitmap(ImageWidth, ImageHeight)
-        GetPrintGRaphicsObject = Graphics.FromImage(GrPrint)
+        GrPrintGraphics = Graphics.FromImage(GrPrint)
+        GetPrintGRaphicsObject = GrPrintGraphics
     End Function
 
 #End Region
