@@ -69,9 +69,16 @@ Public Class ChpPref
         If EnableSave Then ToolBarButtonSave.Enabled = True
     End Sub
     Private Sub ComboBoxCHPType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxCHPType.SelectedIndexChanged
+        If ComboBoxCHPType.SelectedIndex + 1 = CHPTypeIndex Then Exit Sub
         If ToolBarButtonSave.Enabled Then
             txtMsg = CStr(ModuleMessages.Messages.MessageSaveChanges())
-            If txtMsg = "Y" Then SaveChanges()
+            If txtMsg = "Y" Then
+                SaveChanges()
+                If Not Saved Then
+                    ComboBoxCHPType.SelectedIndex = CHPTypeIndex - 1
+                    Exit Sub
+                End If
+            End If
             ToolBarButtonSave.Enabled = False
         End If
         EnableSave = False
@@ -261,9 +268,9 @@ Public Class ChpPref
             ComboBoxLibrary.Items.Clear()
             ComboBoxLibrary.Items.Add("Select a library")
             While .MoveNext
-                iFile = iFile + 1
                 strLibFiles = .Current.ToString()
                 If strLibFiles <> "" Then
+                    iFile = iFile + 1
                     ComboBoxLibrary.Items.Add(.Current)
                     If strLibFiles = str Then
                         iLib = iFile
