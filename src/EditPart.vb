@@ -254,6 +254,8 @@ Public Class EditPart
                         ListView1.Items(ListIndex).SubItems(1).Text = EditPLB.OriginalColumnItems(ListIndex)
                         strAttrib = ListView1.Items(ListIndex).Text
                         strValue = ListView1.Items(ListIndex).SubItems(1).Text
+                        EditPLB.RestoredColumns(ListIndex) = True
+                        EnableSave = True
                         Call Reset()
                     ElseIf response = MsgBoxResult.No Then
                         Call Reset()
@@ -287,7 +289,7 @@ Public Class EditPart
             End If
             'check for duplicate attribute
             For i = 0 To ListView1.Items.Count - 1
-                If ListView1.Items(i).Text.ToUpper = TextBox1.Text.ToUpper Then
+                If i <> ListIndex AndAlso ListView1.Items(i).Text.ToUpper = TextBox1.Text.ToUpper Then
                     ListIndex = i
                     MsgBox("Attribute already exists", MsgBoxStyle.Exclamation)
                     Call Reset()
