@@ -170,9 +170,9 @@ Err_Routine:
             pgmargins = Nothing
 
             Dim pageStartY As Integer = pgtopmargin + 24
-            ' Page height is fixed at 1100 hundredths of an inch rather than taken from PgH. With
-            ' margins of 100 each, the image is 900 high.
-            Dim ImageHeight As Integer = 1100 - pgtopmargin - pgBottommargin
+            ' Page height is PgH in hundredths of an inch. On letter paper with margins of 100 each,
+            ' the image is 900 high.
+            Dim ImageHeight As Integer = PgH - pgtopmargin - pgBottommargin
             Dim imagestartX As Integer = 450
 
             Dim font10 As New Font("Times New Roman", 10)
@@ -197,7 +197,7 @@ Err_Routine:
             If PageNumber = 1 Then 'output 1st page
                 ' print Named component information
                 e.Graphics.DrawString("Datasheet for: " & TextBoxlandName.Text & " (" & "1 of 2" & ")" & vbCrLf & PrintSubHead, font10, Brushes.Black, pgLeftMargin, pgtopmargin)
-                YPos = 1100 - pgBottommargin - fontCHMS.Height
+                YPos = PgH - pgBottommargin - fontCHMS.Height
                 e.Graphics.DrawString(PrintFooter1, font10, Brushes.Black, pgLeftMargin, YPos)
                 ' The link text starts 128 units right of the margin so that it follows the first
                 ' footer string.
@@ -282,7 +282,7 @@ Err_Routine:
                 ' PrintSubHead was reset to the millimetre note at the start of this call, so the
                 ' header matches page 1.
                 e.Graphics.DrawString("Datasheet for: " & TextBoxlandName.Text & " (" & "2 of 2" & ")" & vbCrLf & PrintSubHead, font10, Brushes.Black, pgLeftMargin, pgtopmargin)
-                YPos = 1100 - pgBottommargin - fontCHMS.Height
+                YPos = PgH - pgBottommargin - fontCHMS.Height
                 e.Graphics.DrawString(PrintFooter1, font10, Brushes.Black, pgLeftMargin, YPos)
                 e.Graphics.DrawString(PrintFooter2, fontCHMS, Brushes.Black, pgLeftMargin + 128, YPos)
 
@@ -322,6 +322,9 @@ Err_Routine:
                 e.HasMorePages = False
 
             End If
+            font10.Dispose()
+            fontC.Dispose()
+            fontCHMS.Dispose()
         Catch ex As Exception
             MsgBox("Print failed", MsgBoxStyle.Exclamation)
         End Try
@@ -387,6 +390,7 @@ Err_Routine:
         ' DrawPinNumbers must follow the last ResetPrintOrigin, which turns it off.
         DrawPinNumbers = True
         DrawCalculatedLand()
+        Gr.Dispose()
 
     End Sub
 
@@ -439,6 +443,7 @@ Err_Routine:
 
         ' Gr and the shared colours now hold print state, so the form is asked to repaint.
         Invalidate()
+        Gr.Dispose()
 
     End Sub
 
@@ -492,6 +497,7 @@ Err_Routine:
         ' GrPrint with a fresh bitmap, which the page handler then draws.
         PainterPrintH = 3.25 * WindowH
 
+        If GrPrint IsNot Nothing Then GrPrint.Dispose()
         GrPrint = New Bitmap(PainterPrintW, PainterPrintH)
 
         GetPrintGRaphicsObject = Graphics.FromImage(GrPrint)
