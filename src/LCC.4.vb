@@ -195,9 +195,9 @@ ErrHandlerr:
                     ModuleWizard.Wizard.PartFileName = PFileName
 
 
-                    ' From here on, any runtime error in this handler moves on to the next
-                    ' statement instead of stopping the batch.
-                    On Error Resume Next
+                    ' From here on, a runtime error in this handler is reported and ends the batch
+                    ' at the cleanup below.
+                    On Error GoTo SaveErrors
                     If Wiz1_IO.TargetSystem <> "" Then
                         Dim fso, FileNumber As Object
                         fso = CreateObject("scripting.filesystemobject")
@@ -246,9 +246,7 @@ ErrHandlerr:
                     If ComponentColumn > -1 Then
                         strHeaderString = ".Component" & vbTab
                     End If
-                    If ProcessColumn > -1 Then
-                        strHeaderString = strHeaderString & ".Process" & vbTab
-                    End If
+                    strHeaderString = strHeaderString & ".Process" & vbTab
 
                     ' Header order is .Component, .Process, .Land, then every other column in list
                     ' order. The data rows below write their fields in the same order, so both
@@ -383,8 +381,12 @@ ErrHandlerr:
                         PartTypeFileNumber.close()
                         Wiz1_IO.Translate()
                     End If
+                    GoTo SaveDone
+SaveErrors:
+                    ModuleMessages.Messages.MessageErrorFileSave()
+                    Resume SaveDone
 
-
+SaveDone:
                     On Error Resume Next
 
                     Call SetUpForSearch()
@@ -452,10 +454,10 @@ ErrHandlerr:
 
 
         While enumLibs.MoveNext()
-            I = I + 1
             Temp = enumLibs.Current.ToString()
 
             If Temp <> "" Then
+                I = I + 1
                 ComboBoxLibrary.Items.Add(enumLibs.Current)
                 If Temp = ActiveLib Then
                     ActiveItem = I
@@ -668,6 +670,7 @@ ErrHandlerr:
             OldSearchStr = NewSearchStr
             GetSearchStr()
             If FatalError Then
+                Enableload = True
                 Exit Sub
             End If
 
