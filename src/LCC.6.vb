@@ -391,10 +391,18 @@ Partial Public Class LCC
         grText = scrText
         grGrid = scrGrid
 
+        If Gr IsNot Nothing Then Gr.Dispose()
         Gr = GetGRaphicsObject()
         ' The screen colours are copied into the drawing colours before any layer is drawn.
-        Gr.Clear(Color.Black)
+        Gr.Clear(grBackcolor)
         Gr.ScaleTransform(DrawScale, DrawScale)
+
+        ComponentIsTop = False
+        GoalIsTop = False
+        AssemblyIsTop = False
+        SilkIsTop = False
+        CourtyardIsTop = False
+        LandIsTop = False
 
         ' Layers not chosen as top are drawn first. The single top layer is drawn afterwards so it
         ' paints over them, and the grid is drawn last of all.
@@ -404,13 +412,6 @@ Partial Public Class LCC
         If (CheckBoxSilkOn.Checked = True) And (Not RadioButtonSilkTop.Checked = True) Then DrawSilkStd()
         If (CheckBoxCYOn.Checked = True) And (Not RadioButtonCYTop.Checked = True) Then DrawCYStd()
         If (CheckBoxLandOn.Checked = True) And (Not RadioButtonLandTop.Checked = True) Then DrawCalculatedLand()
-
-        ComponentIsTop = False
-        GoalIsTop = False
-        AssemblyIsTop = False
-        SilkIsTop = False
-        CourtyardIsTop = False
-        LandIsTop = False
 
         If RadioButtonCompTop.Checked Then
             ComponentIsTop = True
@@ -442,9 +443,11 @@ Partial Public Class LCC
 
         ' This must be set before GetGRaphicsObject, which chooses the target box by this flag.
         EnablePreview = True
+        If Gr IsNot Nothing Then Gr.Dispose()
         Gr = GetGRaphicsObject()
         Gr.Clear(Color.Black)
 
+        If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New Font("System", 18, FontStyle.Regular)
         Dim Siz As SizeF = Gr.MeasureString(txtPreview, TextFont)
         Dim HalfTextWidth, HalfTexthHight As Integer
@@ -456,10 +459,12 @@ Partial Public Class LCC
 
         ' The text is centred by offsetting half its measured size from the centre of the preview
         ' box.
-        Gr.DrawString(txtPreview, TextFont, _
-            New SolidBrush(Color.LightGray), _
-            HalfPreviewWidth - HalfTextWidth, _
-            HalfPreviewHight - HalfTexthHight)
+        Using PreviewBrush As New SolidBrush(Color.LightGray)
+            Gr.DrawString(txtPreview, TextFont, _
+                PreviewBrush, _
+                HalfPreviewWidth - HalfTextWidth, _
+                HalfPreviewHight - HalfTexthHight)
+        End Using
         Invalidate()
 
     End Sub
@@ -476,18 +481,22 @@ Partial Public Class LCC
         'logic takes care of the bitmap rather than letting the code set it arbitrarily
 
         Dim Bp As Bitmap
+        Dim OldImage As Image
         ' A new bitmap sized to the current box is created on every call and replaces that box's
         ' Image. Drawing therefore always starts from an empty image of the right size.
         If EnablePreview = False Then
+            OldImage = PictureBoxViewer.Image
             'Put the current image in a Bitmap object.
             Bp = New Bitmap( _
                     PictureBoxViewer.Width, _
                     PictureBoxViewer.Height)
             PictureBoxViewer.Image = Bp
         Else
+            OldImage = PictureBoxPreview.Image
             Bp = New Bitmap(PictureBoxPreview.Width, PictureBoxPreview.Height)
             PictureBoxPreview.Image = Bp
         End If
+        If OldImage IsNot Nothing Then OldImage.Dispose()
         Dim Gr As Graphics
         Gr = Graphics.FromImage(Bp)
 
