@@ -310,6 +310,8 @@ Partial Public Class LCC
 
         End If
 
+        brush1.Dispose()
+
     End Sub
 
 End Class
