@@ -220,6 +220,7 @@ Partial Public Class LCC
             Pn = New Pen(grText)
             Pn.Width = 5
             TextFont = New Font("System", 48, FontStyle.Regular)
+            Dim BrText As New SolidBrush(grText)
 
             ReDim P(2)
             P(0) = New Point((OriginPadnBW + HalfPadX), ((OriginH + HalfLeadH) + 20))
@@ -227,7 +228,7 @@ Partial Public Class LCC
             P(2) = New Point(((OriginPadnBW + HalfPadX) + 130), ((OriginH + HalfLeadH) + 110))
             P12 = P
             Gr.DrawLines(Pn, P12)
-            Gr.DrawString("TOE", TextFont, New SolidBrush(grText), ((OriginPadnBW + HalfPadX) + 150), ((OriginH + HalfLeadH) + 75))
+            Gr.DrawString("TOE", TextFont, BrText, ((OriginPadnBW + HalfPadX) + 150), ((OriginH + HalfLeadH) + 75))
 
             ReDim P(2)
             P(0) = New Point((OriginPadnBW + HalfPadX), ((OriginH + HalfLeadH) - TermLH))
@@ -235,10 +236,10 @@ Partial Public Class LCC
             P(2) = New Point(((OriginPadnBW + HalfPadX) + 130), (((OriginH + HalfLeadH) - TermLH) - 90))
             P13 = P
             Gr.DrawLines(Pn, P13)
-            Gr.DrawString("HEEL", TextFont, New SolidBrush(grText), ((OriginPadnBW + HalfPadX) + 150), (((OriginH + HalfLeadH) - TermLH) - 120))
+            Gr.DrawString("HEEL", TextFont, BrText, ((OriginPadnBW + HalfPadX) + 150), (((OriginH + HalfLeadH) - TermLH) - 120))
 
             Gr.DrawLine(Pn, ((OriginPadnBW + PadX) + 10), ((OriginH + HalfLeadH) - HalfTermT), ((OriginPadnBW + PadX) + 130), ((OriginH + HalfLeadH) - HalfTermT))
-            Gr.DrawString("SIDE", TextFont, New SolidBrush(grText), ((OriginPadnBW + PadX) + 150), (((OriginH + HalfLeadH) - HalfTermT) - 35))
+            Gr.DrawString("SIDE", TextFont, BrText, ((OriginPadnBW + PadX) + 150), (((OriginH + HalfLeadH) - HalfTermT) - 35))
 
             ' DrawDimensV and DrawDimensH take their inputs from these fields. A field not
             ' reassigned before a call keeps whatever was last stored in it; for example, Offset
@@ -286,13 +287,15 @@ Partial Public Class LCC
             If (PinCountW > 1) Then
                 StartW = OriginCYVW
                 StartH = ((OriginCYVH + CYVH) + 60)
-                Gr.DrawString("GX = Side Pad to Pad", TextFont, New SolidBrush(grText), StartW, StartH)
+                Gr.DrawString("GX = Side Pad to Pad", TextFont, BrText, StartW, StartH)
             End If
             ' GY is written every time, 80 below whatever StartH holds at this point.
             StartH += 80
-            Gr.DrawString("GY = Corner Pad to Pad", TextFont, New SolidBrush(grText), StartW, StartH)
+            Gr.DrawString("GY = Corner Pad to Pad", TextFont, BrText, StartW, StartH)
+            BrText.Dispose()
 
         End If
+        Br.Dispose()
     End Sub
 
     ''' <summary>
@@ -402,6 +405,7 @@ Partial Public Class LCC
             TextStr = "L2max"
             DrawDimensV()
         End If
+        Br.Dispose()
 
     End Sub
 
@@ -449,6 +453,7 @@ Partial Public Class LCC
         StartW = ((OriginW + CInt(ModuleQuadCalc.QuadCalc.PostAssyDotLocation(0) * 100)) - 25)
         StartH = ((OriginH - CInt(ModuleQuadCalc.QuadCalc.PostAssyDotLocation(1) * 100)) - 25)
         Gr.FillEllipse(BrDot, StartW, StartH, 50, 50)
+        BrDot.Dispose()
 
         If (DrawDimens And SilkIsTop) Then
             StartW = (OriginW + HalfSilkW)
