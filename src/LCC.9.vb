@@ -25,6 +25,7 @@ Partial Public Class LCC
 	Public Sub DrawCalculatedLand()
 
 		Dim FinePitchBrush As New SolidBrush(grLand)
+		Dim TextBrush As New SolidBrush(grText)
 		Dim PadW As Integer = PadX
 		Dim P As Integer
 
@@ -98,10 +99,12 @@ Partial Public Class LCC
 			' not short-circuit.
 			If (DrawPinNumbers And ModuleQuadCalc.QuadCalc.DrawPinNumber(P)) Then
 				'Draw pin number on pad
-				Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), New PointF(StartW - TextShiftW, StartH - TextShiftH))
+				Gr.DrawString(TextStr, TextFont, TextBrush, New PointF(StartW - TextShiftW, StartH - TextShiftH))
 			End If
 
 		Next P
+		TextBrush.Dispose()
+		FinePitchBrush.Dispose()
 
 		'Draw dimensions
 		If (DrawDimens And LandIsTop) Then
@@ -246,8 +249,8 @@ Partial Public Class LCC
 				Loop
 				GridH = GridH + GridStepW
 			Loop
-			Gr.ScaleTransform(DrawScale, DrawScale)
 		End If
+		Gr.ScaleTransform(DrawScale, DrawScale)
 
 	End Sub
 
@@ -537,7 +540,7 @@ Partial Public Class LCC
 				Gr.DrawRectangle(Pn, StartZoomX, StartZoomY, SizeX, SizeY)
 			End If
 
-			If (SizeX > 10 Or SizeX < 10) And (SizeY > 10 Or SizeY < 10) Then
+			If (SizeX > 10 Or SizeX < -10) And (SizeY > 10 Or SizeY < -10) Then
 				Me.MouseMoved = True
 			End If
 
@@ -655,9 +658,9 @@ Partial Public Class LCC
 	'PictureBoxViewer key PageUp
 	Public Sub ZoomIn()
 		' Zooming in then out leaves the scale at 0.9375 of where it started.
+		OffsetH = OffsetH + CInt((CInt(WindowH / 2) - MouseY) / DrawScale)
+		OffsetW = OffsetW + CInt((CInt(WindowW / 2) - MouseX) / DrawScale)
 		DrawScale = DrawScale * 1.25
-		OffsetH = OffsetH - MouseY + CInt(WindowH / 2)
-		OffsetW = OffsetW - MouseX + CInt(WindowW / 2)
 		ResetOrigin()
 
 		DrawObject()
@@ -666,9 +669,9 @@ Partial Public Class LCC
 
 	'PictureBoxViewer key PageDown
 	Public Sub ZoomOut()
+		OffsetH = OffsetH + CInt((CInt(WindowH / 2) - MouseY) / DrawScale)
+		OffsetW = OffsetW + CInt((CInt(WindowW / 2) - MouseX) / DrawScale)
 		DrawScale = DrawScale * 0.75
-		OffsetH = OffsetH - MouseY + CInt(WindowH / 2)
-		OffsetW = OffsetW - MouseX + CInt(WindowW / 2)
 		ResetOrigin()
 		DrawObject()
 
@@ -784,7 +787,7 @@ Partial Public Class LCC
 		'Read Libfile 
 		On Error GoTo OpenError
 		' A failure to open goes to OpenError, which exits before anything needs closing.
-		LibFile = New FileStream(PFileName, FileMode.Open)
+		LibFile = New FileStream(PFileName, FileMode.Open, FileAccess.Read)
 
 		sr = New StreamReader(LibFile)
 
@@ -807,9 +810,8 @@ Partial Public Class LCC
 			LnParseEnum = LnParse.GetEnumerator()
 
 			'Build column header
-			On Error GoTo 0
-			' Error handling is off from here, so a short row or a failing read raises to the
-			' caller.
+			On Error GoTo ReadError
+			' From here a short row or a failing read goes to ReadError, which closes the file.
 			While LnParseEnum.MoveNext()
 				Buffer = LnParseEnum.Current.ToString
 				Buffer = Buffer.Trim()
@@ -884,6 +886,7 @@ Partial Public Class LCC
 				If Found Then
 					ListView1.Items.Add(LstV)
 				End If
+				If FatalError Then GoTo LinHer
 
 				ReadLine = sr.ReadLine
 			End While
@@ -908,6 +911,7 @@ OpenError:
 ' This falls through into LinHer so the file is closed.
 ReadError:
 		ModuleMessages.Messages.MessageErrFileRead()
+		On Error GoTo -1
 
 LinHer:
 		sr.Close()
