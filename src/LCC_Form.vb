@@ -58,10 +58,10 @@ Partial Public Class LCC
 
 		ModuleQuadCalc.QuadCalc.txtComponent = ZENVEREXComponent
 		ModuleQuadCalc.QuadCalc.ExtractLCCPart()
-		' On an extraction error, this returns without changing FatalError, the flags or the
-		' fields. The caller sees whatever FatalError already held.
+		' On an extraction error, this reports the part, sets FatalError and returns without
+		' changing the flags or the fields.
 		If ModuleQuadCalc.QuadCalc.ExtractError Then
-			Exit Sub
+			GoTo BadComponent
 		End If
 
 		' FatalError is cleared only after a successful extraction. PlotEnabled stays False while
@@ -123,7 +123,7 @@ BadComponent:
 		ModuleQuadCalc.QuadCalc.txtProcess = ZENVEREXProcess
 		ModuleQuadCalc.QuadCalc.ExtractProcess()
 		If ModuleQuadCalc.QuadCalc.ExtractError Then
-			Exit Sub
+			GoTo BadProcess
 		End If
 
 		' Checking or unchecking this box fires CheckBoxSettings_CheckedChanged, which runs
@@ -601,13 +601,13 @@ BadProcess:
 	End Sub
 
 	''' <summary>
-	''' This runs only when the component layer is not already on top. It picks the first visible
+	''' This runs only when no layer is on top. It picks the first visible
 	''' layer in this order: goals, assembly, silkscreen, courtyard, land, and otherwise the
 	''' component.
 	''' </summary>
 	Sub SelectTop()
 
-		If Not RadioButtonCompTop.Checked Then
+		If Not RadioButtonCompTop.Checked And Not RadioButtonGoalsTop.Checked And Not RadioButtonAsyTop.Checked And Not RadioButtonSilkTop.Checked And Not RadioButtonCYTop.Checked And Not RadioButtonLandTop.Checked Then
 			If CheckBoxGoalsOn.Checked Then
 				' Goals on top also forces lands on, matching the rule in
 				' CheckBoxGoals_CheckedChanged.
