@@ -83,9 +83,9 @@ Public Class LGAPref
         Me.ComboBoxLibrary.Items.Clear()
         Me.ComboBoxLibrary.Items.Add("Select a library")
         While e.MoveNext()
-            y = y + 1
             tmpLibFile = e.Current.ToString()
             If tmpLibFile <> "" Then
+                y = y + 1
                 Me.ComboBoxLibrary.Items.Add(e.Current)
                 If tmpLibFile = tmpLGAlib Then CurrentIndex = y
             End If
