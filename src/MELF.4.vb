@@ -193,9 +193,9 @@ CancelPrint:
                     Me.Activate()
                     If MainForm1.SaveBatch = True Then
                         Wizard.PartFileName = PFileName ' Set the library name in the wizard from the library chosen with open mlf library
-                        ' From here on, errors in file creation and writes are skipped and the
-                        ' loop goes on with the next part.
-                        On Error Resume Next
+                        ' From here on, an error in file creation, a write or a part stops the batch
+                        ' with a message.
+                        On Error GoTo batchError
                         If TargetSystem <> "" Then
                             fso = CreateObject("scripting.filesystemobject")
                             fso1 = CreateObject("scripting.filesystemobject")
@@ -245,13 +245,9 @@ CancelPrint:
                             End Select
                         Next m ' assign colummn numbers to land pattern and component record name
 
-                        If modNameColComp > -1 Then
-                            libComp = ".Component" & Chr(9)
-                        End If
-
-                        If proc > -1 Then
-                            libComp = libComp & ".Process" & Chr(9)
-                        End If
+                        ' Every row writes component, process and land first, so the header
+                        ' names all three.
+                        libComp = ".Component" & Chr(9) & ".Process" & Chr(9)
 
                         'prep for decal and attribute file write
                         libComp = libComp & ".Land" & Chr(9)
@@ -388,6 +384,11 @@ buildexit:
                     ' Call to twopincalc
                     RaiseEvent OpenMLFWizard()
                 End If 'building a batch file option
+                GoTo batchDone
+batchError:
+                MessageErrorFileSave()
+                Resume batchDone
+batchDone:
 
                 ' Cleanup runs with errors ignored, so the cursor, progress bar and wizard button
                 ' are always restored after the wizard.
@@ -433,9 +434,9 @@ buildexit:
         ComboBoxLibrary.Items.Clear()
         ComboBoxLibrary.Items.Add("Select a library")
         For Each s As String In LibFile.Split(sepChars)
-            i += 1
             LibFile = s.ToString
             If LibFile <> "" Then
+                i += 1
                 ComboBoxLibrary.Items.Add(s)
                 If LibFile = selectLibFile Then
                     SelectIndx = i
@@ -496,7 +497,10 @@ buildexit:
 
             GetSearchStr()
 
-            If FatalError Then Exit Sub
+            If FatalError Then
+                Enableload = True
+                Exit Sub
+            End If
 
             ' Search again when the filter or library changed, when nothing was searched yet
             ' (LastLibIndex = -1), or when the library file changed on disk; otherwise keep the
@@ -515,6 +519,7 @@ buildexit:
                         ' Enableload is False here, so selecting the item does not run the
                         ' SelectedIndexChanged handler; GetOnePart is called directly instead.
                         ListView1.Items(i).Selected = True
+                        LItem = ListView1.Items(i)
                         GetOnePart()
                         Exit For ' found it
                     End If
