@@ -515,6 +515,7 @@ Partial Public Class MELF
 		Gr = GetGRaphicsObject()
 		Gr.Clear(Color.Black)
 
+		If TextFont IsNot Nothing Then TextFont.Dispose()
 		TextFont = New Font("System", 18, FontStyle.Regular)
 		Dim textSize As SizeF
 		Dim TextX As Integer
@@ -528,7 +529,9 @@ Partial Public Class MELF
 
 		CtrX = CInt(PictureBoxPreview.Width / 2)
 		CtrY = CInt(PictureBoxPreview.Height / 2)
-		Gr.DrawString(txtPreview, TextFont, New SolidBrush(Color.LightGray), CtrX - TextX, CtrY - TextY)
+		Using TextBrush As New SolidBrush(Color.LightGray)
+			Gr.DrawString(txtPreview, TextFont, TextBrush, CtrX - TextX, CtrY - TextY)
+		End Using
 
 		Me.Invalidate()
 
@@ -562,15 +565,20 @@ Partial Public Class MELF
 
 	Public Function GetGRaphicsObject() As Graphics
 		Dim ImageObject As Bitmap
+		Dim OldImage As Image
+		If Gr IsNot Nothing Then Gr.Dispose()
 		' Each call makes a new bitmap sized to the current box and puts it in that box, so a
 		' resized box gets a matching image.
 		If EnablePreview = False Then
 			ImageObject = New Bitmap(PictureBoxViewer.Width, PictureBoxViewer.Height)
+			OldImage = PictureBoxViewer.Image
 			PictureBoxViewer.Image = ImageObject
 		Else
 			ImageObject = New Bitmap(PictureBoxPreview.Width, PictureBoxPreview.Height)
+			OldImage = PictureBoxPreview.Image
 			PictureBoxPreview.Image = ImageObject
 		End If
+		If OldImage IsNot Nothing Then OldImage.Dispose()
 
 		Dim grobject As Graphics = Graphics.FromImage(ImageObject)
 		Return grobject
