@@ -118,6 +118,7 @@ Partial Public Class MELF
         Dim CompBodyTopZ As Integer
 
         'Set pen and brush
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grComponentLine)
         ' The body outline is inset 8 on each side (16 in total), so the 10-wide pen, centred on
         ' its path, stays 3 units inside the body edge.
@@ -209,6 +210,7 @@ Partial Public Class MELF
             TextStr = "S"
             DrawDimensH()
         End If
+        br.Dispose()
 
     End Sub
 
@@ -220,6 +222,7 @@ Partial Public Class MELF
         'Draw terminations for min and max material conditions, final placement of land patterns, and heel fillet placement.
 
         'Draw min term pad
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grGoal)
         Pn.Width = 1
         ' The scale is divided out and every coordinate is multiplied by DrawScale, so the
@@ -257,17 +260,21 @@ Partial Public Class MELF
         If DrawDimens And GoalIsTop Then
 
             'Draw toe fillet and gap
+            If Pn IsNot Nothing Then Pn.Dispose()
             Pn = New Pen(grText)
             Pn.Width = 5
+            If TextFont IsNot Nothing Then TextFont.Dispose()
             TextFont = New Font("System", 48, FontStyle.Regular)
+            Dim TextBrush As New SolidBrush(grText)
             Gr.DrawLine(Pn, OriginW - HalfC - PadW2 + 20, OriginH, OriginCYW - 40, OriginH)
-            Gr.DrawString("TOE", TextFont, New SolidBrush(grText), OriginCYW - 200, OriginH - 35)
+            Gr.DrawString("TOE", TextFont, TextBrush, OriginCYW - 200, OriginH - 35)
             Gr.DrawLines(Pn, New Point() {New Point(OriginW - HalfC + PadW2 - 20, OriginH - PadH2 + 20), New Point(OriginW - HalfC + PadW2 + 80, OriginCYH - 60), New Point(OriginW - HalfC + PadW2 + 140, OriginCYH - 60)})
-            Gr.DrawString("HEEL", TextFont, New SolidBrush(grText), OriginW - HalfC + PadW2 + 160, OriginCYH - 95)
+            Gr.DrawString("HEEL", TextFont, TextBrush, OriginW - HalfC + PadW2 + 160, OriginCYH - 95)
 
             'Draw side fillet
             Gr.DrawLines(Pn, New Point() {New Point(OriginW - HalfC, OriginH - PadH2), New Point(OriginW - HalfC - 80, OriginH - PadH2 - 85), New Point(OriginCYW - 40, OriginH - PadH2 - 85)})
-            Gr.DrawString("SIDE", TextFont, New SolidBrush(grText), OriginCYW - 210, OriginH - PadH2 - 120)
+            Gr.DrawString("SIDE", TextFont, TextBrush, OriginCYW - 210, OriginH - PadH2 - 120)
+            TextBrush.Dispose()
 
             'Draw G gap
             StartW = OriginW + HalfC - PadW2
@@ -300,6 +307,7 @@ Partial Public Class MELF
 
         'Draws terminations and body
 
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grAssembly)
         Dim br As New SolidBrush(grAssembly)
         Pn.Width = 20
@@ -337,6 +345,7 @@ Partial Public Class MELF
             DrawDimensV()
 
         End If
+        br.Dispose()
 
     End Sub
 
@@ -346,6 +355,7 @@ Partial Public Class MELF
     Sub DrawSilkStd()
 
         'Draws silkscreen between the pads
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grSilk)
         Dim br As New SolidBrush(grSilk)
         Pn.Width = 20
@@ -402,6 +412,8 @@ Partial Public Class MELF
             End If
 
         End If
+        br.Dispose()
+        dotBr.Dispose()
 
     End Sub
 
@@ -412,6 +424,7 @@ Partial Public Class MELF
     Sub DrawCYStd()
 
         'Draws Courtyard and minimum land pattern distance
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grCourtyard)
         Pn.Width = 5
 
@@ -525,8 +538,11 @@ Partial Public Class MELF
                 DrawDimensH()
 
                 'Draw note
+                If TextFont IsNot Nothing Then TextFont.Dispose()
                 TextFont = New Font("System", 48, FontStyle.Regular)
-                Gr.DrawString("*IF DESIRED ADD MANUALLY", TextFont, New SolidBrush(grText), OriginCYW - 150 - TermZ, OriginCYH + CYH + 120)
+                Dim TextBrush As New SolidBrush(grText)
+                Gr.DrawString("*IF DESIRED ADD MANUALLY", TextFont, TextBrush, OriginCYW - 150 - TermZ, OriginCYH + CYH + 120)
+                TextBrush.Dispose()
 
             End If
 
@@ -534,17 +550,21 @@ Partial Public Class MELF
 
         'Draw pin numbers
         If DrawPinNumbers Then
+            If TextFont IsNot Nothing Then TextFont.Dispose()
             TextFont = New Font("System", 48, FontStyle.Regular)
+            Dim TextBrush As New SolidBrush(grText)
             If Polarity Then
                 ' The -30 and -25 shifts roughly centre a single 48-point character on each pad
                 ' centre.
-                Gr.DrawString("C", TextFont, New SolidBrush(grText), OriginW - HalfC - 30, OriginH - 35)
-                Gr.DrawString("A", TextFont, New SolidBrush(grText), OriginW + HalfC - 25, OriginH - 35)
+                Gr.DrawString("C", TextFont, TextBrush, OriginW - HalfC - 30, OriginH - 35)
+                Gr.DrawString("A", TextFont, TextBrush, OriginW + HalfC - 25, OriginH - 35)
             Else
-                Gr.DrawString("1", TextFont, New SolidBrush(grText), OriginW - HalfC - 30, OriginH - 35)
-                Gr.DrawString("2", TextFont, New SolidBrush(grText), OriginW + HalfC - 25, OriginH - 35)
+                Gr.DrawString("1", TextFont, TextBrush, OriginW - HalfC - 30, OriginH - 35)
+                Gr.DrawString("2", TextFont, TextBrush, OriginW + HalfC - 25, OriginH - 35)
             End If
+            TextBrush.Dispose()
         End If
+        br.Dispose()
 
     End Sub
 
@@ -574,6 +594,7 @@ Partial Public Class MELF
         'Get nice number for grid.
         gridSpacing = 50 / DrawScale
         If gridSpacing > 2000 Then
+            Gr.ScaleTransform(DrawScale, DrawScale)
             Exit Sub
         ElseIf gridSpacing > 1000 Then
             GridX = 1000
@@ -629,6 +650,7 @@ Partial Public Class MELF
             g1 = g1 + GridY
         Loop
         Gr.ScaleTransform(DrawScale, DrawScale)
+        br.Dispose()
 
     End Sub
 #End Region
@@ -658,9 +680,12 @@ Partial Public Class MELF
         Dim extensionMaxW As Integer = EndWExtend + 10
 
         'Setup font and stuff
+        If Pn IsNot Nothing Then Pn.Dispose()
+        If TextFont IsNot Nothing Then TextFont.Dispose()
         Pn = New Pen(grText)
         Pn.Width = 5
         TextFont = New Font("System", 48, FontStyle.Regular)
+        Dim TextBrush As New SolidBrush(grText)
         textHeight = Gr.MeasureString(TextStr, TextFont)
         textWidth = textHeight.Width
         txtWOffset = CInt(0.5 * textWidth) - 5
@@ -683,11 +708,12 @@ Partial Public Class MELF
             Dim dimHalf As Integer = StartW + CInt(0.5 * (EndWFit - StartW))
             Gr.DrawLine(Pn, DimMin, AlignTo, dimHalf - TextWidthOffset, AlignTo) 'Left
             Gr.DrawLine(Pn, DimMax, AlignTo, dimHalf + TextWidthOffset, AlignTo) 'Right
-            Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), dimHalf - txtWOffset, textHOffset) 'Text
+            Gr.DrawString(TextStr, TextFont, TextBrush, dimHalf - txtWOffset, textHOffset) 'Text
         Else
             Gr.DrawLine(Pn, StartW, AlignTo, EndWExtend, AlignTo) 'Line
-            Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), extensionMaxW, textHOffset) 'Text
+            Gr.DrawString(TextStr, TextFont, TextBrush, extensionMaxW, textHOffset) 'Text
         End If
+        TextBrush.Dispose()
 
     End Sub
 
@@ -731,9 +757,12 @@ Partial Public Class MELF
         Dim DimMax As Integer = EndHFit
 
         'setup font and stuff
+        If Pn IsNot Nothing Then Pn.Dispose()
+        If TextFont IsNot Nothing Then TextFont.Dispose()
         Pn = New Pen(grText)
         Pn.Width = 5
         TextFont = New Font("System", 48, FontStyle.Regular)
+        Dim TextBrush As New SolidBrush(grText)
         Dim textHeight As SizeF = Gr.MeasureString(TextStr, TextFont)
         Dim textWidth As Integer = textHeight.Width
         Dim txtWOffset As Integer = CInt(0.5 * textWidth) - 5
@@ -756,18 +785,19 @@ Partial Public Class MELF
             Dim dimHalf As Integer = StartH + CInt(0.5 * (EndHFit - StartH))
             Gr.DrawLine(Pn, AlignTo, DimMin, AlignTo, dimHalf - TextHeightOffset) 'Top
             Gr.DrawLine(Pn, AlignTo, DimMax, AlignTo, dimHalf + TextHeightOffset) 'Bottom
-            Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), AlignTo - txtWOffset, dimHalf - txtHHalfHalf) 'Text
+            Gr.DrawString(TextStr, TextFont, TextBrush, AlignTo - txtWOffset, dimHalf - txtHHalfHalf) 'Text
         Else
             If Offset = 0 Then
                 'Draw line
                 Gr.DrawLines(Pn, New Point() {New Point(AlignTo, StartH), New Point(AlignTo, EndHExtend), New Point(AlignTo - 40, EndHExtend)})
-                Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), AlignTo - 60 - textWidth, EndHExtend - txtHHalfHalf) 'Text
+                Gr.DrawString(TextStr, TextFont, TextBrush, AlignTo - 60 - textWidth, EndHExtend - txtHHalfHalf) 'Text
             Else
                 'Draw line
                 Gr.DrawLines(Pn, New Point() {New Point(AlignTo, StartH), New Point(AlignTo, EndHExtend), New Point(AlignTo + 40, EndHExtend)})
-                Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), AlignTo + 60, EndHExtend - txtHHalfHalf) 'Text
+                Gr.DrawString(TextStr, TextFont, TextBrush, AlignTo + 60, EndHExtend - txtHHalfHalf) 'Text
             End If
         End If
+        TextBrush.Dispose()
 
     End Sub
 #End Region
@@ -842,6 +872,7 @@ Partial Public Class MELF
             ' restored after drawing.
             Gr.ScaleTransform(1 / DrawScale, 1 / DrawScale)
 
+            If Pn IsNot Nothing Then Pn.Dispose()
             Pn = New Pen(Color.White)
             Pn.Width = 1
             SizeX = e.X - StartZoomX
@@ -858,8 +889,8 @@ Partial Public Class MELF
                 Gr.DrawRectangle(Pn, StartZoomX, StartZoomY, SizeX, SizeY)
             End If
 
-            If SizeX > 10 Or SizeX < 10 Then
-                If SizeY > 10 Or SizeY < 10 Then
+            If SizeX > 10 Or SizeX < -10 Then
+                If SizeY > 10 Or SizeY < -10 Then
                     MouseMoved = True
                 End If
             End If
