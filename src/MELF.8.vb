@@ -27,6 +27,7 @@ Partial Public Class MELF
     Dim Found, FatalError As Boolean
     Dim LastLibIndex As Integer
     Dim GrPrint As Bitmap ' printing graphics object
+    Dim GrPrintGraphics As Graphics ' drawing surface on GrPrint
     Dim PageNumber As Integer ' for printing
 
     Public Delegate Sub MLFParseFailEventHandler() ' delegate for the MLF libfile open error event
@@ -82,19 +83,19 @@ Partial Public Class MELF
     Sub ZoomIn()
         ' Zoom in multiplies the scale by 1.25 and zoom out by 0.75, so they are not inverses. In
         ' then out leaves 0.9375 of the starting scale.
+        ' The offset shifts by the last mouse position's distance from the window centre, in
+        ' drawing units at the scale before the zoom.
+        OffsetH -= CInt((MouseY - CInt(WindowH / 2)) / DrawScale)
+        OffsetW -= CInt((MouseX - CInt(WindowW / 2)) / DrawScale)
         DrawScale *= 1.25
-        ' The offset shifts by the last mouse position's distance in pixels from the window
-        ' centre.
-        OffsetH -= MouseY - CInt(WindowH / 2)
-        OffsetW -= MouseX - CInt(WindowW / 2)
         ResetOrigin()
         DrawObject()
         PictureBoxViewer.Select()
     End Sub
     Sub ZoomOut()
+        OffsetH -= CInt((MouseY - CInt(WindowH / 2)) / DrawScale)
+        OffsetW -= CInt((MouseX - CInt(WindowW / 2)) / DrawScale)
         DrawScale *= 0.75
-        OffsetH -= MouseY - CInt(WindowH / 2)
-        OffsetW -= MouseX - CInt(WindowW / 2)
         ResetOrigin()
         DrawObject()
         PictureBoxViewer.Select()
@@ -193,7 +194,7 @@ Partial Public Class MELF
         ' finishes. It is switched to ascending at the end.
         ListView1.Sorting = System.Windows.Forms.SortOrder.None
         On Error GoTo ErrHandler2 ' in case file not there
-        Dim fsCurrentLibFile As System.IO.FileStream = New System.IO.FileStream(PFileName, System.IO.FileMode.Open)
+        Dim fsCurrentLibFile As System.IO.FileStream = New System.IO.FileStream(PFileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
         Dim srLibFile As New System.IO.StreamReader(fsCurrentLibFile)
         ' The UTC write time of the opened library is stored as its version stamp.
         PFileLastWriteTime = File.GetLastWriteTimeUtc(PFileName) ' test file time
@@ -231,6 +232,7 @@ Partial Public Class MELF
                 End If
             End If
         Loop
+        On Error GoTo ErrHandler3 ' in case a data row cannot be read
         'Code to Populate List view Box
         Do While Item IsNot Nothing
             ' This counts lines, not bytes. The count includes the column header line, so it is
@@ -273,6 +275,7 @@ Partial Public Class MELF
                     If ListView1.Columns.Item(ItemNumber).Text.StartsWith(".Component") Then
                         strComponent = NewItems(ItemNumber).ToString
                         CompareMLF()
+                        If FatalError Then GoTo CloseNcont
                     End If
                 End If
             Next
@@ -289,8 +292,9 @@ ErrHandler2: ModuleMessages.Messages.MessageFileNotFound(PFileName)
         ProgressBar1.Visible = False
         Cursor = Cursors.Default
         Exit Sub
-' Read errors fall through to the normal close path, so the file is still closed.
+' Read errors resume at the normal close path, so the file is still closed.
 ErrHandler3: ModuleMessages.Messages.MessageErrFileRead()
+        Resume CloseNcont
 CloseNcont: srLibFile.Close()
         fsCurrentLibFile.Close()
         ' Errors from here on are ignored. On an empty list TopItem is Nothing, and selecting it
@@ -403,10 +407,9 @@ ErrHandler1: ModuleMessages.Messages.MessageErrDataStream(strComponent)
             ' The picture starts 24 hundredths of an inch below the top margin, leaving room for
             ' the title line.
             vClipT = MarginT + 24
-            ' 1100 is the height of a letter page in hundredths of an inch. It is fixed, so the
-            ' picture height does not follow the chosen paper size. With 100 top and bottom
-            ' margins the height is 900.
-            vClipb = 1100 - MarginT - MarginB
+            ' PageH is the height of the chosen paper in hundredths of an inch. On a letter page
+            ' (1100) with 100 top and bottom margins the height is 900.
+            vClipb = PageH - MarginT - MarginB
             ' The picture starts 4.5 inches from the left edge, to the right of the text column.
             vClipL = 450
             FontTextN = New Font("Times New Roman", 10)
@@ -424,7 +427,7 @@ ErrHandler1: ModuleMessages.Messages.MessageErrDataStream(strComponent)
                 ' Text1 here is still the millimetres note assigned above.
                 e.Graphics.DrawString(("Datasheet for: " & TextBoxlandName.Text & " (1 of 2)" & vbCrLf & Text1), FontTextN, Brushes.Black, MarginL, MarginT)
                 ' The footer sits one underlined-font line above the bottom margin.
-                vMarginT = 1100 - MarginB - FontTextU.Height
+                vMarginT = PageH - MarginB - FontTextU.Height
                 e.Graphics.DrawString((Text2a), FontTextN, Brushes.Black, MarginL, vMarginT)
                 e.Graphics.DrawString((Text2b), FontTextU, Brushes.Black, MarginL + 128, vMarginT)
                 Text1 = "Component" & vbCrLf & vbCrLf
@@ -482,7 +485,7 @@ ErrHandler1: ModuleMessages.Messages.MessageErrDataStream(strComponent)
             Else   ' set parameters for page 2
                 ' Text1 is again the millimetres note from above.
                 e.Graphics.DrawString(("Datasheet for: " & TextBoxlandName.Text & " (2 of 2)" & vbCrLf & Text1), FontTextN, Brushes.Black, MarginL, MarginT)
-                vMarginT = 1100 - MarginB - FontTextU.Height
+                vMarginT = PageH - MarginB - FontTextU.Height
                 e.Graphics.DrawString((Text2a), FontTextN, Brushes.Black, MarginL, vMarginT)
                 e.Graphics.DrawString((Text2b), FontTextU, Brushes.Black, MarginL + 128, vMarginT)
 
@@ -515,6 +518,10 @@ ErrHandler1: ModuleMessages.Messages.MessageErrDataStream(strComponent)
 
         Catch ex As System.Exception
             MsgBox("Print failed", MsgBoxStyle.Exclamation)
+        Finally
+            If FontTextN IsNot Nothing Then FontTextN.Dispose()
+            If FontMonoN IsNot Nothing Then FontMonoN.Dispose()
+            If FontTextU IsNot Nothing Then FontTextU.Dispose()
         End Try
     End Sub
 
@@ -655,8 +662,11 @@ ErrHandler1: ModuleMessages.Messages.MessageErrDataStream(strComponent)
         ' pixels.
         GrW = CInt(1.0 * (WindowW))
         Grw3 = CInt(3.25 * WindowH) ' for three 8.5x11 inch + margins equivalent windows
+        If GrPrintGraphics IsNot Nothing Then GrPrintGraphics.Dispose()
+        If GrPrint IsNot Nothing Then GrPrint.Dispose()
         GrPrint = New System.Drawing.Bitmap(GrW, Grw3)
-        GetPrintGRaphicsObject = System.Drawing.Graphics.FromImage(GrPrint)
+        GrPrintGraphics = System.Drawing.Graphics.FromImage(GrPrint)
+        GetPrintGRaphicsObject = GrPrintGraphics
     End Function ' formats a bitmap for 3 letter size sheets of paper
 
 #End Region
