@@ -177,7 +177,7 @@ flag:
                     ModuleWizard.Wizard.PartFileName = PFileName
 
                     ' BatchWizard of .part file
-                    On Error Resume Next
+                    On Error GoTo batchError
                     ' Part and decal files are written only when a target system is set; the data
                     ' file only when a CAD file name is set. Either can be produced without the
                     ' other.
@@ -225,14 +225,9 @@ flag:
                             land = i
                         End If
                     Next i
-                    ' The data file header always starts .Component, .Process (when those columns
-                    ' exist), then .Land, followed by the other columns in list order.
-                    If comp > -1 Then
-                        Heading = ".Component" & vbTab
-                    End If
-                    If proc > -1 Then
-                        Heading = Heading & ".Process" & vbTab
-                    End If
+                    ' The data file header always starts .Component, .Process, then .Land, as every
+                    ' row does, followed by the other columns in list order.
+                    Heading = ".Component" & vbTab & ".Process" & vbTab
                     Heading = Heading & ".Land" & vbTab
 
                     ' The "Land Pattern" column is not excluded, so it also appears among the
@@ -339,7 +334,11 @@ flag:
                         BatchWizard.close()
                         Wiz1_IO.Translate()
                     End If
-
+                    GoTo batchDone
+batchError:
+                    MsgBox("Batch export stopped: " & Err.Description)
+                    Resume batchDone
+batchDone:
                     On Error Resume Next    'if cancel
                     SetUpForSearch()
                     ListView1.Select()
@@ -379,9 +378,9 @@ flag:
         ' Index 0 is the placeholder, so curIndex stays 0 when no entry matches the saved library.
         ComboBoxLibrary.Items.Add("Select a library")
         While myEnumerator.MoveNext()
-            number = number + 1
             buf = myEnumerator.Current.ToString()
             If buf <> "" Then
+                number = number + 1
                 ComboBoxLibrary.Items.Add(myEnumerator.Current)
                 If buf = slib Then
                     curIndex = number
@@ -492,7 +491,7 @@ flag:
 
             OldSearchStr = NewSearchStr
             GetSearchStr()
-            If FatalError = True Then Exit Sub  'fatal error
+            If FatalError = True Then Enableload = True : Exit Sub 'fatal error
             ' Search again when the criteria or library changed, when no library was loaded before
             ' (-1), or when the file changed on disk; otherwise keep the list and select the row
             ' whose land name matches.
@@ -506,6 +505,7 @@ flag:
                 For i As Integer = 0 To ListView1.Items.Count - 1
                     If ListView1.Items(i).SubItems(LandNameColumn).Text = SearchLandName Then
                         ListView1.Items(i).Selected = True
+                        LItem = ListView1.Items(i)
                         GetOnePart()
                         Exit For
                     End If
