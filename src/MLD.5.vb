@@ -103,8 +103,10 @@ Partial Public Class MLD
         ' This must be set before GetGRaphicsObject so the bitmap is made for the preview box, not
         ' the viewer.
         EnablePreview = True
+        If Gr IsNot Nothing Then Gr.Dispose()
         Gr = GetGRaphicsObject()
         Gr.Clear(Color.Black)
+        If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New Drawing.Font("System", 18, FontStyle.Regular)
         Dim TextSize As SizeF
         TextSize = Gr.MeasureString(txtPreview, TextFont)
@@ -114,7 +116,9 @@ Partial Public Class MLD
         HText = TextSize.Height / 2
         HalfPreviewW = PictureBoxPreview.Width / 2
         HalfPreviewH = PictureBoxPreview.Height / 2
-        Gr.DrawString(txtPreview, TextFont, New SolidBrush(Color.LightGray), HalfPreviewW - WText, HalfPreviewH - HText)
+        Using TextBrush As New SolidBrush(Color.LightGray)
+            Gr.DrawString(txtPreview, TextFont, TextBrush, HalfPreviewW - WText, HalfPreviewH - HText)
+        End Using
         Invalidate()
         'Done
     End Sub
@@ -149,17 +153,21 @@ Partial Public Class MLD
     Function GetGRaphicsObject() As Drawing.Graphics
         Dim W, H As Integer
         Dim ViewerBitMap As Bitmap
+        Dim OldImage As Drawing.Image
         If Not (EnablePreview) Then
             W = PictureBoxViewer.Width
             H = PictureBoxViewer.Height
             ViewerBitMap = New Bitmap(W, H)
+            OldImage = PictureBoxViewer.Image
             PictureBoxViewer.Image = ViewerBitMap
         Else
             W = PictureBoxPreview.Width
             H = PictureBoxPreview.Height
             ViewerBitMap = New Bitmap(W, H)
+            OldImage = PictureBoxPreview.Image
             PictureBoxPreview.Image = ViewerBitMap
         End If
+        If OldImage IsNot Nothing Then OldImage.Dispose()
 
         Dim Grobject As Drawing.Graphics = Drawing.Graphics.FromImage(ViewerBitMap)
         Return Grobject
@@ -212,6 +220,7 @@ Partial Public Class MLD
         grText = scrText
         grGrid = scrGrid
 
+        If Gr IsNot Nothing Then Gr.Dispose()
         Gr = GetGRaphicsObject()
         Gr.Clear(Color.Black)
 
@@ -278,6 +287,7 @@ Partial Public Class MLD
         Dim DimtoW As Integer
 
         'Do the front of the part
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grComponentLine)
         Pn.Width = 10
         TermFill = New SolidBrush(grComponentTerminal)
@@ -467,10 +477,12 @@ Partial Public Class MLD
             DrawDimensV()
 
         End If
+        TermFill.Dispose()
 
     End Sub
 
     Sub DrawGoalsStd()
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grGoal)
         Pn.Width = 1
 
@@ -499,14 +511,17 @@ Partial Public Class MLD
         Gr.ScaleTransform(DrawScale, DrawScale)
 
         If DrawDimens And GoalIsTop Then
+            If Pn IsNot Nothing Then Pn.Dispose()
             Pn = New Pen(grText)
             Pn.Width = 5
+            If TextFont IsNot Nothing Then TextFont.Dispose()
             TextFont = New Drawing.Font("System", 48, FontStyle.Regular)
+            Dim TextBrush As New SolidBrush(grText)
 
             ' The HEEL leader runs from near the left pad's outer edge to just left of the
             ' courtyard.
             Gr.DrawLine(Pn, OriginW - HalfPadC - HalfPadW + 20, OriginH, OriginCYW - 40, OriginH)
-            Gr.DrawString("HEEL", TextFont, New SolidBrush(grText), OriginCYW - 225, OriginH - 35)
+            Gr.DrawString("HEEL", TextFont, TextBrush, OriginCYW - 225, OriginH - 35)
 
             Dim GoalPoints(2) As Point
             Dim TextPointW, TextPointH As Integer
@@ -516,14 +531,15 @@ Partial Public Class MLD
             Gr.DrawLines(Pn, GoalPoints)
             TextPointW = OriginW - HalfPadC + HalfPadW + 160
             TextPointH = OriginCYH - 95
-            Gr.DrawString("TOE", TextFont, New SolidBrush(grText), TextPointW, TextPointH)
+            Gr.DrawString("TOE", TextFont, TextBrush, TextPointW, TextPointH)
             GoalPoints(0) = New Point(OriginW - HalfPadC, OriginH - HalfPadH)
             GoalPoints(1) = New Point(OriginW - HalfPadC - 80, OriginH - HalfPadH - 85)
             GoalPoints(2) = New Point(OriginCYW - 40, OriginH - HalfPadH - 85)
             Gr.DrawLines(Pn, GoalPoints)
             TextPointW = OriginCYW - 210
             TextPointH = OriginH - HalfPadH - 120
-            Gr.DrawString("SIDE", TextFont, New SolidBrush(grText), TextPointW, TextPointH)
+            Gr.DrawString("SIDE", TextFont, TextBrush, TextPointW, TextPointH)
+            TextBrush.Dispose()
 
             ' G spans the inner pad edges, PadC - PadW, and Z spans the outer edges, PadC + PadW.
             ' With PadC 150 and PadW 80, G is 70 and Z is 230.
@@ -550,6 +566,7 @@ Partial Public Class MLD
     End Sub
     Sub DrawAsyStd()
         'Plot the assembly box
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grAssembly)
         Dim SB As New SolidBrush(grAssembly)
         'Fill centered
@@ -585,8 +602,10 @@ Partial Public Class MLD
 
         End If
         'Done
+        SB.Dispose()
     End Sub
     Sub DrawSilkStd()
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grSilk)
         Pn.Width = 20
 
@@ -594,6 +613,7 @@ Partial Public Class MLD
         If Polarity Then
             Dim SB As New SolidBrush(grDot)
             Gr.FillEllipse(SB, OriginW - HalfSilkW - 80, OriginH - HalfPadH - 70, 50, 50)
+            SB.Dispose()
         End If
 
         If DrawR1 And DrawR2 Then
@@ -661,6 +681,7 @@ Partial Public Class MLD
 
     Sub DrawCYStd()
         ' The origin crosshair is drawn with the courtyard and reaches 25 units each way.
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grCourtyard)
         Pn.Width = 5
         'Draw Origin Cross Hair
