@@ -113,7 +113,9 @@ Partial Public Class MLD
 
         ' Write pin numbers
         If DrawPinNumbers Then
+            If TextFont IsNot Nothing Then TextFont.Dispose()
             TextFont = New Font("System", 48)
+            Dim TextBrush As New SolidBrush(grText)
             Dim Pin1 As String = "1"
             Dim Pin2 As String = "2"
             ' The DIO family labels its pins C and A instead of 1 and 2.
@@ -122,8 +124,9 @@ Partial Public Class MLD
                 Pin2 = "A"
             End If
             ' These offsets suit the size 48 font; another font size needs new offsets.
-            Gr.DrawString(Pin1, TextFont, New SolidBrush(grText), OriginW - HalfPadC - 30, OriginH - 35)
-            Gr.DrawString(Pin2, TextFont, New SolidBrush(grText), OriginW + HalfPadC - 25, OriginH - 35)
+            Gr.DrawString(Pin1, TextFont, TextBrush, OriginW - HalfPadC - 30, OriginH - 35)
+            Gr.DrawString(Pin2, TextFont, TextBrush, OriginW + HalfPadC - 25, OriginH - 35)
+            TextBrush.Dispose()
 
         End If
 
@@ -161,6 +164,7 @@ Partial Public Class MLD
             DrawDimensH()  ' common routine
 
         End If
+        MyBrush.Dispose()
 
     End Sub
 
@@ -194,6 +198,7 @@ Partial Public Class MLD
         GridStep = CInt(50 / DrawScale)  ' unit is um
         ' Above 2000, that is DrawScale under about 0.025, no grid is drawn.
         If GridStep > 2000 Then
+            Gr.ScaleTransform(DrawScale, DrawScale)
             Exit Sub    ' don't draw grid
         ElseIf GridStep > 1000 Then
             GridPitch = 1000
@@ -249,6 +254,7 @@ Partial Public Class MLD
 
         'Zoom Adjustment (reset back later)
         Gr.ScaleTransform(DrawScale, DrawScale)
+        MyBrush.Dispose()
 
     End Sub
 
@@ -259,9 +265,12 @@ Partial Public Class MLD
             Exit Sub    'cancel Dimens overlay
         End If
 
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grText)
         Pn.Width = 5
+        If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New Font("System", 48)
+        Dim TextBrush As New SolidBrush(grText)
 
         ' Param setup
         Dim StartWFromHere As Integer
@@ -297,12 +306,13 @@ Partial Public Class MLD
             Dim HalfGap As Integer = CInt(StartW + CInt(0.5 * (EndWFit - StartW)))
             Gr.DrawLine(Pn, StartWFromHere, AlignTo, (HalfGap - DimensHalfGap), AlignTo)
             Gr.DrawLine(Pn, EndWToHere, AlignTo, HalfGap + DimensHalfGap, AlignTo)
-            Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), (HalfGap - HalfBarSize), TextOriginY)
+            Gr.DrawString(TextStr, TextFont, TextBrush, (HalfGap - HalfBarSize), TextOriginY)
         Else
             ' dimension was supressed as it dosn't fit beteen extensions
             Gr.DrawLine(Pn, StartW, AlignTo, EndWExtend, AlignTo)
-            Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), ExtendedBarSize, TextOriginY)
+            Gr.DrawString(TextStr, TextFont, TextBrush, ExtendedBarSize, TextOriginY)
         End If
+        TextBrush.Dispose()
 
     End Sub
 
@@ -330,9 +340,12 @@ Partial Public Class MLD
             Exit Sub    'cancel Dimens overlay
         End If
 
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grText)
         Pn.Width = 5
+        If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New Font("System", 48)
+        Dim TextBrush As New SolidBrush(grText)
 
         Dim StartHFromHere As Integer
         Dim EndHToHere As Integer
@@ -360,7 +373,7 @@ Partial Public Class MLD
             Dim HalfGap As Integer = CInt(StartH + CInt(0.5 * (EndHFit - StartH)))
             Gr.DrawLine(Pn, AlignTo, StartHFromHere, AlignTo, (HalfGap - DimensHalfGap))
             Gr.DrawLine(Pn, AlignTo, EndHToHere, AlignTo, (HalfGap + DimensHalfGap))
-            Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), (AlignTo - HalfTextSize), (HalfGap - HalfBarSize))
+            Gr.DrawString(TextStr, TextFont, TextBrush, (AlignTo - HalfTextSize), (HalfGap - HalfBarSize))
         Else    ' dimension was supressed as it dosn't fit beteen extensions
             ' OffSet 0 bends the leader and places the label left of AlignTo. Any other value
             ' places them to the right.
@@ -370,17 +383,18 @@ Partial Public Class MLD
                 Points(1) = New Point(AlignTo, EndHExtend)
                 Points(2) = New Point(AlignTo - 40, EndHExtend)
                 Gr.DrawLines(Pn, Points)
-                Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), AlignTo - 60 - TextSize, (EndHExtend - HalfBarSize))
+                Gr.DrawString(TextStr, TextFont, TextBrush, AlignTo - 60 - TextSize, (EndHExtend - HalfBarSize))
             Else
                 Dim Points(2) As Point
                 Points(0) = New Point(AlignTo, CInt((StartH)))
                 Points(1) = New Point(AlignTo, EndHExtend)
                 Points(2) = New Point(AlignTo + 40, EndHExtend)
                 Gr.DrawLines(Pn, Points)
-                Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), AlignTo + 60, (EndHExtend - HalfBarSize))
+                Gr.DrawString(TextStr, TextFont, TextBrush, AlignTo + 60, (EndHExtend - HalfBarSize))
 
             End If
         End If
+        TextBrush.Dispose()
 
     End Sub
 
@@ -443,6 +457,7 @@ Partial Public Class MLD
 
             ' Draws rubberband around zoom area
             Gr.ScaleTransform(1 / DrawScale, 1 / DrawScale) ' Reset scale for rubber duckie
+            If Pn IsNot Nothing Then Pn.Dispose()
             Pn = New Pen(Color.White)
             Pn.Width = 1
             SizeX = e.X - StartZoomX
@@ -458,7 +473,7 @@ Partial Public Class MLD
             Else
                 Gr.DrawRectangle(Pn, StartZoomX, StartZoomY, SizeX, SizeY)
             End If
-            If ((SizeX > 10 Or SizeX < 10) And (SizeY > 10 Or SizeY < 10)) Then MouseMoved = True
+            If ((SizeX > 10 Or SizeX < -10) And (SizeY > 10 Or SizeY < -10)) Then MouseMoved = True
             Gr.ScaleTransform(DrawScale, DrawScale) ' Reset scale for rubber duckie
             Me.Refresh()
         End If
@@ -560,9 +575,9 @@ Partial Public Class MLD
 
     Public Sub ZoomIn()
         ' zooming in
+        OffsetH -= CInt((MouseY - CInt(WindowH / 2)) / DrawScale)    ' height
+        OffsetW -= CInt((MouseX - CInt(WindowW / 2)) / DrawScale)   ' width
         DrawScale *= 1.25
-        OffsetH -= MouseY - CInt(WindowH / 2)    ' height
-        OffsetW -= MouseX - CInt(WindowW / 2)   ' width            
         ResetOrigin()
         DrawObject()
         PictureBoxViewer.Select()
@@ -570,9 +585,9 @@ Partial Public Class MLD
 
     Public Sub ZoomOut()
         ' zooming out
+        OffsetH -= CInt((MouseY - CInt(WindowH / 2)) / DrawScale)  'height
+        OffsetW -= CInt((MouseX - CInt(WindowW / 2)) / DrawScale)   ' width
         DrawScale *= 0.75
-        OffsetH -= (MouseY - CInt(WindowH / 2))  'height
-        OffsetW -= (MouseX - CInt(WindowW / 2))   ' width  
         ResetOrigin()
         DrawObject()
         PictureBoxViewer.Select()
@@ -678,7 +693,7 @@ Partial Public Class MLD
         ' Open file for INPUT as #1
 
         On Error GoTo ErrOpen ' Enable error-handling routine.
-        Dim fs As IO.FileStream = New FileStream(PFileName, FileMode.Open)
+        Dim fs As IO.FileStream = New FileStream(PFileName, FileMode.Open, FileAccess.Read)
         Dim sr As IO.StreamReader = New IO.StreamReader(fs)
 
         PFileLastWriteTime = System.IO.File.GetLastWriteTimeUtc(PFileName)
@@ -694,10 +709,10 @@ Partial Public Class MLD
             Dim S() As String = Instring.Split(ControlChars.Tab)
             Dim DS As String
             Dim SourceI As IEnumerator = S.GetEnumerator()
-            ' Error handling is off from here. Data fields are read by column index, so each data
+            ' Errors from here go to ErrInFile. Data fields are read by column index, so each data
             ' row needs at least as many tab fields as there are columns. The header should have
             ' no blank names before the last used column.
-            On Error GoTo 0
+            On Error GoTo ErrInFile
             Do While SourceI.MoveNext
                 DS = SourceI.Current.ToString
                 DS = DS.Trim
@@ -772,6 +787,7 @@ Partial Public Class MLD
                         If ListView1.Columns.Item(i).Text.StartsWith(".Component") Then
                             strComponent = MyList(i).ToString
                             CompareMLD()
+                            If FatalError Then GoTo ExitNow
                         End If
                     End If
 
@@ -801,10 +817,11 @@ ErrOpen:
         Cursor = Cursors.Default
         Exit Sub
 
-' Falls through into ExitNow so the streams are still closed.
+' Resumes at ExitNow so the streams are still closed.
 ErrInFile:
         ' File read error occured.
         MessageErrFileRead()
+        Resume ExitNow
 
         ' finally close the current files
 ExitNow:
