@@ -21,6 +21,7 @@ Partial Public Class MLD
     Private MaxW, MaxH As Integer 'Measures max extents
 
     Private GrPrint As Bitmap 'Print bitmap
+    Private GrPrintGraphics As Graphics 'Graphics drawing on the print bitmap
 
     Private PageNumber As Integer
 
@@ -64,9 +65,9 @@ Partial Public Class MLD
             Dim marginBottom As Integer = pageMargins.Bottom
 
             Dim PrimaryBoundaryTM As Integer = marginTop + 24
-            ' Page height is fixed at 1100 hundredths of an inch, 11 inches, rather than read from
-            ' the paper size. With 100 margins top and bottom this gives 900.
-            Dim PrimaryBoundaryHeight As Integer = (1100 - marginTop - marginBottom)
+            ' Page height is read from the paper size, in hundredths of an inch. An 11-inch page
+            ' with 100 margins top and bottom gives 900.
+            Dim PrimaryBoundaryHeight As Integer = (pageHeight - marginTop - marginBottom)
             Dim PrimaryBoundaryLM As Integer = 450
             Dim PrimaryBoundaryWidth As Integer
 
@@ -91,7 +92,7 @@ Partial Public Class MLD
                 e.Graphics.DrawString("Datasheet for: " & TextBoxlandName.Text & " (1 of 2)" & vbCrLf & units, font, Brushes.Black, marginLeft, marginTop)
                 ' The footer is set one underlined-font line above the bottom margin so the link
                 ' text ends at the margin.
-                y = 1100 - marginBottom - underlinedFont.Height
+                y = pageHeight - marginBottom - underlinedFont.Height
 
                 e.Graphics.DrawString(companyName, font, Brushes.Black, marginLeft, y)
                 e.Graphics.DrawString(website, underlinedFont, Brushes.Black, marginLeft + 128, y)
@@ -155,7 +156,7 @@ Partial Public Class MLD
                 'page 2
 
                 e.Graphics.DrawString("Datasheet for: " & TextBoxlandName.Text & " (2 of 2)" & vbCrLf & units, font, Brushes.Black, marginLeft, marginTop)
-                y = 1100 - marginBottom - underlinedFont.Height
+                y = pageHeight - marginBottom - underlinedFont.Height
 
                 e.Graphics.DrawString(companyName, font, Brushes.Black, marginLeft, y)
                 e.Graphics.DrawString(website, underlinedFont, Brushes.Black, marginLeft + 128, y)
@@ -191,6 +192,9 @@ Partial Public Class MLD
                 ' Setting this false ends the job after two pages.
                 e.HasMorePages = False
             End If
+            font.Dispose()
+            monoFont.Dispose()
+            underlinedFont.Dispose()
         Catch ex As Exception
             MsgBox("Print failed", MsgBoxStyle.Exclamation)
         End Try
@@ -348,8 +352,11 @@ Partial Public Class MLD
         ' Each call replaces GrPrint with a new 600 x 1950 bitmap (3.25 x 600). That holds three
         ' 600-high rows: page 1 at 0, 720 and 1320 pixels, page 2 at 0, 660 and 1320, both ending
         ' at 1920.
+        If GrPrintGraphics IsNot Nothing Then GrPrintGraphics.Dispose()
+        If GrPrint IsNot Nothing Then GrPrint.Dispose()
         GrPrint = New Bitmap(w, h)
         Dim NewGraphic As Graphics = Graphics.FromImage(GrPrint)
+        GrPrintGraphics = NewGraphic
 
         Return NewGraphic
     End Function
