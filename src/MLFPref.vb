@@ -306,10 +306,10 @@ Public Class MLFPref
         ComboBoxLibrary.Items.Add("Select a library")
 
         Do While vars.MoveNext
-            Cnt += 1
             LibText = vars.Current.ToString
 
             If LibText <> "" Then
+                Cnt += 1
                 ComboBoxLibrary.Items.Add(vars.Current)
                 If LibText = preLib Then selIndex = Cnt
             End If
@@ -504,6 +504,18 @@ Public Class MLFPref
             TextBoxMLFMinG.SelectAll()
             TextBoxMLFMinG.Select()
             Exit Sub
+        End If
+
+        If ComboBoxMLFEnviron.SelectedIndex <> 3 Then
+            For n = 3 To 6
+                valDBL(n) = MainForm1.ConvFactor_mm2u * valMLF(n)
+            Next
+        End If
+
+        If CheckBoxMLFSettings.Checked = False Then
+            For n = 7 To MLFProcessStart - 1
+                valDBL(n) = MainForm1.ConvFactor_mm2u * valMLF(n)
+            Next
         End If
 
         ' Only slots 1 to 11, the user part, are written. The preset and default blocks from slot
