@@ -616,6 +616,14 @@ Partial Public Class MainForm1
 
             fs.Close()
         Catch ex As Exception
+            Try
+                If Not sw Is Nothing Then sw.Close()
+            Catch ex2 As Exception
+            End Try
+            Try
+                If Not fs Is Nothing Then fs.Close()
+            Catch ex2 As Exception
+            End Try
             MsgBox("'Dat' file not file saved.  Disc or file may be protected", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation)
         End Try
 
@@ -670,7 +678,11 @@ Partial Public Class MainForm1
             Catch ex2 As Exception
             End Try
             MsgBox("Incompatable or corrupted default .dat file." & vbCrLf & "Creating new default.dat file", MsgBoxStyle.OkOnly + MsgBoxStyle.Information)
-            Rename(DefaultFile, DefaultFile.Replace(".dat", ".old"))
+            Dim OldFile As String = DefaultFile.Replace(".dat", ".old")
+            If System.IO.File.Exists(DefaultFile) AndAlso OldFile <> DefaultFile Then
+                If System.IO.File.Exists(OldFile) Then System.IO.File.Delete(OldFile)
+                Rename(DefaultFile, OldFile)
+            End If
             DATPath = ProgramPath
             DatFile = DfltDatName
             SetStdDefaults()
