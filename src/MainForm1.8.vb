@@ -454,6 +454,7 @@ Partial Public Class MainForm1
           Exit For
         ElseIf i = 10 Then
           strNewName = Path.Combine(DATPath, DatFile & "_0.dat")
+          File.Delete(strNewName)
         End If
       Next
       Rename(strDatName, strNewName)
@@ -643,6 +644,8 @@ Partial Public Class MainForm1
         ie += iBytesRead
         lgts -= iBytesRead
       End While
+      strm.Close()
+      ChkVerResp.Close()
       Dim m As System.Text.ASCIIEncoding
       m = New System.Text.ASCIIEncoding
       Dim web As String
