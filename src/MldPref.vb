@@ -353,9 +353,9 @@ Public Class MldPref
         ComboBoxLibrary.Items.Add("Select a library")
 
         While sess_list.MoveNext
-            libCnt = libCnt + 1
             debugStr = sess_list.Current.ToString
             If debugStr <> "" Then
+                libCnt = libCnt + 1
                 ComboBoxLibrary.Items.Add(sess_list.Current)
                 ' defaultLib stays 0, the placeholder, when the session's library is not in the
                 ' list.
@@ -450,8 +450,8 @@ Public Class MldPref
         strtempMLD(2) = ComboBoxMLDEnviron.SelectedIndex
 
         ' Every field is checked before anything is written to MainForm1, so an early Exit Sub
-        ' leaves Saved False and the session untouched. Goals are taken from the boxes even for a
-        ' preset level, so its values are copied into the user slots.
+        ' leaves Saved False and the session untouched. For a preset level or with own settings
+        ' off, the user slots keep their values (below).
         If IsNumeric(TextBoxMLDToeGoal.Text) Then
             strtempMLD(4) = MainForm1.ConvFactor_mm2u * CDbl(TextBoxMLDToeGoal.Text)
         Else
@@ -548,6 +548,18 @@ Public Class MldPref
             TextBoxMLDMinG.SelectAll()
             TextBoxMLDMinG.Select()
             Exit Sub
+        End If
+
+        If ComboBoxMLDEnviron.SelectedIndex <> 3 Then
+            For j = 3 To 6
+                strtempMLD(j) = MainForm1.ConvFactor_mm2u * valMLD(j)
+            Next j
+        End If
+
+        If Not CheckBoxMLDSettings.Checked Then
+            For j = 7 To MLDProcessStart - 1
+                strtempMLD(j) = MainForm1.ConvFactor_mm2u * valMLD(j)
+            Next j
         End If
 
         For j = 1 To MLDProcessStart - 1
