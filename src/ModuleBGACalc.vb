@@ -427,6 +427,13 @@ Module ModuleBGACalc
                     refBallType = MainForm1.refBGAProc(j, 3)
                 End If
                 refXRnd = MainForm1.refBGAProc(j, 4)
+                If LeastPitch > 1 Then
+                    refCYExcess = 2
+                ElseIf LeastPitch > 0.5 Then
+                    refCYExcess = 1
+                Else
+                    refCYExcess = 0.5
+                End If
                 refFabTol = MainForm1.refBGAProc(j, 5)
                 refAsyTol = MainForm1.refBGAProc(j, 6)
                 refMinGx = MainForm1.refBGAProc(j, 7)
