@@ -146,7 +146,7 @@ Module ModuleDualCalc
             ElseIf Type = "SOJ" Then
                 LandPrefix = "SOJ"
                 LogicFamily = "SOJ"
-                strFamily = "SO J-Lead," & Pitch.ToString("0.00#") & "mm pitch"
+                strFamily = "SO J-Lead," & Pitch.ToString("0.00#", System.Globalization.CultureInfo.InvariantCulture) & "mm pitch"
                 T2min = 0
                 T2max = 0
                 W2min = 0
@@ -155,7 +155,12 @@ Module ModuleDualCalc
             ElseIf Type = "CFP" Then
                 LandPrefix = "CFP"
                 LogicFamily = "CFP"
-                strFamily = "CFP," & Pitch.ToString("0.00#") & "mm pitch"
+                strFamily = "CFP," & Pitch.ToString("0.00#", System.Globalization.CultureInfo.InvariantCulture) & "mm pitch"
+                If T2min > 0 And T2max > 0 And W2min > 0 And W2max > 0 Then
+                    ThermalTab = True
+                Else
+                    ThermalTab = False
+                End If
             ElseIf Type = "SOIC" Then
                 ' Below 0.625 pitch the names are TSSOP or SSOP. Below 1.2 they are TSOP or SOP,
                 ' and above that SOIC. A height of 1.601 or less picks the thin name, so a value
@@ -180,7 +185,7 @@ Module ModuleDualCalc
                     LandPrefix = "SOIC"
                     LogicFamily = "SOI"
                 End If
-                strFamily = LandPrefix & "," & Pitch.ToString("0.00#") & "mm pitch"
+                strFamily = LandPrefix & "," & Pitch.ToString("0.00#", System.Globalization.CultureInfo.InvariantCulture) & "mm pitch"
                 ' A tab is taken only when all four tab limits are positive. A partly filled tab
                 ' counts as none.
                 If T2min > 0 And T2max > 0 And W2min > 0 And W2max > 0 Then
@@ -194,7 +199,7 @@ Module ModuleDualCalc
                 Else
                     LandPrefix = "SON"
                 End If
-                strFamily = LandPrefix & "," & Pitch.ToString("0.00#") & "mm pitch"
+                strFamily = LandPrefix & "," & Pitch.ToString("0.00#", System.Globalization.CultureInfo.InvariantCulture) & "mm pitch"
                 LogicFamily = "SON"
                 If T2min > 0 And T2max > 0 And W2min > 0 And W2max > 0 Then
                     ThermalTab = True
@@ -203,7 +208,7 @@ Module ModuleDualCalc
                 End If
             ElseIf Type = "SOT23" Then
                 LandPrefix = "SOT"
-                strFamily = "SOT," & Pitch.ToString("0.00#") & "mm pitch"
+                strFamily = "SOT," & Pitch.ToString("0.00#", System.Globalization.CultureInfo.InvariantCulture) & "mm pitch"
                 LogicFamily = "SOT"
                 T2min = 0
                 T2max = 0
@@ -212,7 +217,7 @@ Module ModuleDualCalc
                 ThermalTab = False
             ElseIf Type = "SOT223" Then
                 LandPrefix = "SOT"
-                strFamily = "SOT," & Pitch.ToString("0.00#") & "mm pitch"
+                strFamily = "SOT," & Pitch.ToString("0.00#", System.Globalization.CultureInfo.InvariantCulture) & "mm pitch"
                 LogicFamily = "SOT"
                 ' The tab width limits stay set, since the SOT223 tab pad width X2 is built from
                 ' W2min below.
@@ -759,7 +764,6 @@ Module ModuleDualCalc
                     Else
                         DrawR1 = False
                         If R1 - (C1 + Y1) >= 0.8 Then
-                            MsgBox("stop3")
                             NumberOfSegments = 2
                             DrawR1 = False
                             R1Gap = C1 + Y1 + 0.6
@@ -806,7 +810,7 @@ Module ModuleDualCalc
                         Else
                             SSPolarity = "N"
                         End If
-                    ElseIf R2 - EtoOB >= 0.8 Then
+                    ElseIf R2 - EtoOB >= 0.6 Then
                         NumberOfSegments = 2
                         R2 = System.Math.Round((EtoOB) + (Bmax - EtoOB), 1)
                         SSPolarity = "N"
