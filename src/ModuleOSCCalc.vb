@@ -178,7 +178,6 @@ Module ModuleOSCCalc
 
                 Z2max = L2min + 2 * SideGoal + OuterPadTolerance
                 G2min = S2max - (2 * InsideGoal) - InnerPadTolerance
-                TrimHeel = False
                 If G2min < MinG Then
                     G2min = MinG
                     TrimHeel = True
@@ -928,7 +927,7 @@ ProcessExtractError:
 
         ''' <summary>
         ''' Reads the land string and writes differences to txtSelfAudit. Only a string of exactly
-        ''' seven fields is compared, and parse errors set ExtractError.
+        ''' seven fields is compared; any other field count and parse errors set ExtractError.
         ''' </summary>
         Public Shared Sub ExtractLand()
 
@@ -979,8 +978,8 @@ ProcessExtractError:
                     End If
                 End If
             Loop
-            If Index <> 7 Then Exit Sub
             txtSelfAudit = ""
+            If Index <> 7 Then GoTo LandExtractError
             ' Exact comparison. A stored value matches only if the fresh result survives the trip
             ' to whole user units and back to 3 decimals unchanged.
             If C1 <> C1p Then _
