@@ -603,7 +603,7 @@ Module ModuleQuadCalc
                     PostAssyDotLocation(0) = PadLocation(0, 1)
                 Else
                     PostAssyDotLocation(1) = PadLocation(1, 1) + X1 / 2 + 0.55
-                    a = -(R1 / 2) - 0.55
+                    a = -(Math.Round(L1max, 1) / 2) - 0.55
                     b = PadLocation(0, 1) - Y1 / 2 + 0.25
                     If a < b Then PostAssyDotLocation(0) = a Else PostAssyDotLocation(0) = b
                     strFamily = strFamily & ",pin 1 corner"
@@ -660,7 +660,7 @@ Module ModuleQuadCalc
                 strDescription = Replace(strDescription, ",", ".")
                 strDescription = strPinsA & " pin X " & strPinsB & " pin, " & strDescription
                 ' With a tab, the pad count in the land name includes the centre pad.
-                If W2min = 0 Then
+                If Not ThermalTab Then
                     Wizard.W_ThermalTab = False
                 Else
                     strDescription = strDescription & " (w/thermal tab)"
