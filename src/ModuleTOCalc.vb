@@ -136,6 +136,7 @@ Module ModuleTOCalc
             ValueToRound = ModuleUtility.Utilities.CalculateXref(W2min, SideGoal, Xrnd)
             X2 = ModuleUtility.Utilities.Round(ValueToRound, Xrnd)
 
+            SideTol = ModuleUtility.Utilities.CalculateXsideTol(W1Range, FabTol, AsyTol)
             SideMin = (X1 - (W1min + SideTol)) / 2
             SideMax = SideMin + SideTol / 2
 
@@ -306,7 +307,7 @@ Module ModuleTOCalc
             Wizard.ZENVEREXLand = strPins
 
 
-            Wizard.Description = "TO" & "," & Pitch.ToString("0.00") & "mm pitch;" & strContinue
+            Wizard.Description = "TO" & "," & Pitch.ToString("0.00", System.Globalization.CultureInfo.InvariantCulture) & "mm pitch;" & strContinue
             Wizard.W_Type = "TO"
             Wizard.W_LogicFamily = "TRX"
             Wizard.Hmax = Hmax.ToString("0.00")
