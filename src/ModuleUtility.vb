@@ -39,6 +39,7 @@ Module ModuleUtility
             Smin = Math.Round(Snom - RMSTol, 2)
             Smax = Math.Round(Snom + RMSTol, 2)
             Srange = Smax - Smin
+            Return Snom
 
         End Function
 
