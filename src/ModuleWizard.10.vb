@@ -59,15 +59,15 @@ Partial Module ModuleWizard
                         End If
                     End If
                 End If
-                'Now check to see if a silk screen marker is to be used
-                If DualCalc.SSPolarity = "D" Then
-                    ' These must match the marker code below: one circle for "D", four lines for
-                    ' "T".
-                    Shapecount = Shapecount + 1
-                Else
-                    If DualCalc.SSPolarity = "T" Then
-                        Shapecount = Shapecount + 4
-                    End If
+            End If
+            'Now check to see if a silk screen marker is to be used
+            If DualCalc.SSPolarity = "D" Then
+                ' These must match the marker code below: one circle for "D", four lines for
+                ' "T".
+                Shapecount = Shapecount + 1
+            Else
+                If DualCalc.SSPolarity = "T" Then
+                    Shapecount = Shapecount + 4
                 End If
             End If
             'now see if an assembly line will be drawn
