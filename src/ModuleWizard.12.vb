@@ -185,6 +185,7 @@ BuildError:
             DimensX = W_X1
             DimensY = W_Y1
             PadRotation = 0
+            strPadShape = W_strPadShape
             ConstructPad()
             txtDecal = String.Concat(txtDecal, "PAD 0 6 N 0")
             txtDecal = String.Concat(txtDecal, vbCrLf, "-2", strPadLayer)
