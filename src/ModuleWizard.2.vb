@@ -243,7 +243,7 @@ Err_Renamed:
                 txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
                     -DimensX & " " & -DimensY & vbCrLf & _
                     DimensX & " " & -DimensY & vbCrLf & _
-                    "OPEN 2 0.2  " & SilksceenLayer & vbCrLf & _
+                    "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
                     -DimensX & " " & DimensY & vbCrLf & _
                     DimensX & " " & DimensY & vbCrLf
             Else
