@@ -14,9 +14,9 @@ Partial Module ModuleWizard
 
             Dim makeone As Integer
             ' The shape count in the header must match the pieces written below. Polarity adds 9,
-            ' of which the loop writes eight bars. The inductor family adds 1 for the circle.
+            ' of which the loop writes eight bars. The inductor family adds 1 for the circle when it has no polarity.
             Shapecount = 7
-            If (ModuleTwoPinCalc.TwoPinCalc.LandPrefix = ModuleTwoPinCalc.TwoPinCalc.IndPFamily) Then
+            If (ModuleTwoPinCalc.TwoPinCalc.LandPrefix = ModuleTwoPinCalc.TwoPinCalc.IndPFamily) AndAlso Not W_HasPolarity Then
                 Shapecount = Shapecount + 1
             End If
 
