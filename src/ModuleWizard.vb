@@ -101,9 +101,9 @@ Partial Module ModuleWizard
 
 
                 PinsTotal = W_PinsTotal
-                ' A thermal tab adds one pin and fiducials add two, so the header's pin total
-                ' matches the pin-name list written below.
-                If W_ThermalTab = True Then PinsTotal += 1
+                ' A thermal tab adds one pin (except on a BGA, whose decal has no tab terminal) and
+                ' fiducials add two, so the header's pin total matches the pin-name list written below.
+                If W_ThermalTab = True And W_Type <> "BGA" Then PinsTotal += 1
                 If W_HasFiducials = True Then PinsTotal += 2
 
                 If W_Type = "BGA" Then
@@ -290,8 +290,8 @@ Partial Module ModuleWizard
                 DimensY = Math.Round(BGACalc.PadLocation(1, i), 3)
                 txtDecal = txtDecal & "T" & DimensX & " " & DimensY & " " & DimensX & " " & DimensY & vbCrLf
                 i += 1
-                DimensX = (BGACalc.PadLocation(0, i))
-                DimensY = (BGACalc.PadLocation(1, i))
+                DimensX = Math.Round(BGACalc.PadLocation(0, i), 3)
+                DimensY = Math.Round(BGACalc.PadLocation(1, i), 3)
                 txtDecal = txtDecal & "T" & DimensX & " " & DimensY & " " & DimensX & " " & DimensY & vbCrLf
             End If
 
