@@ -77,7 +77,7 @@ Partial Public Class Wizard
                                     Shapecount = Shapecount + 2
                                 Else
                                     If NumberOfSegments = 1 Then
-                                        Shapecount = Shapecount + 2
+                                        Shapecount = Shapecount + 1
                                     Else
                                         Shapecount = Shapecount + 1
                                     End If
