@@ -23,8 +23,10 @@ Partial Public Class OSC
     ''' </summary>
     Public Sub DrawCompJL()
 
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grComponentLine)
         Pn.Width = 10
+        If Br IsNot Nothing Then Br.Dispose()
         Br = New SolidBrush(grComponentTermA)
 
         Dim BmmX As Integer
@@ -112,6 +114,7 @@ Partial Public Class OSC
 
             '--- draw jelly roll
 
+            Pn.Dispose()
             Pn = New Pen(grComponentLine)
             Pn.Width = 10
 
@@ -159,6 +162,7 @@ Partial Public Class OSC
             '-- draw lead 1
 
 
+            Pn.Dispose()
             Pn = New Pen(grComponentTermA)
             Pn.Width = 20
             ReDim JJ(2)
@@ -251,6 +255,7 @@ Partial Public Class OSC
 
             '--- draw jelly roll
 
+            Pn.Dispose()
             Pn = New Pen(grComponentLine)
             Pn.Width = 10
 
@@ -298,6 +303,7 @@ Partial Public Class OSC
             '-- draw lead 1
 
 
+            Pn.Dispose()
             Pn = New Pen(grComponentTermA)
             Pn.Width = 20
             ReDim JJ(2)
