@@ -29,6 +29,7 @@ Partial Public Class OSC
     ''' and Z2 dimensions. DrawScale must not be zero.
     ''' </summary>
     Sub DrawGoalsC()
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Drawing.Pen(grGoal)
         Pn.Width = 1
         ' Coordinates below are multiplied by DrawScale and this transform divides them back out,
@@ -194,14 +195,18 @@ Partial Public Class OSC
 
         Gr.DrawLines(Pn, Edge)
 
+        Pn.Dispose()
         ' dimensions
         Gr.ScaleTransform(DrawScale, DrawScale)
         ' The transform was restored just above, so this block uses unscaled Origin* coordinates
         ' and a fixed 100 per unit instead of S.
         If DrawDimens And GoalIsTop Then
+            If Pn IsNot Nothing Then Pn.Dispose()
             Pn = New Drawing.Pen(grText)
             Pn.Width = 5
+            If TextFont IsNot Nothing Then TextFont.Dispose()
             TextFont = New System.Drawing.Font("System", 48, FontStyle.Regular)
+            Dim TextBrush As New Drawing.SolidBrush(grText)
 
             ' These values are recomputed without DrawScale to suit the restored transform. They
             ' must stay in step with the scaled values above, or the callouts miss the pads.
@@ -235,7 +240,7 @@ Partial Public Class OSC
                                 New Point(OriginCYVW + CYVW + 40, StartH - 20)}
             Gr.DrawLines(Pn, Edge)
             Gr.DrawString("INR PY", TextFont, _
-             New Drawing.SolidBrush(grText), OriginCYVW + CYVW + 60, StartH - 20 - 35)
+             TextBrush, OriginCYVW + CYVW + 60, StartH - 20 - 35)
 
             ' This is the outline's bottom-right corner. The bracket reaches P + 15 = 45 inside it
             ' and 30 outside.
@@ -255,7 +260,7 @@ Partial Public Class OSC
                                 New Point(OriginCYVW + CYVW + 40, StartH + 20)}
             Gr.DrawLines(Pn, Edge)
             Gr.DrawString("OTR PY", TextFont, _
-             New Drawing.SolidBrush(grText), OriginCYVW + CYVW + 60, StartH + 20 - 35)
+             TextBrush, OriginCYVW + CYVW + 60, StartH + 20 - 35)
 
             ' G1 spans OriginPadnW to OriginPad1W + PadY, and Z1 below spans OriginPad1W to
             ' OriginPadnW + PadY.
@@ -282,7 +287,7 @@ Partial Public Class OSC
             StartW = OriginCYVW - 400 - BodyZ
             StartH = OriginCYVH + CYVH + 80
             Gr.DrawString("GX = Side Pad to Pad", TextFont, _
-                  New Drawing.SolidBrush(grText), StartW, StartH)
+                  TextBrush, StartW, StartH)
 
             ' Offset is set to 0 before each vertical call, so an earlier value is never carried
             ' into DrawDimensV.
@@ -305,6 +310,9 @@ Partial Public Class OSC
             Offset = 0
             TextStr = "Z2"
             DrawDimensV()
+            TextBrush.Dispose()
+            Pn.Dispose()
+            TextFont.Dispose()
         End If
     End Sub
 
@@ -314,6 +322,7 @@ Partial Public Class OSC
     ''' The DrawScale transform scheme is the same as in DrawGoalsC.
     ''' </summary>
     Sub DrawGoalsS()
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Drawing.Pen(grGoal)
         Pn.Width = 1
         Gr.ScaleTransform(1 / DrawScale, 1 / DrawScale)
@@ -414,18 +423,22 @@ Partial Public Class OSC
             End If
         Next
 
+        Pn.Dispose()
         ' dimensions
         Gr.ScaleTransform(DrawScale, DrawScale)
         If DrawDimens And GoalIsTop Then
+            If Pn IsNot Nothing Then Pn.Dispose()
             Pn = New Drawing.Pen(grText)
             Pn.Width = 5
+            If TextFont IsNot Nothing Then TextFont.Dispose()
             TextFont = New System.Drawing.Font("System", 48, FontStyle.Regular)
+            Dim TextBrush As New Drawing.SolidBrush(grText)
 
             ' TOE is drawn at the last lead's mid-height, starting 10 beyond its outer end.
             StartH = OriginLeadnH + HalfTermW
             Gr.DrawLine(Pn, CType(OriginW + HalfLeadSpanW + 10, Single), StartH, CType(OriginCYVW + CYVW + 40, Single), StartH)
             Gr.DrawString("TOE", TextFont, _
-             New Drawing.SolidBrush(grText), OriginCYVW + CYVW + 60, StartH - 35)
+             TextBrush, OriginCYVW + CYVW + 60, StartH - 35)
 
             ' The SIDE leader starts 10 above the last lead, halfway into its depth.
             StartW = OriginW + HalfLeadSpanW - HalfTermT
@@ -436,7 +449,7 @@ Partial Public Class OSC
                         New Point(CType(OriginCYVW + CYVW + 40, Int32), StartH - 50)}
             Gr.DrawLines(Pn, Edge)
             Gr.DrawString("SIDE", TextFont, _
-             New Drawing.SolidBrush(grText), CType(OriginCYVW + CYVW + 60, Int32), StartH - 85)
+             TextBrush, CType(OriginCYVW + CYVW + 60, Int32), StartH - 85)
 
             ' The HEEL leader starts 10 past the terminal's inner end, TermT in from its outer
             ' end.
@@ -447,7 +460,7 @@ Partial Public Class OSC
                          New Point(OriginCYVW + CYVW + 40, StartH + 70)}
             Gr.DrawLines(Pn, Edge)
             Gr.DrawString("HEEL", TextFont, _
-             New Drawing.SolidBrush(grText), CType(OriginCYVW + CYVW + 60, Int32), StartH + 35)
+             TextBrush, CType(OriginCYVW + CYVW + 60, Int32), StartH + 35)
 
             StartW = OriginPadnW
             StartH = OriginPad1H - 20
@@ -470,7 +483,10 @@ Partial Public Class OSC
             StartW = OriginCYVW - 400 - BodyZ
             StartH = OriginCYVH + CYVH + 60
             Gr.DrawString("GX = Side Pad to Pad", TextFont, _
-                  New Drawing.SolidBrush(grText), StartW, StartH)
+                  TextBrush, StartW, StartH)
+            TextBrush.Dispose()
+            Pn.Dispose()
+            TextFont.Dispose()
         End If
     End Sub
 
