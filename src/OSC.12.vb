@@ -22,6 +22,7 @@ Partial Public Class OSC
         Dim StepScale As Integer
 
         'DEFINE BASIC PEN CLASS
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grGoal)
         Pn.Width = 1
 
@@ -73,10 +74,13 @@ Partial Public Class OSC
         If DrawDimens And GoalIsTop Then
 
             'DEFINE BASIC PEN CLASS
+            If Pn IsNot Nothing Then Pn.Dispose()
             Pn = New Pen(grText)
             Pn.Width = 5
 
+            If TextFont IsNot Nothing Then TextFont.Dispose()
             TextFont = New Font("System", 48, FontStyle.Regular)   '0.54"
+            Dim TextBrush As New SolidBrush(grText)
             StartW = OriginLead1W
             ' Vertical centre of the last terminal row. Example: OriginLead1H 100, drawPitch 50,
             ' PinCount2 4 and TermW 20 give 260.
@@ -84,12 +88,12 @@ Partial Public Class OSC
             ' The HEEL, TOE and SIDE leaders end 40 left of the courtyard, and their text starts
             ' 200 further left.
             Gr.DrawLine(Pn, StartW - 20, StartH, OriginCYVW - 40, StartH)
-            Gr.DrawString("HEEL", TextFont, New SolidBrush(grText), OriginCYVW - 240, StartH - 35)
+            Gr.DrawString("HEEL", TextFont, TextBrush, OriginCYVW - 240, StartH - 35)
             Gr.DrawLines(Pn, {New Point(StartW + TermT + 20, StartH), New Point(StartW + TermT + 80, StartH + 80), New Point(OriginCYVW - 40, StartH + 80)})
-            Gr.DrawString("TOE", TextFont, New SolidBrush(grText), OriginCYVW - 240, StartH + 45)
+            Gr.DrawString("TOE", TextFont, TextBrush, OriginCYVW - 240, StartH + 45)
 
             Gr.DrawLines(Pn, {New Point(StartW + CInt(TermT / 2), StartH - CInt(TermW / 2)), New Point(StartW + CInt(TermT / 2) - 60, StartH - CInt(TermW / 2) - 60), New Point(OriginCYVW - 40, StartH - CInt(TermW / 2) - 60)})
-            Gr.DrawString("SIDE", TextFont, New SolidBrush(grText), OriginCYVW - 240, StartH - CInt(TermW / 2) - 95)
+            Gr.DrawString("SIDE", TextFont, TextBrush, OriginCYVW - 240, StartH - CInt(TermW / 2) - 95)
 
             ' With pad centres at OriginW plus or minus HalfC and pads extending HalfPadY each
             ' side of centre, G1 spans the inner pad edges and Z1 below spans the outer edges.
@@ -121,6 +125,7 @@ Partial Public Class OSC
             Offset = 1
             TextStr = "GX"
             DrawDimensV()
+            TextBrush.Dispose()
 
 
 
@@ -138,6 +143,7 @@ Partial Public Class OSC
         Dim HalfH As Integer
 
         'DEFINE BASIC PEN CLASS
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grAssembly)
         Pn.Width = 20
 
@@ -182,6 +188,7 @@ Partial Public Class OSC
             DrawDimensV()
 
         End If
+        AssyBrush.Dispose()
 
 
     End Sub
@@ -195,6 +202,7 @@ Partial Public Class OSC
         Dim HalfH As Integer
 
         'DEFINE BASIC PEN CLASS
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grAssembly)
         Pn.Width = 20
 
@@ -236,6 +244,7 @@ Partial Public Class OSC
             DrawDimensV()
 
         End If
+        AssyBrush.Dispose()
 
     End Sub
 
@@ -247,9 +256,11 @@ Partial Public Class OSC
         Dim PinNumber As Integer
         Dim PitchP As Integer
         'DEFINE BASIC PEN CLASS
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grSilk)
         Pn.Width = 20
 
+        If Br IsNot Nothing Then Br.Dispose()
         Br = New SolidBrush(grDot)
         ' Y is negated because screen Y grows downward. The 25 offsets centre the 50-unit dot on
         ' the location.
@@ -304,6 +315,7 @@ Partial Public Class OSC
         End If
 
         'DEFINE BASIC PEN CLASS
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grDot)
         Pn.Width = 20
         If OSCCalc.DrawR1 Then
@@ -342,6 +354,7 @@ Partial Public Class OSC
 
 
         'DEFINE BASIC PEN CLASS
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grCourtyard)
         Pn.Width = 5
         ' A 50-unit cross marks the origin.
@@ -389,10 +402,14 @@ Partial Public Class OSC
         Dim LabelOffsetH As Integer
         Dim TextSize As SizeF
 
+        If Br IsNot Nothing Then Br.Dispose()
         Br = New SolidBrush(grLand)
+        If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New Font("System", 48, FontStyle.Regular)   '0.34"
+        Dim TextBrush As New SolidBrush(grText)
 
         'DEFINE BASIC PEN CLASS
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grLand)
 
         For PinNumber = 1 To OSCCalc.Pins
@@ -410,9 +427,10 @@ Partial Public Class OSC
             Pn.Width = PadX
             Gr.DrawLine(Pn, StartW - HalfPadY, StartH, StartW + HalfPadY, StartH)
             If DrawPinNumbers And OSCCalc.DrawPinNumber(PinNumber) Then
-                Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), StartW - LabelOffsetW, StartH - LabelOffsetH)
+                Gr.DrawString(TextStr, TextFont, TextBrush, StartW - LabelOffsetW, StartH - LabelOffsetH)
             End If
         Next
+        TextBrush.Dispose()
         If DrawDimens And LandIsTop Then
 
             ' --------------- X1 ---------------
@@ -502,7 +520,8 @@ Partial Public Class OSC
         ' Above 2000 no dots are drawn. Within the bands the step after the multiply below stays
         ' at about 20 or more (200 x 0.1 = 20), so each while loop advances and ends.
         If GridScale > 2000 Then
-            'Do Nothing
+            'Draw no dots, only restore the scale
+            Gr.ScaleTransform(DrawScale, DrawScale)
         Else
             If GridScale > 1000 Then
                 GridScale = 1000
@@ -570,6 +589,7 @@ Partial Public Class OSC
 
             Gr.ScaleTransform(DrawScale, DrawScale)
         End If
+        DotBrush.Dispose()
     End Sub
 
     '****************************************************************************************************
@@ -600,10 +620,13 @@ Partial Public Class OSC
             Dim TextW, TextH, TextOffset, HalfWExtension, LineW, SpaceW As Integer
             Dim TextSize As SizeF
             Dim WExtendLabel As Integer
+            Dim TextBrush As New SolidBrush(grText)
 
             'DEFINE BASIC PEN CLASS
+            If Pn IsNot Nothing Then Pn.Dispose()
             Pn = New Pen(grText)
             Pn.Width = 5
+            If TextFont IsNot Nothing Then TextFont.Dispose()
             TextFont = New Font("System", 48, FontStyle.Regular)
 
             'INITIALIZE
@@ -638,11 +661,13 @@ Partial Public Class OSC
                 SpaceW = StartW + CInt(0.5 * (EndWFit - StartW))
                 Gr.DrawLine(Pn, WOrigin, AlignTo, SpaceW - TextOffset, AlignTo)
                 Gr.DrawLine(Pn, WFit, AlignTo, SpaceW + TextOffset, AlignTo)
-                Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), SpaceW - HalfWExtension, TextH)
+                Gr.DrawString(TextStr, TextFont, TextBrush, SpaceW - HalfWExtension, TextH)
             Else
                 Gr.DrawLine(Pn, StartW, AlignTo, EndWExtend, AlignTo)
-                Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), WExtendLabel, TextH)
+                Gr.DrawString(TextStr, TextFont, TextBrush, WExtendLabel, TextH)
             End If
+            TextBrush.Dispose()
+            Pn.Dispose()
         End If
     End Sub
     '*******************************************************************************************************
@@ -678,11 +703,14 @@ Partial Public Class OSC
             Dim HOrigin, HFit As Integer
             Dim HalfWExtension, HalfHExtension, HOffsetText, LineH, SpaceH As Integer
             Dim TextW, TextH As Integer
+            Dim TextBrush As New SolidBrush(grText)
             Dim TextSize As SizeF
 
             'DEFINE BASIC PEN CLASS
+            If Pn IsNot Nothing Then Pn.Dispose()
             Pn = New Pen(grText)
             Pn.Width = 5
+            If TextFont IsNot Nothing Then TextFont.Dispose()
             TextFont = New Font("System", 48, FontStyle.Regular)
 
             'Define Buttons
@@ -713,20 +741,22 @@ Partial Public Class OSC
                 SpaceH = StartH + CInt(0.5 * (EndHFit - StartH))
                 Gr.DrawLine(Pn, AlignTo, HOrigin, AlignTo, SpaceH - HOffsetText)
                 Gr.DrawLine(Pn, AlignTo, HFit, AlignTo, SpaceH + HOffsetText)
-                Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), AlignTo - HalfWExtension, SpaceH - HalfHExtension)
+                Gr.DrawString(TextStr, TextFont, TextBrush, AlignTo - HalfWExtension, SpaceH - HalfHExtension)
             Else
                 ' An outside label on the left is moved back by its full width so it ends 60 from
                 ' the line.
                 If Offset = 0 Then
                     Gr.DrawLines(Pn, {New Point(AlignTo, StartH), New Point(AlignTo, EndHExtend), New Point(AlignTo - 40, EndHExtend)})
-                    Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), AlignTo - 60 - TextW, EndHExtend - HalfHExtension)
+                    Gr.DrawString(TextStr, TextFont, TextBrush, AlignTo - 60 - TextW, EndHExtend - HalfHExtension)
                 Else
                     Gr.DrawLines(Pn, {New Point(AlignTo, StartH), New Point(AlignTo, EndHExtend), New Point(AlignTo + 40, EndHExtend)})
-                    Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), AlignTo + 60, EndHExtend - HalfHExtension)
+                    Gr.DrawString(TextStr, TextFont, TextBrush, AlignTo + 60, EndHExtend - HalfHExtension)
                 End If
 
             End If
 
+            TextBrush.Dispose()
+            Pn.Dispose()
         End If
 
     End Sub
@@ -807,6 +837,7 @@ Partial Public Class OSC
 
             Gr.ScaleTransform(1 / DrawScale, 1 / DrawScale)
 
+            If Pn IsNot Nothing Then Pn.Dispose()
             Pn = New Pen(Color.White)
             Pn.Width = 1
 
@@ -867,8 +898,8 @@ Partial Public Class OSC
             ' and a 200 x 100 box give 4 and 6. The smaller, 4, is taken so the whole box stays in
             ' view. If the width ratio is the smaller, a box wider than about 533 of 800 pixels
             ' rounds to 1, so the release only pans.
-            RatioW = CInt(Math.Abs(WindowW / SizeX))
-            RatioH = CInt(Math.Abs(WindowH / SizeY))
+            RatioW = Math.Max(1, CInt(Math.Abs(WindowW / SizeX)))
+            RatioH = Math.Max(1, CInt(Math.Abs(WindowH / SizeY)))
 
             If RatioW < RatioH Then
                 DrawScale = DrawScale * RatioW
