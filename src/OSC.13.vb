@@ -73,12 +73,12 @@ Partial Public Class OSC
     ' Zoom In
     '==================================
     Public Sub ZoomIn()
-        DrawScale = DrawScale * 1.25
         ' The view shifts by the distance from the mouse to the window centre, moving the point
-        ' under the mouse toward the centre. For example, WindowW 800 and MouseX 100 add 300 to
-        ' OffsetW.
-        OffsetH = OffsetH - MouseY + CInt(WindowH / 2)
-        OffsetW = OffsetW - MouseX + CInt(WindowW / 2)
+        ' under the mouse toward the centre. For example, WindowW 800 and MouseX 100 add 300
+        ' divided by DrawScale to OffsetW.
+        OffsetH = CInt(OffsetH + (CInt(WindowH / 2) - MouseY) / DrawScale)
+        OffsetW = CInt(OffsetW + (CInt(WindowW / 2) - MouseX) / DrawScale)
+        DrawScale = DrawScale * 1.25
         ResetOrigin()
         DrawObject()
         PictureBoxViewer.Select()
@@ -88,9 +88,9 @@ Partial Public Class OSC
     ' Zoom Out
     '==================================
     Public Sub ZoomOut()
+        OffsetH = CInt(OffsetH + (CInt(WindowH / 2) - MouseY) / DrawScale)
+        OffsetW = CInt(OffsetW + (CInt(WindowW / 2) - MouseX) / DrawScale)
         DrawScale = DrawScale * 0.75
-        OffsetH = OffsetH - MouseY + CInt(WindowH / 2)
-        OffsetW = OffsetW - MouseX + CInt(WindowW / 2)
         ResetOrigin()
         DrawObject()
         PictureBoxViewer.Select()
@@ -191,7 +191,7 @@ Partial Public Class OSC
         On Error GoTo ErrorHandlerOpen
 
         ' FileMode.Open requires an existing file, so a missing one goes to ErrorHandlerOpen.
-        Dim Fs As New FileStream(PFileName, FileMode.Open)
+        Dim Fs As New FileStream(PFileName, FileMode.Open, FileAccess.Read)
         Dim Strm As New StreamReader(Fs)
         PFileLastWriteTime = System.IO.File.GetLastWriteTimeUtc(PFileName)
 
@@ -207,8 +207,8 @@ Partial Public Class OSC
             strSplit = strLine.Split(New Char() {ControlChars.Tab})
 
             Dim MyEnumerator As System.Collections.IEnumerator = strSplit.GetEnumerator
-            ' From here on, errors are not caught in this routine and pass to the caller.
-            On Error GoTo 0
+            ' From here on, errors go to ErrorHandlerFormat.
+            On Error GoTo ErrorHandlerFormat
             While MyEnumerator.MoveNext
                 strItem = MyEnumerator.Current.ToString
                 strItem = strItem.Trim
@@ -270,6 +270,7 @@ Partial Public Class OSC
                             ' CompareOSC overwrites strComponent with its decrypted form.
                             strComponent = Myarraylist(Item).ToString
                             CompareOSC()
+                            If FatalError Then GoTo EndSub
                         End If
                     End If
                 Next
@@ -295,6 +296,8 @@ ErrorHandlerOpen:
 
 ErrorHandlerFormat:
         ModuleMessages.Messages.MessageErrFileRead()
+        ' Resume ends the error handling, so the On Error Resume Next below still applies.
+        Resume EndSub
 
 EndSub:
         Strm.Close()
@@ -379,7 +382,7 @@ EndSub:
                     ' 1.55, so an entered 1.5 passes.
                     BottomLimit = MainForm1.ConvFactor_u2mm * Value - MatchTol
                     TopLimit = MainForm1.ConvFactor_u2mm * Value + MatchTol
-                    If n = 4 Then
+                    If n = 4 And ComboBoxLeadStyle.SelectedIndex = 0 Then
                         'do nothing/skip  - this is type & not dimension
                     ElseIf ComboBoxLeadStyle.SelectedIndex = 0 Then
                         ' A blank or non-numeric box skips its check, so that dimension matches
