@@ -36,16 +36,18 @@ Partial Public Class OSC
     ''' each page.
     ''' </summary>
     Dim GrPrint As Bitmap
+    Dim GrPrintGraphics As Graphics
     Dim PageNumber As Integer
 
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
+
+        Dim stringPrintFont As Font = Nothing, courier10 As Font = Nothing, boldFont As Font = Nothing
 
         Try
 
             Dim pageHeight, pageWidth As Integer
             Dim leftMargin, rightMargin, topMargin, bottomMargin As Integer
             Dim printY, printH, printW, baseY As Integer
-            Dim stringPrintFont, courier10, boldFont As Font
 
             Dim STR As String, STR1 As String, STR2 As String
 
@@ -61,9 +63,8 @@ Partial Public Class OSC
             End With
 
             baseY = topMargin + 24
-            ' The page height is a fixed 1100 units rather than pageHeight. Both the footer
-            ' position and the image height depend on it.
-            printH = 1100 - topMargin - bottomMargin
+            ' Both the footer position and the image height depend on the paper's height.
+            printH = pageHeight - topMargin - bottomMargin
             ' This is the left edge of the drawing. The text blocks sit to its left at x =
             ' leftMargin.
             printW = 450
@@ -91,9 +92,8 @@ Partial Public Class OSC
                 '
                 e.Graphics.DrawString("Datasheet for: " & TextBoxlandName.Text & " (1 of 2)" & vbCrLf & STR, stringPrintFont, Brushes.Black, leftMargin, topMargin)
 
-                ' The footer is placed one font height above the bottom margin of the fixed 1100
-                ' unit page.
-                y = 1100 - bottomMargin - boldFont.Height
+                ' The footer is placed one font height above the bottom margin of the page.
+                y = pageHeight - bottomMargin - boldFont.Height
 
                 e.Graphics.DrawString(STR1, stringPrintFont, Brushes.Black, leftMargin, y)
                 ' It is drawn 128 units right of STR1, on the same line, in the underlined font.
@@ -242,7 +242,7 @@ Partial Public Class OSC
                 ' repeats it under the title.
                 e.Graphics.DrawString("Datasheet for: " & TextBoxlandName.Text & " (2 of 2)" & vbCrLf & STR, stringPrintFont, Brushes.Black, leftMargin, topMargin)
 
-                y = 1100 - bottomMargin - boldFont.Height
+                y = pageHeight - bottomMargin - boldFont.Height
 
                 e.Graphics.DrawString(STR1, stringPrintFont, Brushes.Black, leftMargin, y)
                 e.Graphics.DrawString(STR2, boldFont, Brushes.Black, leftMargin + 128, y)
@@ -301,6 +301,12 @@ Partial Public Class OSC
 
             ' HasMorePages stays False after any exception, so the job ends with this page.
             MsgBox("Print failed", MsgBoxStyle.Exclamation, Nothing)
+
+        Finally
+
+            If stringPrintFont IsNot Nothing Then stringPrintFont.Dispose()
+            If courier10 IsNot Nothing Then courier10.Dispose()
+            If boldFont IsNot Nothing Then boldFont.Dispose()
 
         End Try
 
@@ -465,9 +471,13 @@ Partial Public Class OSC
         GrWidth = 1 * WindowW
         GrHeight = 3.25 * WindowH
 
+        If GrPrintGraphics IsNot Nothing Then GrPrintGraphics.Dispose()
+        If GrPrint IsNot Nothing Then GrPrint.Dispose()
+
         GrPrint = New Bitmap(GrWidth, GrHeight)
 
         grObject = Graphics.FromImage(GrPrint)
+        GrPrintGraphics = grObject
 
         Return grObject
 
