@@ -203,6 +203,7 @@ Partial Public Class OSC
 
                 End If
 GetOut:
+                If Err.Number <> 0 Then MsgBox("Printing could not be completed." & vbCrLf & Err.Description, MsgBoxStyle.Exclamation)
                 Home()
 
             Case 1
@@ -288,10 +289,9 @@ GetOut:
                         Dim j As Integer
                         Dim outLine As String
 
-                        ' If there is no .COMPONENT column, outLine starts as Nothing, and VB
-                        ' concatenation treats that as an empty string.
-                        If JL > -1 Then outLine = (".Component" & Chr(9))
-                        If Process > -1 Then outLine = outLine & ".Process" & Chr(9)
+                        ' Every row writes component, process and land first, so the header
+                        ' names all three.
+                        outLine = ".Component" & Chr(9) & ".Process" & Chr(9)
                         outLine = outLine & ".Land" & Chr(9)
                         For i = 0 To ListView1.Columns.Count - 1
                             ColHead = ListView1.Columns(i).Text
@@ -486,7 +486,7 @@ lblEnd:                 'Normal Exit
         Dim sep() As Char = {CType(";", Char), CType("=", Char)}
 
 
-        ' Fields counts every token, including empty ones. Item 0 is the placeholder, so if
+        ' Fields counts the non-empty tokens. Item 0 is the placeholder, so if
         ' nothing matches, m stays 0 and the placeholder is selected.
         Dim Fields As Integer = 0
         Dim m As Integer = 0
@@ -497,9 +497,9 @@ lblEnd:                 'Normal Exit
         ComboBoxLibrary.Items.Add("Select a library")
 
         For Each n In SL.Split(sep)
-            Fields = Fields + 1
             SL = n.ToString
             If SL <> "" Then
+                Fields = Fields + 1
                 ComboBoxLibrary.Items.Add(n)
                 If SL = LibX Then
                     m = Fields
@@ -603,7 +603,7 @@ lblEnd:                 'Normal Exit
         End If
 
         '--- Remove the listview items so the calculations start from scratch
-        ListView1.Clear()
+        ListView1.Items.Clear()
 
         '--- Set the Reset flag so that the combobox indexes are initialized to the first item
         Reset()
