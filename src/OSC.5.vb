@@ -61,7 +61,10 @@ Partial Public Class OSC
             OldSearchStr = NewSearchStr
             'Retrieve NewSearchStr
             GetSearchStr()
-            If FatalError Then Exit Sub
+            If FatalError Then
+                Enableload = True
+                Exit Sub
+            End If
             ' A new search runs when the key or library changed, when no library was searched yet
             ' (-1), or when CheckFileStatus reports 1 for the file. Otherwise the existing list is
             ' kept and the last chosen land pattern is reselected.
@@ -76,6 +79,7 @@ Partial Public Class OSC
                     ' PATTERN" column.
                     If ListView1.Items(i).SubItems(LandNameColumn).Text = SearchLandName Then
                         ListView1.Items(i).Selected = True
+                        LItem = ListView1.Items(i)
                         GetOnePart()
                         Exit For
                     End If
