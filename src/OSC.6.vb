@@ -320,7 +320,7 @@ Partial Public Class OSC
             End If
         End If
         If Not IsNumeric(TextBoxInsideGoal.Text) Then
-            ModuleMessages.Messages.MessageInvalidInput(LabelOutsideGoal.Text)
+            ModuleMessages.Messages.MessageInvalidInput(LabelInsideGoal.Text)
             TextBoxInsideGoal.SelectAll()
             TextBoxInsideGoal.Select()
             Exit Sub
