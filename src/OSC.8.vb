@@ -363,6 +363,7 @@ Partial Public Class OSC
         Dim yposit As Integer
 
         'draw text in picture box to center text
+        If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New Font("System", 18, FontStyle.Regular)
         Dim stringSize As New SizeF
         stringSize = Gr.MeasureString(txtPreview, TextFont)
@@ -370,7 +371,9 @@ Partial Public Class OSC
         textHeight = CInt(stringSize.Height / 2)
         xposit = CInt(PictureBoxPreview.Width / 2)
         yposit = CInt(PictureBoxPreview.Height / 2)
-        Gr.DrawString(txtPreview, TextFont, New SolidBrush(Color.LightGray), (xposit - textWidth), (yposit - textHeight))
+        Using textBrush As New SolidBrush(Color.LightGray)
+            Gr.DrawString(txtPreview, TextFont, textBrush, (xposit - textWidth), (yposit - textHeight))
+        End Using
         Me.Invalidate()
     End Sub
 
@@ -516,13 +519,18 @@ Partial Public Class OSC
     Public Function GetGRaphicsObject() As System.Drawing.Graphics
         Dim g As System.Drawing.Graphics
         Dim myBitmap As Bitmap
+        Dim oldImage As System.Drawing.Image
+        If Gr IsNot Nothing Then Gr.Dispose()
         If EnablePreview = False Then
             myBitmap = New Bitmap(PictureBoxViewer.Width, PictureBoxViewer.Height)
+            oldImage = PictureBoxViewer.Image
             PictureBoxViewer.Image = myBitmap
         Else
             myBitmap = New Bitmap(PictureBoxPreview.Width, PictureBoxPreview.Height)
+            oldImage = PictureBoxPreview.Image
             PictureBoxPreview.Image = myBitmap
         End If
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         g = Graphics.FromImage(myBitmap)
         GetGRaphicsObject = g
     End Function
