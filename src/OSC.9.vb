@@ -58,8 +58,10 @@ Partial Public Class OSC
         Dim HPointY As Integer
         Dim LPointX As Integer
         Dim LPointY As Integer
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(Me.grComponentLine)
         Pn.Width = 10
+        If Br IsNot Nothing Then Br.Dispose()
         Br = New SolidBrush(Me.grComponentTermA)
         Dim mSegLen As Integer
         Dim HPoint As Integer
@@ -139,6 +141,7 @@ Partial Public Class OSC
         StartW = OriginW + SPoint
         Gr.DrawLine(Pn, StartW, StartH, StartW, StartH + mLineLen)
 
+        Pn.Dispose()
         Pn = New Pen(Me.grComponentTermA)
         Pn.Width = 10
 
@@ -158,6 +161,7 @@ Partial Public Class OSC
         Gr.DrawArc(Pn, StartW, StartH, bCode2, bCode2, 180, 93)
 
         'Draw pads
+        Br.Dispose()
         Br = New SolidBrush(Me.grComponentTermB)
         StartW = OriginW - SPoint + Toffset
         ' The +13 and the matching +13 on the last point cut the pad corner nearest the body
@@ -214,7 +218,7 @@ Partial Public Class OSC
 
         myPoints(3) = New Point(StartW, StartH)
 
-        StartW = OriginW - SPoint + Toffset + 15
+        StartW = OriginW - SPoint + Toffset + 13
 
         myPoints(4) = New Point(StartW, StartH)
 
@@ -239,6 +243,7 @@ Partial Public Class OSC
 
         Gr.FillPolygon(Br, myPoints)
 
+        Br.Dispose()
         Br = New SolidBrush(Me.grComponentTermA)
 
         StartH = OriginH - LPoint
@@ -290,7 +295,7 @@ Partial Public Class OSC
             StartH = OriginH - LPointX
             EndWFit = StartW
             EndHFit = OriginH + LPointX
-            EndHExtend = EndHFit - 40
+            EndHExtend = EndHFit + 40
             AlignTo = OriginCYVW - 60
             Offset = 0
             TextStr = "S2"
@@ -305,6 +310,8 @@ Partial Public Class OSC
             TextStr = "H"
             DrawDimensH()
         End If
+        Pn.Dispose()
+        Br.Dispose()
 
     End Sub
 
@@ -314,12 +321,14 @@ Partial Public Class OSC
     ''' </summary>
     Public Sub DrawCompS()
 
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(Me.grComponentLine)
         Pn.Width = 10
 
         Dim TermPen As Pen
 
         Dim BodyColor As Pen = New Pen(Me.grComponentTermA)
+        If Br IsNot Nothing Then Br.Dispose()
         Br = New SolidBrush(Me.grComponentTermA)
         Dim LeadTip As Integer
         Dim DiamOffset As Integer
@@ -379,6 +388,7 @@ Partial Public Class OSC
 
         'Draw diameters
         TermPen = New Pen(Me.grComponentTermB)
+        Br.Dispose()
         Br = New SolidBrush(Me.grComponentTermB)
         ' Equals 0.17 * TermW + 5, e.g. TermW 100 gives 22.
         TermPen.Width = CInt(((TermW - 0.66 * TermW) / 2) + 5)
@@ -429,6 +439,7 @@ Partial Public Class OSC
             myPoints(1) = New Point((OriginW + HalfLeadSpanW - TermT), StartH)
             myPoints(2) = New Point((OriginW + HalfLeadSpanW - TermT), StartH + TermW)
             myPoints(3) = New Point((OriginW + HalfLeadSpanW), StartH + TermW)
+            Gr.DrawLines(BodyColor, myPoints)
             StartH = StartH + drawPitch
 
             ' Outline segments fill only the gap of drawPitch - TermW between neighbouring
@@ -446,12 +457,14 @@ Partial Public Class OSC
 
         For Counter = 1 To CInt(PinCount / 2)
 
+            Pn.Dispose()
             Pn = New Pen(Me.grComponentTermB)
             Pn.Width = TermW
             ' The narrower TermA line must follow the wide one; it leaves TermB edges of 0.2 *
             ' TermW each, e.g. 20 of 100.
             Gr.DrawLine(Pn, StartW, StartH, StartW + BodyZ - 30, StartH)
             ' After this loop Pn holds a TermA pen of width 0.6 * TermW, not the outline pen.
+            Pn.Dispose()
             Pn = New Pen(Me.grComponentTermA)
             Pn.Width = CInt(0.6 * TermW)
             Gr.DrawLine(Pn, StartW, StartH, StartW + BodyZ - 30, StartH)
@@ -519,6 +532,10 @@ Partial Public Class OSC
             TextStr = "P"
             DrawDimensV()
         End If
+        Pn.Dispose()
+        Br.Dispose()
+        TermPen.Dispose()
+        BodyColor.Dispose()
 
     End Sub
 
