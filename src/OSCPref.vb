@@ -408,9 +408,9 @@ Public Class OSCPref
         ' Index 0 is a placeholder. SaveChanges ignores it and keeps the current library.
         ComboBoxLibrary.Items.Add("Select a library")
         Do While e.MoveNext()
-            libtotal = libtotal + 1
             strLib = e.Current.ToString
             If strLib <> "" Then
+                libtotal = libtotal + 1
                 ComboBoxLibrary.Items.Add(e.Current)
                 ' libIndex stays 0, the placeholder, when no entry matches the current library.
                 If strLib = strToken Then
@@ -707,6 +707,20 @@ Public Class OSCPref
             val(12) = 0
         End If
 
+
+        ' Goals shown for Most, Nominal or Least and the default settings shown with "use my
+        ' settings" off are not the user's own, so the stored user values are kept.
+        If ComboBoxOSCEnviron.SelectedIndex <> 3 Then
+            For i = 3 To 6
+                val(i) = MainForm1.ConvFactor_mm2u * valOSC(OSCType, i)
+            Next i
+        End If
+
+        If CheckBoxOSCSettings.Checked = False Then
+            For i = 7 To 12
+                val(i) = MainForm1.ConvFactor_mm2u * valOSC(OSCType, i)
+            Next i
+        End If
 
         For i = 1 To OSCProcessStart - 1
 
