@@ -60,6 +60,8 @@ Public Class PLCPref
             ElseIf txtMsg = "C" Then
                 'Cancel
                 e.Cancel = True
+            Else
+                Me.ToolBarButtonSave.Enabled = False
             End If
         End If
     End Sub
@@ -347,10 +349,10 @@ Public Class PLCPref
         ' SaveChanges leaves PLClib unchanged.
         Me.ComboBoxLibrary.Items.Add("Select a library")
         While ModeArray.MoveNext
-            intParseCounter += 1
             strStringtoParse = ModeArray.Current.ToString
             ' Empty pieces from doubled or trailing separators are not listed.
             If strStringtoParse <> "" Then
+                intParseCounter += 1
                 Me.ComboBoxLibrary.Items.Add(ModeArray.Current)
                 If strStringtoParse = strLibStringDefault Then intCountDefaultLib = intParseCounter
             End If
@@ -514,7 +516,7 @@ Public Class PLCPref
             'we use USER setting
             'Toe Goal
             If IsNumeric(Me.TextBoxPLCToeGoal.Text) Then
-                savePLC(4) = CDbl(Me.TextBoxPLCToeGoal.Text)
+                savePLC(5) = CDbl(Me.TextBoxPLCToeGoal.Text)
             Else
                 Call ModuleMessages.Messages.MessageInvalidInput("Toe Goal")
                 Me.TextBoxPLCToeGoal.SelectAll()
@@ -523,7 +525,7 @@ Public Class PLCPref
             End If
             'Heel Goal
             If IsNumeric(Me.TextBoxPLCHeelGoal.Text) Then
-                savePLC(5) = CDbl(Me.TextBoxPLCHeelGoal.Text)
+                savePLC(4) = CDbl(Me.TextBoxPLCHeelGoal.Text)
             Else
                 Call ModuleMessages.Messages.MessageInvalidInput("Heel Goal")
                 Me.TextBoxPLCHeelGoal.SelectAll()
