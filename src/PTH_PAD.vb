@@ -488,13 +488,20 @@ Public Class PTH_PAD
             p(1) = New Point(10, PictureBoxViewer.Height - 10)
             p(2) = New Point(40, PictureBoxViewer.Height - 10)
             Gr.DrawLines(Pn, p)
-            Gr.DrawString("Y", Font1, New SolidBrush(Color.DarkGray), 4, PictureBoxViewer.Height - 57)
-            Gr.DrawString("X", Font1, New SolidBrush(Color.DarkGray), 42, PictureBoxViewer.Height - 18)
+            Pn.Dispose()
+            Using TextBrush As New SolidBrush(Color.DarkGray)
+                Gr.DrawString("Y", Font1, TextBrush, 4, PictureBoxViewer.Height - 57)
+                Gr.DrawString("X", Font1, TextBrush, 42, PictureBoxViewer.Height - 18)
+            End Using
+            Font1.Dispose()
         End If
 
         ' The axis marker above is drawn before this call, so it stays at pixel size.
         Gr.ScaleTransform(DrawScale, DrawScale)
         DrawPTH()
+        Pn.Dispose()
+        B.Dispose()
+        Gr.Dispose()
 
         Invalidate()
 
@@ -563,7 +570,9 @@ Public Class PTH_PAD
         ' Each redraw gets a fresh bitmap the size of the viewer, and it is shown by being set as
         ' the Image.
         BM = New Bitmap(PictureBoxViewer.Width, PictureBoxViewer.Height)
+        Dim OldImage As Image = PictureBoxViewer.Image
         PictureBoxViewer.Image = BM
+        If OldImage IsNot Nothing Then OldImage.Dispose()
         NewGraphics = Graphics.FromImage(BM)
         Return NewGraphics
 
@@ -602,6 +611,7 @@ Public Class PTH_PAD
                 Y = CSng(OriginH - CInt(0.5 * PadW))
                 Gr.FillEllipse(B, X, Y, PadW, PadW)
 
+                B.Dispose()
                 B = New SolidBrush(Color.Black)
                 X = CSng(OriginW - CInt(0.5 * HoleW))
                 Y = CSng(OriginH - CInt(0.5 * HoleW))
@@ -623,6 +633,7 @@ Public Class PTH_PAD
                 Gr.DrawArc(Pn, X, Y, ThermalW, ThermalH, 45 + Inc, Remain + 1)
                 Gr.DrawArc(Pn, X, Y, ThermalW, ThermalH, 315 + Inc, Remain * 2)
                 Gr.DrawArc(Pn, X, Y, ThermalW, ThermalH, 269, Remain)
+                B.Dispose()
 
             Else
                 ''hole
@@ -663,8 +674,10 @@ Public Class PTH_PAD
                 Gr.FillEllipse(B, X, Y, PadH, PadH)
 
                 ''hole
+                Pn.Dispose()
                 Pn = New Pen(Color.Black)
                 Pn.Width = HoleH
+                B.Dispose()
                 B = New SolidBrush(Color.Black)
                 X = CSng(OriginW - CInt(0.5 * HoleW))
                 Y = CSng(OriginH - CInt(0.5 * HoleH))
@@ -675,6 +688,7 @@ Public Class PTH_PAD
                 Gr.FillEllipse(B, X, Y, HoleH, HoleH)
 
                 ThermalW = 100 * (AntiPadX - 0.5 * (AntiPadY - ThermalIDY))
+                Pn.Dispose()
                 Pn = New Pen(Color.DarkGray)
                 X = CSng(OriginW - CInt(0.5 * AntiPadW))
                 Y = CSng(OriginH - CInt(0.5 * ThermalH))
@@ -687,6 +701,7 @@ Public Class PTH_PAD
                 Gr.DrawArc(Pn, X, Y, ThermalW, ThermalH, 315 + Inc, Remain * 2)
                 Gr.DrawArc(Pn, X, Y, ThermalW, ThermalH, 269, Remain)
 
+                B.Dispose()
                 B = New SolidBrush(Color.DarkGray)
                 ' Bars along both long sides join the left and right thermal arcs.
                 X = CSng(OriginW - CInt(0.5 * AntiPadW) + CInt(0.5 * ThermalW))
@@ -694,6 +709,7 @@ Public Class PTH_PAD
                 Gr.FillRectangle(B, X, Y, AntiPadW - ThermalW, Pn.Width)
                 Y = CSng(OriginH + CInt(0.5 * ThermalH) - CInt(0.5 * Pn.Width))
                 Gr.FillRectangle(B, X, Y, AntiPadW - ThermalW, Pn.Width)
+                B.Dispose()
             Else
                 ''hole
                 Pn = New Pen(Color.White)
