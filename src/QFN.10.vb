@@ -7,6 +7,7 @@ Partial Public Class QFN
         Dim BrushDotB As System.Drawing.SolidBrush
         Dim PointArray(2) As Point
 
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New System.Drawing.Pen(grSilk)
         Pn.Width = 20
         ' With eight segments, four corner brackets replace the closed outline. Each ends 20 units
@@ -34,6 +35,7 @@ Partial Public Class QFN
         BrushDotB = New System.Drawing.SolidBrush(grDot)
         ' Dot 50 across, its right edge 30 units outside the left silk edge.
         Gr.FillEllipse(BrushDotB, OriginW - HalfSilkW - 80, OriginPad1AH - 70, 50, 50)
+        BrushDotB.Dispose()
 
         If DrawDimens And SilkIsTop Then
             StartW = OriginW + HalfSilkW
@@ -57,6 +59,7 @@ Partial Public Class QFN
         End If
     End Sub
     Public Sub DrawCYStd()
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New System.Drawing.Pen(grCourtyard)
         Pn.Width = 5
         ' A 50-unit cross marks the origin.
@@ -95,8 +98,10 @@ Partial Public Class QFN
         ' Pin numbers scale with pad width. The floor of 5 keeps the size positive, as Font
         ' rejects zero or less.
         If fnt < 5 Then fnt = 5
+        If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New System.Drawing.Font("System", fnt, FontStyle.Regular)
 
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New System.Drawing.Pen(grLand)
         For i = 1 To QuadCalc.PinsTotal
             ' Pad locations are multiplied by 100, and Y is subtracted because screen Y grows
@@ -132,7 +137,9 @@ Partial Public Class QFN
                 End If
             End If
             If DrawPinNumbers And QuadCalc.DrawPinNumber(i) Then
-                Gr.DrawString(TextStr, TextFont, New System.Drawing.SolidBrush(grText), StartW - strw, StartH - strh)
+                Using BrushText As New System.Drawing.SolidBrush(grText)
+                    Gr.DrawString(TextStr, TextFont, BrushText, StartW - strw, StartH - strh)
+                End Using
             End If
         Next
         If QuadCalc.ThermalTab Then
@@ -144,9 +151,12 @@ Partial Public Class QFN
                 textSize = Gr.MeasureString(TextStr, TextFont)
                 strw = textSize.Width / 2
                 strh = textSize.Height / 2
-                Gr.DrawString(TextStr, TextFont, New System.Drawing.SolidBrush(grText), OriginW - strw, OriginH - strh)
+                Using BrushText As New System.Drawing.SolidBrush(grText)
+                    Gr.DrawString(TextStr, TextFont, BrushText, OriginW - strw, OriginH - strh)
+                End Using
             End If
         End If
+        BrushDotA.Dispose()
 
         ' Land dimensions are drawn only while the land layer is on top. DrawDimensH and
         ' DrawDimensV also return at once when DrawDimens is off.
@@ -253,6 +263,8 @@ Partial Public Class QFN
         ' apart, so the loops below always advance. Above 2000 no grid is drawn.
         GridPitch = 50 / DrawScale
         If GridPitch > 2000 Then
+            Gr.ScaleTransform(DrawScale, DrawScale)
+            BrushDotG.Dispose()
             Exit Sub
         ElseIf GridPitch > 1000 Then
             GridPitch = 1000
@@ -299,6 +311,7 @@ Partial Public Class QFN
             End While
             CurrentH = CurrentH + GridPitch
         End While
+        BrushDotG.Dispose()
         Gr.ScaleTransform(DrawScale, DrawScale)
     End Sub
     ''' <summary>
@@ -314,9 +327,12 @@ Partial Public Class QFN
         Dim textSize As SizeF
         If DrawDimens = False Then Exit Sub
 
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New System.Drawing.Pen(grText)
         Pn.Width = 5
+        If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New System.Drawing.Font("System", 48, FontStyle.Regular)
+        Dim BrushText As New System.Drawing.SolidBrush(grText)
 
         StartF = StartW
         EndF = EndWFit
@@ -342,11 +358,12 @@ Partial Public Class QFN
             Dim midW As Integer = StartW + CInt(0.5 * (EndWFit - StartW))
             Gr.DrawLine(Pn, StartF, AlignTo, midW - strh, AlignTo)
             Gr.DrawLine(Pn, EndF, AlignTo, midW + strh, AlignTo)
-            Gr.DrawString(TextStr, TextFont, New System.Drawing.SolidBrush(grText), midW - strw, aligne)
+            Gr.DrawString(TextStr, TextFont, BrushText, midW - strw, aligne)
         Else
             Gr.DrawLine(Pn, StartW, AlignTo, EndWExtend, AlignTo)
-            Gr.DrawString(TextStr, TextFont, New System.Drawing.SolidBrush(grText), EndE, aligne)
+            Gr.DrawString(TextStr, TextFont, BrushText, EndE, aligne)
         End If
+        BrushText.Dispose()
     End Sub
     ''' <summary>
     ''' Extension lines run from each measured point to 20 units past the dimension line. Both use
@@ -376,9 +393,12 @@ Partial Public Class QFN
 
         If DrawDimens = False Then Exit Sub
 
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New System.Drawing.Pen(grText)
         Pn.Width = 5
+        If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New System.Drawing.Font("System", 48, FontStyle.Regular)
+        Dim BrushText As New System.Drawing.SolidBrush(grText)
 
         StartF = StartH
         EndF = EndHFit
@@ -402,7 +422,7 @@ Partial Public Class QFN
             aligne = StartH + CInt(0.5 * (EndHFit - StartH))
             Gr.DrawLine(Pn, AlignTo, StartF, AlignTo, aligne - EndE)
             Gr.DrawLine(Pn, AlignTo, EndF, AlignTo, aligne + EndE)
-            Gr.DrawString(TextStr, TextFont, New System.Drawing.SolidBrush(grText), AlignTo - strw, aligne - strh)
+            Gr.DrawString(TextStr, TextFont, BrushText, AlignTo - strw, aligne - strh)
         Else
             Dim PointArray(2) As Point
             If Offset = 0 Then
@@ -410,15 +430,16 @@ Partial Public Class QFN
                 PointArray(1) = New Point(AlignTo, EndHExtend)
                 PointArray(2) = New Point(AlignTo - 40, EndHExtend)
                 Gr.DrawLines(Pn, PointArray)
-                Gr.DrawString(TextStr, TextFont, New System.Drawing.SolidBrush(grText), AlignTo - 60 - wdth, EndHExtend - strh)
+                Gr.DrawString(TextStr, TextFont, BrushText, AlignTo - 60 - wdth, EndHExtend - strh)
             Else
                 PointArray(0) = New Point(AlignTo, StartH)
                 PointArray(1) = New Point(AlignTo, EndHExtend)
                 PointArray(2) = New Point(AlignTo + 40, EndHExtend)
                 Gr.DrawLines(Pn, PointArray)
-                Gr.DrawString(TextStr, TextFont, New System.Drawing.SolidBrush(grText), AlignTo + 60, EndHExtend - strh)
+                Gr.DrawString(TextStr, TextFont, BrushText, AlignTo + 60, EndHExtend - strh)
             End If
         End If
+        BrushText.Dispose()
     End Sub
     Public Sub DrawExtesionV()
         Dim lineOffset As Integer
@@ -468,6 +489,7 @@ Partial Public Class QFN
             ' The new one is then drawn in pixels with the drawing scale undone.
             DrawObject()
             Gr.ScaleTransform(1 / DrawScale, 1 / DrawScale)
+            If Pn IsNot Nothing Then Pn.Dispose()
             Pn = New System.Drawing.Pen(Color.White)
             Pn.Width = 1
             SizeX = e.X - StartZoomX
@@ -483,8 +505,8 @@ Partial Public Class QFN
             Else
                 Gr.DrawRectangle(Pn, StartZoomX, StartZoomY, SizeX, SizeY)
             End If
-            If SizeX > 10 Or SizeX < 10 Then
-                If SizeY > 10 Or SizeY < 10 Then MouseMoved = True
+            If SizeX > 10 Or SizeX < -10 Then
+                If SizeY > 10 Or SizeY < -10 Then MouseMoved = True
             End If
             Gr.ScaleTransform(DrawScale, DrawScale)
             Refresh()
@@ -574,17 +596,17 @@ Partial Public Class QFN
     Public Sub ZoomIn()
         ' The point under the pointer is shifted by its pixel distance from the window centre.
         ' ZoomOut uses 0.75, so zooming in and then out leaves 1.25 × 0.75 = 0.9375 of the scale.
+        OffsetH = OffsetH + CInt((CInt(WindowH / 2) - MouseY) / DrawScale)
+        OffsetW = OffsetW + CInt((CInt(WindowW / 2) - MouseX) / DrawScale)
         DrawScale = DrawScale * 1.25
-        OffsetH = OffsetH - MouseY + CInt(WindowH / 2)
-        OffsetW = OffsetW - MouseX + CInt(WindowW / 2)
         ResetOrigin()
         DrawObject()
         PictureBoxViewer.Select()
     End Sub
     Public Sub ZoomOut()
+        OffsetH = OffsetH + CInt((CInt(WindowH / 2) - MouseY) / DrawScale)
+        OffsetW = OffsetW + CInt((CInt(WindowW / 2) - MouseX) / DrawScale)
         DrawScale = DrawScale * 0.75
-        OffsetH = OffsetH - MouseY + CInt(WindowH / 2)
-        OffsetW = OffsetW - MouseX + CInt(WindowW / 2)
         ResetOrigin()
         DrawObject()
         PictureBoxViewer.Select()
