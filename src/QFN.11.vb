@@ -133,6 +133,12 @@ Partial Public Class QFN
                 p.Add(s)   'p contains the metadata for one part
             End While
 
+            'Lines with fewer fields than header columns are not parts
+            If p.Count < ListView1.Columns.Count Then
+                tempString = MyStream.ReadLine
+                Continue While
+            End If
+
             Found = False 'reset flag
             Dim li As New ListViewItem
             'Populate the listview content
@@ -154,6 +160,7 @@ Partial Public Class QFN
                         'Compare to see if the value within mandated tolerances
                         strComponent = s
                         CompareQFN()
+                        If FatalError Then GoTo closefile
                     End If
                 End If
 
@@ -416,9 +423,8 @@ closefile:
 
             'Set print parameters
             Dim ImageTop As Integer = topmargin + 24
-            ' Vertical positions assume a page 1100 hundredths of an inch (11 in) tall, whatever
-            ' paper size was read above.
-            Dim ImageHeight As Integer = 1100 - topmargin - bottommargin
+            ' Vertical positions follow the paper height read above.
+            Dim ImageHeight As Integer = pheight - topmargin - bottommargin
             ' Drawings start 4.5 in from the left edge, to the right of the text column.
             Dim ImageLeft As Integer = 450
             Dim f As New Font("Times New Roman", 10)
@@ -439,7 +445,7 @@ closefile:
                 'Draw the part and dimensions
                 e.Graphics.DrawString("Datasheet for: " & TextBoxlandName.Text & " (1 of 2)" _
                  & vbCrLf & footerString, f, Brushes.Black, leftmargin, topmargin)
-                Y = 1100 - bottommargin - footerFont.Height
+                Y = pheight - bottommargin - footerFont.Height
                 e.Graphics.DrawString(footerString1, f, Brushes.Black, leftmargin, Y)
                 ' The 128 offset puts the underlined web text after the company text on the same
                 ' footer line.
@@ -554,7 +560,7 @@ closefile:
                 'Draw the part and dimensions
                 e.Graphics.DrawString("Datasheet for: " & TextBoxlandName.Text & " (2 of 2)" _
                  & vbCrLf & footerString, f, Brushes.Black, leftmargin, topmargin)
-                Y = 1100 - bottommargin - footerFont.Height
+                Y = pheight - bottommargin - footerFont.Height
                 e.Graphics.DrawString(footerString1, f, Brushes.Black, leftmargin, Y)
                 e.Graphics.DrawString(footerString2, footerFont, Brushes.Black, leftmargin + 128, Y)
 
@@ -590,6 +596,9 @@ closefile:
 
                 e.HasMorePages = False     'last page
             End If
+            f.Dispose()
+            fixedFont.Dispose()
+            footerFont.Dispose()
 
 
         Catch ex As Exception
@@ -745,6 +754,8 @@ closefile:
     End Sub
 
 
+    Private GrPrintGraphics As Graphics
+
     Function GetPrintGRaphicsObject() As Graphics
         'Create a new graphics image and graphics object
         'using the given height and width of the sketch window
@@ -753,8 +764,11 @@ closefile:
         Dim GrPrintWidth As Integer = CInt(1 * WindowW)
         ' With a 600 window this is a 600 x 1950 bitmap, tall enough for three stacked drawings.
         Dim GrPrintHeight As Integer = CInt(3.25 * WindowH)
+        If GrPrintGraphics IsNot Nothing Then GrPrintGraphics.Dispose()
+        If GrPrint IsNot Nothing Then GrPrint.Dispose()
         GrPrint = New Bitmap(GrPrintWidth, GrPrintHeight)
-        GetPrintGRaphicsObject = Graphics.FromImage(GrPrint)
+        GrPrintGraphics = Graphics.FromImage(GrPrint)
+        GetPrintGRaphicsObject = GrPrintGraphics
     End Function
 
 
