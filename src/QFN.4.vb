@@ -152,6 +152,7 @@ Partial Public Class QFN
                 PrintDocument1.Print()
 
 L0:
+                If Err.Number <> 0 Then MsgBox("Printing failed: " & Err.Description, MsgBoxStyle.Exclamation)
                 Home()
 
             Case 1
@@ -178,9 +179,8 @@ L0:
                     'set the wizards PartFilename to the search result file
                     ModuleWizard.Wizard.PartFileName = PFileName
 
-                    ' From here on, errors are skipped rather than raised. A failed file create or
-                    ' write leaves its output missing, and the batch carries on.
-                    On Error Resume Next
+                    ' From here on, a failed file create or write stops the batch with a message.
+                    On Error GoTo batchError
                     If Wiz1_IO.TargetSystem <> "" Then
                         fso = CreateObject("scripting.filesystemobject")
                         ' DecalFile first holds a second file-system object, then is replaced by
@@ -231,7 +231,7 @@ L0:
                     ' every other column in list order. If no .Component column is found, Temp
                     ' starts from Nothing, which concatenates as empty.
                     If LayoutCol > -1 Then Temp = ".Component" & vbTab
-                    If BuildMethodCol > -1 Then Temp = Temp & ".Process" & vbTab
+                    Temp = Temp & ".Process" & vbTab
                     Temp = Temp & ".Land" & vbTab
                     For CurrCol = 0 To ListView1.Columns.Count - 1
                         Dim ColVal As String
@@ -364,6 +364,11 @@ NextQFNListItem:
                         TempFile.close()
                         Wiz1_IO.Translate()
                     End If
+                    GoTo batchDone
+batchError:
+                    MsgBox("Batch export stopped: " & Err.Description)
+                    Resume batchDone
+batchDone:
 
                     ' Errors are still skipped here so the form always returns to search mode and
                     ' the default cursor.
@@ -413,10 +418,10 @@ NextQFNListItem:
         ComboBoxLibrary.Items.Add("Select a library")
 
         While FieldEnumerator.MoveNext
-            Item += 1
             Line = FieldEnumerator.Current.ToString
 
             If Line <> Nothing Then
+                Item += 1
                 ComboBoxLibrary.Items.Add(FieldEnumerator.Current)
                 If Line = QFNLib Then
                     ItemSelected = Item
@@ -595,7 +600,7 @@ NextQFNListItem:
     Public Sub ComponentChanged()
         If IsNumeric(TextBoxPinsA.Text) = True And IsNumeric(TextBoxPinsB.Text) = True Then
             ' A part with 1 pin on each side has no pitch, so the pitch is forced to "0".
-            If CInt(TextBoxPinsA.Text) = 1 And CInt(TextBoxPinsB.Text) = 1 Then
+            If Math.Round(CDbl(TextBoxPinsA.Text)) = 1 And Math.Round(CDbl(TextBoxPinsB.Text)) = 1 Then
                 TextBoxPitch.Text = "0"
             End If
         End If
