@@ -32,6 +32,7 @@ Partial Public Class QFN
             GetSearchStr()
             'check error
             If FatalError Then
+                Enableload = True
                 Exit Sub
             End If
 
