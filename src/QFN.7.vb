@@ -18,7 +18,7 @@ Partial Public Class QFN
         If IsNumeric(TextBoxPinsA.Text) Then
             ' IsNumeric accepts fractions and CInt rounds them, so "0.4" becomes 0 and is rejected
             ' while "0.6" becomes 1 and passes as one pin.
-            If CInt(TextBoxPinsA.Text) <= 0 Then 'checks for positive-valued # of pins
+            If Not (CDbl(TextBoxPinsA.Text) > 0 AndAlso CDbl(TextBoxPinsA.Text) <= Integer.MaxValue) OrElse CInt(TextBoxPinsA.Text) <= 0 Then 'checks for positive-valued # of pins
                 ModuleMessages.Messages.MessageInvalidInput(txtMsg)
                 ' SelectAll highlights the bad text and Select gives the box focus, so the user
                 ' can type straight over the rejected value.
@@ -35,7 +35,7 @@ Partial Public Class QFN
         'Pins B
         txtMsg = "Pins B"
         If IsNumeric(TextBoxPinsB.Text) Then
-            If CInt(TextBoxPinsB.Text) <= 0 Then 'checks for positive-valued # of pins
+            If Not (CDbl(TextBoxPinsB.Text) > 0 AndAlso CDbl(TextBoxPinsB.Text) <= Integer.MaxValue) OrElse CInt(TextBoxPinsB.Text) <= 0 Then 'checks for positive-valued # of pins
                 ModuleMessages.Messages.MessageInvalidInput(txtMsg)
                 TextBoxPinsB.SelectAll()
                 TextBoxPinsB.Select()
