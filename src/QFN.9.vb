@@ -10,6 +10,7 @@ Partial Public Class QFN
         'Dimension the component outline as a rectangle but...
         ' - the end terminations as grey rectangles at left and right edges
         Dim acBrush As New Drawing.SolidBrush(grComponentTermA) 'A-end termination color for outline
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grComponentLine)                           'Draw outline in line color
         Pn.Width = 10
         Dim i, RectH, RectW, TabLeadX, TabLeadY As Integer
@@ -29,6 +30,7 @@ Partial Public Class QFN
             End If
             StartH = StartH + drawPitch
         Next
+        Pn.Dispose()
         Pn = New Pen(grComponentTermA)          'Add indicator lines on terminations
         Pn.Width = 15
         StartW = RectW - BodyZ + 5
@@ -39,6 +41,7 @@ Partial Public Class QFN
             Gr.DrawLine(Pn, StartW, OriginBodyH - 5, StartW, OriginLeadnBH + TermT)
             Gr.DrawLine(Pn, StartW, OriginLead1BH, StartW, OriginBodyH + BodyH + 5)
         End If
+        Pn.Dispose()
         Pn = New Pen(grComponentLine)           'Draw bottom body edge
         Pn.Width = 10
         ' The bottom side view ends 15 short of RectH + BodyZ, leaving room for the 15-unit strip
@@ -55,6 +58,7 @@ Partial Public Class QFN
             End If
             StartW = StartW + drawPitch
         Next
+        Pn.Dispose()
         Pn = New Pen(grComponentTermA)          'Add indicator lines on terminations
         Pn.Width = 15
         If CheckBoxPullback.Checked = True Then
@@ -66,12 +70,14 @@ Partial Public Class QFN
         End If
         ' The body outline is drawn before the terminations, so the fills below paint over the
         ' outline where they overlap.
+        Pn.Dispose()
         Pn = New Pen(grComponentLine)           'Draw body outline
         Pn.Width = 10
         Gr.DrawRectangle(Pn, OriginBodyW, OriginBodyH, BodyW, BodyH)
         ' The pin-1 mark is an 80-unit circle set 30 in from the top-left body corner.
         Gr.DrawEllipse(Pn, OriginBodyW + 30, OriginBodyH + 30, 80, 80)
         'Now place the terminations
+        acBrush.Dispose()
         acBrush = New Drawing.SolidBrush(grComponentTermB)      'B-end termination color for outline
         StartW = OriginLead1BW                                  'Draw bottom ends
         For i = 1 To PinCountW                                  ' rectangle terminations
@@ -292,6 +298,7 @@ Partial Public Class QFN
             TextStr = "S2"
             DrawDimensV()
         End If
+        acBrush.Dispose()
     End Sub
     ''' <summary>
     ''' Draws the pad target outlines at one device unit per line, then their dimensions and legend
@@ -318,6 +325,7 @@ Partial Public Class QFN
         ScBodyW = CInt(BodyW * DrawScale)
         ScBodyH = CInt(BodyH * DrawScale)
         '
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grGoal)                            'Pen should be set to 1.0 for accuracy
         Pn.Width = 1
 
@@ -413,10 +421,13 @@ Partial Public Class QFN
 
         '----Dimensioning goals from here.........................................
         If DrawDimens = True And GoalIsTop = True Then
+            Pn.Dispose()
             Pn = New Pen(grText)
             Pn.Width = 5
             ' TextFont is set only here, and it is used by the legend strings below.
+            If TextFont IsNot Nothing Then TextFont.Dispose()
             TextFont = New Font("System", 48, FontStyle.Regular)
+            Dim TxtBr As New Drawing.SolidBrush(grText)
             StartW = OriginPad1BW - 20  'Pitch
             StartH = OriginH - HalfCW + HalfPadY  'Lead 1 centre
             EndWFit = StartW
@@ -458,16 +469,16 @@ Partial Public Class QFN
             StartH = OriginCYVH + CYVH + 120
             StartW = OriginCYVW - 400 - BodyZ
             If PinCountW > 1 Then
-                Gr.DrawString("GX = Side Pad to Pad", TextFont, New Drawing.SolidBrush(grText), StartW, StartH)
+                Gr.DrawString("GX = Side Pad to Pad", TextFont, TxtBr, StartW, StartH)
                 StartH = StartH + 80
             End If
             ' The GY legend is left out while the GY label reads "N/A".
             If txtGYmin.Text <> "N/A" Then
-                Gr.DrawString("GY = Corner Pad to Pad", TextFont, New Drawing.SolidBrush(grText), StartW, StartH)
+                Gr.DrawString("GY = Corner Pad to Pad", TextFont, TxtBr, StartW, StartH)
                 StartH = StartH + 80
             End If
             If CheckBoxTab.Checked = True Then
-                Gr.DrawString("G = Pad to Tab", TextFont, New Drawing.SolidBrush(grText), StartW, StartH)
+                Gr.DrawString("G = Pad to Tab", TextFont, TxtBr, StartW, StartH)
             End If
             If CheckBoxPullback.Checked = True Then
                 ReDim pt(2)
@@ -484,7 +495,7 @@ Partial Public Class QFN
                 ' The text width is rounded to an Integer and the text is placed 20 left of the
                 ' leader's end, so it ends just before the leader.
                 Dim sLength As Integer = fClear.Width
-                Gr.DrawString(TextStr, TextFont, New Drawing.SolidBrush(grText), (StartW - sLength - 20), OriginCYVH + CYVH + 20)
+                Gr.DrawString(TextStr, TextFont, TxtBr, (StartW - sLength - 60), OriginCYVH + CYVH + 20)
             Else
                 ReDim pt(2)
                 ' The TOE, HEEL and SIDE leaders each rise or drop 90 on a diagonal, then run
@@ -493,15 +504,16 @@ Partial Public Class QFN
                 pt(1) = New Drawing.Point(OriginPadnBW + HalfPadX + 90, OriginH + HalfLeadSpanH + 110)
                 pt(2) = New Drawing.Point(OriginCYVW + CYVW + 40, OriginH + HalfLeadSpanH + 110)
                 Gr.DrawLines(Pn, pt)
-                Gr.DrawString("TOE", TextFont, New Drawing.SolidBrush(grText), OriginCYVW + CYVW + 60, OriginH + HalfLeadSpanH + 75)
+                Gr.DrawString("TOE", TextFont, TxtBr, OriginCYVW + CYVW + 60, OriginH + HalfLeadSpanH + 75)
                 pt(0) = New Drawing.Point(OriginPadnBW + HalfPadX, OriginH + HalfLeadSpanH - TermT)
                 pt(1) = New Drawing.Point(OriginPadnBW + HalfPadX + 90, OriginH + HalfLeadSpanH - TermT - 90)
                 pt(2) = New Drawing.Point(OriginCYVW + CYVW + 40, OriginH + HalfLeadSpanH - TermT - 90)
                 Gr.DrawLines(Pn, pt)
-                Gr.DrawString("HEEL", TextFont, New Drawing.SolidBrush(grText), OriginCYVW + CYVW + 60, OriginH + HalfLeadSpanH - TermT - 120)
+                Gr.DrawString("HEEL", TextFont, TxtBr, OriginCYVW + CYVW + 60, OriginH + HalfLeadSpanH - TermT - 120)
                 Gr.DrawLine(Pn, OriginPadnBW + PadX + 10, OriginH + HalfLeadSpanH - HalfTermT, OriginCYVW + CYVW + 40, OriginH + HalfLeadSpanH - HalfTermT)
-                Gr.DrawString("SIDE", TextFont, New Drawing.SolidBrush(grText), OriginCYVW + CYVW + 60, OriginH + HalfLeadSpanH - HalfTermT - 35)
+                Gr.DrawString("SIDE", TextFont, TxtBr, OriginCYVW + CYVW + 60, OriginH + HalfLeadSpanH - HalfTermT - 35)
             End If
+            TxtBr.Dispose()
         End If 'as above
     End Sub
     ''' <summary>
@@ -510,6 +522,7 @@ Partial Public Class QFN
     ''' top.
     ''' </summary>
     Public Sub DrawAsyStd()
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grAssembly)        'Draw assembly outline
         Pn.Width = 20
         Dim grBrush As New SolidBrush(grAssembly)
@@ -519,6 +532,7 @@ Partial Public Class QFN
         apex(1) = New Point(OriginBodyW + 60, OriginBodyH)
         apex(2) = New Point(OriginBodyW, OriginBodyH + 60)
         Gr.FillPolygon(grBrush, apex)
+        grBrush.Dispose()
         '.Draw dimensions mainly for information
         If DrawDimens = True And AssemblyIsTop = True Then
             StartW = OriginBodyW + BodyW
