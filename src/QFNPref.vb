@@ -65,11 +65,16 @@ Public Class QFNPref
         If EnableSave Then ToolBarButtonSave.Enabled = True
     End Sub
     Private Sub ComboBoxQFNType_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxQFNType.SelectedIndexChanged
-        ' Pending edits are saved or dropped before the new type loads. Save is disabled either
-        ' way.
+        ' Pending edits are saved or dropped before the new type loads. Cancel, or a save that
+        ' fails its checks, keeps the old type and the edits.
+        If ComboBoxQFNType.SelectedIndex + 1 = QFNTypeIndex Then Exit Sub
         If ToolBarButtonSave.Enabled Then
             txtMsg = ModuleMessages.Messages.MessageSaveChanges
             If txtMsg = "Y" Then SaveChanges()
+            If (txtMsg = "Y" And Not Saved) Or txtMsg = "C" Then
+                ComboBoxQFNType.SelectedIndex = QFNTypeIndex - 1
+                Exit Sub
+            End If
             ToolBarButtonSave.Enabled = False
         End If
         EnableSave = False
@@ -85,7 +90,7 @@ Public Class QFNPref
             LabelQFNSideGoal.Text = "Side Goal"
             RadioButtonOval.Enabled = True
             RadioButtonRect.Enabled = True
-            If valQFN(QFNTypeIndex, 3) = 0 Then
+            If valQFN(QFNTypeIndex, 3) = 0 Or Not CheckBoxQFNSettings.Checked Then
                 RadioButtonOval.Checked = True
             Else
                 RadioButtonRect.Checked = True
@@ -245,6 +250,7 @@ Public Class QFNPref
             PanelEnviron.Enabled = True
         End If
         EnableSave = EnableSaveTemp
+        If Not EnableSave And MainForm1.GenVar(2) = "X" Then strEnvironment = "X"
         ' The prompt appears only for user-made changes, never during loading. An "N" answer
         ' stores "X", so on the next load the environment falls back to the per-type index in
         ' column 2.
@@ -308,9 +314,9 @@ Public Class QFNPref
         ComboBoxLibrary.Items.Clear()
         ComboBoxLibrary.Items.Add("Select a library")
         While [Lib].MoveNext
-            itemIndex += 1
             t0 = [Lib].Current.ToString
             If t0 <> "" Then
+                itemIndex += 1
                 ComboBoxLibrary.Items.Add([Lib].Current)
                 If t0 = t1 Then
                     libNo = itemIndex
