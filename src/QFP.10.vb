@@ -484,6 +484,7 @@ Partial Public Class QFP
         Gr = GetGRaphicsObject()
         Gr.Clear(System.Drawing.Color.Black)
 
+        If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New System.Drawing.Font("System", 18, FontStyle.Regular)
         Dim PX, PY As Integer
         Dim TextSize As System.Drawing.SizeF
@@ -494,10 +495,12 @@ Partial Public Class QFP
         Dim fPreviewCenterX, fPreviewCenterY As Integer
         fPreviewCenterX = CInt(PictureBoxPreview.Width / 2)
         fPreviewCenterY = CInt(PictureBoxPreview.Height / 2)
-        Gr.DrawString(txtPreview, TextFont, _
-            New SolidBrush(System.Drawing.Color.LightGray), _
-            fPreviewCenterX - PX, _
-            fPreviewCenterY - PY)
+        Using PreviewBrush As New SolidBrush(System.Drawing.Color.LightGray)
+            Gr.DrawString(txtPreview, TextFont, _
+                PreviewBrush, _
+                fPreviewCenterX - PX, _
+                fPreviewCenterY - PY)
+        End Using
 
         Me.Invalidate()
 
@@ -507,17 +510,20 @@ Partial Public Class QFP
         'This function is used to get a graphics object - gr
 
         Dim Bmap As System.Drawing.Bitmap
+        If Gr IsNot Nothing Then Gr.Dispose()
         ' A new bitmap sized to the current box replaces the box image on every call, so drawing
         ' follows any resize.
         If Not EnablePreview Then
             Bmap = New System.Drawing.Bitmap( _
                 PictureBoxViewer.Width, _
                 PictureBoxViewer.Height)
+            If PictureBoxViewer.Image IsNot Nothing Then PictureBoxViewer.Image.Dispose()
             PictureBoxViewer.Image = Bmap
         Else
             Bmap = New System.Drawing.Bitmap( _
                 PictureBoxPreview.Width, _
                 PictureBoxPreview.Height)
+            If PictureBoxPreview.Image IsNot Nothing Then PictureBoxPreview.Image.Dispose()
             PictureBoxPreview.Image = Bmap
         End If
         GetGRaphicsObject = System.Drawing.Graphics.FromImage(Bmap)
