@@ -7,6 +7,7 @@ Partial Public Class QFP
     ''' </summary>
     Public Sub DrawCompStd() ' standard three point tabbed QFP
         ' body outline
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New System.Drawing.Pen(grComponentLine)
         ' The pen width is centred on the path, so half of it falls outside each outline.
         Pn.Width = 10
@@ -92,6 +93,7 @@ Partial Public Class QFP
 
             Gr.DrawPolygon(Pn, pt2)
 
+            Pn.Dispose()
             Pn = New Pen(grComponentTermA)
             Pn.Width = 20 ' Tail and top tail of thing
             Dim pt3(2) As Point
@@ -135,6 +137,7 @@ Partial Public Class QFP
 
             ' Adding the A side now for vertical legs. 
 
+            Pn.Dispose()
             Pn = New Pen(grComponentLine)
             Pn.Width = 10
             Dim pt5(7) As Point
@@ -155,6 +158,7 @@ Partial Public Class QFP
 
             ' draws A side non-connectors
             Gr.DrawPolygon(Pn, pt5)
+            Pn.Dispose()
             Pn = New Pen(grComponentTermA)
 
             Pn.Width = 20 ' Tail and top tail of thing
@@ -269,6 +273,7 @@ Partial Public Class QFP
                 Dim pw, ph, ow, oh, wi As Integer
                 ' The tab is filled in the TermB colour. The brush is switched back to TermA
                 ' before the inner leads are filled.
+                gBrushself.Dispose()
                 gBrushself = New SolidBrush(grComponentTermB)
 
                 ' Or evaluates both sides, and a zero in either size selects the dashed outline.
@@ -352,6 +357,7 @@ Partial Public Class QFP
             End If
 
             ' draw side A leads
+            gBrushself.Dispose()
             gBrushself = New SolidBrush(grComponentTermA)
             StartW = OriginLead1BW
             For i = 1 To PinCountA
@@ -372,6 +378,7 @@ Partial Public Class QFP
 
                 '\\\\\\\\\\\\\\\\\\\STANDARD CQFP////////////
                 ' draw side B leads
+                Pn.Dispose()
                 Pn = New Pen(grComponentLine)
                 Pn.Width = 10
                 Dim p(8) As Point
@@ -448,6 +455,7 @@ Partial Public Class QFP
             Else
 
 
+                Pn.Dispose()
                 Pn = New Pen(grComponentLine)
                 Pn.Width = 10
 
@@ -590,7 +598,7 @@ Partial Public Class QFP
 
             ' The P dimension spans exactly one drawPitch, ending at OriginLeadnBW - HalfTermW.
             StartW = (OriginLeadnBW - HalfTermW) - drawPitch
-            StartH = OriginLead1BH + LeadL1 + 20
+            StartH = OriginLead1BH + LeadL2 + 20
             EndWFit = OriginLeadnBW - HalfTermW
             EndWExtend = EndWFit + 40
             EndHFit = StartH
@@ -598,5 +606,6 @@ Partial Public Class QFP
             TextStr = "P"
             DrawDimensH()
         End If
+        gBrushself.Dispose()
     End Sub
 End Class
