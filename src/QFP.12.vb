@@ -90,6 +90,7 @@ Partial Public Class QFP
     ''' </summary>
     Public Sub DrawGoalsStd()
 
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New System.Drawing.Pen(grGoal)
         Pn.Width = 1
         Dim Br As New SolidBrush(grGoal)
@@ -248,15 +249,19 @@ Partial Public Class QFP
         ' Undoes the scaling from the top of the method. It must run before the callouts, whose
         ' coordinates are unscaled, and before the other layers draw on the shared Gr.
         Gr.ScaleTransform(DrawScale, DrawScale)
+        Br.Dispose()
 
         '*-----------------------------------D-I-M-E-N-S-I-O-N-I-N-G----------------------------------;
         If DrawDimens And GoalIsTop = True Then
             ' Dimension the Land
+            Pn.Dispose()
             Pn = New System.Drawing.Pen(Me.grText)
             ' This block runs only while the goal layer is on top. = binds tighter than And, so
             ' the test is DrawDimens And (GoalIsTop = True).
             Pn.Width = 5
+            If TextFont IsNot Nothing Then TextFont.Dispose()
             TextFont = New System.Drawing.Font("System", 48, FontStyle.Regular)
+            Dim TxtBr As New SolidBrush(Me.grText)
             Dim Line As Point() = {New Point, New Point, New Point}
             ' Each leader steps 90 diagonally off the pad edge, then runs level to 40 past the
             ' courtyard's right edge; the label starts 20 beyond that.
@@ -264,16 +269,16 @@ Partial Public Class QFP
             Line(1) = New Point(OriginPadnBW + HalfPadX + 90, (OriginH + HalfL2) + 110)
             Line(2) = New Point(OriginCYVW + CYVW + 40, OriginH + HalfL2 + 110)
             Gr.DrawLines(Pn, Line)
-            Gr.DrawString(PinOppositLocation, TextFont, New SolidBrush(Me.grText), (OriginCYVW + CYVW + 60), (OriginH + HalfL2) + 75)
+            Gr.DrawString(PinOppositLocation, TextFont, TxtBr, (OriginCYVW + CYVW + 60), (OriginH + HalfL2) + 75)
 
             Line(0) = New Point(OriginPadnBW + HalfPadX, (OriginH + HalfL2 - TermT) - 20)
             Line(1) = New Point(OriginPadnBW + HalfPadX + 90, (OriginH + HalfL2 - TermT) - 110)
             Line(2) = New Point(OriginCYVW + CYVW + 40, OriginH + HalfL2 - TermT - 110)
             Gr.DrawLines(Pn, Line)
-            Gr.DrawString(PinOneLocation, TextFont, New SolidBrush(Me.grText), (OriginCYVW + CYVW + 60), (OriginH + HalfL2 - TermT - 140))
+            Gr.DrawString(PinOneLocation, TextFont, TxtBr, (OriginCYVW + CYVW + 60), (OriginH + HalfL2 - TermT - 140))
             ' The SIDE leader leaves 10 right of the pad at the terminal's mid-height.
             Gr.DrawLine(Pn, OriginPadnBW + PadX + 10, (OriginH + HalfL2 - HalfTermT), OriginCYVW + CYVW + 40, (OriginH + HalfL2 - HalfTermT))
-            Gr.DrawString("SIDE", TextFont, New SolidBrush(Me.grText), (OriginCYVW + CYVW + 60), (OriginH + HalfL2 - HalfTermT - 35))
+            Gr.DrawString("SIDE", TextFont, TxtBr, (OriginCYVW + CYVW + 60), (OriginH + HalfL2 - HalfTermT - 35))
 
             'G2   ' Corner  Lead
             StartW = OriginPad1BW - 10
@@ -329,14 +334,15 @@ Partial Public Class QFP
 
             StartW = OriginCYVW
             StartH = OriginCYVH + CYVH + 60
-            Gr.DrawString("GX = Side Pad to Pad", TextFont, New SolidBrush(Me.grText), StartW, StartH)
+            Gr.DrawString("GX = Side Pad to Pad", TextFont, TxtBr, StartW, StartH)
             ' Legend lines are 80 apart; the third appears only with a tab.
             StartH = StartH + 80
-            Gr.DrawString("GY = Corner Pad to Pad", TextFont, New SolidBrush(Me.grText), StartW, StartH)
+            Gr.DrawString("GY = Corner Pad to Pad", TextFont, TxtBr, StartW, StartH)
             StartH = StartH + 80
             If CheckBoxTab.Checked = True Then
-                Gr.DrawString("G = Pad to Tab", TextFont, New SolidBrush(Me.grText), StartW, StartH)
+                Gr.DrawString("G = Pad to Tab", TextFont, TxtBr, StartW, StartH)
             End If
+            TxtBr.Dispose()
 
         End If
     End Sub
@@ -347,6 +353,7 @@ Partial Public Class QFP
     ''' </summary>
     Public Sub DrawAsyStd()
 
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New System.Drawing.Pen(grAssembly)
         ' No scale transform applies here, so coordinates and pen widths are in base units.
         Pn.Width = 20
@@ -456,6 +463,7 @@ Partial Public Class QFP
         Next
 
         '*-----------------------------------D-I-M-E-N-S-I-O-N-I-N-G----------------------------------;
+        b.Dispose()
         If DrawDimens And AssemblyIsTop = True Then
 
             '##Assembly B 
@@ -496,8 +504,10 @@ Partial Public Class QFP
         StartW = OriginW + CInt(QuadCalc.PostAssyDotLocation(0) * 100) - 25
         StartH = OriginH - CInt(QuadCalc.PostAssyDotLocation(1) * 100) - 25
         Gr.FillEllipse(Br, StartW, StartH, 50, 50)
+        Br.Dispose()
 
         If DrawSilk = True Then
+            If Pn IsNot Nothing Then Pn.Dispose()
             Pn = New System.Drawing.Pen(Me.grSilk)
             Pn.Width = 20
             Dim b As New SolidBrush(Me.grSilk)
@@ -638,6 +648,7 @@ Partial Public Class QFP
             End If
 
 
+            b.Dispose()
             ' Shown only while the silkscreen layer is on top, and only with DrawSilk set, since
             ' this sits inside that block.
             If DrawDimens And SilkIsTop = True Then
