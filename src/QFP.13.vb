@@ -53,6 +53,7 @@ Partial Public Class QFP
         ' Draws the origin cross and the courtyard outline. The V1 and V2 dimensions are added
         ' only when dimensions are on and the courtyard layer is on top. The pen width of 5 is in
         ' drawing units, so the outline thickens as DrawScale grows.
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grCourtyard)
         Pn.Width = 5
 
@@ -96,6 +97,7 @@ Partial Public Class QFP
 
         ' Draw the component land pads
         Dim BrushLand As New SolidBrush(grLand)
+        Dim BrushText As New SolidBrush(grText)
         ' Draws every pad, then the optional thermal tab and fiducials, then the land dimensions.
         ' Pad locations are multiplied by 100 to give 0.01 mm drawing units. H is subtracted
         ' because screen Y grows downward.
@@ -106,8 +108,10 @@ Partial Public Class QFP
         ' Pin number text is sized from the pad width, with a floor of 5.
         FontSize = PadX
         If FontSize < 5 Then FontSize = 5
+        If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New Font("System", FontSize) ' Size of pin number text font
 
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grLand)
 
         For Pin = 1 To ModuleQuadCalc.QuadCalc.PinsTotal
@@ -142,7 +146,7 @@ Partial Public Class QFP
             End If
             If DrawPinNumbers = True And ModuleQuadCalc.QuadCalc.DrawPinNumber(Pin) = True Then
                 ' w and h are half the measured text size, so the number is centered on the pad.
-                Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), StartW - w, StartH - h) ' Write the pin name text
+                Gr.DrawString(TextStr, TextFont, BrushText, StartW - w, StartH - h) ' Write the pin name text
             End If
         Next
 
@@ -156,7 +160,7 @@ Partial Public Class QFP
                 Dim Size As SizeF = Gr.MeasureString(TextStr, TextFont)
                 w = Size.Width / 2
                 h = Size.Height / 2
-                Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), OriginW - w, OriginH - h) ' Write the pin name text
+                Gr.DrawString(TextStr, TextFont, BrushText, OriginW - w, OriginH - h) ' Write the pin name text
             End If
         End If
 
@@ -243,7 +247,7 @@ Partial Public Class QFP
                     StartW = OriginW - HalfTabPadW
                     StartH = OriginH - HalfTabPadH - 20
                     EndWFit = OriginW + HalfTabPadW
-                    EndWExtend = OriginCYVH + CYVW + 60
+                    EndWExtend = OriginCYVW + CYVW + 60
                     EndHFit = StartH
                     AlignTo = OriginCYVH - 60
                     TextStr = "X2"
@@ -264,6 +268,8 @@ Partial Public Class QFP
             End If
 
         End If
+        BrushText.Dispose()
+        BrushLand.Dispose()
     End Sub ' draw the component pad lands
 
     Public Sub DrawGrid() ' draws background grid dots.
@@ -294,6 +300,8 @@ Partial Public Class QFP
         DotSize = 50 / drawscale
         ' Beyond 2000 units per 50 pixels, no grid is drawn.
         If DotSize > 2000 Then
+            Gr.ScaleTransform(drawscale, drawscale) ' set back to standard
+            brush.Dispose()
             Exit Sub
         ElseIf DotSize > 1000 Then
             ScaledGridMultiplier = 1000
@@ -343,6 +351,7 @@ Partial Public Class QFP
             End While
             y = y + ScaledGridMultiplier
         End While
+        brush.Dispose()
 
         Gr.ScaleTransform(drawscale, drawscale) ' set back to standard
 
@@ -356,11 +365,14 @@ Partial Public Class QFP
         ' TextStr.
         If DrawDimens = True Then
 
+            If Pn IsNot Nothing Then Pn.Dispose()
             Pn = New Pen(grText)
             Pn.Width = 5
             ' This replaces TextFont, so all pin numbers must be drawn before the first dimension
             ' call.
+            If TextFont IsNot Nothing Then TextFont.Dispose()
             TextFont = New Font("System", 48) ' Size of pin number text font
+            Dim BrushText As New SolidBrush(grText)
 
             Dim CenterPointW As Integer 'center Point of the leader lines
             Dim W As Integer
@@ -404,11 +416,12 @@ Partial Public Class QFP
                 Dim CenterPointWHalf As Integer = StartW + CInt(0.5 * (EndWFit - StartW)) '     1/2 the distance
                 Gr.DrawLine(Pn, CenterPointW, AlignTo, CenterPointWHalf - Y, AlignTo)
                 Gr.DrawLine(Pn, EndW, AlignTo, CenterPointWHalf + Y, AlignTo)
-                Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), CenterPointWHalf - X, CenterPointH) ' Write the pin name text
+                Gr.DrawString(TextStr, TextFont, BrushText, CenterPointWHalf - X, CenterPointH) ' Write the pin name text
             Else
                 Gr.DrawLine(Pn, StartW, AlignTo, EndWExtend, AlignTo)
-                Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), TextPosW, CenterPointH) ' Write the pin name text
+                Gr.DrawString(TextStr, TextFont, BrushText, TextPosW, CenterPointH) ' Write the pin name text
             End If
+            BrushText.Dispose()
 
         End If
 
@@ -438,9 +451,12 @@ Partial Public Class QFP
 
         If DrawDimens = True Then
 
+            If Pn IsNot Nothing Then Pn.Dispose()
             Pn = New Pen(grText)
             Pn.Width = 5
+            If TextFont IsNot Nothing Then TextFont.Dispose()
             TextFont = New Font("System", 48) ' Size of pin number text font
+            Dim BrushText As New SolidBrush(grText)
 
             Dim CenterPointW As Integer 'center Point of the leader lines
             Dim W As Integer
@@ -477,7 +493,7 @@ Partial Public Class QFP
                 Dim CenterPointHHalf As Integer = StartH + CInt(0.5 * (EndHFit - StartH)) '     1/2 the distance
                 Gr.DrawLine(Pn, AlignTo, CenterPointH, AlignTo, CenterPointHHalf - CenterPointW)
                 Gr.DrawLine(Pn, AlignTo, EndH, AlignTo, CenterPointHHalf + CenterPointW)
-                Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), AlignTo - X, CenterPointHHalf - Y) ' Write the pin name text
+                Gr.DrawString(TextStr, TextFont, BrushText, AlignTo - X, CenterPointHHalf - Y) ' Write the pin name text
             Else
                 If Offset = 0 Then
                     Dim cliptriangle(2) As Point
@@ -485,16 +501,17 @@ Partial Public Class QFP
                     cliptriangle(1) = New Point(AlignTo, EndHExtend)
                     cliptriangle(2) = New Point(AlignTo - 40, EndHExtend)
                     Gr.DrawLines(Pn, cliptriangle)
-                    Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), AlignTo - 60 - W, EndHExtend - Y) ' Write the pin name text
+                    Gr.DrawString(TextStr, TextFont, BrushText, AlignTo - 60 - W, EndHExtend - Y) ' Write the pin name text
                 Else
                     Dim cliptriangle(2) As Point
                     cliptriangle(0) = New Point(AlignTo, StartH)
                     cliptriangle(1) = New Point(AlignTo, EndHExtend)
                     cliptriangle(2) = New Point(AlignTo + 40, EndHExtend)
                     Gr.DrawLines(Pn, cliptriangle)
-                    Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), AlignTo + 60, EndHExtend - Y) ' Write the pin name text
+                    Gr.DrawString(TextStr, TextFont, BrushText, AlignTo + 60, EndHExtend - Y) ' Write the pin name text
                 End If
             End If
+            BrushText.Dispose()
 
         End If
 
@@ -558,6 +575,7 @@ Partial Public Class QFP
             Call DrawObject() ' re-draw the object after each movement
             ' The rubber band is drawn in unscaled pixels.
             Gr.ScaleTransform(1 / drawscale, 1 / drawscale) ' set to normal
+            If Pn IsNot Nothing Then Pn.Dispose()
             Pn = New Pen(Color.White) ' make the outline line white
             Pn.Width = 1
             SizeX = e.X - StartZoomX ' Diference between the X start and the next x stop
@@ -575,7 +593,7 @@ Partial Public Class QFP
                 Gr.DrawRectangle(Pn, StartZoomX, StartZoomY, SizeX, SizeY)
             End If
 
-            If (SizeX > 10 Or SizeX < 10) And (SizeY > 10 Or SizeY < 10) Then
+            If (SizeX > 10 Or SizeX < -10) And (SizeY > 10 Or SizeY < -10) Then
                 MouseMoved = True
             End If
 
@@ -683,11 +701,11 @@ Partial Public Class QFP
     ' zoom in by scaling the drawing
     Public Sub ZoomIn() ' increase the display scale by 25%
         ' ZoomIn and ZoomOut are not inverses: 1.25 * 0.75 = 0.9375.
-        DrawScale = DrawScale * 1.25
         ' Shifts by the pointer's distance from the window center, using the WindowW and WindowH
         ' fields rather than the current box size.
-        OffsetH = OffsetH - MouseY + CInt(WindowH / 2) ' zoom on mouse location
-        OffsetW = OffsetW - MouseX + CInt(WindowW / 2) ' zoom on mouse location
+        OffsetH = OffsetH + CInt((CInt(WindowH / 2) - MouseY) / DrawScale) ' zoom on mouse location
+        OffsetW = OffsetW + CInt((CInt(WindowW / 2) - MouseX) / DrawScale) ' zoom on mouse location
+        DrawScale = DrawScale * 1.25
         Call ResetOrigin()        ' reset screen coordinates
         Call DrawObject() ' redraw the  board at 125% larger
         PictureBoxViewer.Select()
@@ -695,9 +713,9 @@ Partial Public Class QFP
 
     ' zoom out by scaling the drawing
     Public Sub ZoomOut() ' decrease the display scale by 25%
+        OffsetH = OffsetH + CInt((CInt(WindowH / 2) - MouseY) / DrawScale) ' zoom on mouse location
+        OffsetW = OffsetW + CInt((CInt(WindowW / 2) - MouseX) / DrawScale) ' zoom on mouse location
         DrawScale = DrawScale * 0.75
-        OffsetH = OffsetH - MouseY + CInt(WindowH / 2) ' zoom on mouse location
-        OffsetW = OffsetW - MouseX + CInt(WindowW / 2) ' zoom on mouse location
         Call ResetOrigin()        ' reset screen coordinates
         Call DrawObject() ' redraw the  board 25% smaller
         PictureBoxViewer.Select()
@@ -795,7 +813,7 @@ Partial Public Class QFP
 
         ' An open error exits before any reader exists, so that handler does not close anything.
         On Error GoTo FileOpenError
-        Dim fs As New FileStream(PFileName, FileMode.Open)
+        Dim fs As New FileStream(PFileName, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim sr As New StreamReader(fs)
         PFileLastWriteTime = File.GetLastWriteTimeUtc(PFileName) ' get the last write time for update
 
@@ -811,9 +829,9 @@ Partial Public Class QFP
             Dim strString, strValue As String
             Dim ItemEnumerator As IEnumerator = items.GetEnumerator
             ' Read the one line containing list of column heading names
-            On Error GoTo 0
+            On Error GoTo ReadError
 
-            ' Errors from here on are no longer routed to ReadError.
+            ' Errors from here on are routed to ReadError.
             Do While (ItemEnumerator.MoveNext())
                 strString = ItemEnumerator.Current.ToString
                 strValue = strString.Trim
@@ -890,6 +908,7 @@ Partial Public Class QFP
                             ' Found, which is reset for every row.
                             strComponent = buf.Item(ComponentIndex).ToString
                             CompareQFP()
+                            If FatalError = True Then GoTo CloseAndFinish
                         End If
                     End If
                 Next
@@ -913,7 +932,7 @@ FileOpenError:
 
 ReadError:
         MsgBox("Error reading part file", MsgBoxStyle.Critical)
-        GoTo CloseAndFinish
+        Resume CloseAndFinish
 
 CloseAndFinish:
         ' The reader is closed before its stream.
