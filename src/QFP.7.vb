@@ -121,7 +121,10 @@ Partial Public Class QFP
         If ComboBoxLibrary.SelectedIndex > 0 Then
             OldSearchStr = NewSearchStr
             GetSearchStr()
-            If FatalError = True Then Exit Sub
+            If FatalError = True Then
+                Enableload = True
+                Exit Sub
+            End If
             'check the last write time also to see if this file has been changed since the
             'last time it was read
             If Not OldSearchStr = NewSearchStr Or Not LastLibIndex = ComboBoxLibrary.SelectedIndex Or LastLibIndex = -1 Or CheckFileStatus(PFileLastWriteTime, PFileName) = 1 Then
