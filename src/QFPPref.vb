@@ -89,10 +89,20 @@ Public Class QFPPref
     End Sub
 
     Private Sub ComboBoxQFPPitch_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxQFPPitch.SelectedIndexChanged
+        If ComboBoxQFPPitch.SelectedIndex + 1 = QFPPitchIndex Then
+            Exit Sub
+        End If
         If ToolBarButtonSave.Enabled Then
             txtMsg = ModuleMessages.Messages.MessageSaveChanges()
             If txtMsg = "Y" Then
                 SaveChanges()
+                If Not Saved Then
+                    ComboBoxQFPPitch.SelectedIndex = QFPPitchIndex - 1
+                    Exit Sub
+                End If
+            ElseIf txtMsg = "C" Then
+                ComboBoxQFPPitch.SelectedIndex = QFPPitchIndex - 1
+                Exit Sub
             End If
             ToolBarButtonSave.Enabled = False
         End If
@@ -252,6 +262,9 @@ Public Class QFPPref
             PanelEnviron.Enabled = True
         End If
         EnableSave = saveOrg
+        If Not EnableSave And MainForm1.GenVar(2) = "X" Then
+            strEnvironment = "X"
+        End If
         ' The prompt appears only for user-driven changes, because EnableSave is False while
         ' loading.
         If EnableSave And (MainForm1.GenVar(2) = "X" Or strEnvironment <> MainForm1.GenVar(2)) Then
@@ -331,9 +344,9 @@ Public Class QFPPref
         ComboBoxLibrary.Items.Clear()
         ComboBoxLibrary.Items.Add("Select a library")
         While strLibEnumerator.MoveNext
-            index += 1
             strLine = (strLibEnumerator.Current.ToString)
             If strLine <> "" Then
+                index += 1
                 ComboBoxLibrary.Items.Add(strLibEnumerator.Current)
                 If strLine = strCurrentLib Then
                     strIndex = index
