@@ -252,7 +252,7 @@ Partial Public Class SO
       StartH = OriginCYVH - 20
       EndWFit = OriginCYVW + CYV1
       EndHFit = CInt(StartH)
-      EndHExtend = EndHFit + 40
+      EndWExtend = EndWFit + 40
       AlignTo = OriginCYVH - 60
       TextStr = "V1"
       DrawDimensH()
@@ -427,7 +427,10 @@ Partial Public Class SO
     ' GridSpace becomes 100, the label reads 1.00, and the dots fall 25 pixels apart. The chosen
     ' step keeps the pixel spacing at about 25 to 50, so the loops below always advance.
     MinSpace = CInt(50 / DrawScale)
-    If MinSpace > 2000 Then Exit Sub
+    If MinSpace > 2000 Then
+      Gr.ScaleTransform(DrawScale, DrawScale)
+      Exit Sub
+    End If
     If MinSpace > 1000 Then
       GridSpace = 1000
     ElseIf MinSpace > 500 Then
