@@ -67,6 +67,7 @@ Partial Public Class SO
 			Else
 				Gr.DrawRectangle(Pn, StartZoomX, StartZoomY, SizeX, SizeY)
 			End If
+			Pn.Dispose()
 			' Only a drag longer than 10 pixels on both axes counts as a zoom request, so a plain
 			' click or a thin line does not rescale.
 			If (SizeX > 10 Or SizeX < -10) And (SizeY > 10 Or SizeY < -10) Then
@@ -317,8 +318,8 @@ Partial Public Class SO
 			Dim rec As System.Collections.IEnumerator = strarr.GetEnumerator
 			Dim header As String
 			
-			' From here on, errors are not trapped by this sub's handlers.
-			On Error GoTo 0
+			' From here on, errors go to fileReaderror, which still reaches proceed.
+			On Error GoTo fileReaderror
 			While rec.MoveNext
 				header = rec.Current.ToString
 				header = Trim(header)
@@ -375,7 +376,7 @@ Partial Public Class SO
 				Dim item As New ListViewItem
 				Dim i As Integer
 				' Each record must have at least as many tab fields as there are header columns.
-				' Error trapping is off here, so a short line raises out of this sub.
+				' A short line goes to fileReaderror, which closes the streams at proceed.
 				For i = 0 To ListView1.Columns.Count - 1
 					If i = 0 Then
 						item.Text = lineArrayList.Item(i).ToString
@@ -409,7 +410,7 @@ fileopenerror:
 		
 fileReaderror: 
 		ModuleMessages.Messages.MessageErrFileRead()
-		GoTo proceed
+		Resume proceed
 proceed: 
 
 		l.Close()
