@@ -18,6 +18,7 @@ Partial Public Class SO
     Private MaxW As Integer
     Private MaxH As Integer
     Private GrPrint As Bitmap
+    Private GrPrintGraphics As Graphics
     Private PageNumber As Integer
 
 #End Region
@@ -53,9 +54,9 @@ Partial Public Class SO
             ' The extra 24 units (about a quarter inch) leave one blank line below the header
             ' before the image starts.
             topPageBoundary = (topMargin + 24) ' 24 allows 1 blank line for header
-            ' Page units are hundredths of an inch and a letter-height page of 11 inches is
-            ' assumed, e.g. margins of 100 give imageHeight = 1100 - 100 - 100 = 900.
-            imageHeight = (11 * 100 - topMargin - bottomMargin)
+            ' Page units are hundredths of an inch, e.g. an 11-inch page with margins of 100
+            ' gives imageHeight = 1100 - 100 - 100 = 900.
+            imageHeight = (bottomPageBoundary - topMargin - bottomMargin)
             leftPageBoundary = (4.5 * 100) ' 4.5 inch's at 100 dpi.
             Dim blankSpace As Integer    'Blank Space at top of image.
             Dim fontConsolas_10_pt As New Font("Times New Roman", 10)
@@ -73,7 +74,7 @@ Partial Public Class SO
                 e.Graphics.DrawString("Datasheet for: " & TextBoxlandName.Text & " (1 of 2)" & vbNewLine & figAllTxt, fontConsolas_10_pt, Brushes.Black, leftMargin, 25)
                 ' The footer is lifted by one font height so that its text ends at the bottom
                 ' margin.
-                yPos = 11 * 100 - bottomMargin - fontTimes_10_pt_underlined.Height
+                yPos = bottomPageBoundary - bottomMargin - fontTimes_10_pt_underlined.Height
                 e.Graphics.DrawString(strText1, fontConsolas_10_pt, Brushes.Black, leftMargin, yPos)
                 ' The second part of the footer starts 128 units to the right so it follows the
                 ' first part on the same line.
@@ -155,7 +156,7 @@ Partial Public Class SO
                 ' Page two puts its header at the top margin, whereas page one puts it at a fixed
                 ' 25 units.
                 e.Graphics.DrawString("Datasheet for: " & TextBoxlandName.Text & " (2 of 2)" & vbNewLine & figAllTxt, fontConsolas_10_pt, Brushes.Black, leftMargin, topMargin)
-                yPos = 11 * 100 - bottomMargin - fontTimes_10_pt_underlined.Height
+                yPos = bottomPageBoundary - bottomMargin - fontTimes_10_pt_underlined.Height
                 e.Graphics.DrawString(strText1, fontConsolas_10_pt, Brushes.Black, leftMargin, yPos)
                 e.Graphics.DrawString(strText2, fontTimes_10_pt_underlined, Brushes.Black, (leftMargin + 128), yPos)
                 Dim strOutput4 As String
@@ -189,6 +190,9 @@ Partial Public Class SO
                 e.Graphics.DrawImage(GrPrint, imgArea)
                 e.HasMorePages = False
             End If
+            fontConsolas_10_pt.Dispose()
+            fontLucida_12_pt.Dispose()
+            fontTimes_10_pt_underlined.Dispose()
         Catch ex As Exception
             MsgBox("Print failed", MsgBoxStyle.Exclamation)
         End Try
@@ -329,8 +333,11 @@ Partial Public Class SO
         h = CInt(3.25 * WindowH)
         ' A new bitmap is made on each call and replaces GrPrint, which the PrintPage handler
         ' draws after PrintPage1 or PrintPage2 returns.
+        If GrPrintGraphics IsNot Nothing Then GrPrintGraphics.Dispose()
+        If GrPrint IsNot Nothing Then GrPrint.Dispose()
         GrPrint = New Bitmap(w, h)        'create new image & assign to bitmap object
-        GetPrintGRaphicsObject = Graphics.FromImage(GrPrint)
+        GrPrintGraphics = Graphics.FromImage(GrPrint)
+        GetPrintGRaphicsObject = GrPrintGraphics
     End Function
 
 #End Region
