@@ -223,6 +223,7 @@ Partial Public Class SO
                 Me.PrintDocument1.DefaultPageSettings = Me.PageSetupDialog1.PageSettings
                 Me.PrintDocument1.Print()
 PrintError:
+                If Err.Number <> 0 Then MsgBox("Printing failed: " & Err.Description, MsgBoxStyle.Exclamation)
                 Home()
             Case 1 ' Load User Data Sets
             Case 2
@@ -294,10 +295,11 @@ PrintError:
                                 LandPatternColumn = CurrentColumn
                             End If
                         Next CurrentColumn
-                        ' Header order is .Component and .Process (each only if that column
-                        ' exists), then .Land always, then every other column in list order.
+                        ' Header order is .Component (only if that column exists), then .Process
+                        ' and .Land always, as every row writes them, then every other column in
+                        ' list order.
                         If ComponentColumn > -1 Then AttribHeader = ".Component" & vbTab
-                        If AsyColumn > -1 Then AttribHeader = AttribHeader & ".Process" & vbTab
+                        AttribHeader = AttribHeader & ".Process" & vbTab
                         AttribHeader = AttribHeader & ".Land" & vbTab
                         For CurrentColumn = 0 To ListView1.Columns.Count - 1
                             ColText = ListView1.Columns(CurrentColumn).Text
@@ -455,19 +457,18 @@ NextItem:
         lines = LibFiles
 
         ' Tokens come from splitting the session library list on both ';' and '='. Empty tokens
-        ' are counted by i but not added to the list.
+        ' are neither counted by i nor added to the list.
         words = lines.Split(delimiterChars)
         Dim word
         ComboBoxLibrary.Items.Clear()
         ComboBoxLibrary.Items.Add("Select a library")
         For Each word In words
-            i += 1
             LibraryString = word.ToString
             If LibraryString <> "" Then
+                i += 1
                 ComboBoxLibrary.Items.Add(word)
-                ' SelectIndex relies on item 0 being the "Select a library" prompt and on no empty
-                ' token coming before the match. If the saved library is not found, the prompt
-                ' stays selected.
+                ' SelectIndex relies on item 0 being the "Select a library" prompt. If the saved
+                ' library is not found, the prompt stays selected.
                 If LibraryString = SOLib Then
                     SelectIndex = i
                     OldSearchStr = "@"
@@ -503,9 +504,9 @@ NextItem:
         ComboBoxLibrary.Items.Clear()
         ComboBoxLibrary.Items.Add("Select a library")
         For Each word In words
-            i += 1
             LibraryString = word.ToString
             If LibraryString <> "" Then
+                i += 1
                 ComboBoxLibrary.Items.Add(word)
                 If LibraryString = SOJlib Then
                     SelectIndex = i
