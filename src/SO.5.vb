@@ -86,7 +86,7 @@ Partial Public Class SO
 		If ComboBoxLibrary.SelectedIndex > 0 Then
 			OldSearchStr = NewSearchStr
 			GetSearchStr()
-			If FatalError Then Return
+			If FatalError Then Enableload = True : Return
 			' Search again when the entries changed, the library changed, no library was searched
 			' yet (index -1), or CheckFileStatus returns 1. Otherwise keep the list and reselect
 			' the row last visited, matched by its land name.
