@@ -295,14 +295,14 @@ Partial Public Class SO
         End If
 
         If IsNumeric(TextBoxInsideGoal.Text) = False Then
-            ModuleMessages.Messages.MessageInvalidInput(txtInsideGoal.Text)
+            ModuleMessages.Messages.MessageInvalidInput("Inside Goal")
             TextBoxInsideGoal.SelectAll()
             TextBoxInsideGoal.Select()
             Exit Sub
         End If
 
         If IsNumeric(TextBoxOutsideGoal.Text) = False Then
-            ModuleMessages.Messages.MessageInvalidInput(txtOutSideGoal.Text)
+            ModuleMessages.Messages.MessageInvalidInput("Outside Goal")
             TextBoxOutsideGoal.SelectAll()
             TextBoxOutsideGoal.Select()
             Exit Sub
