@@ -364,6 +364,7 @@ Partial Public Class SO
         EnablePreview = True
         Gr = GetGRaphicsObject()
         Gr.Clear(Color.Black)
+        If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New Font("System", 18, FontStyle.Regular)
         Dim textSize As SizeF = Gr.MeasureString(txtPreview, TextFont)
         Dim FontW As Integer = CType(textSize.Width / 2, Integer)
@@ -371,8 +372,10 @@ Partial Public Class SO
         Dim CenterW As Integer = CType(PictureBoxPreview.Width / 2, Integer)
         Dim CenterH As Integer = CType(PictureBoxPreview.Height / 2, Integer)
         ' Half the measured text size is subtracted so the text is centred in the box.
-        Gr.DrawString(txtPreview, TextFont, New SolidBrush(Color.LightGray), _
-                      CenterW - FontW, CenterH - FontH)
+        Using textBrush As New SolidBrush(Color.LightGray)
+            Gr.DrawString(txtPreview, TextFont, textBrush, _
+                          CenterW - FontW, CenterH - FontH)
+        End Using
         Me.Invalidate()
     End Sub
     Public Sub SetUpForSearch()
@@ -527,17 +530,22 @@ Partial Public Class SO
 
         'Set the drawing images
         Dim bmp1 As Bitmap
+        Dim oldImage As Image
+        If Gr IsNot Nothing Then Gr.Dispose()
         If EnablePreview = False Then
+            oldImage = PictureBoxViewer.Image
             ' A new bitmap is made and given to the box on each call; GDI+ throws
             ' ArgumentException if the box has zero width or height.
             bmp1 = CType(New Bitmap(PictureBoxViewer.Width, _
              PictureBoxViewer.Height), Bitmap)
             PictureBoxViewer.Image = bmp1
         Else
+            oldImage = PictureBoxPreview.Image
             bmp1 = CType(New Bitmap(PictureBoxPreview.Width, _
              PictureBoxPreview.Height), Bitmap)
             PictureBoxPreview.Image = bmp1
         End If
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         Dim Gr1 As Graphics = Graphics.FromImage(bmp1)
         Return Gr1
     End Function
