@@ -40,6 +40,7 @@ Partial Public Class SO
         SFCPForSideCut = OriginW - HalfTabLeadW
         SFTerminalAbove = OriginH - HalfTabLeadH
 
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grComponentLine)
         Pn.Width = 10
         TermBr = New SolidBrush(grComponentTerminal)
@@ -49,9 +50,9 @@ Partial Public Class SO
 
         'Lead Style
         If DrawSOD = True Then
-            If BodyA > 2.5 Then
+            If BodyA > 250 Then
                 Gr.FillRectangle(TermBr, OriginBodyW, OriginBodyH, 70, BodyB)
-            ElseIf BodyA > 1.5 Then
+            ElseIf BodyA > 150 Then
                 Gr.FillRectangle(TermBr, OriginBodyW, OriginBodyH, 35, BodyB)
             End If
         Else
@@ -169,6 +170,8 @@ Partial Public Class SO
             End If
         End If
 
+        TermBr.Dispose()
+        Pn.Dispose()
         Pn = New Pen(grComponentLine)
         Pn.Width = 10
 
@@ -204,6 +207,7 @@ Partial Public Class SO
             DrawP(7) = DrawPf8
             Gr.DrawPolygon(Pn, DrawP)
 
+            Pn.Dispose()
             Pn = New Pen(grComponentTerminal)
             Pn.Width = 20
 
@@ -294,6 +298,7 @@ Partial Public Class SO
                 Gr.DrawPolygon(Pn, DrawP)
 
                 'Draw Heel and Toe
+                Pn.Dispose()
                 Pn = New Pen(grComponentTerminal)
                 Pn.Width = 20
 
@@ -336,6 +341,7 @@ Partial Public Class SO
                 'draw normal terminal
                 Gr.DrawRectangle(Pn, OriginBodyW, SFSTerminalForSideCut, BodyA, BodyZ - 20)
 
+                Pn.Dispose()
                 Pn = New Pen(grComponentTerminal)
                 Pn.Width = 20
                 ReDim DrawP(0 To 2)
@@ -477,6 +483,7 @@ Partial Public Class SO
         Dim DrawP() As Point
         Dim DrawPf1, DrawPf2, DrawPf3 As Point
 
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grGoal)
         Pn.Width = 1
         ' The transform shrinks by DrawScale while every coordinate below is multiplied by it, so
@@ -528,9 +535,12 @@ Partial Public Class SO
         'Start Draw Goal Dimension
         If DrawDimens = True And GoalIsTop = True Then
 
+            Pn.Dispose()
             Pn = New Pen(grText)
             Pn.Width = 5
+            If TextFont IsNot Nothing Then TextFont.Dispose()
             TextFont = New Font("System", 48, FontStyle.Regular)
+            Dim TextBr As New SolidBrush(grText)
 
             StartW = OriginLead1W
             ' Centre line of the last lead row; the leaders below point at its outer and inner
@@ -549,11 +559,11 @@ Partial Public Class SO
             ' The upper label names the outer lead end and the lower one the inner end; J leads
             ' bend under the body, so SOJ swaps HEEL and TOE.
             If DrawSOJ = True Then
-                Gr.DrawString("HEEL", TextFont, New SolidBrush(grText), OriginCYVW - 240, StartH - 35)
-                Gr.DrawString("TOE", TextFont, New SolidBrush(grText), OriginCYVW - 270, StartH + 45)
+                Gr.DrawString("HEEL", TextFont, TextBr, OriginCYVW - 240, StartH - 35)
+                Gr.DrawString("TOE", TextFont, TextBr, OriginCYVW - 270, StartH + 45)
             Else
-                Gr.DrawString("TOE", TextFont, New SolidBrush(grText), OriginCYVW - 230, StartH - 35)
-                Gr.DrawString("HEEL", TextFont, New SolidBrush(grText), OriginCYVW - 250, StartH + 45)
+                Gr.DrawString("TOE", TextFont, TextBr, OriginCYVW - 230, StartH - 35)
+                Gr.DrawString("HEEL", TextFont, TextBr, OriginCYVW - 250, StartH + 45)
             End If
 
             ReDim DrawP(0 To 2)
@@ -565,7 +575,8 @@ Partial Public Class SO
             DrawPf3 = New Point(OriginCYVW - 40, StartH - CInt(0.5 * TermW) - 60)
             DrawP(2) = DrawPf3
             Gr.DrawLines(Pn, DrawP)
-            Gr.DrawString("SIDE", TextFont, New SolidBrush(grText), OriginCYVW - 240, StartH - CInt(0.5 * TermW) - 95)
+            Gr.DrawString("SIDE", TextFont, TextBr, OriginCYVW - 240, StartH - CInt(0.5 * TermW) - 95)
+            TextBr.Dispose()
 
             'Goals G1
             StartW = OriginW + HalfC - HalfPadY
@@ -627,6 +638,8 @@ Partial Public Class SO
         Dim DrawP() As Point
         Dim DrawPf1, DrawPf2, DrawPf3 As Point
 
+        If Pn IsNot Nothing Then Pn.Dispose()
+        If Br IsNot Nothing Then Br.Dispose()
         Pn = New Pen(grAssembly)
         Br = New SolidBrush(grAssembly)
 
