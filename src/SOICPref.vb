@@ -94,6 +94,13 @@ Public Class SOICPref
             txtMsg = ModuleMessages.Messages.MessageSaveChanges()
             If txtMsg = "Y" Then
                 SaveChanges()
+                If Not Saved Then
+                    'stay on the current pitch so the user can correct the field
+                    RemoveHandler ComboBoxSOPitch.SelectedIndexChanged, AddressOf ComboBoxSOPitch_SelectedIndexChanged
+                    ComboBoxSOPitch.SelectedIndex = SOPitchIndex - 1
+                    AddHandler ComboBoxSOPitch.SelectedIndexChanged, AddressOf ComboBoxSOPitch_SelectedIndexChanged
+                    Exit Sub
+                End If
             End If
             'Non-save exit
             ToolBarButtonSave.Enabled = False
@@ -318,9 +325,9 @@ Public Class SOICPref
         ' Entry 0 is a placeholder; intIndex stays 0 when no file matches the saved SOLib value.
         ComboBoxLibrary.Items.Add("Select a library")
         While intArray.MoveNext
-            n = n + 1
             SessionLIB = intArray.Current.ToString
             If SessionLIB <> "" Then
+                n = n + 1
                 ComboBoxLibrary.Items.Add(intArray.Current)
                 If SessionLIB = tmpstr Then intIndex = n
             End If
