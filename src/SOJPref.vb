@@ -274,9 +274,9 @@ Partial Public Class SOJPref
             .Items.Add("Select a library")
             CurrentLib = 0 'Set Current to 1 less so they start at 0
             While FileEnum.MoveNext()
-                n = n + 1
                 SOJlib1 = FileEnum.Current.ToString
                 If SOJlib1 <> "" Then
+                    n = n + 1
                     .Items.Add(FileEnum.Current)
                     If SOJlib1 = SOJlib2 Then
                         CurrentLib = n
@@ -345,7 +345,7 @@ Partial Public Class SOJPref
             ' 2.
             ComboBoxSOJEnviron.SelectedIndex = CInt(valSOJ(2))
         End If
-        SetSOJSettings()
+        SetSOJEnvironment()
 
     End Sub
 
