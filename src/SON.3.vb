@@ -159,6 +159,7 @@ Partial Public Class SON
 ' This label is also reached after a successful print, so Home runs in both cases; Cancel in the
 ' page setup dialog leaves before it.
 ErrorHandler: 
+				If Err.Number <> 0 Then MsgBox("Printing failed: " & Err.Description)
 				Home()
 				'*********************************************************
 				'*********************************************************
@@ -182,9 +183,9 @@ ErrorHandler:
 					
 					ModuleWizard.Wizard.PartFileName = PFileName
 					
-					' From here on a failing file write or part calculation does not stop the
-					' batch; execution continues with the next statement.
-					On Error Resume Next
+					' From here on a failing file write or part calculation stops the batch;
+					' the error is reported and the cleanup below runs.
+					On Error GoTo BatchErrorHandler
 					
 					If Wiz1_IO.TargetSystem <> "" Then
 						'If file is to be translated then DWFile or DWFilePT must be opened
@@ -252,10 +253,10 @@ ErrorHandler:
 					
 					Dim ColumnHeadings As String
 					
-					' The heading row is .Component and .Process only when those columns exist,
-					' then .Land always, then every other column in list order.
-					If PositionComponent > -1 Then ColumnHeadings = ".Component" & vbTab
-					If PositionProcess > -1 Then ColumnHeadings = ColumnHeadings & ".Process" & vbTab
+					' The heading row is .Component, .Process and .Land, as every record writes
+					' them, then every other column in list order.
+					ColumnHeadings = ".Component" & vbTab
+					ColumnHeadings = ColumnHeadings & ".Process" & vbTab
 					ColumnHeadings = ColumnHeadings & ".Land" & vbTab
 					
 					For j = 0 To ListView1.Columns.Count - 1
@@ -373,6 +374,10 @@ ErrorHandler:
 					' the cursor, hides the bar and re-enables the wizard button.
 					GoTo SkipErrorHandler
 					
+BatchErrorHandler: 
+					MsgBox("Batch export stopped: " & Err.Description)
+					Resume SkipErrorHandler
+					
 SkipErrorHandler: 
 					On Error Resume Next
 					'--------------------------------
@@ -436,10 +441,10 @@ SkipErrorHandler:
 		' entry.
 		ComboBoxLibrary.Items.Add("Select a library")
 		For Each Item In libfiles_array
-			LibNumber = LibNumber + 1
 			libfiles = Item.ToString
 			' Empty pieces from the split are not added to the list.
 			If libfiles <> "" Then
+				LibNumber = LibNumber + 1
 				
 				ComboBoxLibrary.Items.Add(Item)
 				
@@ -504,9 +509,8 @@ SkipErrorHandler:
 		Else
 			Demo()
 			Reset()
-			' ListView.Clear removes the columns as well as the items, unlike Items.Clear used by
-			' the search.
-			ListView1.Clear()
+			' Items.Clear removes the items and keeps the columns, as in the search.
+			ListView1.Items.Clear()
 		End If
 	End Sub
 
@@ -640,7 +644,7 @@ SkipErrorHandler:
         If ComboBoxLibrary.SelectedIndex > 0 Then
             OldSearchStr = NewSearchStr
             GetSearchStr()
-            If FatalError Then Exit Sub
+            If FatalError Then EnableLoad = True : Exit Sub
             ' The existing list is reused only for the same search string and library, when a
             ' library was chosen before and the file has not changed on disk; otherwise the list
             ' is cleared and searched again.
