@@ -15,6 +15,7 @@ Partial Public Class SON
             Exit Sub
         End If
 
+        FatalError = False
         GetSearchStr()
         If FatalError Then Exit Sub
 
@@ -34,9 +35,12 @@ Partial Public Class SON
         If Not File.Exists(txtMsg) Then
             ModuleMessages.Messages.MessageFileNotFound(txtMsg)
             FatalError = True
-            ' Reverting the selection raises SelectedIndexChanged again. FatalError is still True,
-            ' so GetSearchStr and the handler exit at once and no search runs for the old library.
+            ' Reverting the selection raises SelectedIndexChanged again. Enableload is held False
+            ' meanwhile, so the handler exits at once and no search runs for the old library.
+            Dim KeepLoad As Boolean = Enableload
+            Enableload = False
             ComboBoxLibrary.SelectedIndex = LastLibIndex
+            Enableload = KeepLoad
             Exit Sub
         End If
 
