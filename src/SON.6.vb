@@ -348,9 +348,11 @@ Partial Public Class SON
     Public Sub PreviewGraphic()
         EnablePreview = True
         ' Build the initial PCB Land Pattern graphic
+        If Gr IsNot Nothing Then Gr.Dispose()
         Gr = GetGRaphicsObject()
         Gr.Clear(Color.Black)
 
+        If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New Font("System", 18)
 
         Dim w, h, x, y As Integer
@@ -361,7 +363,9 @@ Partial Public Class SON
         h = CInt(PictureBoxPreview.Height / 2)
 
         ' The message is centred by offsetting half its measured size from the box centre.
-        Gr.DrawString(txtPreview, TextFont, New SolidBrush(Color.LightGray), w - x, h - y)
+        Using textBrush As New SolidBrush(Color.LightGray)
+            Gr.DrawString(txtPreview, TextFont, textBrush, w - x, h - y)
+        End Using
 
         Me.Invalidate()
     End Sub
@@ -440,6 +444,7 @@ Partial Public Class SON
         grGrid = scrGrid
 
         ' Build the land pattern graphic
+        If Gr IsNot Nothing Then Gr.Dispose()
         Gr = GetGRaphicsObject()
         Gr.Clear(Color.Black)
         ' All later drawing uses unscaled units; the transform applies the zoom.
@@ -481,22 +486,22 @@ Partial Public Class SON
 
         If RadioButtonCompTop.Checked Then
             ComponentIsTop = True
-            DrawCompStd()
+            If CheckBoxCompOn.Checked Then DrawCompStd()
         ElseIf RadioButtonGoalsTop.Checked Then
             GoalIsTop = True
-            DrawGoalsStd()
+            If CheckBoxGoalsOn.Checked Then DrawGoalsStd()
         ElseIf RadioButtonAsyTop.Checked Then
             AssemblyIsTop = True
-            DrawAsyStd()
+            If CheckBoxAsyOn.Checked Then DrawAsyStd()
         ElseIf RadioButtonSilkTop.Checked Then
             SilkIsTop = True
-            DrawSilkStd()
+            If CheckBoxSilkOn.Checked Then DrawSilkStd()
         ElseIf RadioButtonCYTop.Checked Then
             CourtyardIsTop = True
-            DrawCYStd()
+            If CheckBoxCYOn.Checked Then DrawCYStd()
         ElseIf RadioButtonLandTop.Checked Then
             LandIsTop = True
-            DrawCalculatedLand()
+            If CheckBoxLandOn.Checked Then DrawCalculatedLand()
         End If
 
         If CheckBoxGridOn.Checked Then
@@ -516,10 +521,14 @@ Partial Public Class SON
 
         If Not EnablePreview Then
             bm = New Bitmap(PictureBoxViewer.Width, PictureBoxViewer.Height)
+            Dim oldViewerImage As Image = PictureBoxViewer.Image
             PictureBoxViewer.Image = bm
+            If oldViewerImage IsNot Nothing Then oldViewerImage.Dispose()
         Else
             bm = New Bitmap(PictureBoxPreview.Width, PictureBoxPreview.Height)
+            Dim oldPreviewImage As Image = PictureBoxPreview.Image
             PictureBoxPreview.Image = bm
+            If oldPreviewImage IsNot Nothing Then oldPreviewImage.Dispose()
         End If
         Dim returngraphic As Graphics = Graphics.FromImage(bm)
 
