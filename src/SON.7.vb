@@ -295,10 +295,10 @@ Partial Public Class SON
                 Gr.DrawRectangle(Pn, ScaledTermA, StartH, ScaledTermT, ScaledTermW)
                 Gr.DrawRectangle(Pn, ScaledTermB, StartH, ScaledTermT, ScaledTermW)
             Else
-                DrawPoints(0) = New Point(ScaledTermA + ScaledTermW, CInt(StartH))
+                DrawPoints(0) = New Point(ScaledTermA + ScaledTermT - HalfZ, CInt(StartH))
                 DrawPoints(1) = New Point(ScaledBodyX, CInt(StartH))
                 DrawPoints(2) = New Point(ScaledBodyX, CInt(StartH + ScaledTermW))
-                DrawPoints(3) = New Point(ScaledTermA + ScaledTermW, CInt(StartH + ScaledTermW))
+                DrawPoints(3) = New Point(ScaledTermA + ScaledTermT - HalfZ, CInt(StartH + ScaledTermW))
                 Gr.DrawLines(Pn, DrawPoints)
                 ' GDI+ measures angles clockwise with y pointing down. Starting at 270 and
                 ' sweeping 180 therefore draws the right half-circle, which closes lead 1's outer
@@ -387,7 +387,7 @@ Partial Public Class SON
                 Dim TextWidth As Integer = CInt(Size.Width)
                 ' The text width is measured so the label ends 20 units left of the leader's end,
                 ' whatever the font size.
-                Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), StartW - TextWidth - 20, OriginCYVH + CYVH + 20)
+                Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), StartW - 40 - TextWidth - 20, OriginCYVH + CYVH + 20)
             Else
                 ' The TOE, HEEL and SIDE callouts run from lead 1 to just left of the courtyard.
                 ' Their text is placed by fixed offsets from OriginCYVW.
