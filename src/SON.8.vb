@@ -61,7 +61,6 @@ Partial Public Class SON
 
                 Gr.DrawLines(Pn, TriPoints)
             ElseIf DualCalc.NumberOfSegments = 6 And DualCalc.DrawR1 = False Then
-                MsgBox(DualCalc.R1Gap)
                 ' Drawing units are 100 per unit, so 50 times R1Gap is half the gap. For example,
                 ' R1Gap 1.2 gives an opening 120 wide, centred on the origin.
                 StartW = CInt(50 * (DualCalc.R1Gap))
@@ -187,7 +186,7 @@ Partial Public Class SON
             EndHFit = OriginCYVH + CYVH
             EndHExtend = EndHFit + 40
             AlignTo = OriginCYVW + CYVW + 60
-            Offset = 0
+            Offset = 1
             TextStr = "V2"
             DrawDimensV()
         End If
@@ -355,6 +354,7 @@ Partial Public Class SON
 
         ' At this zoom the dots would crowd together, so no grid is drawn.
         If Spacing > 2000 Then
+            Gr.ScaleTransform(DrawScale, DrawScale)
             Exit Sub
         ElseIf Spacing > 1000 Then
             i = 1000
@@ -633,7 +633,7 @@ Partial Public Class SON
             Else
                 Gr.DrawRectangle(Pn, StartZoomX, StartZoomY, SizeX, SizeY)
             End If
-            If (SizeX > 10 Or SizeX < 10) And (SizeY > 10 Or SizeY < 10) Then MouseMoved = True
+            If Math.Abs(SizeX) > 10 And Math.Abs(SizeY) > 10 Then MouseMoved = True
             Gr.ScaleTransform(DrawScale, DrawScale)
             Refresh()
         End If
