@@ -155,8 +155,8 @@ Partial Public Class SON
             strArr = strLine.Split(CType(vbTab, Char))
             Dim strTemp As String
             Dim i As IEnumerator = strArr.GetEnumerator()
-            ' From here on, errors are no longer routed to FileErr or Canceled.
-            On Error GoTo 0
+            ' From here on, errors are routed to FileErr.
+            On Error GoTo FileErr
             '***** construct a header for listview, but don't use the .Package column
             While i.MoveNext
                 strTemp = i.Current.ToString
@@ -240,6 +240,7 @@ Canceled:
         Exit Sub
 FileErr:
         Call Messages.MessageErrFileRead()
+        On Error GoTo -1
 Closeit:
         oReaderPartFile.Close()
         RdrPartFile.Close()
@@ -548,6 +549,7 @@ Closeit:
                 PrimaryDrawW = CType((ScaleFactor * GrPrint.Width), Integer)
                 PrintDrawing = New Drawing.Rectangle(PrimaryW, PrimaryH, PrimaryDrawW, PrimaryDrawH)
                 e.Graphics.DrawImage(GrPrint, PrintDrawing)
+                Gr.Dispose()
                 e.HasMorePages = True
 
             Else
@@ -588,8 +590,12 @@ Closeit:
                 PrimaryDrawW = CType((ScaleFactor * GrPrint.Width), Integer)
                 PrintDrawing = New Drawing.Rectangle(PrimaryW, PrimaryH, PrimaryDrawW, PrimaryDrawH)
                 e.Graphics.DrawImage(GrPrint, PrintDrawing)
+                Gr.Dispose()
                 e.HasMorePages = False
             End If
+            heading1.Dispose()
+            heading2.Dispose()
+            heading3.Dispose()
 
         Catch ex As Exception
             MsgBox("Print failed", MsgBoxStyle.Exclamation)
@@ -746,6 +752,7 @@ Closeit:
         ' The bitmap is WindowW wide and 3.25 window heights tall, enough for three stacked views.
         ' With WindowW and WindowH at 600, it is 600 by 1950 pixels.
         PrinterImageHeight = CType(3.25 * WindowH, Integer)
+        If Not GrPrint Is Nothing Then GrPrint.Dispose()
         GrPrint = New Bitmap(PrinterImageWidth, PrinterImageHeight)
         Dim PrinterGraphics As Drawing.Graphics = System.Drawing.Graphics.FromImage(GrPrint)
 
