@@ -177,6 +177,7 @@ Partial Public Class SOT223
 ' Reached both after a normal print and on any print error, so Home() runs in either case; Cancel
 ' in page setup leaves before it.
 Err_PrintSOT:
+                If Err.Number <> 0 Then MsgBox("Printing failed: " & Err.Description)
 
                 Home()
 
@@ -200,9 +201,9 @@ Err_PrintSOT:
                     End If
 
                     ModuleWizard.Wizard.PartFileName = PFileName
-                    ' From here to the end of this handler, a failing call or file write moves on
-                    ' to the next statement and shows no message.
-                    On Error Resume Next
+                    ' From here on a failing call or file write stops the batch; the error is
+                    ' reported and the cleanup below runs.
+                    On Error GoTo BatchErrorHandler
 
                     If Wiz1_IO.TargetSystem <> "" Then
 
@@ -246,11 +247,11 @@ Err_PrintSOT:
                         End If
                     Next i
 
-                    ' Header order is .Component (if present), .Process (if present), .Land, then
+                    ' Header order is .Component, .Process, .Land, as every row writes them, then
                     ' every other column by title. Columns ".Component", "Land Pattern", "Height"
-                    ' give ".Component<tab>.Land<tab>Land Pattern<tab>Height".
-                    If LibNum > -1 Then CADPartNames = ".Component" & vbTab
-                    If ProcessCol > -1 Then CADPartNames = CADPartNames & ".Process" & vbTab
+                    ' give ".Component<tab>.Process<tab>.Land<tab>Land Pattern<tab>Height".
+                    CADPartNames = ".Component" & vbTab
+                    CADPartNames = CADPartNames & ".Process" & vbTab
                     CADPartNames = CADPartNames & ".Land" & vbTab
 
                     ' write the Parttype library title fields
@@ -369,7 +370,14 @@ Err_PrintSOT:
                         LandLib.close()
                         Wiz1_IO.Translate()
                     End If
+                    GoTo BatchCleanup
 
+BatchErrorHandler:
+                    MsgBox("Batch export stopped: " & Err.Description)
+                    Resume BatchCleanup
+
+BatchCleanup:
+                    On Error Resume Next
                     SetUpForSearch()
                     ListView1.Select() 'select list
                     Cursor = Cursors.Default
@@ -424,9 +432,9 @@ Err_PrintSOT:
         ComboBoxLibrary.Items.Add("Select a library")
 
         While strEnumerator.MoveNext()
-            LibCount += 1
             ParseString = strEnumerator.Current.ToString
             If ParseString <> "" Then
+                LibCount += 1
                 ComboBoxLibrary.Items.Add(strEnumerator.Current)
 
                 If ParseString = StartupLibString Then
@@ -560,7 +568,10 @@ Err_PrintSOT:
             OldSearchStr = NewSearchStr
             GetSearchStr()
 
-            If FatalError = True Then Exit Sub
+            If FatalError = True Then
+                Enableload = True
+                Exit Sub
+            End If
 
             ' Search again when the criteria text or the library changed, no library was searched
             ' yet, or the library file changed on disk; otherwise the list is kept and the last
@@ -613,6 +624,7 @@ Err_PrintSOT:
             Exit Sub
         End If
 
+        FatalError = False
         GetSearchStr()
         If FatalError = True Then Exit Sub
         OldSearchStr = NewSearchStr
@@ -634,9 +646,12 @@ Err_PrintSOT:
             Messages.MessageFileNotFound(txtMsg)
             FatalError = True
 
-            ' FatalError is already True, so if this raises SelectedIndexChanged, GetSearchStr
-            ' returns at once and the handler exits instead of searching again.
+            ' Enableload is held False meanwhile, so if this raises SelectedIndexChanged, the
+            ' handler exits at once instead of searching again.
+            Dim KeepLoad As Boolean = Enableload
+            Enableload = False
             ComboBoxLibrary.SelectedIndex = LastLibIndex
+            Enableload = KeepLoad
             Exit Sub
         End If
 
