@@ -359,6 +359,7 @@ Partial Public Class SOT223
         EnablePreview = True
         Gr = GetGRaphicsObject()
         Gr.Clear(Color.Black)
+        If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New System.Drawing.Font("System", 18, FontStyle.Regular)
         Dim TextSize As SizeF = Gr.MeasureString(txtPreview, TextFont)
         HalfTextW = CInt(TextSize.Width / 2)
@@ -369,7 +370,9 @@ Partial Public Class SOT223
         TextH = CInt(Me.PictureBoxPreview.Height / 2)
         ' This centres the text, e.g. a 200-pixel-wide box and 80-pixel-wide text put it at x =
         ' 100 - 40 = 60.
-        Gr.DrawString(txtPreview, TextFont, New System.Drawing.SolidBrush(System.Drawing.Color.LightGray), TextW - HalfTextW, TextH - HalfTextH)
+        Using TextBrush As New System.Drawing.SolidBrush(System.Drawing.Color.LightGray)
+            Gr.DrawString(txtPreview, TextFont, TextBrush, TextW - HalfTextW, TextH - HalfTextH)
+        End Using
 
         Me.Invalidate()
 
@@ -451,6 +454,7 @@ Partial Public Class SOT223
         grGrid = scrGrid
 
         'Create Graphics Object for the Drawing
+        If Gr IsNot Nothing Then Gr.Dispose()
         Gr = GetGRaphicsObject()
         Gr.Clear(Color.Black)
 
@@ -527,7 +531,9 @@ Partial Public Class SOT223
             ' Every call makes a new bitmap sized to the box as it is now and shows it at once. A
             ' box of zero width or height makes the Bitmap constructor throw.
             GraphicsComponent2DBitmap = New System.Drawing.Bitmap(Me.PictureBoxViewer.Width, Me.PictureBoxViewer.Height)
+            Dim OldViewerImage As System.Drawing.Image = PictureBoxViewer.Image
             PictureBoxViewer.Image = GraphicsComponent2DBitmap
+            If OldViewerImage IsNot Nothing Then OldViewerImage.Dispose()
         Else
             GraphicsComponent2DBitmap = New System.Drawing.Bitmap(Me.PictureBoxPreview.Width, Me.PictureBoxPreview.Height)
             PictureBoxPreview.Image = GraphicsComponent2DBitmap
