@@ -183,7 +183,7 @@ Partial Public Class SOT223
 			Else
 				Gr.DrawRectangle(Pn, StartZoomX, StartZoomY, SizeX, SizeY)
 			End If
-			If (SizeX > 10 Or SizeX < 10) And (SizeY > 10 Or SizeY < 10) Then
+			If Math.Abs(SizeX) > 10 And Math.Abs(SizeY) > 10 Then
 				MouseMoved = True
 			End If
 			Gr.ScaleTransform(DrawScale, DrawScale)
@@ -390,8 +390,8 @@ Partial Public Class SOT223
 			LineBuf = PFileReader.ReadLine
 			AData = LineBuf.Split(vbTab)
 			AEnum = AData.GetEnumerator
-			' From here on, errors are no longer routed to the handlers below.
-			On Error GoTo 0
+			' From here on, errors are routed to the read handler below.
+			On Error GoTo ErrHandlerRead
 			
 			While AEnum.MoveNext
 				Db = AEnum.Current.ToString
@@ -476,6 +476,7 @@ ErrHandler:
 		Exit Sub
 ErrHandlerRead: 
 		ModuleMessages.Messages.MessageErrFileRead()
+		Resume EndTryRead
 EndTryRead: 
 		PFileReader.Close()
 		PFileStream.Close()
