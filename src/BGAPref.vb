@@ -208,9 +208,9 @@ Public Class BGAPref
         ComboBoxLibrary.Items.Clear()
         ComboBoxLibrary.Items.Add("Select a library")
         For Each value In parts
-            Count += 1
             tempstring = value.ToString
             If Not tempstring = "" Then
+                Count += 1
                 ComboBoxLibrary.Items.Add(value)
                 If tempstring = strBGALib Then
                     Index = Count
