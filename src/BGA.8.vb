@@ -81,7 +81,7 @@ Partial Public Class BGA
 
 
         On Error GoTo L0
-        ana_akim = New System.IO.FileStream(PFileName, IO.FileMode.Open)
+        ana_akim = New System.IO.FileStream(PFileName, IO.FileMode.Open, IO.FileAccess.Read)
         delta_akim = New System.IO.StreamReader(ana_akim)
 
         ' The UTC write time is kept alongside the path that was searched.
