@@ -178,6 +178,7 @@ Partial Public Class BGA
                             Else 'LGA
                                 CompareLGA()
                             End If
+                            If FatalError Then GoTo L2
                         End If
                     End If
                 Next
@@ -348,7 +349,7 @@ L2:
         Catch ex As Exception
 
             Call ModuleMessages.Messages.MessageErrDataStream(strComponent)
-            ' An exception on one record is reported, and that record is left out of the list.
+            ' An exception on one record is reported, and GoSearch stops the search there.
             ComboBoxLibrary.SelectedIndex = 0    'Resetting the ComboBoxLibrary.SelectedIndex forces a SelectedIndex change event
             FatalError = True
 
