@@ -487,9 +487,8 @@ L2:
             'Compute text font sizes and positions
             FromOriginY = TopMargin + 24
 
-            ' Assumes an 11-inch page, measured in hundredths of an inch, the default printing
-            ' unit.
-            GrWriteHeight = 1100 - TopMargin - BottomMargin
+            ' The page height is in hundredths of an inch, the default printing unit.
+            GrWriteHeight = PageHeight - TopMargin - BottomMargin
             GReadX = 450
 
             ProjectFont = New Font("Times New Roman", 10)
@@ -511,7 +510,7 @@ L2:
                                       Brushes.Black, LeftMargin, TopMargin)
 
                 'Print footer
-                FromTopY = 1100 - BottomMargin - UlineFont.Height
+                FromTopY = PageHeight - BottomMargin - UlineFont.Height
                 e.Graphics.DrawString(DataString1, ProjectFont, Brushes.Black, LeftMargin, FromTopY)
                 ' The 128-unit shift places the underlined text after the first footer string on
                 ' the same line.
@@ -586,7 +585,7 @@ L2:
                                       Brushes.Black, LeftMargin, TopMargin)
 
                 'Print footer
-                FromTopY = 1100 - BottomMargin - UlineFont.Height
+                FromTopY = PageHeight - BottomMargin - UlineFont.Height
                 e.Graphics.DrawString(DataString1, ProjectFont, Brushes.Black, LeftMargin, FromTopY)
                 e.Graphics.DrawString(DataString2, UlineFont, Brushes.Black, LeftMargin + 128, FromTopY)
 
