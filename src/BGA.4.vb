@@ -189,6 +189,7 @@ Partial Public Class BGA
 				PrintDocument1.Print() ' Print the document.
 
 LocalError:
+				If Err.Number <> 0 Then MsgBox("Printing failed." & vbCrLf & Err.Description, MsgBoxStyle.Exclamation)
 				Home()
 
 			Case 1 'Print Preview
