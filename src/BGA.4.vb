@@ -263,12 +263,7 @@ LocalError:
 						End If
 					Next
 
-					If ComponentIndex > -1 Then
-						HeaderLine = ".Component" & vbTab
-					End If
-					If ProcessIndex > -1 Then
-						HeaderLine = HeaderLine & ".Process" & vbTab
-					End If
+					HeaderLine = ".Component" & vbTab & ".Process" & vbTab
 					' The header always has .Land, followed by every column except .COMPONENT,
 					' .PROCESS and .LAND. Columns .Component, .Process, Land Pattern, Size give
 					' ".Component, .Process, .Land, Land Pattern, Size", tab-separated.
