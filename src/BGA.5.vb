@@ -103,14 +103,14 @@ Partial Public Class BGA
 
         ' The search key is every sizing field joined together. ButtonBGASearch_Click compares it
         ' with the previous key to decide whether to search again.
-        NewSearchStr = TextBoxRowPitch.Text & _
-                          TextBoxColumnPitch.Text & _
-                          CStr(RadioButtonCBalls.Checked) & _
-                          TextBoxRows.Text & _
-                          TextBoxColumns.Text & _
-                          TextBoxTotalBalls.Text & _
-                          TextBoxAref.Text & _
-                          TextBoxBref.Text & _
+        NewSearchStr = TextBoxRowPitch.Text & vbTab & _
+                          TextBoxColumnPitch.Text & vbTab & _
+                          CStr(RadioButtonCBalls.Checked) & vbTab & _
+                          TextBoxRows.Text & vbTab & _
+                          TextBoxColumns.Text & vbTab & _
+                          TextBoxTotalBalls.Text & vbTab & _
+                          TextBoxAref.Text & vbTab & _
+                          TextBoxBref.Text & vbTab & _
                           TextBoxHmax.Text
     End Sub
 
