@@ -543,7 +543,7 @@ NormalReturn:
 		If ComboBoxLibrary.SelectedIndex > 0 Then
 			OldSearchStr = NewSearchStr
 			GetSearchStr()
-			If FatalError Then Exit Sub
+			If FatalError Then Enableload = True : Exit Sub
 			' The list is rebuilt when the inputs or the library changed, when no library was
 			' chosen before (-1), or when the file was modified.
 			If OldSearchStr <> NewSearchStr Or LastLibIndex <> ComboBoxLibrary.SelectedIndex Or LastLibIndex = -1 Or CheckFileStatus(PFileLastWriteTime, PFileName) = 1 Then
