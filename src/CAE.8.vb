@@ -605,6 +605,7 @@ fileerrorcae:
         Exit Sub
 readerrorcae:
         Call ModuleMessages.Messages.MessageErrFileRead()
+        Resume exit_path
 exit_path:
         mySR.Close()
         myFS.Close()
