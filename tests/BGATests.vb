@@ -148,6 +148,62 @@ Public Class BGATests
              End Sub)
     End Sub
 
+    <Theory>
+    <InlineData("BGA")>
+    <InlineData("LGA")>
+    Public Sub An_empty_entry_in_the_profiles_library_list_leaves_the_stored_library_chosen(family As String)
+        Dim plb = Path.Combine(folder, "CAD Data", "BGA7351A.plb")
+        File.AppendAllText(Path.Combine(folder, "default.dat"), "LibFile=" & vbCrLf & "LibFile=" & plb & vbCrLf & family & "Lib=" & plb & vbCrLf)
+        main = StartProgram(folder)
+        Dim b = OpenLicensed(family)
+        Dim chosen As String = Nothing
+        DialogHandlers.Enqueue(Sub(f) f.BeginInvoke(New MethodInvoker(Sub()
+                                   chosen = CType(f.Controls.Find("ComboBoxLibrary", True)(0), ComboBox).SelectedItem.ToString()
+                                   f.Close()
+                               End Sub)))
+        OnUi(Sub()
+                 Assert.Equal(plb, b.ComboBoxLibrary.SelectedItem.ToString())
+                 ClickBar(b.ToolBar1, 5)
+             End Sub)
+        Assert.Equal(plb, chosen)
+    End Sub
+
+    <Fact>
+    Public Sub A_library_line_shorter_than_the_header_is_reported_and_the_search_ends_cleanly()
+        Dim plb = Path.Combine(folder, "CAD Data", "BGA7351A.plb")
+        Dim lines = File.ReadAllLines(plb).ToList()
+        lines.Insert(2, "short" & vbTab & "line")
+        File.WriteAllLines(plb, lines)
+        Dim b = Open("BGA")
+        OnUi(Sub()
+                 b.ButtonSearch.PerformClick()
+                 Assert.Equal(Cursors.Default, b.Cursor)
+                 Assert.False(b.ProgressBar1.Visible)
+             End Sub)
+        Assert.StartsWith("Error reading file", BoxText())
+    End Sub
+
+    <Fact>
+    Public Sub From_the_master_search_a_part_on_my_settings_reports_no_courtyard_difference()
+        Dim p = Part("BGA", 1)
+        Dim plb = Path.Combine(folder, "CAD Data", "BGA7351A.plb")
+        File.WriteAllText(plb, File.ReadAllText(plb).Replace(vbTab & "F;50;50;200;50;1000;-250" & vbTab, vbTab & "T;50;50;200;50;1000;-250" & vbTab))
+        ClickToolbar(main, 2)
+        Dim s = FindChild(Of Search)(main)
+        OnUi(Sub()
+                 s.ComboBoxLibrary.SelectedItem = s.ComboBoxLibrary.Items.Cast(Of Object)().First(Function(o) o.ToString().EndsWith("BGA7351A.plb"))
+                 s.ButtonGo.PerformClick()
+                 s.ListView1.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Any(Function(c) c.Text = p(0))).Selected = True
+                 ClickBar(s.ToolBar1, 2)
+             End Sub)
+        Dim b = FindChild(Of BGA)(main)
+        OnUi(Sub()
+                 Assert.Equal(p(0), b.TextBoxlandName.Text)
+                 Assert.True(b.CheckBoxSettings.Checked)
+                 Assert.DoesNotContain("Courtyard", b.TextBoxMessage.Text)
+             End Sub)
+    End Sub
+
     <Fact>
     Public Sub Licensed_typed_dimensions_calculate_Demo_fills_and_Recalculate_uses_the_settings()
         Dim b = OpenLicensed("BGA")
@@ -222,6 +278,20 @@ Public Class BGATests
                  Assert.Equal(221, Wizard.W_PinsTotal)
              End Sub)
         Assert.Equal("", BoxText())
+    End Sub
+
+    <Fact>
+    Public Sub A_row_label_past_the_label_sequence_gets_the_size_message()
+        Dim b = OpenLicensed("BGA")
+        OnUi(Sub()
+                 b.ButtonDemo.PerformClick()
+                 b.RadioButtonAddPin.Checked = True
+                 b.TextBoxFromRowColumn.Text = "AAA1"
+                 b.ButtonOK.PerformClick()
+                 Assert.Equal("225", b.txtPinsTotal.Text)
+                 b.TextBoxRows.Text = "AAA"
+             End Sub)
+        Assert.Equal("Illegal BGA size" & vbLf & "Illegal BGA size", BoxText())
     End Sub
 
     <Fact>
