@@ -134,6 +134,39 @@ Public Class CAETests
     End Sub
 
     <Fact>
+    Public Sub An_empty_entry_in_the_profiles_library_list_leaves_the_stored_library_chosen()
+        Dim plb = Path.Combine(folder, "CAD Data", "SMN7351A.plb")
+        File.AppendAllText(Path.Combine(folder, "default.dat"), "LibFile=" & vbCrLf & "LibFile=" & plb & vbCrLf & "CAELib=" & plb & vbCrLf)
+        main = StartProgram(folder)
+        Dim c = Open(True)
+        Dim chosen As String = Nothing
+        DialogHandlers.Enqueue(Sub(f) f.BeginInvoke(New MethodInvoker(Sub()
+                                                                          chosen = CType(f, CAEPref).ComboBoxLibrary.SelectedItem.ToString()
+                                                                          f.Close()
+                                                                      End Sub)))
+        OnUi(Sub()
+                 Assert.Equal(plb, c.ComboBoxLibrary.SelectedItem.ToString())
+                 ClickBar(c.ToolBar1, 5)
+             End Sub)
+        Assert.Equal(plb, chosen)
+    End Sub
+
+    <Fact>
+    Public Sub A_library_line_shorter_than_the_header_is_reported_and_the_search_ends_cleanly()
+        Dim plb = Path.Combine(folder, "CAD Data", "SMN7351A.plb")
+        Dim lines = File.ReadAllLines(plb).ToList()
+        lines.Insert(2, "short" & vbTab & "line")
+        File.WriteAllLines(plb, lines)
+        Dim c = Open()
+        OnUi(Sub()
+                 c.ButtonSearch.PerformClick()
+                 Assert.Equal(Cursors.Default, c.Cursor)
+                 Assert.False(c.ProgressBar1.Visible)
+             End Sub)
+        Assert.StartsWith("Error reading file", BoxText())
+    End Sub
+
+    <Fact>
     Public Sub Licensed_typed_dimensions_calculate_Demo_fills_and_both_tabs_recalculate()
         Dim c = Open(True)
         OnUi(Sub()
@@ -175,6 +208,20 @@ Public Class CAETests
         Assert.Equal("Invalid entry for Hmax.", BoxText())
     End Sub
 
+    <Fact>
+    Public Sub A_length_changed_to_zero_no_longer_counts_as_given()
+        Dim c = Open(True)
+        OnUi(Sub()
+                 TypeSmallPart(c)
+                 c.ButtonOK.PerformClick()
+                 Assert.Equal("CAPAE430X580N", c.TextBoxlandName.Text)
+                 c.TextBoxLmin.Text = "0"
+                 c.ButtonOK.PerformClick()
+                 Assert.Equal("", c.TextBoxlandName.Text)
+             End Sub)
+        Assert.Equal("Enter a valid number for at least two of L, S or T", BoxText())
+    End Sub
+
     ''' <summary>Saved for the tall class (CAE10), while the Demo part that Reset calculates is of the other: the first OK of
     ''' a typed tall part still reads that class's "use my settings".</summary>
     <Fact>
@@ -204,6 +251,30 @@ Public Class CAETests
                  Assert.Equal("CAPAE1030X1050N", c.TextBoxlandName.Text)
              End Sub)
         Assert.Equal("300", Wizard.ZENVEREXProcess.Split(";"c)(2))
+    End Sub
+
+    <Fact>
+    Public Sub Preferences_keep_an_edit_that_fails_to_save_when_the_height_class_is_switched()
+        Dim c = Open(True)
+        Dim kept As String = Nothing
+        Dim heightClass As Integer = -1
+        DialogHandlers.Enqueue(Sub(f) f.BeginInvoke(New MethodInvoker(Sub()
+                                                                          Dim d = CType(f, CAEPref)
+                                                                          d.CheckBoxCAESettings.Checked = True
+                                                                          d.TextBoxCAEFabTol.Text = "0,3x"
+                                                                          ' Switching asks to save the change first ("Yes"); the save fails.
+                                                                          Answers.Enqueue(MsgBoxResult.Yes)
+                                                                          d.ComboBoxCAEType.SelectedIndex = 1
+                                                                          kept = d.TextBoxCAEFabTol.Text
+                                                                          heightClass = d.ComboBoxCAEType.SelectedIndex
+                                                                          Answers.Enqueue(MsgBoxResult.No)
+                                                                          ClickBar(d.ToolBar1, 0)
+                                                                      End Sub)))
+        OnUi(Sub() ClickBar(c.ToolBar1, 5))
+        Assert.Equal({"CAEPref"}, Dialogs.ToArray())
+        Assert.Equal("Save changes?" & vbLf & "Invalid entry for Fab Tol." & vbLf & "Save changes?", BoxText())
+        Assert.Equal("0,3x", kept)
+        Assert.Equal(0, heightClass)
     End Sub
 
     <Fact>
