@@ -473,7 +473,7 @@ Partial Public Class BGA
         ' apart, or wider once Offset is 50 or less.
         Dim Offset As Integer = CInt(50 / DrawScale)
         ' When 50 pixels cover more than 2000 drawing units, no grid is drawn.
-        If Offset > 2000 Then Exit Sub
+        If Offset > 2000 Then Gr.ScaleTransform(DrawScale, DrawScale) : Exit Sub
         ' For example, DrawScale 0.1 gives Offset 500, a step of 200, the label "2.00" and dots 20
         ' pixels apart.
         If Offset > 1000 Then
