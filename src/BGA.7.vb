@@ -866,6 +866,7 @@ Partial Public Class BGA
             Else
                 Gr.DrawRectangle(Pn, StartZoomX, StartZoomY, SizeX, SizeY)
             End If
+            Pn.Dispose()
             If (SizeX > 10 Or SizeX < -10) And (SizeY > 10 Or SizeY < -10) Then
                 MouseMoved = True
             End If
