@@ -84,7 +84,15 @@ Public Class BGAPref
             txtMsg = Messages.MessageSaveChanges
             ' BGAPitchIndex still holds the previous ball size here, so pending edits are saved
             ' under the old key before it is updated below.
-            If txtMsg = "Y" Then SaveChanges()
+            If txtMsg = "Y" Then
+                SaveChanges()
+                If InputsOK = False Then
+                    RemoveHandler ComboBoxBGABall.SelectedIndexChanged, AddressOf ComboBoxBGAPitch_SelectedIndexChanged
+                    ComboBoxBGABall.SelectedIndex = BGAPitchIndex - 1
+                    AddHandler ComboBoxBGABall.SelectedIndexChanged, AddressOf ComboBoxBGAPitch_SelectedIndexChanged
+                    Exit Sub
+                End If
+            End If
             ToolBarButtonSave.Enabled = False
         End If
         EnableSave = False
@@ -99,7 +107,15 @@ Public Class BGAPref
         ' changes.
         If ToolBarButtonSave.Enabled Then
             txtMsg = Messages.MessageSaveChanges
-            If txtMsg = "Y" Then SaveChanges()
+            If txtMsg = "Y" Then
+                SaveChanges()
+                If InputsOK = False Then
+                    RemoveHandler RadioButtonCBalls.CheckedChanged, AddressOf RadioButtonCBalls_CheckedChanged
+                    If RadioButtonCBalls.Checked Then RadioButtonNCBalls.Checked = True Else RadioButtonCBalls.Checked = True
+                    AddHandler RadioButtonCBalls.CheckedChanged, AddressOf RadioButtonCBalls_CheckedChanged
+                    Exit Sub
+                End If
+            End If
             ToolBarButtonSave.Enabled = False
         End If
         EnableSave = False
