@@ -343,6 +343,30 @@ Public Class BGATests
     End Sub
 
     <Fact>
+    Public Sub BGA_preferences_keep_an_edit_that_fails_to_save_when_the_ball_size_is_switched()
+        Dim b = OpenLicensed("BGA")
+        Dim kept As String = Nothing
+        Dim ballSize As Integer = -1
+        DialogHandlers.Enqueue(Sub(f) f.BeginInvoke(New MethodInvoker(Sub()
+                                   Dim d = CType(f, BGAPref)
+                                   d.CheckBoxBGASettings.Checked = True
+                                   d.TextBoxBGAFabTol.Text = "0,05x"
+                                   ' Switching asks to save the change first ("Yes"); the save fails.
+                                   Answers.Enqueue(MsgBoxResult.Yes)
+                                   d.ComboBoxBGABall.SelectedIndex = 1
+                                   kept = d.TextBoxBGAFabTol.Text
+                                   ballSize = d.ComboBoxBGABall.SelectedIndex
+                                   Answers.Enqueue(MsgBoxResult.No)
+                                   ClickBar(d.ToolBar1, 0)
+                               End Sub)))
+        OnUi(Sub() ClickBar(b.ToolBar1, 5))
+        Assert.Equal({"BGAPref"}, Dialogs.ToArray())
+        Assert.Equal("Save changes?" & vbLf & "Invalid entry for Fabrication Tol.." & vbLf & "Save changes?", BoxText())
+        Assert.Equal("0,05x", kept)
+        Assert.Equal(0, ballSize)
+    End Sub
+
+    <Fact>
     Public Sub LGA_preferences_save_the_height_option_on_closing_and_the_next_start_names_without_height()
         Dim b = OpenLicensed("LGA")
         Dim chosen As String = Nothing
