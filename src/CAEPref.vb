@@ -163,7 +163,7 @@ Public Class CAEPref
             TextBoxCAEZGRnd.Enabled = False
             TextBoxCAEMinG.Enabled = False
             ' Without own settings the boxes show the read-only defaults from columns 24-28;
-            ' saving still copies these shown values into columns 7-11 with flag 0.
+            ' saving keeps the stored columns 7-11 and writes flag 0.
             TextBoxCAEFabTol.Text = valCAE(ind, CAEProcessStart + 12).ToString("#.00")
             TextBoxCAEAsyTol.Text = valCAE(ind, CAEProcessStart + 13).ToString("#.00")
             TextBoxCAEXRnd.Text = valCAE(ind, CAEProcessStart + 14).ToString("#.00")
@@ -484,6 +484,17 @@ Public Class CAEPref
             TextBoxCAEMinG.SelectAll()
             TextBoxCAEMinG.Select()
             Exit Sub
+        End If
+
+        If ComboBoxCAEEnviron.SelectedIndex <> 3 Then
+            For n = 3 To 6
+                tempvalCAE(n) = MainForm1.ConvFactor_mm2u * valCAE(ind, n)
+            Next
+        End If
+        If CheckBoxCAESettings.Checked = False Then
+            For n = 7 To CAEProcessStart - 1
+                tempvalCAE(n) = MainForm1.ConvFactor_mm2u * valCAE(ind, n)
+            Next
         End If
 
         For n = 1 To CAEProcessStart - 1
