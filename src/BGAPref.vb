@@ -331,6 +331,11 @@ Public Class BGAPref
             bgaArray(5) = MainForm1.ConvFactor_mm2u * (CDbl(TextBoxBGAFabTol.Text))
             bgaArray(6) = MainForm1.ConvFactor_mm2u * (CDbl(TextBoxBGAAsyTol.Text))
             bgaArray(7) = MainForm1.ConvFactor_mm2u * (CDbl(TextBoxBGAMinGX.Text))
+            If CheckBoxBGASettings.Checked = False Then
+                For Index = 2 To 7
+                    bgaArray(Index) = MainForm1.ConvFactor_mm2u * valBGA(Count, Index)
+                Next
+            End If
 
             For Index = 1 To 7
                 ' Only the seven user fields are written, each rounded to a whole number by the
