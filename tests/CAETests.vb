@@ -254,6 +254,25 @@ Public Class CAETests
     End Sub
 
     <Fact>
+    Public Sub Preferences_saved_with_a_preset_environment_and_without_my_settings_keep_my_stored_values()
+        Dim dat = Path.Combine(folder, "default.dat")
+        File.AppendAllText(dat, "CAE=0;3;450;-90;400;500;70;60;100;200;200" & vbCrLf)
+        main = StartProgram(folder)
+        Dim c = Open(True)
+        DialogHandlers.Enqueue(Sub(f) f.BeginInvoke(New MethodInvoker(Sub()
+                                                                          Dim d = CType(f, CAEPref)
+                                                                          Assert.False(d.CheckBoxCAESettings.Checked)
+                                                                          d.ComboBoxCAEEnviron.SelectedIndex = 0
+                                                                          ClickBar(d.ToolBar1, 1)
+                                                                          ClickBar(d.ToolBar1, 0)
+                                                                      End Sub)))
+        OnUi(Sub() ClickBar(c.ToolBar1, 5))
+        Assert.Equal({"CAEPref"}, Dialogs.ToArray())
+        Assert.Equal("Would you like to make this the default environment for all component families?", BoxText())
+        Assert.Contains("CAE=0;0;450;-90;400;500;70;60;100;200;200" & vbCrLf, File.ReadAllText(dat))
+    End Sub
+
+    <Fact>
     Public Sub Preferences_keep_an_edit_that_fails_to_save_when_the_height_class_is_switched()
         Dim c = Open(True)
         Dim kept As String = Nothing
