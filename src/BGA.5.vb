@@ -48,6 +48,7 @@ Partial Public Class BGA
                 For r = 0 To ListView1.Items.Count - 1
                     If ListView1.Items(r).SubItems(LandNameColumn).Text = SearchLandName Then
                         ListView1.Items(r).Selected = True
+                        LItem = ListView1.Items(r)
                         GetOnePart()
                         Exit For
                     End If
