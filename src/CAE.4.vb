@@ -556,6 +556,7 @@ NormalReturn:
 					' Only the first row whose land name matches is reselected.
 					If ListView1.Items(i).SubItems(LandNameColumn).Text = SearchLandName Then
 						ListView1.Items(i).Selected = True
+						LItem = ListView1.Items(i)
 						GetOnePart()
 						Exit For
 					End If
