@@ -109,18 +109,17 @@ Partial Public Class Search
         Dim splitChar(0) As Char
         Dim splitline As String()
         Dim var As String
-        Dim fs As New IO.FileStream(XRefFileName, IO.FileMode.Open)
+        Dim fs As New IO.FileStream(XRefFileName, IO.FileMode.Open, IO.FileAccess.Read)
         Dim r As New IO.StreamReader(fs)
         Dim LineRead As String
         Dim FirstPass As Boolean
         Dim XrefValueWhenWildCard As String
 
         FirstPass = True
-        ' Error handling covers only this first read; it is switched off again right after.
+        ' A read error from here on ends in readerror, which closes the reader and the stream.
         On Error GoTo readerror
 
         LineRead = r.ReadLine
-        On Error GoTo 0
 
 
         ' Upper-casing here and on each cell makes the match case-insensitive.
@@ -152,11 +151,14 @@ Partial Public Class Search
                     var = el.Current.ToString
                     curline.Add(var)
                 End While
+                While curline.Count < ListView2.Columns.Count
+                    curline.Add("")
+                End While
 
                 matchfound = False
                 Dim curlistviewitem As New ListViewItem
-                ' Each ListView column reads the tab field at the same index, so a row needs at
-                ' least as many fields as there are columns.
+                ' Each ListView column reads the tab field at the same index; a short row was
+                ' filled with empty fields above.
                 For col = 0 To ListView2.Columns.Count - 1
                     'Special case is manufacturer column
                     If ListView2.Columns(col).Text.ToUpper = "MANUFACTURER" Then
@@ -226,6 +228,7 @@ Partial Public Class Search
         GoTo exitit
 readerror:
         MsgBox("Error reading cross reference file", MsgBoxStyle.Critical)
+        Resume exitit
 
 exitit:
 
