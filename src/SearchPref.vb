@@ -86,8 +86,8 @@ Public Class SearchPref
         Do While token.MoveNext
             If Not tokens(ctr) = "" Then
                 ListBoxLibFile.Items.Add(tokens(ctr))
-                ctr = ctr + 1
             End If
+            ctr = ctr + 1
         Loop
 
     End Sub
