@@ -94,8 +94,8 @@ Public Class XrefPref
             If words(i) <> "" Then
 
                 ListBoxXrefFile.Items.Add(words(i))
-                i = i + 1
             End If
+            i = i + 1
         End While
 
     End Sub
