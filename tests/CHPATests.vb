@@ -167,4 +167,119 @@ Public Class CHPATests
         Assert.True(File.Exists(DatPath()))
     End Sub
 
+    <Fact>
+    Public Sub Courtyard_covers_a_pad_column_wider_than_the_body()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        Dim f = Open(Of CHPA)(m, "CHPA")
+        OnUi(Sub()
+                 f.ComboBoxLeadStyle.SelectedIndex = 1
+                 f.ComboBoxFamily.SelectedIndex = 3
+                 f.TextBoxPitch.Text = "0.80"
+                 f.TextBoxPinsL2.Text = "4"
+                 f.TextBoxL1min.Text = "1.45"
+                 f.TextBoxL1max.Text = "1.75"
+                 f.TextBoxL2min.Text = "2.50"
+                 f.TextBoxL2max.Text = "2.70"
+                 f.TextBoxT1min.Text = "0.20"
+                 f.TextBoxT1max.Text = "0.60"
+                 f.TextBoxW1min.Text = "0.25"
+                 f.TextBoxW1max.Text = "0.60"
+                 f.TextBoxHmax.Text = "1.00"
+                 f.ButtonOK.PerformClick()
+             End Sub)
+        ' The pad column (3 pitches plus one pad width) is wider than the 2.70 body.
+        Dim column = 3 * 0.8 + CDbl(OnUi(Function() f.txtX1.Text))
+        Assert.True(column > 2.7)
+        Dim excess = CDbl(OnUi(Function() f.TextBoxCYExcess.Text))
+        Assert.True(CDbl(OnUi(Function() f.txtV2.Text)) >= column + 2 * excess - 0.001)
+    End Sub
+
+    <Fact>
+    Public Sub Search_after_a_missing_library_still_loads_the_library_picked_next()
+        Dim m = StartProgram()
+        Dim f = Open(Of CHPA)(m, "CHPA")
+        Dim plb = Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "SMN7351A.plb")
+        Dim index = OnUi(Function() f.ComboBoxLibrary.SelectedIndex)
+        File.Move(plb, plb & ".away")
+        OnUi(Sub() f.ButtonSearch.PerformClick())
+        Assert.Contains("SMN7351A.plb", BoxText())
+        File.Move(plb & ".away", plb)
+        OnUi(Sub()
+                 f.ComboBoxLibrary.SelectedIndex = 0
+                 GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.ComboBoxLibrary, New Object() {EventArgs.Empty})
+                 f.ComboBoxLibrary.SelectedIndex = index
+             End Sub)
+        Assert.True(OnUi(Function() f.ListView1.Items.Count) > 0)
+    End Sub
+
+    <Fact>
+    Public Sub Search_again_after_a_multiple_selection_loads_the_part_it_selects()
+        Dim m = StartProgram()
+        OnUi(Sub() MainForm1.ZENVEREXVersion = True)
+        ' A second 2 side flat part: the first one with another land name and link.
+        Dim plb = Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "SMN7351A.plb")
+        Dim lines = File.ReadAllLines(plb).ToList()
+        Dim flat = Rows("CHPA;").First(Function(r) Utilities.DecryptComponent(r(0), Utilities.ComponentPW).Split(";"c)(2) = "2F")
+        Dim twin = CType(flat.Clone(), String())
+        twin(3) = twin(3) & "B"
+        twin(5) = twin(5) & "/b"
+        lines.Add(String.Join(ControlChars.Tab, twin))
+        File.WriteAllLines(plb, lines)
+        Dim f = Open(Of CHPA)(m, "CHPA")
+        ' The first search fills the boxes with the loaded part, so the second one searches again with them.
+        OnUi(Sub()
+                 f.ButtonSearch.PerformClick()
+                 f.ButtonSearch.PerformClick()
+             End Sub)
+        Assert.Equal(2, OnUi(Function() f.ListView1.Items.Count))
+        Dim first = OnUi(Function() f.ListView1.SelectedItems(0).Index)
+        Dim firstLink = MainForm1.dataLink
+        OnUi(Sub() f.ListView1.Items(1 - first).Selected = True)
+        Assert.Equal(2, OnUi(Function() f.ListView1.SelectedItems.Count))
+        OnUi(Sub() f.ButtonSearch.PerformClick())
+        Assert.Equal(firstLink, MainForm1.dataLink)
+        Assert.Equal({first}, OnUi(Function() f.ListView1.SelectedItems.Cast(Of ListViewItem)().Select(Function(it) it.Index).ToArray()))
+    End Sub
+
+    <Fact>
+    Public Sub A_blank_line_in_the_library_is_skipped_by_the_search()
+        Dim m = StartProgram()
+        Dim plb = Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "SMN7351A.plb")
+        Dim lines = File.ReadAllLines(plb).ToList()
+        lines.Insert(3, "")
+        File.WriteAllLines(plb, lines)
+        Dim f = Open(Of CHPA)(m, "CHPA")
+        ' The lead style box starts at 2 side flat, so the search lists the 2F parts.
+        OnUi(Sub() f.ButtonSearch.PerformClick())
+        Dim flat = Rows("CHPA;").Where(Function(r) Utilities.DecryptComponent(r(0), Utilities.ComponentPW).Split(";"c)(2) = "2F").Count()
+        Assert.True(flat > 0)
+        Assert.Equal(flat, OnUi(Function() f.ListView1.Items.Count))
+    End Sub
+
+    <Fact>
+    Public Sub Saving_with_a_preset_environment_and_own_settings_off_keeps_the_users_values()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        Dim f = Open(Of CHPA)(m, "CHPA")
+        DialogHandlers.Enqueue(Sub(d)
+                                   Dim p = CType(d, CHPAPref)
+                                   p.CheckBoxCHPASettings.Checked = True
+                                   p.TextBoxCHPAFabTol.Text = "0.12"
+                                   p.ComboBoxCHPAEnviron.SelectedIndex = 3
+                                   p.TextBoxCHPAToeGoal.Text = "0.77"
+                                   p.SaveChanges()
+                                   p.CheckBoxCHPASettings.Checked = False
+                                   p.ComboBoxCHPAEnviron.SelectedIndex = 0
+                                   p.SaveChanges()
+                                   p.Close()
+                               End Sub)
+        Bar(f.ToolBar1, 5)
+        ' CHPA1=flag;environment;toe;heel;side;courtyard;fab;...
+        Dim values = MainForm1.usrCHPA(1).Replace("CHPA1=", "").Split(";"c)
+        Assert.Equal("0", values(0))
+        Assert.Equal("770", values(2))
+        Assert.Equal("120", values(6))
+    End Sub
+
 End Class
