@@ -364,4 +364,40 @@ Public Class MainWindowTests
         Assert.True(CBool(Field(main, "AbortRegistration").GetValue(main)))
     End Sub
 
+    <Fact>
+    Public Sub A_preference_that_fails_to_parse_with_eleven_backups_present_still_resets_the_profile()
+        Dim main = StartProgram()
+        Dim folder = Directory.GetCurrentDirectory()
+        For i = 0 To 10
+            File.WriteAllText(Path.Combine(folder, "default_" & i & ".dat"), "backup " & i)
+        Next
+        MainForm1.usrNameSuffix = "broken"
+        ClickToolbar(main, 6)
+        ChooseFamily(FindChild(Of SelType)(main), "CHPA")
+        Assert.Contains("failed to parse user preference string: broken", BoxText())
+        Assert.Contains("The old 'default.dat' file has been renamed to:" & vbLf & Path.Combine(folder, "default_0.dat"), BoxText().Replace(vbCr, ""))
+        Assert.Equal("PrivaRio LP User Profile Version 4.20", File.ReadAllLines(Path.Combine(folder, "default.dat"))(0))
+        Assert.StartsWith("DfltDat=", File.ReadAllLines(Path.Combine(folder, "default_0.dat"))(1))
+        Assert.NotEqual("broken", MainForm1.usrNameSuffix)
+    End Sub
+
+    <Fact>
+    Public Sub Making_a_profile_the_default_over_a_corrupted_default_dat_with_a_backup_recreates_it()
+        Dim main = StartProgram()
+        Dim folder = Directory.GetCurrentDirectory()
+        GrantCalculator(main)
+        Dim dflt = Path.Combine(folder, "default.dat")
+        File.WriteAllText(dflt, "not a profile" & vbCrLf)
+        File.WriteAllText(Path.Combine(folder, "default.old"), "an earlier corrupted profile" & vbCrLf)
+        Dim mine = Path.Combine(folder, "mine.dat")
+        ChooseProfile(mine)
+        Answers.Enqueue(MsgBoxResult.Yes)   ' Create new file?
+        Answers.Enqueue(MsgBoxResult.Yes)   ' Make it the new default?
+        ClickToolbar(main, 4)
+        Assert.Contains("Creating new default.dat file", BoxText())
+        Assert.Equal({"not a profile"}, File.ReadAllLines(Path.Combine(folder, "default.old")))
+        Assert.Equal("PrivaRio LP User Profile Version 4.20", File.ReadAllLines(dflt)(0))
+        Assert.Equal("default.dat", MainForm1.DatFile)
+    End Sub
+
 End Class
