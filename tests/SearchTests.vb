@@ -397,4 +397,58 @@ Public Class SearchTests
         Assert.Equal("", BoxText())
     End Sub
 
+    <Fact>
+    Public Sub Cross_reference_search_lists_a_row_with_missing_fields()
+        Dim xrf = WriteFile("Short.xrf",
+            "PrivaRio V4 text Xreffile",
+            "Manufacturer" & vbTab & "Mfr Part Number" & vbTab & "Land Pattern",
+            "Acme" & vbTab & "AC-256" & vbTab & "BGA256C100P16X16_1700X1700X150",
+            "Zenith" & vbTab & "ZR-2")
+        OnUi(Sub() MainForm1.usrXrefFiles = "XrefFile=" & xrf)
+        Dim s = OpenSearch()
+        OnUi(Sub()
+                 ClickBar(s.ToolBar1, 0)
+                 s.ComboBoxSearchList.SelectedIndex = 1
+                 s.TextBoxSearchList.Text = "*"
+                 s.ButtonsearchListGo.PerformClick()
+                 Assert.Equal({"AC-256", "ZR-2"}, Column(s.ListView2, 1))
+                 Assert.Equal({"BGA256C100P16X16_1700X1700X150", ""}, Column(s.ListView2, 2))
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Library_and_cross_reference_lists_after_an_empty_entry_stay_in_the_preferences()
+        Dim other = WriteFile("Other.plb", "PrivaRio V4 text Libfile", "Land Pattern", "X")
+        Dim xrf = WriteFile("Test.xrf", "PrivaRio V4 text Xreffile", "Manufacturer" & vbTab & "Land Pattern", "Acme" & vbTab & "X")
+        Dim xrf2 = WriteFile("Other.xrf", "PrivaRio V4 text Xreffile", "Manufacturer" & vbTab & "Land Pattern", "Acme" & vbTab & "Y")
+        OnUi(Sub()
+                 MainForm1.usrLibFiles = "LibFile=" & libPath & ";;" & other
+                 MainForm1.usrXrefFiles = "XrefFile=" & xrf & ";;" & xrf2
+             End Sub)
+        Dim s = OpenSearch()
+        Dim libs As String() = Nothing, lists As String() = Nothing
+        DialogHandlers.Enqueue(Sub(f)
+                                   Dim p = CType(f, SearchPref)
+                                   libs = p.ListBoxLibFile.Items.Cast(Of Object)().Select(Function(o) o.ToString()).ToArray()
+                                   p.SaveChanges()
+                                   p.Close()
+                               End Sub)
+        DialogHandlers.Enqueue(Sub(f)
+                                   Dim p = CType(f, XrefPref)
+                                   lists = p.ListBoxXrefFile.Items.Cast(Of Object)().Select(Function(o) o.ToString()).ToArray()
+                                   p.SaveChanges()
+                                   p.Close()
+                               End Sub)
+        OnUi(Sub()
+                 ClickBar(s.ToolBar1, 7)
+                 ClickBar(s.ToolBar1, 0)
+                 ClickBar(s.ToolBarXRef, 4)
+             End Sub)
+        Assert.Equal({libPath, other}, libs)
+        Assert.Equal({xrf, xrf2}, lists)
+        Dim dat = File.ReadAllText(Path.Combine(MainForm1.DATPath, MainForm1.DatFile))
+        Assert.Contains(other, dat)
+        Assert.Contains(xrf2, dat)
+    End Sub
+
 End Class
