@@ -282,4 +282,40 @@ Public Class CHPATests
         Assert.Equal("120", values(6))
     End Sub
 
+    <Fact>
+    Public Sub A_jitter_of_the_mouse_does_not_zoom_and_a_large_zoom_box_does()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        Dim f = Open(Of CHPA)(m, "CHPA")
+        OnUi(Sub() f.ButtonDemo.PerformClick())
+        Dim pixels = Function() OnUi(Function()
+                                         Dim bmp = CType(f.PictureBoxViewer.Image, Drawing.Bitmap)
+                                         Dim all As New List(Of Integer)
+                                         For x = 0 To bmp.Width - 1 Step 4
+                                             For y = 0 To bmp.Height - 1 Step 4
+                                                 all.Add(bmp.GetPixel(x, y).ToArgb())
+                                             Next
+                                         Next
+                                         Return all.ToArray()
+                                     End Function)
+        Dim drag = Sub(x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer)
+                       OnUi(Sub()
+                                Dim raise = Sub(name As String, x As Integer, y As Integer)
+                                                GetType(Control).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.PictureBoxViewer, New Object() {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+                                            End Sub
+                                raise("OnMouseDown", x1, y1)
+                                raise("OnMouseMove", x2, y2)
+                                raise("OnMouseUp", x2, y2)
+                            End Sub)
+                   End Sub
+        Dim before = pixels()
+        drag(100, 100, 102, 102)
+        Assert.Equal(before, pixels())
+        ' A box round the centre, 90 % of the window: the view zooms in by about 1.1.
+        Dim w = OnUi(Function() f.PictureBoxViewer.Width)
+        Dim h = OnUi(Function() f.PictureBoxViewer.Height)
+        drag(CInt(w * 0.05), CInt(h * 0.05), CInt(w * 0.95), CInt(h * 0.95))
+        Assert.False(before.SequenceEqual(pixels()))
+    End Sub
+
 End Class
