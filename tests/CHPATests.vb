@@ -318,4 +318,16 @@ Public Class CHPATests
         Assert.False(before.SequenceEqual(pixels()))
     End Sub
 
+    <Fact>
+    Public Sub A_library_holding_only_its_signature_line_gets_the_read_error_and_is_released()
+        Dim m = StartProgram()
+        Dim plb = Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "SMN7351A.plb")
+        File.WriteAllText(plb, "PrivaRio V4 text Libfile" & vbCrLf)
+        Dim f = Open(Of CHPA)(m, "CHPA")
+        OnUi(Sub() f.ButtonSearch.PerformClick())
+        Assert.Contains("Error reading file", BoxText())
+        Assert.Equal(Cursors.Default, OnUi(Function() f.Cursor))
+        File.Open(plb, FileMode.Open, FileAccess.ReadWrite, FileShare.None).Dispose()
+    End Sub
+
 End Class
