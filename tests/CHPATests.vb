@@ -330,4 +330,15 @@ Public Class CHPATests
         File.Open(plb, FileMode.Open, FileAccess.ReadWrite, FileShare.None).Dispose()
     End Sub
 
+    <Fact>
+    Public Sub Unreadable_records_stop_the_search_with_one_message()
+        Dim m = StartProgram()
+        Dim plb = Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "SMN7351A.plb")
+        Dim bad = Utilities.EncryptComponent("CHPA;RESCA;2F;;abc", Utilities.ComponentPW) & vbTab & "p" & vbTab & "l" & vbTab & "BAD" & vbTab & "" & vbTab & ""
+        File.AppendAllText(plb, bad & vbCrLf & bad & vbCrLf)
+        Dim f = Open(Of CHPA)(m, "CHPA")
+        OnUi(Sub() f.ButtonSearch.PerformClick())
+        Assert.Equal(2, BoxText().Split({"Error reading data stream"}, StringSplitOptions.None).Length)
+    End Sub
+
 End Class
