@@ -145,7 +145,7 @@ Partial Public Class CHPA
         Select Case ToolBar1.Buttons.IndexOf(e.Button)
             'Print
             Case 0 'print
-                ' Any error during page setup or printing jumps to Home(). Cancelling the page
+                ' Any error during page setup or printing is reported, then Home() runs. Cancelling the page
                 ' setup dialog exits without calling Home().
                 On Error GoTo PrintDone
                 Dim AdditionalMargin As Margins = PrintDocument1.DefaultPageSettings.Margins
@@ -168,6 +168,7 @@ Partial Public Class CHPA
 
                 'Go to the original screen
 PrintDone:
+                If Err.Number <> 0 Then MsgBox("Printing failed." & vbCrLf & Err.Description, MsgBoxStyle.Exclamation)
                 Home()
 
             Case 1 'separator
@@ -204,7 +205,7 @@ PrintDone:
                     Wiz.PartFileName = PFileName
 
                     'Open files for documentation for Part Numbers
-                    On Error Resume Next 'skip these errors which might happen from other OS releases
+                    On Error GoTo BatchError ' a failing file or wizard call is reported and skips to the cleanup
                     ' fsPFN writes the decal file and fsDFN the part-type file, despite the object
                     ' names. Both exist only when a target system is chosen.
                     If Not Wiz1_IO.TargetSystem = "" Then
@@ -354,6 +355,11 @@ NextLoop1:
                         fsDFN.close()
                         Call Wiz1_IO.Translate()
                     End If
+                    GoTo BatchDone
+BatchError:
+                    Call Mess.MessageErrorFileSave()
+                    Resume BatchDone
+BatchDone:
 
                     On Error Resume Next
                     Call SetUpForSearch()
