@@ -118,14 +118,14 @@ Partial Public Class CHPA
         ' The key is the plain concatenation of the criteria fields; it is only compared with
         ' OldSearchStr to decide whether to search again. Example: lead style 0, family 1, pitch
         ' "1.000" starts the key with "011.000".
-        Me.NewSearchStr = CStr(ComboBoxLeadStyle.SelectedIndex) & CStr(ComboBoxFamily.SelectedIndex) & TextBoxPitch.Text & txtPinsL1.Text & TextBoxPinsL2.Text & TextBoxPinsTotal.Text & TextBoxL1min.Text & TextBoxL1max.Text & TextBoxL2min.Text & TextBoxL2max.Text & TextBoxT1min.Text & TextBoxT1max.Text & TextBoxW1min.Text & TextBoxW1max.Text & TextBoxHmax.Text
+        Me.NewSearchStr = CStr(ComboBoxLeadStyle.SelectedIndex) & vbTab & CStr(ComboBoxFamily.SelectedIndex) & vbTab & TextBoxPitch.Text & vbTab & txtPinsL1.Text & vbTab & TextBoxPinsL2.Text & vbTab & TextBoxPinsTotal.Text & vbTab & TextBoxL1min.Text & vbTab & TextBoxL1max.Text & vbTab & TextBoxL2min.Text & vbTab & TextBoxL2max.Text & vbTab & TextBoxT1min.Text & vbTab & TextBoxT1max.Text & vbTab & TextBoxW1min.Text & vbTab & TextBoxW1max.Text & vbTab & TextBoxHmax.Text
 		
         ' Only lead styles 2 and 3 add their second-dimension fields, matching the fields
         ' ExtractZENVEREXPart fills for layouts 2X and 4V.
         If ComboBoxLeadStyle.SelectedIndex = 2 Then
-            Me.NewSearchStr = Me.NewSearchStr & TextBoxW2min.Text & TextBoxW2max.Text
+            Me.NewSearchStr = Me.NewSearchStr & vbTab & TextBoxW2min.Text & vbTab & TextBoxW2max.Text
         ElseIf ComboBoxLeadStyle.SelectedIndex = 3 Then
-            Me.NewSearchStr = Me.NewSearchStr & TextBoxT2min.Text & TextBoxT2max.Text & TextBoxW2min.Text & TextBoxW2max.Text
+            Me.NewSearchStr = Me.NewSearchStr & vbTab & TextBoxT2min.Text & vbTab & TextBoxT2max.Text & vbTab & TextBoxW2min.Text & vbTab & TextBoxW2max.Text
         End If
 		
     End Sub
