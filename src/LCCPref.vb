@@ -258,9 +258,9 @@ Public Class LCCPref
         ComboBoxLibrary.Items.Clear()
         ComboBoxLibrary.Items.Add("Select a library")
         Do While objE.MoveNext()
-            indx += 1
             tmpstr = objE.Current.ToString
             If tmpstr <> "" Then
+                indx += 1
                 ComboBoxLibrary.Items.Add(objE.Current)
                 If tmpstr = tmplib Then libindx = indx
             End If
