@@ -414,4 +414,127 @@ Public Class ChipTests
         Assert.Contains(D.Name2.Remove(D.Name2.Length - 1) & "N ", text)
     End Sub
 
+    ''' <summary>Rewrites the library of the program folder: change gets its data rows and returns the new ones.</summary>
+    Private Shared Sub ChangeLibrary(change As Func(Of List(Of String), IEnumerable(Of String)))
+        Dim libFile = Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "SMN7351A.plb")
+        Dim lines = File.ReadAllLines(libFile).ToList()
+        File.WriteAllLines(libFile, lines.Take(2).Concat(change(lines.Skip(2).ToList())).ToArray())
+    End Sub
+
+    ''' <summary>A user file whose library list starts with an empty entry (a blank LibFile= line): the calculator and its
+    ''' preferences still select the Chip library, and Search lists its parts.</summary>
+    <Fact>
+    Public Sub An_empty_library_entry_still_selects_the_chip_library()
+        StopProgram()
+        Dim folder = Directory.GetCurrentDirectory()
+        Dim dat = Path.Combine(folder, "default.dat")
+        Dim lines = File.ReadAllLines(dat).ToList()
+        lines.Insert(lines.FindIndex(Function(l) l.StartsWith("LibFile=")), "LibFile=")
+        File.WriteAllLines(dat, lines.ToArray())
+        Dim m = StartProgram(folder)
+        OnUi(Sub() MainForm1.OptionCalculator = True)
+        Dim f = TwoPinJobs.Open(m, "CHP")
+        Dim chosen = OnUi(Function() TwoPinJobs.C(Of ComboBox)(f, "ComboBoxLibrary").Text)
+        Assert.EndsWith("SMN7351A.plb", chosen)
+        Dim inPref As String = Nothing
+        DialogHandlers.Enqueue(Sub(dlg)
+                                   inPref = TwoPinJobs.C(Of ComboBox)(dlg, "ComboBoxLibrary").Text
+                                   dlg.DialogResult = DialogResult.Cancel
+                               End Sub)
+        TwoPinJobs.Tool(f, 5)
+        Assert.Equal(chosen, inPref)
+        TwoPinJobs.Click(f, "ButtonSearch")
+        Assert.Equal(2, TwoPinJobs.Listed(f).Count)
+    End Sub
+
+    ''' <summary>Search while the library file is missing gets its message; the part the user picks from the list
+    ''' afterwards is still taken.</summary>
+    <Fact>
+    Public Sub After_a_search_with_the_library_missing_a_picked_part_is_taken()
+        OnUi(Sub() MainForm1.OptionCalculator = False)
+        Dim f = TwoPinJobs.Open(main, "CHP")
+        TwoPinJobs.Click(f, "ButtonSearch")
+        Dim libFile = Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "SMN7351A.plb")
+        File.Move(libFile, libFile & ".away")
+        TwoPinJobs.Click(f, "ButtonSearch")
+        File.Move(libFile & ".away", libFile)
+        Assert.StartsWith("File not found:", BoxText())
+        Dim other = OnUi(Function()
+                             Dim lv = TwoPinJobs.C(Of ListView)(f, "ListView1")
+                             Dim it = lv.Items.Cast(Of ListViewItem)().First(Function(i) Not i.Selected)
+                             lv.SelectedItems.Clear()
+                             it.Selected = True
+                             Return it.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(x) x.Text).First(Function(t) t.StartsWith("RES") Or t.StartsWith("CAP"))
+                         End Function)
+        TwoPinJobs.Click(f, "ButtonOK")
+        Assert.Equal(other, TwoPinJobs.TextOf(f, "TextBoxlandName"))
+    End Sub
+
+    ''' <summary>A library row with fewer cells than the header ends the search with the read error; the wait cursor
+    ''' and the progress bar go.</summary>
+    <Fact>
+    Public Sub A_short_library_row_ends_the_search_with_the_read_error()
+        Dim row = TwoPinJobs.LibRow(D.Name1)
+        ChangeLibrary(Function(rows) rows.Prepend(row(".Component") & vbTab & row(".Process")))
+        OnUi(Sub() MainForm1.OptionCalculator = False)
+        Dim f = TwoPinJobs.Open(main, "CHP")
+        TwoPinJobs.Click(f, "ButtonSearch")
+        Assert.Contains("Error reading file", BoxText())
+        OnUi(Sub()
+                 Assert.Equal(Cursors.Default, f.Cursor)
+                 Assert.False(TwoPinJobs.C(Of ProgressBar)(f, "ProgressBar1").Visible)
+             End Sub)
+    End Sub
+
+    ''' <summary>Records whose dimensions are not numbers: the first one gets its message and ends the search.</summary>
+    <Fact>
+    Public Sub The_first_record_with_a_bad_number_ends_the_search()
+        Dim row = TwoPinJobs.LibRow(D.Name2)
+        Dim bad = String.Join(vbTab, {Utilities.EncryptComponent("CHP;RESC;1450;abc;250;450;700;950;550", Utilities.ComponentPW),
+                                      row(".Process"), row(".Land"), row("Land Pattern"), row("Description"), row("On-Line-Link")})
+        ChangeLibrary(Function(rows) rows.Prepend(bad).Prepend(bad))
+        OnUi(Sub() MainForm1.OptionCalculator = False)
+        Dim f = TwoPinJobs.Open(main, "CHP")
+        TwoPinJobs.Click(f, "ButtonSearch")
+        Assert.Equal(1, BoxText().Split(vbLf(0)).Count(Function(b) b.StartsWith("Error reading data stream")))
+    End Sub
+
+    ''' <summary>With the land on top, hiding the silkscreen leaves the land on top.</summary>
+    <Fact>
+    Public Sub Hiding_a_layer_that_is_not_on_top_keeps_the_top_layer()
+        OnUi(Sub() MainForm1.OptionCalculator = True)
+        Dim f = TwoPinJobs.Open(main, "CHP")
+        TwoPinJobs.Click(f, "ButtonDemo")
+        OnUi(Sub()
+                 TwoPinJobs.C(Of CheckBox)(f, "CheckBoxGoalsOn").Checked = True
+                 TwoPinJobs.C(Of CheckBox)(f, "CheckBoxSilkOn").Checked = True
+                 TwoPinJobs.C(Of RadioButton)(f, "RadioButtonLandTop").Checked = True
+                 TwoPinJobs.C(Of CheckBox)(f, "CheckBoxSilkOn").Checked = False
+                 Assert.True(TwoPinJobs.C(Of RadioButton)(f, "RadioButtonLandTop").Checked)
+             End Sub)
+    End Sub
+
+    ''' <summary>Preferences: an invalid value, then the other size class and Yes to saving: the save fails, so the
+    ''' dialog stays on the edited class with the edit in place.</summary>
+    <Fact>
+    Public Sub Preferences_keep_an_edit_that_fails_to_save_on_a_class_change()
+        OnUi(Sub() MainForm1.OptionCalculator = True)
+        Dim f = TwoPinJobs.Open(main, "CHP")
+        Dim index = -1
+        Dim fab As String = Nothing
+        DialogHandlers.Enqueue(Sub(dlg)
+                                   TwoPinJobs.C(Of CheckBox)(dlg, "CheckBoxCHPSettings").Checked = True
+                                   TwoPinJobs.C(Of TextBox)(dlg, "TextBoxCHPFabTol").Text = "abc"
+                                   Answers.Enqueue(MsgBoxResult.Yes)
+                                   TwoPinJobs.C(Of ComboBox)(dlg, "ComboBoxCHPType").SelectedIndex = 1
+                                   index = TwoPinJobs.C(Of ComboBox)(dlg, "ComboBoxCHPType").SelectedIndex
+                                   fab = TwoPinJobs.C(Of TextBox)(dlg, "TextBoxCHPFabTol").Text
+                                   Answers.Enqueue(MsgBoxResult.No)
+                                   dlg.DialogResult = DialogResult.Cancel
+                               End Sub)
+        TwoPinJobs.Tool(f, 5)
+        Assert.Equal(0, index)
+        Assert.Equal("abc", fab)
+    End Sub
+
 End Class
