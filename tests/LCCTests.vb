@@ -187,4 +187,128 @@ Public Class LCCTests
         Assert.Equal(OnUi(Function() f.TextBoxlandName.Text), Wizard.DecalName)
     End Sub
 
+    ''' <summary>Rewrites the library of the program folder: change gets its data rows and returns the new ones.</summary>
+    Private Shared Sub ChangeLibrary(change As Func(Of List(Of String), IEnumerable(Of String)))
+        Dim libFile = Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "SMN7351A.plb")
+        Dim lines = File.ReadAllLines(libFile).ToList()
+        File.WriteAllLines(libFile, lines.Take(2).Concat(change(lines.Skip(2).ToList())).ToArray())
+    End Sub
+
+    ''' <summary>A library row of the first LCC part whose component has its field at index field replaced by value (of
+    ''' the same length), listed under the land name name.</summary>
+    Private Shared Function BadRow(field As Integer, value As String, name As String) As String
+        Dim row = Rows("LCC;")(0).ToArray()
+        Dim comp = Utilities.DecryptComponent(row(0), Utilities.ComponentPW).Split(";"c).ToList()
+        comp(field) = value
+        row(0) = Utilities.EncryptComponent(String.Join(";", comp), Utilities.ComponentPW)
+        row(3) = name
+        Return String.Join(vbTab, row)
+    End Function
+
+    ''' <summary>A user file whose library list starts with an empty entry (a blank LibFile= line): the calculator and its
+    ''' preferences still select the LCC library, and Search lists its parts.</summary>
+    <Fact>
+    Public Sub An_empty_library_entry_still_selects_the_LCC_library()
+        StartProgram()
+        StopProgram()
+        Dim folder = Directory.GetCurrentDirectory()
+        Dim dat = Path.Combine(folder, "default.dat")
+        Dim lines = File.ReadAllLines(dat).ToList()
+        lines.Insert(lines.FindIndex(Function(l) l.StartsWith("LibFile=")), "LibFile=")
+        File.WriteAllLines(dat, lines.ToArray())
+        Dim m = StartProgram(folder)
+        MainForm1.OptionCalculator = True
+        Dim f = Open(Of LCC)(m, "LCC")
+        Dim chosen = OnUi(Function() f.ComboBoxLibrary.Text)
+        Assert.EndsWith("SMN7351A.plb", chosen)
+        Dim inPref As String = Nothing
+        DialogHandlers.Enqueue(Sub(d)
+                                   inPref = CType(d, LCCPref).ComboBoxLibrary.Text
+                                   d.Close()
+                               End Sub)
+        Bar(f.ToolBar1, 5)
+        Assert.Equal(chosen, inPref)
+        OnUi(Sub() f.ButtonSearch.PerformClick())
+        Assert.Equal(Rows("LCC;").Count, OnUi(Function() f.ListView1.Items.Count))
+    End Sub
+
+    ''' <summary>Search while the library file is missing gets its message; the part the user picks from the list
+    ''' afterwards is still taken.</summary>
+    <Fact>
+    Public Sub After_a_search_with_the_library_missing_a_picked_part_is_taken()
+        Dim m = StartProgram()
+        Dim f = Open(Of LCC)(m, "LCC")
+        OnUi(Sub() f.ButtonSearch.PerformClick())
+        Dim libFile = Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "SMN7351A.plb")
+        File.Move(libFile, libFile & ".away")
+        OnUi(Sub() f.ButtonSearch.PerformClick())
+        File.Move(libFile & ".away", libFile)
+        Assert.StartsWith("File not found:", BoxText())
+        Dim other = OnUi(Function()
+                             Dim it = f.ListView1.Items.Cast(Of ListViewItem)().First(Function(i) Not i.Selected)
+                             f.ListView1.SelectedItems.Clear()
+                             it.Selected = True
+                             Return it.SubItems(3).Text
+                         End Function)
+        DoubleClickOn(f.ListView1)
+        Assert.Equal(other, OnUi(Function() f.TextBoxlandName.Text))
+    End Sub
+
+    ''' <summary>A library row with fewer cells than the header, here the first one, ends the search with the read
+    ''' error; the wait cursor and the progress bar go.</summary>
+    <Fact>
+    Public Sub A_short_library_row_ends_the_search_with_the_read_error()
+        Dim m = StartProgram()
+        Dim row = Rows("LCC;")(0)
+        ChangeLibrary(Function(rows) rows.Prepend(row(0) & vbTab & row(1)))
+        Dim f = Open(Of LCC)(m, "LCC")
+        OnUi(Sub() f.ButtonSearch.PerformClick())
+        Assert.Contains("Error reading file", BoxText())
+        Assert.Equal(Cursors.Default, OnUi(Function() f.Cursor))
+        Assert.False(OnUi(Function() f.ProgressBar1.Visible))
+    End Sub
+
+    ''' <summary>Records whose dimensions are not numbers: the first one gets its message and ends the search.</summary>
+    <Fact>
+    Public Sub The_first_record_with_a_bad_number_ends_the_search()
+        Dim m = StartProgram()
+        Dim bad = BadRow(8, "1932x", "LCC-BAD")
+        ChangeLibrary(Function(rows) rows.Prepend(bad).Prepend(bad))
+        Dim f = Open(Of LCC)(m, "LCC")
+        OnUi(Sub() f.ButtonSearch.PerformClick())
+        Assert.Equal(1, BoxText().Split(vbLf(0)).Count(Function(b) b.StartsWith("Error reading data stream")))
+    End Sub
+
+    ''' <summary>A listed part whose pitch is not a number gets the parse message when picked, and is not drawn from the
+    ''' part shown before.</summary>
+    <Fact>
+    Public Sub A_part_whose_component_cannot_be_read_gets_the_parse_message()
+        Dim m = StartProgram()
+        ChangeLibrary(Function(rows) rows.Append(BadRow(3, "12x0", "LCC-BAD")))
+        Dim f = Open(Of LCC)(m, "LCC")
+        OnUi(Sub() f.ButtonSearch.PerformClick())
+        ClearBoxes()
+        OnUi(Sub()
+                 f.ListView1.SelectedItems.Clear()
+                 f.ListView1.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems(3).Text = "LCC-BAD").Selected = True
+             End Sub)
+        Assert.StartsWith("Error parsing component data", BoxText())
+    End Sub
+
+    ''' <summary>With the land on top, hiding the silkscreen leaves the land on top.</summary>
+    <Fact>
+    Public Sub Hiding_a_layer_that_is_not_on_top_keeps_the_top_layer()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        Dim f = Open(Of LCC)(m, "LCC")
+        OnUi(Sub()
+                 f.ButtonDemo.PerformClick()
+                 f.CheckBoxGoalsOn.Checked = True
+                 f.CheckBoxSilkOn.Checked = True
+                 f.RadioButtonLandTop.Checked = True
+                 f.CheckBoxSilkOn.Checked = False
+             End Sub)
+        Assert.True(OnUi(Function() f.RadioButtonLandTop.Checked))
+    End Sub
+
 End Class
