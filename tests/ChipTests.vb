@@ -414,6 +414,35 @@ Public Class ChipTests
         Assert.Contains(D.Name2.Remove(D.Name2.Length - 1) & "N ", text)
     End Sub
 
+    ''' <summary>The batch wizard with a part-type file that cannot be created (its folder is missing) reports the failure
+    ''' instead of going on silently.</summary>
+    <Fact>
+    Public Sub Batch_wizard_reports_a_file_it_cannot_create()
+        Dim folder = Directory.GetCurrentDirectory()
+        OnUi(Sub()
+                 MainForm1.OptionCalculator = False
+                 MainForm1.OptionLibrarian = True
+                 MainForm1.ZENVEREXVersion = True
+             End Sub)
+        Dim f = TwoPinJobs.Open(main, "CHP")
+        TwoPinJobs.Click(f, "ButtonSearch")
+        OnUi(Sub()
+                 For Each it As ListViewItem In TwoPinJobs.C(Of ListView)(f, "ListView1").Items
+                     it.Selected = True
+                 Next
+             End Sub)
+        DialogHandlers.Enqueue(Sub(dlg)
+                                   MainForm1.SaveBatch = True
+                                   Wiz1_IO.TargetSystem = "PADS"
+                                   Wiz1_IO.PartFilename = Path.Combine(folder, "missing", "batch.p")
+                                   Wiz1_IO.DecalFilename = Path.Combine(folder, "batch.d")
+                                   Wiz1_IO.CADFilename = ""
+                                   dlg.DialogResult = DialogResult.OK
+                               End Sub)
+        TwoPinJobs.Tool(f, 2)
+        Assert.Contains("Error saving data", BoxText())
+    End Sub
+
     ''' <summary>Rewrites the library of the program folder: change gets its data rows and returns the new ones.</summary>
     Private Shared Sub ChangeLibrary(change As Func(Of List(Of String), IEnumerable(Of String)))
         Dim libFile = Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "SMN7351A.plb")
