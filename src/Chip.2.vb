@@ -131,8 +131,8 @@ Partial Public Class Chip
   Private Sub ToolBar1_ButtonClick_(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
     Select Case ToolBar1.Buttons.IndexOf(e.Button)
       Case 0
-        ' A print error jumps to PrintFailed, and a normal print falls through to it as well, so
-        ' Home() runs either way; only Cancel skips it.
+        ' A print error jumps to PrintFailed, which reports it, and a normal print falls through to
+        ' it as well, so Home() runs either way; only Cancel skips it.
         On Error GoTo PrintFailed
 
         ' Margins are in hundredths of an inch, in the order left, right, top, bottom: 1.5 inches
@@ -159,6 +159,7 @@ Partial Public Class Chip
         PrintDocument1.DefaultPageSettings = PageSetupDialog1.PageSettings
         PrintDocument1.Print()
 PrintFailed:
+        If Err.Number <> 0 Then MsgBox("Printing failed." & vbCrLf & Err.Description, MsgBoxStyle.Exclamation)
         Home()
       Case 1
 
