@@ -141,8 +141,8 @@ Partial Public Class LCC
             Case 0
 
 
-                ' Success and errors both fall through to ErrHandlerr, so Home runs after every
-                ' print attempt. Only a cancelled page setup returns without it.
+                ' Success and errors both fall through to ErrHandlerr, which reports an error, so Home
+                ' runs after every print attempt. Only a cancelled page setup returns without it.
                 On Error GoTo ErrHandlerr
 
                 ' Margins are in hundredths of an inch, so the left margin is 1.5 inches and the
@@ -167,6 +167,7 @@ Partial Public Class LCC
 
 
 ErrHandlerr:
+                If Err.Number <> 0 Then MsgBox("Printing failed." & vbCrLf & Err.Description, MsgBoxStyle.Exclamation)
                 Call Home()
 
             Case 1
