@@ -476,6 +476,7 @@ SaveErrors:
         ' Search to see that the cell contains the correct item
         If ListView1.Items.Item(i).SubItems(LandNameColumn).Text = SearchLandName Then
           ListView1.Items.Item(i).Selected = True
+          LItem = ListView1.Items.Item(i)
           GetOnePart()
           Exit For
         End If
