@@ -697,6 +697,7 @@ SaveDone:
                     'find the name and select it and get one part to set it up
                     If ListView1.Items(I).SubItems(LandNameColumn).Text = SearchLandName Then
                         ListView1.Items(I).Selected = True
+                        LItem = ListView1.Items(I)
                         GetOnePart()
                         Exit For
                     End If
