@@ -541,7 +541,7 @@ The_End:
     End If
     ' The values are joined with no separator; the result is only compared for equality with
     ' OldSearchStr, e.g. family 2, Lmin "1", Lmax "2", rest empty gives "212".
-    NewSearchStr = ComboBoxFamily.SelectedIndex.ToString & TextBoxLmin.Text & TextBoxLmax.Text & TextBoxTmin.Text & TextBoxTmax.Text & TextBoxWmin.Text & TextBoxWmax.Text & TextBoxHmax.Text
+    NewSearchStr = ComboBoxFamily.SelectedIndex.ToString & vbTab & TextBoxLmin.Text & vbTab & TextBoxLmax.Text & vbTab & TextBoxTmin.Text & vbTab & TextBoxTmax.Text & vbTab & TextBoxWmin.Text & vbTab & TextBoxWmax.Text & vbTab & TextBoxHmax.Text
 
   End Sub
   Private Sub ButtonCloseSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCloseSearch.Click
