@@ -769,10 +769,10 @@ SaveDone:
         End If
 
         ' A fingerprint for detecting changed criteria; it is compared, not parsed.
-        NewSearchStr = TextBoxPitch.Text & TextBoxPinsL1.Text & TextBoxPinsL2.Text & _
-                    TextBoxPinsTotal.Text & TextBoxL1min.Text & TextBoxL1max.Text & _
-                    TextBoxL2min.Text & TextBoxL2max.Text & TextBoxT1min.Text & _
-                    TextBoxT1max.Text & TextBoxW1min.Text & TextBoxW1max.Text & _
+        NewSearchStr = TextBoxPitch.Text & vbTab & TextBoxPinsL1.Text & vbTab & TextBoxPinsL2.Text & vbTab & _
+                    TextBoxPinsTotal.Text & vbTab & TextBoxL1min.Text & vbTab & TextBoxL1max.Text & vbTab & _
+                    TextBoxL2min.Text & vbTab & TextBoxL2max.Text & vbTab & TextBoxT1min.Text & vbTab & _
+                    TextBoxT1max.Text & vbTab & TextBoxW1min.Text & vbTab & TextBoxW1max.Text & vbTab & _
                     TextBoxHmax.Text
 
     End Sub
