@@ -74,4 +74,126 @@ Public Class MELFTests
         TwoPinJobs.Run("MELF PrefJob", Sub() TwoPinJobs.PrefJob(main, D))
     End Sub
 
+    <Fact>
+    Public Sub Search_again_after_a_multiple_selection_shows_the_remembered_part()
+        SearchAgainJob(main, D, Sub(libPath) MainForm1.MLFlib = "MLFLib=" & libPath)
+    End Sub
+
+    <Fact>
+    Public Sub A_doubled_separator_in_the_library_list_keeps_the_saved_library()
+        LibraryListJob(main, "MELF", "MLFLib=", Function() MainForm1.MLFlib)
+    End Sub
+
+    <Fact>
+    Public Sub A_blank_last_line_of_a_library_is_reported_and_the_parts_are_listed()
+        BlankLineJob(main, D, Sub(libPath) MainForm1.MLFlib = "MLFLib=" & libPath)
+    End Sub
+
+    <Fact>
+    Public Sub Saving_with_a_preset_environment_and_default_settings_keeps_the_users_values()
+        KeepUserSlotsJob(main, "MELF", "MLF", 3, Function() MainForm1.usrMLF)
+    End Sub
+
+    ''' <summary>Two library parts of the same size (the second for the least environment): Search with their size
+    ''' shows the first; after both are picked together, Search again with the same size shows the first again, not
+    ''' the last one of the multiple selection.</summary>
+    Friend Shared Sub SearchAgainJob(main As MainForm1, d As TwoPinJobs.Fam, setLib As Action(Of String))
+        Dim row = TwoPinJobs.LibRow(d.Name2)
+        Dim proc = row(".Process").Split(";"c)
+        proc(1) = "L"
+        Dim libPath = Path.Combine(Directory.GetCurrentDirectory(), "same-size.plb")
+        File.Copy(Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "SMN7351A.plb"), libPath)
+        File.AppendAllText(libPath, String.Join(vbTab, {row(".Component"), String.Join(";", proc), row(".Land"),
+            d.Name2.Remove(d.Name2.Length - 1) & "L", row("Description"), row("On-Line-Link")}) & vbCrLf)
+        OnUi(Sub()
+                 MainForm1.OptionCalculator = False
+                 MainForm1.ZENVEREXVersion = True
+                 MainForm1.SessionLibFiles = MainForm1.SessionLibFiles & ";" & libPath
+                 setLib(libPath)
+             End Sub)
+        Dim f = TwoPinJobs.Open(main, d.Code)
+        TwoPinJobs.Enter(f, d.Part2)
+        TwoPinJobs.Click(f, "ButtonSearch")
+        Assert.Equal(2, TwoPinJobs.Listed(f).Count)
+        Dim first = TwoPinJobs.TextOf(f, "TextBoxlandName")
+        Assert.Equal(TwoPinJobs.Listed(f)(0).Last(), first.Last())
+        OnUi(Sub() TwoPinJobs.C(Of ListView)(f, "ListView1").Items(1).Selected = True)
+        Assert.True(OnUi(Function() MainForm1.BuildBatch))
+        TwoPinJobs.Click(f, "ButtonCloseSearch")
+        TwoPinJobs.Click(f, "ButtonSearch")
+        Assert.Equal(first, TwoPinJobs.TextOf(f, "TextBoxlandName"))
+        Assert.Equal("", BoxText())
+    End Sub
+
+    ''' <summary>A doubled separator in the session's library list: the calculator and its preferences still preselect
+    ''' the saved library, and Search lists its parts.</summary>
+    Friend Shared Sub LibraryListJob(main As MainForm1, code As String, key As String, getLib As Func(Of String))
+        Dim libPath = OnUi(Function() getLib().Replace(key, ""))
+        Dim other = libPath.Replace("SMN7351A", "BGA7351A")
+        OnUi(Sub()
+                 MainForm1.OptionCalculator = True
+                 MainForm1.SessionLibFiles = "LibFile=" & other & ";;" & libPath
+             End Sub)
+        Dim f = TwoPinJobs.Open(main, code)
+        Assert.Equal(libPath, OnUi(Function() CStr(TwoPinJobs.C(Of ComboBox)(f, "ComboBoxLibrary").SelectedItem)))
+        TwoPinJobs.Click(f, "ButtonSearch")
+        Assert.Equal(2, TwoPinJobs.Listed(f).Count)
+        Dim prefLib As String = Nothing
+        DialogHandlers.Enqueue(Sub(dlg)
+                                   prefLib = CStr(TwoPinJobs.C(Of ComboBox)(dlg, "ComboBoxLibrary").SelectedItem)
+                                   dlg.DialogResult = DialogResult.Cancel
+                               End Sub)
+        TwoPinJobs.Tool(f, 5)
+        Assert.Equal(libPath, prefLib)
+        Assert.Equal("", BoxText())
+    End Sub
+
+    ''' <summary>A library ending in a blank line: the rows before it are listed, the read error is reported and the
+    ''' search ends normally (cursor back, progress bar hidden).</summary>
+    Friend Shared Sub BlankLineJob(main As MainForm1, d As TwoPinJobs.Fam, setLib As Action(Of String))
+        Dim libPath = Path.Combine(Directory.GetCurrentDirectory(), "blank-end.plb")
+        File.Copy(Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "SMN7351A.plb"), libPath)
+        File.AppendAllText(libPath, vbCrLf)
+        OnUi(Sub()
+                 MainForm1.OptionCalculator = False
+                 MainForm1.SessionLibFiles = MainForm1.SessionLibFiles & ";" & libPath
+                 setLib(libPath)
+             End Sub)
+        Dim f = TwoPinJobs.Open(main, d.Code)
+        TwoPinJobs.Click(f, "ButtonSearch")
+        Assert.Equal("Error reading file", BoxText())
+        Assert.Equal({d.Name1, d.Name2}, TwoPinJobs.Listed(f).OrderBy(Function(s) s = d.Name2).ToArray())
+        OnUi(Sub()
+                 Assert.Equal(Cursors.Default, f.Cursor)
+                 Assert.False(TwoPinJobs.C(Of ProgressBar)(f, "ProgressBar1").Visible)
+             End Sub)
+    End Sub
+
+    ''' <summary>Preferences saved with the user environment and own settings, then again with a preset environment and
+    ''' own settings off: the user's toe goal and Fab tolerance stay in their slots.</summary>
+    Friend Shared Sub KeepUserSlotsJob(main As MainForm1, code As String, pref As String, toeSlot As Integer, getUsr As Func(Of String))
+        OnUi(Sub() MainForm1.OptionCalculator = True)
+        Dim f = TwoPinJobs.Open(main, code)
+        Dim save = Sub(dlg As Form)
+                       Dim bar = TwoPinJobs.C(Of ToolBar)(dlg, "ToolBar1")
+                       GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic) _
+                           .Invoke(bar, New Object() {New ToolBarButtonClickEventArgs(bar.Buttons(1))})
+                   End Sub
+        DialogHandlers.Enqueue(Sub(dlg)
+                                   TwoPinJobs.C(Of ComboBox)(dlg, "ComboBox" & pref & "Environ").SelectedIndex = 3
+                                   TwoPinJobs.C(Of CheckBox)(dlg, "CheckBox" & pref & "Settings").Checked = True
+                                   TwoPinJobs.C(Of TextBox)(dlg, "TextBox" & pref & "ToeGoal").Text = "0.77"
+                                   TwoPinJobs.C(Of TextBox)(dlg, "TextBox" & pref & "FabTol").Text = "0.40"
+                                   save(dlg)
+                                   TwoPinJobs.C(Of ComboBox)(dlg, "ComboBox" & pref & "Environ").SelectedIndex = 1
+                                   TwoPinJobs.C(Of CheckBox)(dlg, "CheckBox" & pref & "Settings").Checked = False
+                                   save(dlg)
+                                   dlg.DialogResult = DialogResult.OK
+                               End Sub)
+        TwoPinJobs.Tool(f, 5)
+        Dim slots = OnUi(Function() getUsr()).Split(";"c, "="c)
+        Assert.Equal("770", slots(toeSlot))
+        Assert.Equal("400", slots(7))
+    End Sub
+
 End Class

@@ -111,4 +111,24 @@ Public Class MLDTests
         Assert.Equal("", BoxText())
     End Sub
 
+    <Fact>
+    Public Sub Search_again_after_a_multiple_selection_shows_the_remembered_part()
+        MELFTests.SearchAgainJob(main, D, Sub(libPath) MainForm1.MLDlib = "MLDLib=" & libPath)
+    End Sub
+
+    <Fact>
+    Public Sub A_doubled_separator_in_the_library_list_keeps_the_saved_library()
+        MELFTests.LibraryListJob(main, "MLD", "MLDLib=", Function() MainForm1.MLDlib)
+    End Sub
+
+    <Fact>
+    Public Sub A_blank_last_line_of_a_library_is_reported_and_the_parts_are_listed()
+        MELFTests.BlankLineJob(main, D, Sub(libPath) MainForm1.MLDlib = "MLDLib=" & libPath)
+    End Sub
+
+    <Fact>
+    Public Sub Saving_with_a_preset_environment_and_default_settings_keeps_the_users_values()
+        MELFTests.KeepUserSlotsJob(main, "MLD", "MLD", 4, Function() MainForm1.usrMLD)
+    End Sub
+
 End Class
