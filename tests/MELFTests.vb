@@ -94,6 +94,16 @@ Public Class MELFTests
         KeepUserSlotsJob(main, "MELF", "MLF", 3, Function() MainForm1.usrMLF)
     End Sub
 
+    <Fact>
+    Public Sub Batch_data_file_of_a_list_without_process_column_keeps_its_columns()
+        BatchColumnsJob(main, D, Sub(libPath) MainForm1.MLFlib = "MLFLib=" & libPath)
+    End Sub
+
+    <Fact>
+    Public Sub Batch_data_file_that_cannot_be_created_is_reported()
+        BatchErrorJob(main, D, Sub(libPath) MainForm1.MLFlib = "MLFLib=" & libPath, "Error saving data")
+    End Sub
+
     ''' <summary>Two library parts of the same size (the second for the least environment): Search with their size
     ''' shows the first; after both are picked together, Search again with the same size shows the first again, not
     ''' the last one of the multiple selection.</summary>
@@ -194,6 +204,57 @@ Public Class MELFTests
         Dim slots = OnUi(Function() getUsr()).Split(";"c, "="c)
         Assert.Equal("770", slots(toeSlot))
         Assert.Equal("400", slots(7))
+    End Sub
+
+    ''' <summary>Batch wizard from a library without a .Process column: the CAD data file written has as many header
+    ''' names as fields in each row, and each row's .Land field stands under .Land.</summary>
+    Friend Shared Sub BatchColumnsJob(main As MainForm1, d As TwoPinJobs.Fam, setLib As Action(Of String))
+        Dim cad = Path.Combine(Directory.GetCurrentDirectory(), "batch.plb")
+        RunBatch(main, d, setLib, cad)
+        Dim written = File.ReadAllLines(cad)
+        Assert.Equal(4, written.Length)
+        Dim heads = written(1).Split(vbTab(0))
+        For Each line In written.Skip(2)
+            Dim cells = line.Split(vbTab(0))
+            Assert.Equal(heads.Length, cells.Length)
+            Assert.Equal(ModuleWizard.Wizard.ZENVEREXLand.Split(";"c)(0), cells(Array.IndexOf(heads, ".Land")).Split(";"c)(0))
+        Next
+    End Sub
+
+    ''' <summary>Batch wizard whose CAD data file cannot be created (its folder does not exist): the user is told.</summary>
+    Friend Shared Sub BatchErrorJob(main As MainForm1, d As TwoPinJobs.Fam, setLib As Action(Of String), message As String)
+        RunBatch(main, d, setLib, Path.Combine(Directory.GetCurrentDirectory(), "no-such-folder", "batch.plb"))
+        Assert.StartsWith(message, BoxText().Split(vbLf(0)).Last())
+    End Sub
+
+    ''' <summary>Selects every part of the shipped library, its .Process column left out, and runs the batch wizard
+    ''' writing only the CAD data file cad.</summary>
+    Private Shared Sub RunBatch(main As MainForm1, d As TwoPinJobs.Fam, setLib As Action(Of String), cad As String)
+        Dim folder = Directory.GetCurrentDirectory()
+        Dim libPath = Path.Combine(folder, "no-process.plb")
+        Dim lines = File.ReadAllLines(Path.Combine(folder, "CAD Data", "SMN7351A.plb"))
+        File.WriteAllLines(libPath, lines.Select(Function(l, i) If(i = 0, l, String.Join(vbTab, l.Split(vbTab(0)).Where(Function(c, k) k <> 1)))))
+        OnUi(Sub()
+                 MainForm1.OptionCalculator = False
+                 MainForm1.OptionLibrarian = True
+                 MainForm1.ZENVEREXVersion = True
+                 MainForm1.SessionLibFiles = MainForm1.SessionLibFiles & ";" & libPath
+                 setLib(libPath)
+             End Sub)
+        Dim f = TwoPinJobs.Open(main, d.Code)
+        TwoPinJobs.Click(f, "ButtonSearch")
+        OnUi(Sub()
+                 For Each it As ListViewItem In TwoPinJobs.C(Of ListView)(f, "ListView1").Items
+                     it.Selected = True
+                 Next
+             End Sub)
+        DialogHandlers.Enqueue(Sub(dlg)
+                                   MainForm1.SaveBatch = True
+                                   Wiz1_IO.TargetSystem = ""
+                                   Wiz1_IO.CADFilename = cad
+                                   dlg.DialogResult = DialogResult.OK
+                               End Sub)
+        TwoPinJobs.Tool(f, 2)
     End Sub
 
 End Class

@@ -131,4 +131,14 @@ Public Class MLDTests
         MELFTests.KeepUserSlotsJob(main, "MLD", "MLD", 4, Function() MainForm1.usrMLD)
     End Sub
 
+    <Fact>
+    Public Sub Batch_data_file_of_a_list_without_process_column_keeps_its_columns()
+        MELFTests.BatchColumnsJob(main, D, Sub(libPath) MainForm1.MLDlib = "MLDLib=" & libPath)
+    End Sub
+
+    <Fact>
+    Public Sub Batch_data_file_that_cannot_be_created_is_reported()
+        MELFTests.BatchErrorJob(main, D, Sub(libPath) MainForm1.MLDlib = "MLDLib=" & libPath, "Batch export stopped")
+    End Sub
+
 End Class
