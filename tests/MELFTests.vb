@@ -95,6 +95,11 @@ Public Class MELFTests
     End Sub
 
     <Fact>
+    Public Sub A_missing_library_leaves_the_next_picked_library_searchable()
+        MissingLibraryJob(main, D, Function() MainForm1.MLFlib, Sub(libPath) MainForm1.MLFlib = "MLFLib=" & libPath)
+    End Sub
+
+    <Fact>
     Public Sub Batch_data_file_of_a_list_without_process_column_keeps_its_columns()
         BatchColumnsJob(main, D, Sub(libPath) MainForm1.MLFlib = "MLFLib=" & libPath)
     End Sub
@@ -255,6 +260,28 @@ Public Class MELFTests
                                    dlg.DialogResult = DialogResult.OK
                                End Sub)
         TwoPinJobs.Tool(f, 2)
+    End Sub
+
+    ''' <summary>Search with a saved library that is missing reports it; the library the user picks next is searched.</summary>
+    Friend Shared Sub MissingLibraryJob(main As MainForm1, d As TwoPinJobs.Fam, getLib As Func(Of String), setLib As Action(Of String))
+        Dim key = OnUi(Function() getLib().Split("="c)(0) & "=")
+        Dim libPath = OnUi(Function() getLib().Replace(key, ""))
+        Dim missing = Path.Combine(Directory.GetCurrentDirectory(), "missing.plb")
+        OnUi(Sub()
+                 MainForm1.OptionCalculator = False
+                 MainForm1.SessionLibFiles = MainForm1.SessionLibFiles & ";" & missing
+                 setLib(missing)
+             End Sub)
+        Dim f = TwoPinJobs.Open(main, d.Code)
+        TwoPinJobs.Click(f, "ButtonSearch")
+        Assert.Equal("File not found:" & missing, BoxText())
+        OnUi(Sub()
+                 Dim combo = TwoPinJobs.C(Of ComboBox)(f, "ComboBoxLibrary")
+                 GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic) _
+                     .Invoke(combo, New Object() {EventArgs.Empty})
+                 combo.SelectedIndex = combo.Items.IndexOf(libPath)
+             End Sub)
+        Assert.Equal({d.Name1, d.Name2}, TwoPinJobs.Listed(f).OrderBy(Function(n) n = d.Name2).ToArray())
     End Sub
 
 End Class

@@ -132,6 +132,11 @@ Public Class MLDTests
     End Sub
 
     <Fact>
+    Public Sub A_missing_library_leaves_the_next_picked_library_searchable()
+        MELFTests.MissingLibraryJob(main, D, Function() MainForm1.MLDlib, Sub(libPath) MainForm1.MLDlib = "MLDLib=" & libPath)
+    End Sub
+
+    <Fact>
     Public Sub Batch_data_file_of_a_list_without_process_column_keeps_its_columns()
         MELFTests.BatchColumnsJob(main, D, Sub(libPath) MainForm1.MLDlib = "MLDLib=" & libPath)
     End Sub
