@@ -95,6 +95,11 @@ Public Class MELFTests
     End Sub
 
     <Fact>
+    Public Sub Page_Up_zooms_in_on_the_point_under_the_mouse()
+        ZoomKeyJob(main, D)
+    End Sub
+
+    <Fact>
     Public Sub A_missing_library_leaves_the_next_picked_library_searchable()
         MissingLibraryJob(main, D, Function() MainForm1.MLFlib, Sub(libPath) MainForm1.MLFlib = "MLFLib=" & libPath)
     End Sub
@@ -282,6 +287,33 @@ Public Class MELFTests
                  combo.SelectedIndex = combo.Items.IndexOf(libPath)
              End Sub)
         Assert.Equal({d.Name1, d.Name2}, TwoPinJobs.Listed(f).OrderBy(Function(n) n = d.Name2).ToArray())
+    End Sub
+
+    ''' <summary>After Home, Page Up with the mouse off the viewer's centre zooms in on the drawing point under the
+    ''' mouse: that point comes to the centre.</summary>
+    Friend Shared Sub ZoomKeyJob(main As MainForm1, d As TwoPinJobs.Fam)
+        OnUi(Sub() MainForm1.OptionCalculator = True)
+        Dim f = TwoPinJobs.Open(main, d.Code)
+        TwoPinJobs.Enter(f, d.Part2)
+        TwoPinJobs.Click(f, "ButtonOK")
+        Dim at = Function(name As String) CDbl(TwoPinJobs.C(Of Object)(f, name))
+        Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        Dim point = OnUi(Function()
+                             Dim box = TwoPinJobs.C(Of PictureBox)(f, "PictureBoxViewer")
+                             GetType(Control).GetMethod("OnKeyDown", flags).Invoke(box, New Object() {New KeyEventArgs(Keys.Home)})
+                             Dim x = at("WindowW") / 2 + 100, y = at("WindowH") / 2 + 60
+                             GetType(Control).GetMethod("OnMouseMove", flags).Invoke(box, New Object() {New MouseEventArgs(MouseButtons.None, 0, CInt(x), CInt(y), 0)})
+                             Return {x / at("DrawScale") - at("OriginW"), y / at("DrawScale") - at("OriginH")}
+                         End Function)
+        Dim centre = OnUi(Function()
+                              Dim box = TwoPinJobs.C(Of PictureBox)(f, "PictureBoxViewer")
+                              Dim scale = at("DrawScale")
+                              GetType(Control).GetMethod("OnKeyDown", flags).Invoke(box, New Object() {New KeyEventArgs(Keys.PageUp)})
+                              Assert.Equal(scale * 1.25, at("DrawScale"), 4)
+                              Return {at("WindowW") / 2 / at("DrawScale") - at("OriginW"), at("WindowH") / 2 / at("DrawScale") - at("OriginH")}
+                          End Function)
+        Assert.InRange(centre(0) - point(0), -3, 3)
+        Assert.InRange(centre(1) - point(1), -3, 3)
     End Sub
 
 End Class

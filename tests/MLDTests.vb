@@ -132,6 +132,11 @@ Public Class MLDTests
     End Sub
 
     <Fact>
+    Public Sub Page_Up_zooms_in_on_the_point_under_the_mouse()
+        MELFTests.ZoomKeyJob(main, D)
+    End Sub
+
+    <Fact>
     Public Sub A_missing_library_leaves_the_next_picked_library_searchable()
         MELFTests.MissingLibraryJob(main, D, Function() MainForm1.MLDlib, Sub(libPath) MainForm1.MLDlib = "MLDLib=" & libPath)
     End Sub
