@@ -167,7 +167,7 @@ Partial Public Class MELF
                 Dim resp As DialogResult = PageSetupDialog1.ShowDialog
 
                 ' Cancelling the page setup returns without calling Home(); any printing error
-                ' jumps to CancelPrint, which does.
+                ' jumps to CancelPrint, which reports it and calls Home().
                 If resp = DialogResult.Cancel Then
                     Exit Sub
                 End If
@@ -179,7 +179,7 @@ Partial Public Class MELF
                 PrintDocument1.Print()
 
 CancelPrint:
-
+                If Err.Number <> 0 Then MsgBox("Printing failed." & vbCrLf & Err.Description, MsgBoxStyle.Exclamation)
                 Home()
 
             Case 1 'Preview
