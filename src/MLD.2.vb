@@ -118,8 +118,8 @@ Partial Public Class MLD
 
         Select Case buttonIndex
             Case 0  'print
-                ' An error anywhere in printing jumps to Home, which also runs after a normal
-                ' print; cancelling the page setup returns without it.
+                ' An error anywhere in printing is reported, then Home runs, as it also does after a
+                ' normal print; cancelling the page setup returns without it.
                 On Error GoTo flag
 
 
@@ -150,6 +150,7 @@ Partial Public Class MLD
 
                 PrintDocument1.Print()
 flag:
+                If Err.Number <> 0 Then MsgBox("Printing failed." & vbCrLf & Err.Description, MsgBoxStyle.Exclamation)
                 Home()
 
             Case 1
