@@ -585,10 +585,10 @@ batchDone:
         ' This is the key that decides whether the library is searched again: family index
         ' followed by the six size texts with no separators, e.g. family 2 with L 3.40/3.60 gives
         ' "23.403.60" and then the T and W texts.
-        NewSearchStr = ComboBoxFamily.SelectedIndex.ToString & _
-                TextBoxLmin.Text & TextBoxLmax.Text & _
-               TextBoxTmin.Text & TextBoxTmax.Text & _
-               TextBoxWmin.Text & TextBoxWmax.Text
+        NewSearchStr = ComboBoxFamily.SelectedIndex.ToString & vbTab & _
+                TextBoxLmin.Text & vbTab & TextBoxLmax.Text & vbTab & _
+               TextBoxTmin.Text & vbTab & TextBoxTmax.Text & vbTab & _
+               TextBoxWmin.Text & vbTab & TextBoxWmax.Text
     End Sub
 
     Private Sub ButtonCloseSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCloseSearch.Click
