@@ -563,15 +563,15 @@ batchDone:
             Exit Sub
         End If
         ' The string is used only to compare with OldSearchStr and decide whether to reload.
-        NewSearchStr = ComboBoxFamily.SelectedIndex.ToString + _
-                TextBoxLmin.Text + _
-                TextBoxLmax.Text + _
-                TextBoxTmin.Text + _
-                TextBoxTmax.Text + _
-                TextBoxWmin.Text + _
-                TextBoxWmax.Text + _
-                TextBoxTWmin.Text + _
-                TextBoxTWmax.Text + _
+        NewSearchStr = ComboBoxFamily.SelectedIndex.ToString + vbTab + _
+                TextBoxLmin.Text + vbTab + _
+                TextBoxLmax.Text + vbTab + _
+                TextBoxTmin.Text + vbTab + _
+                TextBoxTmax.Text + vbTab + _
+                TextBoxWmin.Text + vbTab + _
+                TextBoxWmax.Text + vbTab + _
+                TextBoxTWmin.Text + vbTab + _
+                TextBoxTWmax.Text + vbTab + _
                 TextBoxHmax.Text
     End Sub
     Private Sub ButtonCloseSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCloseSearch.Click
