@@ -131,6 +131,16 @@ End Class
 Public Class OSCTests
     Inherits OscLccChpaJobs
 
+    ''' <summary>Makes the OSC default library a file in CAD Data holding the shipped header and the given rows.</summary>
+    Private Shared Function OwnLibrary(name As String, ParamArray rows As String()) As String
+        Dim folder = Path.Combine(Directory.GetCurrentDirectory(), "CAD Data")
+        Dim own = Path.Combine(folder, name)
+        File.WriteAllLines(own, File.ReadAllLines(Path.Combine(folder, "SMN7351A.plb")).Take(2).Concat(rows))
+        MainForm1.OSClib = "OSCLib=" & own
+        MainForm1.SessionLibFiles &= ";" & own
+        Return own
+    End Function
+
     <Fact>
     Public Sub Viewer_lists_filters_previews_and_shows_a_part()
         Dim m = StartProgram()
@@ -165,6 +175,86 @@ Public Class OSCTests
     End Sub
 
     <Fact>
+    Public Sub A_typed_pitch_filters_the_side_concave_and_J_lead_searches()
+        Dim m = StartProgram()
+        Dim f = Open(Of OSC)(m, "OSC")
+        OnUi(Sub()
+                 f.ComboBoxLeadStyle.SelectedIndex = 1
+                 f.TextBoxSPitch.Text = "1.27"
+                 f.ButtonSearch.PerformClick()
+             End Sub)
+        Assert.Equal(0, OnUi(Function() f.ListView1.Items.Count))
+        OnUi(Sub()
+                 f.TextBoxSPitch.Text = "2.54"
+                 f.ButtonSearch.PerformClick()
+             End Sub)
+        Assert.Equal(1, OnUi(Function() f.ListView1.Items.Count))
+        OnUi(Sub()
+                 f.ComboBoxLeadStyle.SelectedIndex = 2
+                 f.TextBoxJLPitch.Text = "2.54"
+                 f.ButtonSearch.PerformClick()
+             End Sub)
+        Assert.Equal(0, OnUi(Function() f.ListView1.Items.Count))
+    End Sub
+
+    <Fact>
+    Public Sub A_short_library_row_ends_the_search_with_the_read_message()
+        Dim m = StartProgram()
+        OwnLibrary("Short.plb", "OSCshort", String.Join(vbTab, Rows("OSC;CV;")(0)))
+        Dim f = Open(Of OSC)(m, "OSC")
+        OnUi(Sub() f.ButtonSearch.PerformClick())
+        Assert.Contains("Error reading file", BoxText())
+        Assert.Equal(0, OnUi(Function() f.ListView1.Items.Count))
+        Assert.Equal(Cursors.Default, OnUi(Function() f.Cursor))
+    End Sub
+
+    <Fact>
+    Public Sub A_bad_record_stops_the_search_after_one_message()
+        Dim m = StartProgram()
+        Dim bad = CType(Rows("OSC;CV;")(0).Clone(), String())
+        ' A non-numeric length; this record's encrypted form holds no tab or line break, so the row keeps its fields.
+        bad(0) = Utilities.EncryptComponent("OSC;CV;4;x;200;5000;200;1600;150;2950;150;1500", Utilities.ComponentPW)
+        OwnLibrary("Bad.plb", String.Join(vbTab, bad), String.Join(vbTab, bad))
+        Dim f = Open(Of OSC)(m, "OSC")
+        OnUi(Sub() f.ButtonSearch.PerformClick())
+        Assert.Single(BoxText().Split(ChrW(10)), Function(b) b.StartsWith("Error reading data stream"))
+    End Sub
+
+    <Fact>
+    Public Sub A_list_pick_loads_after_a_search_of_a_vanished_library()
+        Dim m = StartProgram()
+        Dim own = OwnLibrary("Gone.plb", String.Join(vbTab, Rows("OSC;CV;")(0)))
+        Dim f = Open(Of OSC)(m, "OSC")
+        OnUi(Sub() f.ButtonSearch.PerformClick())
+        File.Delete(own)
+        OnUi(Sub()
+                 f.ButtonSearch.PerformClick()
+                 f.ListView1.Items(0).Selected = False
+                 f.TextBoxCL1nom.Text = ""
+                 f.ListView1.Items(0).Selected = True
+             End Sub)
+        Assert.Contains("File not found", BoxText())
+        Assert.Equal("3.20", OnUi(Function() f.TextBoxCL1nom.Text))
+    End Sub
+
+    <Fact>
+    Public Sub A_doubled_separator_in_the_library_list_keeps_the_chosen_library()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        Dim chosen = MainForm1.OSClib.Replace("OSCLib=", "")
+        MainForm1.SessionLibFiles = ";;" & MainForm1.SessionLibFiles
+        Dim f = Open(Of OSC)(m, "OSC")
+        Assert.Equal(chosen, OnUi(Function() CStr(f.ComboBoxLibrary.SelectedItem)))
+        Dim inPref As String = Nothing
+        DialogHandlers.Enqueue(Sub(d)
+                                   inPref = CStr(CType(d, OSCPref).ComboBoxLibrary.SelectedItem)
+                                   d.Close()
+                               End Sub)
+        Bar(f.ToolBar1, 5)
+        Assert.Equal(chosen, inPref)
+    End Sub
+
+    <Fact>
     Public Sub Search_hand_off_shows_the_part_read_only_and_reports_a_different_land()
         Dim m = StartProgram()
         Dim row = Rows("OSC;SOJ;")(0)
@@ -174,6 +264,11 @@ Public Class OSCTests
         Assert.False(OnUi(Function() f.GroupBoxComponent.Enabled))
         Assert.Equal(row(3), OnUi(Function() f.TextBoxlandName.Text))
         Assert.Contains("doesn't match current calculation", OnUi(Function() f.TextBoxMessage.Text))
+        ' A stored land of six fields is reported as corrupted, without the previous land's differences.
+        FromSearch(m, row, String.Join(";", row(2).Split(";"c).Take(6)))
+        f = FindChild(Of OSC)(m)
+        Assert.Contains("Corrupted", OnUi(Function() f.TextBoxMessage.Text))
+        Assert.DoesNotContain("Original", OnUi(Function() f.TextBoxMessage.Text))
     End Sub
 
     <Fact>
@@ -212,6 +307,19 @@ Public Class OSCTests
              End Sub)
         Assert.Equal("9.60", OnUi(Function() f.TextBoxJLLnom.Text))
         Assert.NotEqual("", OnUi(Function() f.TextBoxlandName.Text))
+    End Sub
+
+    <Fact>
+    Public Sub A_corner_concave_gap_raised_on_one_axis_warns_of_the_heel_trim()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        Dim f = Open(Of OSC)(m, "OSC")
+        OnUi(Sub()
+                 f.ButtonDemo.PerformClick()
+                 f.TextBoxCS1nom.Text = "0.30"
+                 f.ButtonOK.PerformClick()
+             End Sub)
+        Assert.Contains("Heel is being trimmed", OnUi(Function() f.TextBoxMessage.Text))
     End Sub
 
     <Fact>
@@ -255,6 +363,30 @@ Public Class OSCTests
              End Sub)
         Assert.Equal("0.12", OnUi(Function() f.TextBoxFabTol.Text))
         Assert.Equal(0.12, ModuleOSCCalc.OSCCalc.FabTol, 3)
+    End Sub
+
+    <Fact>
+    Public Sub Saving_while_presets_show_keeps_the_users_own_goals_and_settings()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        Dim f = Open(Of OSC)(m, "OSC")
+        DialogHandlers.Enqueue(Sub(d)
+                                   Dim p = CType(d, OSCPref)
+                                   p.ComboBoxOSCType.SelectedIndex = 3     ' L bend
+                                   p.ComboBoxOSCEnviron.SelectedIndex = 3  ' user
+                                   p.TextBoxOSCSideGoal.Text = "0.33"
+                                   p.CheckBoxOSCSettings.Checked = True
+                                   p.TextBoxOSCFabTol.Text = "0.12"
+                                   p.SaveChanges()
+                                   p.ComboBoxOSCEnviron.SelectedIndex = 0  ' most: preset goals show
+                                   p.CheckBoxOSCSettings.Checked = False   ' default settings show
+                                   p.SaveChanges()
+                                   p.Close()
+                               End Sub)
+        Bar(f.ToolBar1, 5)
+        Dim slots = MainForm1.usrOSC(4).Split(";"c, "="c)
+        Assert.Equal("330", slots(5))
+        Assert.Equal("120", slots(7))
     End Sub
 
     <Fact>
