@@ -238,6 +238,34 @@ Public Class OSCTests
     End Sub
 
     <Fact>
+    Public Sub Search_again_after_a_multiple_selection_loads_the_reselected_part()
+        Dim m = StartProgram()
+        Dim a = CType(Rows("OSC;CV;")(0).Clone(), String())
+        Dim b = CType(a.Clone(), String())
+        a(3) = "OSCA"
+        b(3) = "OSCB"
+        OwnLibrary("Two.plb", String.Join(vbTab, a), String.Join(vbTab, b))
+        ' The edition that allows several selected rows; the form reads it only while it loads.
+        Dim edition = MainForm1.ZENVEREXVersion
+        MainForm1.ZENVEREXVersion = True
+        Dim f = Open(Of OSC)(m, "OSC")
+        MainForm1.ZENVEREXVersion = edition
+        ' The second search keys on the dimensions that the first one's pick filled in; the third keeps that key.
+        OnUi(Sub()
+                 f.ButtonSearch.PerformClick()
+                 f.ButtonSearch.PerformClick()
+             End Sub)
+        Dim first = OnUi(Function() f.TextBoxlandName.Text)
+        OnUi(Sub()
+                 For Each it As ListViewItem In f.ListView1.Items
+                     it.Selected = True
+                 Next
+                 f.ButtonSearch.PerformClick()
+             End Sub)
+        Assert.Equal(first, OnUi(Function() f.TextBoxlandName.Text))
+    End Sub
+
+    <Fact>
     Public Sub A_doubled_separator_in_the_library_list_keeps_the_chosen_library()
         Dim m = StartProgram()
         MainForm1.OptionCalculator = True
