@@ -427,6 +427,28 @@ Public Class OSCTests
     End Sub
 
     <Fact>
+    Public Sub A_print_that_fails_is_reported()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        Dim f = Open(Of OSC)(m, "OSC")
+        OnUi(Sub()
+                 f.ButtonDemo.PerformClick()
+                 f.PrintDocument1.PrintController = New NoPrinter()
+             End Sub)
+        DialogHandlers.Enqueue(Sub(d) d.DialogResult = DialogResult.OK)
+        Bar(f.ToolBar1, 0)
+        Assert.Contains("Printing could not be completed", BoxText())
+    End Sub
+
+    ''' <summary>A print controller that fails as a print job does when no printer is available.</summary>
+    Private Class NoPrinter
+        Inherits StandardPrintController
+        Public Overrides Sub OnStartPrint(document As PrintDocument, e As PrintEventArgs)
+            Throw New InvalidPrinterException(document.PrinterSettings)
+        End Sub
+    End Class
+
+    <Fact>
     Public Sub Web_link_hands_the_parts_link_to_the_main_window()
         Dim m = StartProgram()
         Dim f = Open(Of OSC)(m, "OSC")
