@@ -130,15 +130,15 @@ Partial Public Class OSC
         ' The search key is the lead style index, the library file and the nominal dimension texts
         ' for that style. Tolerances are not part of it, so a tolerance-only edit does not rerun
         ' the search.
-        NewSearchStr = CStr(ComboBoxLeadStyle.SelectedIndex) & DataFileName
+        NewSearchStr = CStr(ComboBoxLeadStyle.SelectedIndex) & vbTab & DataFileName
         If ComboBoxLeadStyle.SelectedIndex = 0 Then
-            NewSearchStr = NewSearchStr & TextBoxCL1nom.Text & TextBoxCL2nom.Text & TextBoxCS1nom.Text & TextBoxCS2nom.Text & TextBoxCHmax.Text
+            NewSearchStr = NewSearchStr & vbTab & TextBoxCL1nom.Text & vbTab & TextBoxCL2nom.Text & vbTab & TextBoxCS1nom.Text & vbTab & TextBoxCS2nom.Text & vbTab & TextBoxCHmax.Text
         ElseIf ComboBoxLeadStyle.SelectedIndex = 1 Then
-            NewSearchStr = NewSearchStr & TextBoxSPitch.Text & TextBoxSL1nom.Text & TextBoxSL2nom.Text _
-            & TextBoxSTnom.Text & TextBoxSWnom.Text & TextBoxSHmax.Text
+            NewSearchStr = NewSearchStr & vbTab & TextBoxSPitch.Text & vbTab & TextBoxSL1nom.Text & vbTab & TextBoxSL2nom.Text _
+            & vbTab & TextBoxSTnom.Text & vbTab & TextBoxSWnom.Text & vbTab & TextBoxSHmax.Text
         Else
-            NewSearchStr = NewSearchStr & TextBoxJLPitch.Text & TextBoxJLLnom.Text & TextBoxJLTCnom.Text _
-            & TextBoxJLWnom.Text & TextBoxJLAmax.Text & TextBoxJLBmax.Text & TextBoxJLHmax.Text
+            NewSearchStr = NewSearchStr & vbTab & TextBoxJLPitch.Text & vbTab & TextBoxJLLnom.Text & vbTab & TextBoxJLTCnom.Text _
+            & vbTab & TextBoxJLWnom.Text & vbTab & TextBoxJLAmax.Text & vbTab & TextBoxJLBmax.Text & vbTab & TextBoxJLHmax.Text
         End If
     End Sub
     Private Sub ButtonCloseSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCloseSearch.Click
