@@ -38,14 +38,14 @@ Partial Public Class QFP
         If IsNumeric(TextBoxPinsA.Text) Then
             ' CInt rounds the text before the zero test. "0.4" becomes 0 and is rejected, while
             ' "0.6" becomes 1 and is accepted.
-            If CInt(TextBoxPinsA.Text) <= 0 Then MessageInvalidInput(txtMsg) : TextBoxPinsA.Select() : Exit Sub
+            If Not (CDbl(TextBoxPinsA.Text) > 0 AndAlso CDbl(TextBoxPinsA.Text) <= Integer.MaxValue) OrElse CInt(TextBoxPinsA.Text) <= 0 Then MessageInvalidInput(txtMsg) : TextBoxPinsA.Select() : Exit Sub
         Else
             MessageInvalidInput(txtMsg) : TextBoxPinsA.Select() : Exit Sub
         End If
 
         txtMsg = "Pins B"
         If IsNumeric(TextBoxPinsB.Text) Then
-            If CInt(TextBoxPinsB.Text) <= 0 Then MessageInvalidInput(txtMsg) : TextBoxPinsB.Select() : Exit Sub
+            If Not (CDbl(TextBoxPinsB.Text) > 0 AndAlso CDbl(TextBoxPinsB.Text) <= Integer.MaxValue) OrElse CInt(TextBoxPinsB.Text) <= 0 Then MessageInvalidInput(txtMsg) : TextBoxPinsB.Select() : Exit Sub
         Else
             MessageInvalidInput(txtMsg) : TextBoxPinsB.Select() : Exit Sub
         End If
