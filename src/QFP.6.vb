@@ -239,7 +239,7 @@ skip:
 ' A finished print falls through to here as well, so Home runs after printing or after an error.
 ' Cancelling the page setup returns without it.
 ErrHandler:
-
+                If Err.Number <> 0 Then MsgBox("Printing failed: " & Err.Description, MsgBoxStyle.Exclamation)
                 Call Home()
                 Exit Sub
             Case 1 'User Manual
@@ -263,9 +263,8 @@ ErrHandler:
 
                         ModuleWizard.Wizard.PartFileName = PFileName
 
-                        ' From here on a failing statement does not stop the batch; execution goes
-                        ' on with the next statement.
-                        On Error Resume Next
+                        ' From here on a failing statement stops the batch with a message.
+                        On Error GoTo batchError
 
                         Dim PartTextFileSystemObject
                         Dim CADTextStream
@@ -337,9 +336,7 @@ ErrHandler:
                             CADDataString = ".Component" & Chr(9)
                         End If
 
-                        If ProcessColumn > -1 Then
-                            CADDataString = CADDataString & ".Process" & Chr(9)
-                        End If
+                        CADDataString = CADDataString & ".Process" & Chr(9)
 
                         ' The header lists .Component, .Process and .Land first, then every other
                         ' column in table order. Each row below follows the same order, and the
@@ -482,6 +479,11 @@ skip:
                             DecalTextStream.close()
                             Call Wiz1_IO.Translate()
                         End If
+                        GoTo batchDone
+batchError:
+                        MsgBox("Batch export stopped: " & Err.Description)
+                        Resume batchDone
+batchDone:
 
                         ' change search strings
 
@@ -549,9 +551,9 @@ skip:
         ComboBoxLibrary.Items.Add("Select a library")
 
         While myEnum.MoveNext()
-            cnt += 1
             LibItem = myEnum.Current.ToString
             If LibItem <> "" Then
+                cnt += 1
                 ComboBoxLibrary.Items.Add(myEnum.Current)
 
                 If LibItem = OneLib Then
@@ -596,9 +598,9 @@ skip:
         ComboBoxLibrary.Items.Add("Select a library")
 
         While myEnum.MoveNext()
-            cnt += 1
             LibItem = myEnum.Current.ToString
             If LibItem <> "" Then
+                cnt += 1
                 ComboBoxLibrary.Items.Add(myEnum.Current)
                 If LibItem = OneLib Then
                     index = cnt
