@@ -393,7 +393,7 @@ ErrHandler:
     ''' <summary>
     ''' Runs once per printed page. PageNumber is incremented here and picks the page, so it must be
     ''' 0 when printing starts. Any count other than 1 prints page 2 and ends the job. Margins and
-    ''' coordinates are in hundredths of an inch, so 11 * 100 is an 11-inch page height.
+    ''' coordinates are in hundredths of an inch, as is the paper height.
     ''' </summary>
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
 
@@ -437,9 +437,8 @@ ErrHandler:
                 LowerMargin = PageSettingsMargins.Bottom
             End With
             YCoordinate = UpperMargin + 24
-            ' The height comes from an 11-inch page, not from PaperSize. Margins of 100 each leave
-            ' 900.
-            PageHeightPrintable = 11 * 100 - UpperMargin - LowerMargin
+            ' The height comes from PaperSize. On an 11-inch page, margins of 100 each leave 900.
+            PageHeightPrintable = PrintableHeight - UpperMargin - LowerMargin
             ' Drawings start 4.5 inches from the left edge, which leaves the left column for the
             ' text blocks.
             PageWidthPrintable = 450
@@ -464,7 +463,7 @@ ErrHandler:
                     & " (1 of 2)" & vbCrLf & stringFooter, DataSheetFont, Brushes.Black, LeftMargin, UpperMargin)
 
                 ' Place Footer
-                YCoordinate = 11 * 100 - LowerMargin - DataSheetFont3.Height
+                YCoordinate = PrintableHeight - LowerMargin - DataSheetFont3.Height
                 e.Graphics.DrawString(strHN, DataSheetFont, Brushes.Black, LeftMargin, YCoordinate)
                 ' At this point strPrint still holds the footer text assigned above. It must be
                 ' drawn before strPrint is reused for the component list. The same holds on page
@@ -582,7 +581,7 @@ ErrHandler:
                                       DataSheetFont, Brushes.Black, LeftMargin, UpperMargin)
 
                 ' Place Footer
-                YCoordinate = 11 * 100 - LowerMargin - DataSheetFont3.Height
+                YCoordinate = PrintableHeight - LowerMargin - DataSheetFont3.Height
                 e.Graphics.DrawString(strHN, DataSheetFont, Brushes.Black, LeftMargin, YCoordinate)
                 e.Graphics.DrawString(strPrint, DataSheetFont3, Brushes.Black, LeftMargin + 128, YCoordinate)
 
@@ -626,6 +625,9 @@ ErrHandler:
                 ' Ends the job. PageNumber is not reset here.
                 e.HasMorePages = False
             End If
+            DataSheetFont.Dispose()
+            DataSheetFont2.Dispose()
+            DataSheetFont3.Dispose()
 
         Catch oException As Exception
             ' If any of the print commands creates an execption, catch it here.
