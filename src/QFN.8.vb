@@ -564,6 +564,7 @@ Partial Public Class QFN
         Gr = GetGRaphicsObject()
         Gr.Clear(Color.Black)
 
+        If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New System.Drawing.Font("System", 18, FontStyle.Regular)
 
         TextSize = Gr.MeasureString(txtPreview, TextFont)
@@ -576,7 +577,9 @@ Partial Public Class QFN
         PicW = PictureBoxPreview.Width / 2
         PicH = PictureBoxPreview.Height / 2
 
-        Gr.DrawString(txtPreview, TextFont, New SolidBrush(Color.LightGray), PicW - CentW, PicH - CentH)
+        Using PreviewBrush As New SolidBrush(Color.LightGray)
+            Gr.DrawString(txtPreview, TextFont, PreviewBrush, PicW - CentW, PicH - CentH)
+        End Using
         Me.Invalidate()
     End Sub
 
@@ -588,12 +591,15 @@ Partial Public Class QFN
     Public Function GetGRaphicsObject() As Graphics
 
         Dim bm As Bitmap
+        If Gr IsNot Nothing Then Gr.Dispose()
 
         If Not EnablePreview Then
             bm = New Bitmap(PictureBoxViewer.Width, PictureBoxViewer.Height)
+            If PictureBoxViewer.Image IsNot Nothing Then PictureBoxViewer.Image.Dispose()
             PictureBoxViewer.Image = bm
         Else
             bm = New Bitmap(PictureBoxPreview.Width, PictureBoxPreview.Height)
+            If PictureBoxPreview.Image IsNot Nothing Then PictureBoxPreview.Image.Dispose()
             PictureBoxPreview.Image = bm
         End If
         GetGRaphicsObject = Graphics.FromImage(bm)
