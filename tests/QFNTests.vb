@@ -110,6 +110,35 @@ Public Class QFNTests
                  f.ButtonOK.PerformClick()
              End Sub)
         Assert.Contains("Invalid entry for Pins A.", BoxText())
+        ' A pin count past the integer range gets the same message, while typing and on OK.
+        ClearBoxes()
+        OnUi(Sub()
+                 f.TextBoxPinsB.Text = "6"
+                 f.TextBoxPinsA.Text = "99999999999"
+                 f.ButtonOK.PerformClick()
+             End Sub)
+        Assert.Contains("Invalid entry for Pins A.", BoxText())
+    End Sub
+
+    <Fact>
+    Public Sub A_blank_line_in_the_library_is_passed_over()
+        Dim m = StartProgram()
+        File.AppendAllText(Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "SMN7351A.plb"), vbCrLf & vbCrLf)
+        Dim f = OpenFamily(Of QFN)(m, "QFN")
+        OnUi(Sub() f.ButtonSearch.PerformClick())
+        Assert.Equal(LibRows("QFN").Where(Function(r) Plain(r)(1) = "F").Count(), OnUi(Function() f.ListView1.Items.Count))
+        Assert.Equal(Cursors.Default, OnUi(Function() f.Cursor))
+    End Sub
+
+    <Fact>
+    Public Sub An_empty_entry_in_the_session_library_list_keeps_the_default_library()
+        Dim m = StartProgram()
+        Dim own = Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "QFN only.plb")
+        File.Copy(Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "SMN7351A.plb"), own)
+        MainForm1.QFNlib = "QFNLib=" & own
+        MainForm1.SessionLibFiles &= ";;" & own
+        Dim f = OpenFamily(Of QFN)(m, "QFN")
+        Assert.Equal(own, OnUi(Function() CStr(f.ComboBoxLibrary.SelectedItem)))
     End Sub
 
     <Fact>
@@ -143,6 +172,28 @@ Public Class QFNTests
                  f.ButtonDemo.PerformClick()
              End Sub)
         Assert.NotEqual("0.12", OnUi(Function() f.TextBoxFabTol.Text))
+    End Sub
+
+    <Fact>
+    Public Sub Switching_the_type_with_unsaved_edits_and_cancel_keeps_them_and_a_local_environment()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        MainForm1.GenVar(2) = "X"
+        Dim f = OpenFamily(Of QFN)(m, "QFN")
+        Dim seen As String = ""
+        Answers.Enqueue(MsgBoxResult.Cancel)
+        DialogHandlers.Enqueue(Sub(d)
+                                   Dim p = CType(d, QFNPref)
+                                   p.CheckBoxQFNSettings.Checked = True
+                                   p.TextBoxQFNFabTol.Text = "0.12"
+                                   p.ComboBoxQFNType.SelectedIndex = 1
+                                   seen = p.ComboBoxQFNType.SelectedIndex & ";" & p.TextBoxQFNFabTol.Text
+                                   p.SaveChanges()
+                                   p.Close()
+                               End Sub)
+        ClickBar(f.ToolBar1, 5)
+        Assert.Equal("0;0.12", seen)
+        Assert.Equal("X", MainForm1.GenVar(2))
     End Sub
 
     <Fact>

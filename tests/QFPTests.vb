@@ -232,6 +232,24 @@ Public Class QFPTests
                  f.ButtonOK.PerformClick()
              End Sub)
         Assert.Contains("Invalid entry for Pitch.", BoxText())
+        ClearBoxes()
+        OnUi(Sub()
+                 f.TextBoxPitch.Text = "0.50"
+                 f.TextBoxPinsA.Text = "99999999999"
+                 f.ButtonOK.PerformClick()
+             End Sub)
+        Assert.Contains("Invalid entry for Pins A.", BoxText())
+    End Sub
+
+    <Fact>
+    Public Sub A_blank_line_in_the_library_ends_the_search_with_its_message()
+        Dim m = StartProgram()
+        File.AppendAllText(Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "SMN7351A.plb"), vbCrLf & vbCrLf)
+        Dim f = OpenFamily(Of QFP)(m, "QFP")
+        OnUi(Sub() f.ButtonSearch.PerformClick())
+        Assert.Equal(LibRows("QFP").Count, OnUi(Function() f.ListView1.Items.Count))
+        Assert.Contains("Error reading part file", BoxText())
+        Assert.Equal(Cursors.Default, OnUi(Function() f.Cursor))
     End Sub
 
     ''' <summary>An edited dimension clears every result, the tab width X2 too.</summary>
@@ -268,6 +286,28 @@ Public Class QFPTests
         f = OpenFamily(Of QFP)(m, "QFP")
         OnUi(Sub() f.ButtonDemo.PerformClick())
         Assert.Equal("0.12", OnUi(Function() f.TextBoxFabTol.Text))
+    End Sub
+
+    <Fact>
+    Public Sub Switching_the_pitch_with_unsaved_edits_and_cancel_keeps_them_and_a_local_environment()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        MainForm1.GenVar(2) = "X"
+        Dim f = OpenFamily(Of QFP)(m, "QFP")
+        Dim seen As String = ""
+        Answers.Enqueue(MsgBoxResult.Cancel)
+        DialogHandlers.Enqueue(Sub(d)
+                                   Dim p = CType(d, QFPPref)
+                                   p.CheckBoxQFPSettings.Checked = True
+                                   p.TextBoxQFPFabTol.Text = "0.12"
+                                   p.ComboBoxQFPPitch.SelectedIndex = 1
+                                   seen = p.ComboBoxQFPPitch.SelectedIndex & ";" & p.TextBoxQFPFabTol.Text
+                                   p.SaveChanges()
+                                   p.Close()
+                               End Sub)
+        ClickBar(f.ToolBar1, 5)
+        Assert.Equal("0;0.12", seen)
+        Assert.Equal("X", MainForm1.GenVar(2))
     End Sub
 
     <Fact>
