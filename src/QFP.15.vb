@@ -68,6 +68,8 @@ Partial Public Class QFP
         grGrid = ptrPrimaryForecolor
     End Sub
 
+    Private GrPrintGraphics As Graphics
+
     Public Function GetPrintGRaphicsObject() As Graphics
         Dim GrTmp As Graphics
 
@@ -75,8 +77,11 @@ Partial Public Class QFP
         ' The height is rounded to the nearest Integer, e.g. WindowH = 400 gives 1300; a zero size
         ' makes the Bitmap constructor throw.
         Dim nHeight As Integer = CInt(3.25 * WindowH)
+        If GrPrintGraphics IsNot Nothing Then GrPrintGraphics.Dispose()
+        If GrPrint IsNot Nothing Then GrPrint.Dispose()
         GrPrint = New Bitmap(nWidth, nHeight)
         GrTmp = Graphics.FromImage(GrPrint)
+        GrPrintGraphics = GrTmp
 
         Return GrTmp
     End Function
