@@ -353,6 +353,22 @@ Public Class QFPTests
     End Sub
 
     <Fact>
+    Public Sub A_search_with_the_library_gone_leaves_the_listed_parts_selectable()
+        Dim m = StartProgram()
+        Dim f = OpenFamily(Of QFP)(m, "QFP")
+        OnUi(Sub() f.ButtonSearch.PerformClick())
+        Dim libFile = Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "SMN7351A.plb")
+        File.Move(libFile, libFile & ".away")
+        OnUi(Sub() f.ButtonSearch.PerformClick())
+        Assert.Contains("SMN7351A.plb", BoxText())
+        OnUi(Sub()
+                 f.ListView1.Items(0).Selected = False
+                 f.ListView1.Items(0).Selected = True
+             End Sub)
+        Assert.True(OnUi(Function() f.ToolBarButtonWeb.Enabled))
+    End Sub
+
+    <Fact>
     Public Sub Web_link_hands_the_parts_link_to_the_main_window()
         Dim m = StartProgram()
         Dim f = OpenFamily(Of QFP)(m, "QFP")
