@@ -217,6 +217,19 @@ Public Class QFNTests
     End Sub
 
     <Fact>
+    Public Sub Unreadable_parts_in_the_library_stop_the_search_at_the_first()
+        Dim m = StartProgram()
+        Dim row = LibRows("QFN").First(Function(r) Plain(r)(1) = "F")
+        Dim p = Plain(row)
+        p(7) = "x"
+        Dim bad = ELMEDEX.ModuleUtility.Utilities.EncryptComponent(String.Join(";", p), ELMEDEX.ModuleUtility.Utilities.ComponentPW) & vbTab & String.Join(vbTab, row.Skip(1))
+        File.AppendAllText(Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "SMN7351A.plb"), bad & vbCrLf & bad & vbCrLf)
+        Dim f = OpenFamily(Of QFN)(m, "QFN")
+        OnUi(Sub() f.ButtonSearch.PerformClick())
+        Assert.Equal(1, BoxText().Split({"Error reading data stream"}, StringSplitOptions.None).Length - 1)
+    End Sub
+
+    <Fact>
     Public Sub A_search_with_the_library_gone_leaves_the_listed_parts_selectable()
         Dim m = StartProgram()
         Dim f = OpenFamily(Of QFN)(m, "QFN")

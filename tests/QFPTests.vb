@@ -353,6 +353,22 @@ Public Class QFPTests
     End Sub
 
     <Fact>
+    Public Sub Unreadable_parts_in_the_library_stop_the_search_at_the_first()
+        Dim m = StartProgram()
+        Dim row = LibRows("QFP")(0)
+        Dim p = Plain(row)
+        p(3) = "x"
+        Dim bad = Utilities.EncryptComponent(String.Join(";", p), Utilities.ComponentPW) & vbTab & String.Join(vbTab, row.Skip(1))
+        File.AppendAllText(Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "SMN7351A.plb"), bad & vbCrLf & bad & vbCrLf)
+        Dim f = OpenFamily(Of QFP)(m, "QFP")
+        OnUi(Sub()
+                 f.TextBoxPitch.Text = "0.50"
+                 f.ButtonSearch.PerformClick()
+             End Sub)
+        Assert.Equal(1, BoxText().Split({"Error reading data stream"}, StringSplitOptions.None).Length - 1)
+    End Sub
+
+    <Fact>
     Public Sub A_search_with_the_library_gone_leaves_the_listed_parts_selectable()
         Dim m = StartProgram()
         Dim f = OpenFamily(Of QFP)(m, "QFP")
