@@ -334,6 +334,30 @@ Public Class QFPTests
     End Sub
 
     <Fact>
+    Public Sub PLCC_preferences_keep_the_users_toe_and_heel_goals_apart()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        Dim f = OpenFamily(Of QFP)(m, "PLCC")
+        Dim seen As String = ""
+        DialogHandlers.Enqueue(Sub(d)
+                                   Dim p = CType(d, PLCPref)
+                                   p.ComboBoxPLCEnviron.SelectedIndex = 3
+                                   p.TextBoxPLCToeGoal.Text = "1.25"
+                                   p.TextBoxPLCHeelGoal.Text = "2.50"
+                                   p.SaveChanges()
+                                   p.Close()
+                               End Sub)
+        ClickBar(f.ToolBar1, 5)
+        DialogHandlers.Enqueue(Sub(d)
+                                   Dim p = CType(d, PLCPref)
+                                   seen = p.TextBoxPLCToeGoal.Text & ";" & p.TextBoxPLCHeelGoal.Text
+                                   p.Close()
+                               End Sub)
+        ClickBar(f.ToolBar1, 5)
+        Assert.Equal("1.25;2.50", seen)
+    End Sub
+
+    <Fact>
     Public Sub PLCC_opens_with_its_own_default_library()
         Dim m = StartProgram()
         Dim own = Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "PLCC only.plb")
