@@ -54,6 +54,7 @@ Partial Public Class QFN
                         ' early while Enableload is False, so the part is loaded by the direct
                         ' GetOnePart call.
                         ListView1.Items(i).Selected = True
+                        LItem = ListView1.Items(i)
                         GetOnePart()
                         Exit For
                     End If
