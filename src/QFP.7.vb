@@ -141,6 +141,7 @@ Partial Public Class QFP
                 For i = 0 To ListView1.Items.Count - 1
                     If ListView1.Items.Item(i).SubItems(LandNameColumn).Text = SearchLandName Then
                         ListView1.Items.Item(i).Selected = True
+                        LItem = ListView1.Items.Item(i)
                         GetOnePart()
                         Exit For
                     End If
