@@ -124,12 +124,12 @@ Partial Public Class QFN
         'Get all quad limits from text box except Pullback, L1 and L2 to put into search string
         'putting text box content into a string so that can detect change in text box content
         'control name Pulback used for searching
-        NewSearchStr = CheckBoxPullback.CheckState & TextBoxPitch.Text & TextBoxPinsA.Text & TextBoxPinsB.Text & TextBoxPinsTotal.Text & TextBoxAmin.Text & _
-                       TextBoxAmax.Text & TextBoxBmin.Text & TextBoxBmax.Text & _
-                       TextBoxT1min.Text & TextBoxT1max.Text & TextBoxW1min.Text & _
-                       TextBoxW1max.Text & CheckBoxTab.CheckState & _
-                       TextBoxT2min.Text & TextBoxT2max.Text & TextBoxW2min.Text & _
-                       TextBoxW2max.Text & TextBoxHmax.Text
+        NewSearchStr = CheckBoxPullback.CheckState & vbTab & TextBoxPitch.Text & vbTab & TextBoxPinsA.Text & vbTab & TextBoxPinsB.Text & vbTab & TextBoxPinsTotal.Text & vbTab & TextBoxAmin.Text & vbTab & _
+                       TextBoxAmax.Text & vbTab & TextBoxBmin.Text & vbTab & TextBoxBmax.Text & vbTab & _
+                       TextBoxT1min.Text & vbTab & TextBoxT1max.Text & vbTab & TextBoxW1min.Text & vbTab & _
+                       TextBoxW1max.Text & vbTab & CheckBoxTab.CheckState & vbTab & _
+                       TextBoxT2min.Text & vbTab & TextBoxT2max.Text & vbTab & TextBoxW2min.Text & vbTab & _
+                       TextBoxW2max.Text & vbTab & TextBoxHmax.Text
     End Sub
 
     Private Sub ButtonCloseSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCloseSearch.Click
