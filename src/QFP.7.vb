@@ -193,7 +193,7 @@ Partial Public Class QFP
         End If
         ' Every Component field goes into this string, so any edit makes it differ from
         ' OldSearchStr and forces a fresh search. CheckState becomes 0, 1 or 2.
-        NewSearchStr = MainForm1.UseCalculator & TextBoxPitch.Text & TextBoxPinsA.Text & TextBoxPinsB.Text & TextBoxPinsTotal.Text & TextBoxL1min.Text & TextBoxL1max.Text & TextBoxL2min.Text & TextBoxL2max.Text & TextBoxT1min.Text & TextBoxT1max.Text & TextBoxW1min.Text & TextBoxW1max.Text & CInt(CheckBoxTab.CheckState) & TextBoxT2min.Text & TextBoxT2max.Text & TextBoxW2min.Text & TextBoxW2max.Text & TextBoxAmax.Text & TextBoxBmax.Text & TextBoxHmax.Text
+        NewSearchStr = MainForm1.UseCalculator & vbTab & TextBoxPitch.Text & vbTab & TextBoxPinsA.Text & vbTab & TextBoxPinsB.Text & vbTab & TextBoxPinsTotal.Text & vbTab & TextBoxL1min.Text & vbTab & TextBoxL1max.Text & vbTab & TextBoxL2min.Text & vbTab & TextBoxL2max.Text & vbTab & TextBoxT1min.Text & vbTab & TextBoxT1max.Text & vbTab & TextBoxW1min.Text & vbTab & TextBoxW1max.Text & vbTab & CInt(CheckBoxTab.CheckState) & vbTab & TextBoxT2min.Text & vbTab & TextBoxT2max.Text & vbTab & TextBoxW2min.Text & vbTab & TextBoxW2max.Text & vbTab & TextBoxAmax.Text & vbTab & TextBoxBmax.Text & vbTab & TextBoxHmax.Text
     End Sub
 
     Private Sub ButtonCloseSearch_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonCloseSearch.Click
