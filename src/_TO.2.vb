@@ -161,6 +161,7 @@ Partial Public Class _TO
 ' Reached both after a normal print and on any error, so Home() always runs unless the page setup
 ' was cancelled.
 Errorhandler:
+                If Err.Number <> 0 Then MsgBox("Printing failed: " & Err.Description, MsgBoxStyle.Exclamation)
                 Home()
             Case 1 'Wizard
                 'empty case
@@ -222,9 +223,8 @@ Errorhandler:
                     If ComponentColumn > -1 Then
                         CADStream = ".Component" & vbTab
                     End If
-                    If ProcessColumn > -1 Then
-                        CADStream = CADStream & ".Process" & vbTab
-                    End If
+                    ' .Process and .Land are always named, as every row writes them.
+                    CADStream = CADStream & ".Process" & vbTab
                     CADStream = CADStream & ".Land" & vbTab
 
                     For ColumnIndex = 0 To ListView1.Columns.Count - 1 Step 1
@@ -381,9 +381,9 @@ Errorhandler:
         ComboBoxLibrary.Items.Clear()
         ComboBoxLibrary.Items.Add("Select a library")
         For Each TokenFile In SearchStrArray
-            n = n + 1
             SearchString = TokenFile.ToString
             If SearchString <> "" Then
+                n = n + 1
                 ComboBoxLibrary.Items.Add(TokenFile)
                 If SearchString = TOSearchString Then
                     i = n
@@ -516,7 +516,7 @@ Errorhandler:
             ' Keeps the previous key so the new one from GetSearchStr can be compared with it.
             OldSearchStr = NewSearchStr
             GetSearchStr()
-            If FatalError Then Exit Sub
+            If FatalError Then Enableload = True : Exit Sub
             ' Reuses the current list when the key, the library and the file are unchanged, and
             ' only reselects the row whose land pattern equals SearchLandName.
             If OldSearchStr = NewSearchStr And
