@@ -300,9 +300,9 @@ Public Class TOPref
         ' Entry 0 is the "Select a library" placeholder. intLibLoc stays 0 when no entry matches
         ' the TOLib value.
         Do While EnumStrFiles.MoveNext
-            idx = idx + 1
             strSessionLib = EnumStrFiles.Current().ToString
             If strSessionLib <> "" Then
+                idx = idx + 1
                 'Place the EnumStrFiles into the ComboBoxLibrary
                 ComboBoxLibrary.Items.Add(EnumStrFiles.Current)
                 If strSessionLib = strTOLib Then
