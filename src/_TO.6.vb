@@ -3,6 +3,7 @@ Partial Public Class _TO
 
     'Component Styles
     Public Sub DrawCompStd()
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grComponentLine)
         Pn.Width = 10
         ' This local brush shadows the Br field, so the field keeps its old value; the other
@@ -279,6 +280,7 @@ Partial Public Class _TO
 
     'Goal Styles
     Public Sub DrawGoalsStd()
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grGoal)
         Dim Br As New SolidBrush(grGoal)
         Pn.Width = 1
@@ -346,8 +348,10 @@ Partial Public Class _TO
 
         If DrawDimens And GoalIsTop Then
             Dim pointsM(), pointsT() As Point
+            If Pn IsNot Nothing Then Pn.Dispose()
             Pn = New Pen(grText)
             Pn.Width = 5
+            If TextFont IsNot Nothing Then TextFont.Dispose()
             TextFont = New Font("System", 48, FontStyle.Regular)
 
             'G
@@ -414,6 +418,7 @@ Partial Public Class _TO
 
     'Assembly Styles
     Public Sub DrawAsyStd()
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grAssembly)
         Pn.Width = 20
         Dim Br As New SolidBrush(grAssembly)
@@ -495,11 +500,13 @@ Partial Public Class _TO
             If TOCalc.G1min < 1 Then
                 StartT2 = OriginW - PadC1 + HalfPadY1
                 StartT2 = StartT2 + ((OriginW + PadC2 - HalfPadY2 - StartT2) / 2)
+                If Pn IsNot Nothing Then Pn.Dispose()
                 Pn = New Pen(grSilk)
                 Pn.Width = 20
                 Gr.DrawLine(Pn, StartT2, Start2, StartT2, Start2 + BodyA)
             Else
                 StartT2 = OriginW - PadC1 + HalfPadY1 + 40
+                If Pn IsNot Nothing Then Pn.Dispose()
                 Pn = New Pen(grSilk)
                 Pn.Width = 20
                 Dim pointsM(), pointsT() As Point
@@ -542,6 +549,7 @@ Partial Public Class _TO
 
     'Courtyard Styles
     Public Sub DrawCYStd()
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grCourtyard)
         Pn.Width = 5
         ' This crosshair marks the footprint origin, and DrawCalculatedLand draws the same mark.
@@ -567,7 +575,7 @@ Partial Public Class _TO
             StartH = OriginCYVH - 20
             EndWFit = OriginCYVW + CYV2
             EndHFit = StartH
-            EndHExtend = EndHFit + 40
+            EndWExtend = EndWFit + 40
             AlignTo = OriginCYVH - 60
             TextStr = "V2"
             DrawDimensH()
@@ -579,7 +587,9 @@ Partial Public Class _TO
     'Land Styles  
     Public Sub DrawCalculatedLand()
         Br = New SolidBrush(grLand)
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grLand)
+        If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New Font("System", 48, FontStyle.Regular)
         Dim I1 As Integer
         Dim textW, textH As Integer
@@ -615,6 +625,7 @@ Partial Public Class _TO
         'Draw Pin Number
         If DrawPinNumbers Then Gr.DrawString(TextStr, TextFont, New SolidBrush(grText), StartW - textW, StartH - textH)
 
+        If Pn IsNot Nothing Then Pn.Dispose()
         Pn = New Pen(grCourtyard)
         Pn.Width = 5
         Gr.DrawLine(Pn, OriginW - 25, OriginH, OriginW + 25, OriginH)
@@ -668,8 +679,10 @@ Partial Public Class _TO
             DrawDimensH()
 
             'X1
+            If Pn IsNot Nothing Then Pn.Dispose()
             Pn = New Pen(grText)
             Pn.Width = 5
+            If TextFont IsNot Nothing Then TextFont.Dispose()
             TextFont = New Font("System", 48, FontStyle.Regular)
             StartW = OriginPad1W - 20
             StartH = OriginPadnH
@@ -692,8 +705,10 @@ Partial Public Class _TO
             DrawDimensH()
 
             'X2
+            If Pn IsNot Nothing Then Pn.Dispose()
             Pn = New Pen(grText)
             Pn.Width = 5
+            If TextFont IsNot Nothing Then TextFont.Dispose()
             TextFont = New Font("System", 48, FontStyle.Regular)
             StartW = OriginW + PadC2 + HalfPadY2 + 20
             StartH = OriginH + HalfPadX2
