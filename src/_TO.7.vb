@@ -33,6 +33,7 @@ Partial Public Class _TO
         ' the label reads 2.00. Below a DrawScale of about 0.025 no grid is drawn.
         ScaledGridSize = 50 / DrawScale
         If ScaledGridSize > 2000 Then
+            Gr.ScaleTransform(DrawScale, DrawScale)
             Exit Sub
         ElseIf ScaledGridSize > 1000 Then
             GridSize = 1000
@@ -92,8 +93,10 @@ Partial Public Class _TO
     ''' </summary>
     Sub DrawDimensH()
         If DrawDimens Then
+            If Pn IsNot Nothing Then Pn.Dispose()
             Pn = New Pen(grText)
             Pn.Width = 5.0F
+            If TextFont IsNot Nothing Then TextFont.Dispose()
             TextFont = New Drawing.Font("System", 48, FontStyle.Regular)
             Dim lineAh, lineBh, sw, margin, limit, D, TextTop, ShowText As Integer
             Dim TextSizeF As SizeF
@@ -156,8 +159,10 @@ Partial Public Class _TO
 
     Sub DrawDimensV()
         If DrawDimens Then
+            If Pn IsNot Nothing Then Pn.Dispose()
             Pn = New Pen(grText)
             Pn.Width = 5.0F
+            If TextFont IsNot Nothing Then TextFont.Dispose()
             TextFont = New Drawing.Font("System", 48, FontStyle.Regular)
             Dim lineAv, lineBv, sw, sh, margin, limit, D, Center_Line As Integer
             Dim TextSizeF As SizeF
@@ -267,8 +272,9 @@ Partial Public Class _TO
             Else
                 Gr.DrawRectangle(Pn, StartZoomX, StartZoomY, SizeX, SizeY)
             End If
+            Pn.Dispose()
             'detect mouse had been moved before button was released 
-            If (SizeX > 10 Or SizeX < 10) And (SizeY > 10 Or SizeY < 10) Then MouseMoved = True 'mouse moved
+            If (SizeX > 10 Or SizeX < -10) And (SizeY > 10 Or SizeY < -10) Then MouseMoved = True 'mouse moved
             Gr.ScaleTransform(DrawScale, DrawScale)
             Me.Refresh()
         End If
@@ -484,7 +490,7 @@ Partial Public Class _TO
             strArray = strLine.Split(ControlChars.Tab)
 
             enumerator = strArray.GetEnumerator
-            On Error GoTo 0
+            On Error GoTo ErrFileRead
             While enumerator.MoveNext
                 currentItem = enumerator.Current.ToString
                 currentItem = currentItem.Trim
@@ -582,6 +588,7 @@ ErrFileOpen:
 
 ErrFileRead:
         MessageErrFileRead()
+        Resume ExitSub
 ExitSub:
         sr.Close()
         fs.Close()
