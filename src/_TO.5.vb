@@ -383,6 +383,7 @@ Partial Public Class _TO
 
         Gr.Clear(Color.Black)
 
+        If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New Font("System", 18, FontStyle.Regular)
         Dim strSize As SizeF
         strSize = Gr.MeasureString(txtPreview, TextFont)
@@ -395,7 +396,9 @@ Partial Public Class _TO
         HalfWindowW = PictureBoxPreview.Width / 2
         Dim HalfWindowH As Integer
         HalfWindowH = PictureBoxPreview.Height / 2
-        Gr.DrawString(txtPreview, TextFont, New SolidBrush(Color.LightGray), HalfWindowW - HalfStrW, HalfWindowH - HalfStrH)
+        Using TextBrush As New SolidBrush(Color.LightGray)
+            Gr.DrawString(txtPreview, TextFont, TextBrush, HalfWindowW - HalfStrW, HalfWindowH - HalfStrH)
+        End Using
 
         Invalidate()
     End Sub
@@ -420,15 +423,20 @@ Partial Public Class _TO
 
     Public Function GetGRaphicsObject() As Graphics
         Dim BMP As Bitmap
+        Dim OldImage As Image
+        If Gr IsNot Nothing Then Gr.Dispose()
         ' Each call creates a new bitmap the size of the box and replaces its image. A box with
         ' zero width or height makes the Bitmap constructor throw ArgumentException.
         If Not EnablePreview Then
             BMP = New Bitmap(PictureBoxViewer.Width, PictureBoxViewer.Height)
+            OldImage = PictureBoxViewer.Image
             PictureBoxViewer.Image = BMP
         Else
             BMP = New Bitmap(PictureBoxPreview.Width, PictureBoxPreview.Height)
+            OldImage = PictureBoxPreview.Image
             PictureBoxPreview.Image = BMP
         End If
+        If OldImage IsNot Nothing Then OldImage.Dispose()
         GetGRaphicsObject = System.Drawing.Graphics.FromImage(BMP)
         Return GetGRaphicsObject
     End Function
