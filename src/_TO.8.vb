@@ -51,9 +51,9 @@ Partial Public Class _TO
             ' The image starts 24 below the top margin, one step of the 24-unit grid that also
             ' places the text blocks.
             H1 = T + 24
-            ' The image fills the height between the top and bottom margins on an 1100-high page.
-            ' For example, margins of 100 give H2 = 900.
-            H2 = 1100 - T - B
+            ' The image fills the height between the top and bottom margins of the page. For
+            ' example, an 1100-high page with margins of 100 gives H2 = 900.
+            H2 = H - T - B
             ' This is measured from the page edge, not from L, while the text columns start at L.
             W1 = 450 'allows room for output on left margin of printer output
 
@@ -88,12 +88,11 @@ Partial Public Class _TO
                 e.Graphics.DrawString("Datasheet for: " & TextBoxlandName.Text & " (1 of 2)" & vbCrLf & strDatasheet, _
                 F, Brushes.Black, L, T)
 
-                ' 1100 is the page height in hundredths of an inch. The paper size read into H is
-                ' not used here.
-                e.Graphics.DrawString(strFooter, F, Brushes.Black, L, 1100 - B - 12)
+                ' H is the page height in hundredths of an inch.
+                e.Graphics.DrawString(strFooter, F, Brushes.Black, L, H - B - 12)
                 ' The link position is a fixed 128 to the right of the footer start, not a
                 ' measured one. Changing strFooter or its font needs this offset changed too.
-                e.Graphics.DrawString(strFooterLink, fontCN2U, Brushes.Black, L + 128, 1100 - B - 12)
+                e.Graphics.DrawString(strFooterLink, fontCN2U, Brushes.Black, L + 128, H - B - 12)
 
                 Dim S As String
 
@@ -183,8 +182,8 @@ Partial Public Class _TO
                 e.Graphics.DrawString("Datasheet for: " & TextBoxlandName.Text & " (2 of 2)" & vbCrLf & strDatasheet, _
                 F, Brushes.Black, L, T)
 
-                e.Graphics.DrawString(strFooter, F, Brushes.Black, L, 1100 - B - 12)
-                e.Graphics.DrawString(strFooterLink, fontCN2U, Brushes.Black, L + 128, 1100 - B - 12)
+                e.Graphics.DrawString(strFooter, F, Brushes.Black, L, H - B - 12)
+                e.Graphics.DrawString(strFooterLink, fontCN2U, Brushes.Black, L + 128, H - B - 12)
 
 
                 Dim S As String
@@ -231,6 +230,9 @@ Partial Public Class _TO
 
                 e.HasMorePages = False
             End If
+            fontX1.Dispose()
+            fontCN2.Dispose()
+            fontCN2U.Dispose()
 
 
         Catch ex As Exception
@@ -470,6 +472,10 @@ Partial Public Class _TO
         ' one window tall. With WindowH = 600 the buffer is 600 by 1950.
         WindowHPrinted = 3.25 * WindowH
 
+        ' Gr holds the Graphics of the previous buffer (or of the viewer), so it is released
+        ' before that buffer.
+        If Gr IsNot Nothing Then Gr.Dispose()
+        If GrPrint IsNot Nothing Then GrPrint.Dispose()
         Dim printBM As New Bitmap( _
             WindowWPrinted, WindowHPrinted)
 
