@@ -802,6 +802,7 @@ connectError:
         Gr.Clear(Color.Black)
         Gr.ScaleTransform(DrawScale, DrawScale)        '     Set the scale for the new object
         Call DrawViaPads()
+        Gr.Dispose()
         Me.Invalidate()
     End Sub
 
@@ -848,7 +849,9 @@ connectError:
         ' A new bitmap sized to the viewer replaces the picture box image on each draw.
         bm = New Bitmap(PictureBoxViewer.Width, PictureBoxViewer.Height)
 
+        Dim OldImage As Image = PictureBoxViewer.Image
         PictureBoxViewer.Image = bm
+        If OldImage IsNot Nothing Then OldImage.Dispose()
         Gr = Graphics.FromImage(bm)
 
         Return Gr
@@ -885,6 +888,7 @@ connectError:
         Gr.FillEllipse(SB, X + ViaGridW, Y, AntiPadW, AntiPadW)
 
         ' Draw Via pads
+        SB.Dispose()
         SB = New SolidBrush(Color.Blue)
         ' draw left pad
         X = OriginW - (0.5 * (ViaPadW + ViaGridW))
@@ -895,13 +899,16 @@ connectError:
         Gr.FillEllipse(SB, X + ViaGridW, Y, ViaPadW, ViaPadW)
 
         ' draw via holes
+        SB.Dispose()
         SB = New SolidBrush(Color.Black)
         X = OriginW - (0.5 * (HoleW + ViaGridW))
         Y = OriginH - (HoleW / 2)
         Gr.FillEllipse(SB, X, Y, HoleW, HoleW)
         Gr.FillEllipse(SB, X + ViaGridW, Y, HoleW, HoleW)
+        SB.Dispose()
 
         If DrawBGA Then
+            Pn.Dispose()
             Pn = New Pen(Color.LightGray)
             ' Pads are centred one pitch left of OriginW and half a pitch above and below OriginH.
             X = OriginW - (0.5 * BGAPadW) - BGAGridH
@@ -922,6 +929,7 @@ connectError:
             Next
         End If
         If Encroachment Then
+            Pn.Dispose()
             Pn = New Pen(Color.White)           ' draw warning annulae
             Pn.Width = WarningW
             ' Warning circles are centred on the inner edge of each antipad, where it meets the
@@ -932,6 +940,7 @@ connectError:
             X = OriginW + (0.5 * ViaGridW) - (0.5 * AntiPadW) - (0.5 * WarningD)
             Gr.DrawEllipse(Pn, X, Y, WarningD, WarningD)
         End If
+        Pn.Dispose()
 
     End Sub
 
