@@ -400,4 +400,159 @@ Public Class SOTests
         DualJobs.PrefJob(main, "SOJ", GetType(SOJPref), "CheckBoxSOJSettings", "TextBoxSOJFabTol", "SOJ127")
     End Sub
 
+    <Theory, InlineData("SOIC"), InlineData("SOJ")>
+    Public Sub A_library_list_with_an_empty_entry_still_preselects_the_saved_library(code As String)
+        ' The Library List button leaves the list so when it adds a library to an empty one.
+        Dim libFile = OnUi(Function() If(code = "SOJ", MainForm1.SOJlib.Replace("SOJLib=", ""), MainForm1.SOlib.Replace("SOLib=", "")))
+        OnUi(Sub()
+                 MainForm1.OptionCalculator = True
+                 MainForm1.SessionLibFiles = "LibFile=;" & libFile
+             End Sub)
+        Dim f = DualJobs.Open(main, code)
+        Assert.Equal(libFile, OnUi(Function() CStr(DualJobs.C(Of ComboBox)(f, "ComboBoxLibrary").SelectedItem)))
+        ' The preference dialog preselects the same library.
+        Dim prefLib As String = Nothing
+        DialogHandlers.Enqueue(Sub(dlg)
+                                   prefLib = CStr(DualJobs.C(Of ComboBox)(dlg, "ComboBoxLibrary").SelectedItem)
+                                   dlg.DialogResult = DialogResult.Cancel
+                               End Sub)
+        DualJobs.ClickFormToolbar(f, 5)
+        Assert.Equal(libFile, prefLib)
+    End Sub
+
+    <Fact>
+    Public Sub A_listed_part_still_loads_after_Search_found_the_library_file_gone()
+        Dim copy = Path.Combine(Directory.GetCurrentDirectory(), "Copy.plb")
+        File.Copy(Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "SMN7351A.plb"), copy)
+        OnUi(Sub()
+                 MainForm1.SessionLibFiles = "LibFile=" & copy
+                 MainForm1.SOlib = "SOLib=" & copy
+             End Sub)
+        Dim f = DualJobs.Open(main, "SOIC")
+        DualJobs.Click(f, "ButtonSearch")
+        File.Delete(copy)
+        DualJobs.Click(f, "ButtonSearch")
+        Assert.Equal("File not found:" & copy, BoxText())
+        ' The list stays: picking the row that is not loaded loads it.
+        Dim lv = OnUi(Function() DualJobs.C(Of ListView)(f, "ListView1"))
+        Dim other = OnUi(Function() lv.Items.Cast(Of ListViewItem).First(Function(i) Not i.Selected).Index)
+        Dim name = DualJobs.ListedNames(f)(other)
+        OnUi(Sub()
+                 lv.SelectedItems.Cast(Of ListViewItem).ToList().ForEach(Sub(i) i.Selected = False)
+                 lv.Items(other).Selected = True
+             End Sub)
+        Assert.Equal(If(name = "SOIC127P600X175-8N", "6.20", "10.65"), DualJobs.TextOf(f, "TextBoxLmax"))
+    End Sub
+
+    <Fact>
+    Public Sub A_record_shorter_than_the_header_reports_the_read_error()
+        Dim lines = File.ReadAllLines(Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "SMN7351A.plb")).ToList()
+        Dim soic = lines.First(Function(l) l.Contains(vbTab & "SOIC127P600X175-8N" & vbTab)).Split(vbTab(0))
+        ' The first record holds only its component and process.
+        lines.Insert(2, soic(0) & vbTab & soic(1))
+        Dim shortLib = Path.Combine(Directory.GetCurrentDirectory(), "Short.plb")
+        File.WriteAllLines(shortLib, lines)
+        OnUi(Sub()
+                 MainForm1.SessionLibFiles = "LibFile=" & shortLib
+                 MainForm1.SOlib = "SOLib=" & shortLib
+             End Sub)
+        Dim f = DualJobs.Open(main, "SOIC")
+        DualJobs.Click(f, "ButtonSearch")
+        Assert.StartsWith("Error reading file", BoxText())
+        Assert.Equal(Cursors.Default, OnUi(Function() f.Cursor))
+        Assert.False(OnUi(Function() DualJobs.C(Of ProgressBar)(f, "ProgressBar1").Visible))
+    End Sub
+
+    <Fact>
+    Public Sub SOIC_preferences_keep_the_edits_when_saving_them_on_a_pitch_change_fails()
+        OnUi(Sub() MainForm1.OptionCalculator = True)
+        Dim f = DualJobs.Open(main, "SOIC")
+        Dim pitch = -1
+        Dim fab As String = Nothing
+        DialogHandlers.Enqueue(Sub(dlg)
+                                   DualJobs.C(Of CheckBox)(dlg, "CheckBoxSOSettings").Checked = True
+                                   DualJobs.C(Of TextBox)(dlg, "TextBoxSOFabTol").Text = "abc"
+                                   ' "Save changes?" Yes: the save stops at the invalid field.
+                                   Answers.Enqueue(MsgBoxResult.Yes)
+                                   DualJobs.C(Of ComboBox)(dlg, "ComboBoxSOPitch").SelectedIndex = 1
+                                   pitch = DualJobs.C(Of ComboBox)(dlg, "ComboBoxSOPitch").SelectedIndex
+                                   fab = DualJobs.C(Of TextBox)(dlg, "TextBoxSOFabTol").Text
+                                   ' Closing asks again: No drops the edits.
+                                   Answers.Enqueue(MsgBoxResult.No)
+                                   dlg.DialogResult = DialogResult.Cancel
+                               End Sub)
+        DualJobs.ClickFormToolbar(f, 5)
+        Assert.Contains("Invalid entry for Fab Tol.", BoxText())
+        Assert.Equal(0, pitch)
+        Assert.Equal("abc", fab)
+    End Sub
+
+    <Fact>
+    Public Sub SOJ_preferences_show_the_saved_user_environment_again_after_edits_were_dropped()
+        ' The profile's environment is the user's own (GenVar=T;U).
+        OnUi(Sub()
+                 MainForm1.OptionCalculator = True
+                 MainForm1.GenVar(2) = "U"
+             End Sub)
+        Dim f = DualJobs.Open(main, "SOJ")
+        Dim saved As String = Nothing
+        Dim shown As String = Nothing
+        DialogHandlers.Enqueue(Sub(dlg)
+                                   saved = DualJobs.C(Of TextBox)(dlg, "TextBoxSOJToeGoal").Text
+                                   DualJobs.C(Of TextBox)(dlg, "TextBoxSOJToeGoal").Text = "0.99"
+                                   ' "Save changes?" No drops the edit.
+                                   Answers.Enqueue(MsgBoxResult.No)
+                                   dlg.DialogResult = DialogResult.Cancel
+                               End Sub)
+        DualJobs.ClickFormToolbar(f, 5)
+        DialogHandlers.Enqueue(Sub(dlg)
+                                   shown = DualJobs.C(Of TextBox)(dlg, "TextBoxSOJToeGoal").Text
+                                   dlg.DialogResult = DialogResult.Cancel
+                               End Sub)
+        DualJobs.ClickFormToolbar(f, 5)
+        Assert.Equal(saved, shown)
+    End Sub
+
+    <Fact>
+    Public Sub Power_Wizard_builds_a_CFP_part_without_a_tab_pad_after_verifying_a_SON_part_with_one()
+        Dim folder = Directory.GetCurrentDirectory()
+        Dim cad = Path.Combine(folder, "Rebuilt.plb")
+        OnUi(Sub()
+                 MainForm1.usrLibFiles = "LibFile=" & Path.Combine(folder, "CAD Data", "SMN7351A.plb")
+                 MainForm1.ZENVEREXVersion = True
+             End Sub)
+        ClickToolbar(main, 2)
+        Dim s = FindChild(Of Search)(main)
+        OnUi(Sub()
+                 s.ComboBoxLibrary.SelectedIndex = 1
+                 s.ButtonGo.PerformClick()
+             End Sub)
+        Dim pick = Sub(name As String) OnUi(Sub()
+                                                For Each row As ListViewItem In s.ListView1.Items
+                                                    row.Selected = (row.SubItems(3).Text = name)
+                                                Next
+                                            End Sub)
+        ' Verify the SON part, then build the CFP part with the Power Wizard (F1).
+        pick("SON50P300X310X80-11N")
+        DualJobs.ClickFormToolbar(s, 5)
+        pick("CFP127P1535X250-20N")
+        DialogHandlers.Enqueue(Sub(f)
+                                   Dim w = CType(f, Wiz1_IO)
+                                   w.RadioButtonPadsAscii.Checked = True
+                                   w.CheckBoxCAD.Checked = True
+                                   w.TextBoxCADFile.Text = cad
+                                   w.TextBoxPartName.Text = "rebuilt"
+                                   w.TextBoxLibDir.Text = Path.Combine(folder, "Lib")
+                                   w.BeginInvoke(New MethodInvoker(Sub() w.ButtonCreate.PerformClick()))
+                               End Sub)
+        OnUi(Sub()
+                 GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(s.ListView1, New Object() {New KeyEventArgs(Keys.F1)})
+                 Application.DoEvents()
+             End Sub)
+        Assert.Equal({"CFP127P1535X250-20N"}, File.ReadAllLines(cad).Skip(2).Select(Function(r) r.Split(vbTab(0))(3)).ToArray())
+        ' Its part type has its 20 pins and no tab pad.
+        Dim partType = File.ReadAllLines(Path.Combine(folder, "Plugins", "part.p")).First(Function(l) l.StartsWith("CFP127P1535X250-20N "))
+        Assert.Equal("20", partType.Split(" "c).Last())
+    End Sub
+
 End Class

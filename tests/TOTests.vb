@@ -69,4 +69,19 @@ Public Class TOTests
         Assert.Equal((2.54 - CDbl(DualJobs.TextOf(f, "txtX1"))).ToString("0.00"), DualJobs.TextOf(f, "txtGXmin"))
     End Sub
 
+    <Fact>
+    Public Sub Lead_side_margins_follow_the_lead_width_tolerance()
+        OnUi(Sub() MainForm1.OptionCalculator = True)
+        Dim f = DualJobs.Open(main, "TO")
+        DualJobs.Enter(f, DualJobs.Data("TO").Part1)
+        DualJobs.Click(f, "ButtonOK")
+        Dim fab = CDbl(DualJobs.TextOf(f, "TextBoxFabTol"))
+        Dim asy = CDbl(DualJobs.TextOf(f, "TextBoxAsyTol"))
+        ' Leads are 0.51 to 0.99 wide; the tab's own width range (0.10) has no part in it.
+        Dim sideTol = Math.Sqrt((0.99 - 0.51) ^ 2 + (2 * fab) ^ 2 + (2 * asy) ^ 2)
+        Dim sideMin = (CDbl(DualJobs.TextOf(f, "txtX1")) - (0.51 + sideTol)) / 2
+        Assert.Equal(sideMin.ToString("0.00"), DualJobs.TextOf(f, "txtSideMin"))
+        Assert.Equal((sideMin + sideTol / 2).ToString("0.00"), DualJobs.TextOf(f, "txtSideMax"))
+    End Sub
+
 End Class
