@@ -54,6 +54,25 @@ Public Class TOTests
     End Sub
 
     <Fact>
+    Public Sub A_library_list_with_an_empty_entry_still_preselects_the_saved_library()
+        ' The Library List button leaves the list so when it adds a library to an empty one.
+        Dim libFile = OnUi(Function() MainForm1.TOlib.Replace("TOLib=", ""))
+        OnUi(Sub()
+                 MainForm1.OptionCalculator = True
+                 MainForm1.SessionLibFiles = "LibFile=;" & libFile
+             End Sub)
+        Dim f = DualJobs.Open(main, "TO")
+        Assert.Equal(libFile, OnUi(Function() CStr(DualJobs.C(Of ComboBox)(f, "ComboBoxLibrary").SelectedItem)))
+        Dim prefLib As String = Nothing
+        DialogHandlers.Enqueue(Sub(dlg)
+                                   prefLib = CStr(DualJobs.C(Of ComboBox)(dlg, "ComboBoxLibrary").SelectedItem)
+                                   dlg.DialogResult = DialogResult.Cancel
+                               End Sub)
+        DualJobs.ClickFormToolbar(f, 5)
+        Assert.Equal(libFile, prefLib)
+    End Sub
+
+    <Fact>
     Public Sub Three_pin_gap_is_twice_the_pitch_less_the_pad_on_the_first_calculation()
         OnUi(Sub() MainForm1.OptionCalculator = True)
         Dim f = DualJobs.Open(main, "TO")
