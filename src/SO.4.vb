@@ -245,9 +245,9 @@ PrintError:
                         Dim PartTypefs As Object
                         Dim PCBLMDFFile As Object
                         ModuleWizard.Wizard.PartFileName = PFileName
-                        ' From here on, a failing file or wizard call does not stop the batch.
-                        ' Execution carries on with the next statement.
-                        On Error Resume Next
+                        ' From here on, a failing file or wizard call is reported and skips to the
+                        ' cleanup.
+                        On Error GoTo BatchError
 
                         If Wiz1_IO.TargetSystem <> "" Then
                             fs = CreateObject("scripting.filesystemobject")
@@ -412,6 +412,11 @@ NextItem:
                             PartFileObject.close()
                             Wiz1_IO.Translate()
                         End If
+                        GoTo BatchDone
+BatchError:
+                        ModuleMessages.Messages.MessageErrorFileSave()
+                        Resume BatchDone
+BatchDone:
                         On Error Resume Next
                         SetUpForSearch()
                         ListView1.Select()
