@@ -179,9 +179,9 @@ Errorhandler:
                     If Not MainForm1.SaveBatch Then Exit Sub
 
                     ModuleWizard.Wizard.PartFileName = PFileName
-                    ' From here on a failing statement is skipped and the export goes on with the
-                    ' next one, including file creation and writes.
-                    On Error Resume Next
+                    ' From here on a failing statement, including file creation and writes, is
+                    ' reported and skips to the cleanup.
+                    On Error GoTo BatchError
                     If Wiz1_IO.TargetSystem <> "" Then
                         DecalFso = CreateObject("scripting.filesystemobject")
                         PartFso = CreateObject("scripting.filesystemobject")
@@ -329,6 +329,11 @@ Errorhandler:
                         PartFile.close()
                         Wiz1_IO.Translate()
                     End If
+                    GoTo BatchDone
+BatchError:
+                    ModuleMessages.Messages.MessageErrorFileSave()
+                    Resume BatchDone
+BatchDone:
 
                     ' The form is restored to search view and the wizard button re-enabled even if
                     ' a step above fails.
