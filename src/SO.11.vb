@@ -301,7 +301,7 @@ Partial Public Class SO
 		' Errors up to the first ReadLine go to fileopenerror, which returns without reaching
 		' proceed.
 		On Error GoTo fileopenerror
-		Dim inStrm As New System.IO.FileStream(PFileName, IO.FileMode.Open)
+		Dim inStrm As New System.IO.FileStream(PFileName, IO.FileMode.Open, IO.FileAccess.Read)
 		Dim l As System.IO.StreamReader = New System.IO.StreamReader(inStrm)
 		' Recorded in UTC when the file is opened for this search.
 		PFileLastWriteTime = System.IO.File.GetLastWriteTimeUtc(PFileName)
