@@ -480,7 +480,7 @@ Partial Public Class _TO
         ListView1.Sorting = SortOrder.None
 
         On Error GoTo ErrFileOpen
-        fs = New System.IO.FileStream(PFileName, System.IO.FileMode.Open)
+        fs = New System.IO.FileStream(PFileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
         sr = New System.IO.StreamReader(fs)
         PFileLastWriteTime = System.IO.File.GetLastWriteTimeUtc(PFileName)
         On Error GoTo ErrFileRead
