@@ -183,9 +183,9 @@ Partial Public Class SO
 	Sub ZoomIn()
 		' This 1.25 and ZoomOut's 0.75 are not inverses: one step in and one step out leaves
 		' 0.9375 of the scale.
+		OffsetH = OffsetH + CInt((CInt(WindowH / 2) - MouseY) / DrawScale)
+		OffsetW = OffsetW + CInt((CInt(WindowW / 2) - MouseX) / DrawScale)
 		DrawScale = DrawScale * 1.25
-		OffsetH = OffsetH - MouseY + CInt(WindowH / 2)
-		OffsetW = OffsetW - MouseX + CInt(WindowW / 2)
 		ResetOrigin()
 		DrawObject()
 		PictureBoxViewer.Select()
@@ -194,9 +194,9 @@ Partial Public Class SO
 	'Zooms view out .25x the current base unit
 	'Keeps mouse cursor as the center of zoom (centers view if mouse not used)
 	Sub ZoomOut()
+		OffsetH = OffsetH + CInt((CInt(WindowH / 2) - MouseY) / DrawScale)
+		OffsetW = OffsetW + CInt((CInt(WindowW / 2) - MouseX) / DrawScale)
 		DrawScale = DrawScale * 0.75
-		OffsetH = OffsetH - MouseY + CInt(WindowH / 2)
-		OffsetW = OffsetW - MouseX + CInt(WindowW / 2)
 		ResetOrigin()
 		DrawObject()
 		PictureBoxViewer.Select()
