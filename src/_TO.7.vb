@@ -368,10 +368,10 @@ Partial Public Class _TO
 
     Sub ZoomIn()
         ' Zoom in multiplies the scale by 1.25 and zoom out by 0.75. The view is shifted by the
-        ' mouse's pixel distance from the window centre.
+        ' mouse's distance from the window centre, divided by the scale before the step.
+        OffsetH = OffsetH + CInt((CInt(WindowH / 2) - MouseY) / DrawScale)
+        OffsetW = OffsetW + CInt((CInt(WindowW / 2) - MouseX) / DrawScale)
         DrawScale = DrawScale * (5 / 4)
-        OffsetH = OffsetH - MouseY + CInt(WindowH / 2)
-        OffsetW = OffsetW - MouseX + CInt(WindowW / 2)
         ResetOrigin()
         DrawObject()
 
@@ -379,9 +379,9 @@ Partial Public Class _TO
     End Sub
 
     Sub ZoomOut()
+        OffsetH = OffsetH + CInt((CInt(WindowH / 2) - MouseY) / DrawScale)
+        OffsetW = OffsetW + CInt((CInt(WindowW / 2) - MouseX) / DrawScale)
         DrawScale = DrawScale * (3 / 4)
-        OffsetH = OffsetH - MouseY + CInt(WindowH / 2)
-        OffsetW = OffsetW - MouseX + CInt(WindowW / 2)
         ResetOrigin()
         DrawObject()
         PictureBoxViewer.Select()
