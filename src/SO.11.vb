@@ -389,6 +389,7 @@ Partial Public Class SO
                         If ListView1.Columns.Item(i).Text.StartsWith(".Component") Then
                             strComponent = lineArrayList.Item(i).ToString
                             CompareSOIC()
+                            If FatalError Then GoTo proceed
                         End If
 					End If
 				Next
