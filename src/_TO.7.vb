@@ -564,6 +564,7 @@ Partial Public Class _TO
                         If ListView1.Columns.Item(intLP).Text.ToUpper.StartsWith(".COMPONENT") Then
                             strComponent = vals(intLP).ToString
                             CompareTO()
+                            If FatalError Then GoTo ExitSub
                         End If
                     End If
 
