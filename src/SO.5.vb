@@ -99,6 +99,7 @@ Partial Public Class SO
 				For i As Integer = 0 To ListView1.Items.Count - 1
 					If ListView1.Items(i).SubItems(LandNameColumn).Text = SearchLandName Then
 						ListView1.Items(i).Selected = True
+						LItem = ListView1.Items(i)
 						GetOnePart()
 						Exit For
 					End If
