@@ -531,6 +531,7 @@ BatchDone:
                 For ItemNum = 0 To NumItems - 1
                     If ListView1.Items.Item(ItemNum).SubItems(LandNameColumn).Text = SearchLandName Then
                         ListView1.Items(ItemNum).Selected = True
+                        LItem = ListView1.Items(ItemNum)
                         GetOnePart()
 
                         Exit For
