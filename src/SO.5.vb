@@ -154,10 +154,10 @@ Partial Public Class SO
 		' This key is only compared with OldSearchStr to decide whether the library must be
 		' searched again. It includes UseCalculator and the tab check state, so toggling either
 		' forces a new search.
-		NewSearchStr = MainForm1.UseCalculator & TextBoxPitch.Text & TextBoxPins.Text & TextBoxLmin.Text & TextBoxLmax.Text _
-			& TextBoxT1min.Text & TextBoxT1max.Text & TextBoxW1min.Text & TextBoxW1max.Text & CheckBoxTab.CheckState _
-			& TextBoxT2min.Text & TextBoxT2max.Text & TextBoxW2min.Text & TextBoxW2max.Text _
-			& TextBoxAmax.Text & TextBoxBmax.Text & TextBoxHmax.Text
+		NewSearchStr = MainForm1.UseCalculator & vbTab & TextBoxPitch.Text & vbTab & TextBoxPins.Text & vbTab & TextBoxLmin.Text & vbTab & TextBoxLmax.Text _
+			& vbTab & TextBoxT1min.Text & vbTab & TextBoxT1max.Text & vbTab & TextBoxW1min.Text & vbTab & TextBoxW1max.Text & vbTab & CheckBoxTab.CheckState _
+			& vbTab & TextBoxT2min.Text & vbTab & TextBoxT2max.Text & vbTab & TextBoxW2min.Text & vbTab & TextBoxW2max.Text _
+			& vbTab & TextBoxAmax.Text & vbTab & TextBoxBmax.Text & vbTab & TextBoxHmax.Text
 	End Sub
 	Private Sub ButtonCloseSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCloseSearch.Click
 		SetUpForView()
