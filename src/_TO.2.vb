@@ -597,10 +597,10 @@ BatchDone:
         End If
         ' The key is the field texts joined with no separator. For example, pitch "1.27", pins "3"
         ' and the rest empty give "1.273". Only these boxes take part in the comparison.
-        NewSearchStr = TextBoxPitch.Text & TextBoxPins.Text & TextBoxLmin.Text & _
-                TextBoxLmax.Text & TextBoxT1min.Text & TextBoxT1max.Text & _
-                 TextBoxW1min.Text & _
-                    TextBoxW1max.Text & TextBoxT2min.Text & TextBoxT2max.Text & TextBoxAmax.Text & TextBoxBmax.Text & _
+        NewSearchStr = TextBoxPitch.Text & vbTab & TextBoxPins.Text & vbTab & TextBoxLmin.Text & vbTab & _
+                TextBoxLmax.Text & vbTab & TextBoxT1min.Text & vbTab & TextBoxT1max.Text & vbTab & _
+                 TextBoxW1min.Text & vbTab & _
+                    TextBoxW1max.Text & vbTab & TextBoxT2min.Text & vbTab & TextBoxT2max.Text & vbTab & TextBoxAmax.Text & vbTab & TextBoxBmax.Text & vbTab & _
                     TextBoxHmax.Text
 
     End Sub
