@@ -155,6 +155,7 @@ Partial Public Class SOT23
                 PrintDocument1.Print()
 
 Err_Renamed:
+                If Err.Number <> 0 Then MsgBox("Printing failed: " & Err.Description)
                 Home()
             Case 1
                 Exit Sub
@@ -175,9 +176,9 @@ Err_Renamed:
                     End If
 
                     ModuleWizard.Wizard.PartFileName = PFileName
-                    ' From here on a failing statement is skipped and the batch carries on with
-                    ' the next one.
-                    On Error Resume Next
+                    ' From here on a failing statement stops the batch; the error is reported and
+                    ' the cleanup below runs.
+                    On Error GoTo BatchErrorHandler
                     Dim DecalFile, PartFile, CADFile As Object
                     ' The decal and part files exist only when TargetSystem is set, and every
                     ' later write and close checks the same condition; the CAD table likewise
@@ -242,14 +243,14 @@ NextColumn:
                     Next i
 
                     'Write the header line
-                    If bComponentCol > -1 Then CADDataHeader = ".Component" & ControlChars.Tab
+                    CADDataHeader = ".Component" & ControlChars.Tab
 
-                    If bProcessCol > -1 Then CADDataHeader = CADDataHeader + ".Process" & ControlChars.Tab
+                    CADDataHeader = CADDataHeader + ".Process" & ControlChars.Tab
 
-                    ' Header order is .Component and .Process (each only if its column exists),
-                    ' then .Land, then every other column in list order, the Land Pattern column
+                    ' Header order is .Component and .Process, as every row writes them, then
+                    ' .Land, then every other column in list order, the Land Pattern column
                     ' included. Example: columns .Component, Pitch and Land Pattern give
-                    ' ".Component<Tab>.Land<Tab>Pitch<Tab>Land Pattern".
+                    ' ".Component<Tab>.Process<Tab>.Land<Tab>Pitch<Tab>Land Pattern".
                     CADDataHeader = CADDataHeader + ".Land" & ControlChars.Tab
 
                     For J = 0 To ListView1.Columns.Count - 1
@@ -366,7 +367,13 @@ NotanLP:
 
                         Wiz1_IO.Translate()
                     End If
+                    GoTo BatchCleanup
 
+BatchErrorHandler:
+                    MsgBox("Batch export stopped: " & Err.Description)
+                    Resume BatchCleanup
+
+BatchCleanup:
                     On Error Resume Next
 
                     SetUpForSearch()
@@ -421,10 +428,10 @@ NotanLP:
 
         For Each Token In Tokens
             With Me.ComboBoxLibrary
-                I += 1
                 SStr1 = Token.ToString()
                 If SStr1 = "" Then
                 Else
+                    I += 1
                     .Items.Add(Token)
                     If SStr1 = SStr2 Then
                         J = I
@@ -525,7 +532,7 @@ NotanLP:
         If ComboBoxLibrary.SelectedIndex > 0 Then
             OldSearchStr = NewSearchStr
             GetSearchStr()
-            If FatalError Then Exit Sub
+            If FatalError Then Enableload = True : Exit Sub
             ' Search again when the criteria, the library or its file on disk changed, or when no
             ' library was loaded before. Otherwise keep the list and only reselect the part named
             ' SearchLandName.
@@ -572,6 +579,7 @@ NotanLP:
             ListView1.Clear()
             PFileName = ""
         Else
+            FatalError = False
             GetSearchStr()
 
             If FatalError Then Exit Sub
@@ -592,9 +600,12 @@ NotanLP:
             ModuleMessages.Messages.MessageFileNotFound(txtMsg)
             FatalError = True
 
-            ' Restoring the previous index raises SelectedIndexChanged again, but GetSearchStr
-            ' then returns at once because FatalError is already set, so this does not recurse.
+            ' Restoring the previous index raises SelectedIndexChanged again, but Enableload is
+            ' held False meanwhile, so the handler returns at once and this does not recurse.
+            Dim KeepLoad As Boolean = Enableload
+            Enableload = False
             ComboBoxLibrary.SelectedIndex = LastLibIndex
+            Enableload = KeepLoad
             Exit Sub
         End If
 
