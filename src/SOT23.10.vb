@@ -143,8 +143,8 @@ Partial Public Class SOT23
 	Public Sub DrawGrid()
 
         ' Undoes the view scale so grid dots are one device pixel each. The matching
-        ' ScaleTransform at the end must stay paired with this one, and the early Exit Sub leaves
-        ' the scale undone.
+        ' ScaleTransform at the end, and the one before the early Exit Sub, must stay paired with
+        ' this one.
         Gr.ScaleTransform(1 / DrawScale, 1 / DrawScale)
 	
         Dim GridSize As Integer, ScaleW As Integer, ScaleH As Integer
@@ -169,6 +169,7 @@ Partial Public Class SOT23
         ' "2.00" and a 20 pixel step.
         GridSize = CInt(50 / DrawScale)
         If GridSize > 2000 Then
+            Gr.ScaleTransform(DrawScale, DrawScale)
             Exit Sub
         ElseIf GridSize > 1000 Then
             Grid = 1000
@@ -441,7 +442,7 @@ Partial Public Class SOT23
 
             End If
 
-            If (SizeX > 10 Or SizeX < 10) And (SizeY > 10 Or SizeY < 10) Then MouseMoved = True
+            If Math.Abs(SizeX) > 10 And Math.Abs(SizeY) > 10 Then MouseMoved = True
 
             Gr.ScaleTransform(DrawScale, DrawScale)
             Me.Refresh()
@@ -673,8 +674,8 @@ Public Sub GoSearch()
             InLine = ProgReader.ReadLine
 			Dim Words() As String = (InLine.Split(New Char() {CType(vbTab, Char)}))
 			Dim val As Object
-			' From here on, errors are no longer routed to the labels in this method.
-			On Error GoTo 0
+			' From here on, errors are routed to FileReadError.
+			On Error GoTo FileReadError
 	
 			For Each val In Words
 				Dim part As String = val.ToString
@@ -757,6 +758,7 @@ FileError:
         Exit Sub
 FileReadError:
         MsgBox("Error reading part file", MsgBoxStyle.Critical)
+        Resume ReadComplete
 ReadComplete:
         ProgReader.Close()
         ProgFS.Close()
