@@ -556,7 +556,7 @@ Partial Public Class SOT223
         ' Target dot spacing is 50 in the reduced space. Assigning to Integer rounds; e.g.
         ' DrawScale 0.2 gives 250.
         Dim GDim As Integer = 50 / DrawScale
-        If GDim > 2000 Then Exit Sub
+        If GDim > 2000 Then Gr.ScaleTransform(DrawScale, DrawScale) : Exit Sub
         ' Picks the largest step of 1000, 500, 200, 100 or 50 that is below GDim. E.g. GDim 250
         ' gives Ig 200, which shows as "2.00".
         If GDim > 1000 Then Ig = 1000 Else If GDim > 500 Then Ig = 500 Else If GDim > 200 Then Ig = 200 Else If GDim > 100 Then Ig = 100 Else Ig = 50
