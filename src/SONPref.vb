@@ -399,9 +399,9 @@ Public Class SONPref
         ComboBoxLibrary.Items.Clear()
         ComboBoxLibrary.Items.Add("Select a library")
         While LibEnumerator.MoveNext
-            iDloop = iDloop + 1
             LibList = LibEnumerator.Current.ToString
             If LibList <> "" Then
+                iDloop = iDloop + 1
                 ComboBoxLibrary.Items.Add(LibEnumerator.Current)
                 If LibList = strSONLib Then iDSel = iDloop
             End If
