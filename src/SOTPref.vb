@@ -290,9 +290,9 @@ Public Class SOTPref
 		ComboBoxLibrary.Items.Add("Select a library")
 		index = 0
 		Do While enumLib.MoveNext
-			index = index + 1
 			strTemp = enumLib.Current.ToString
 			If strTemp <> "" Then
+				index = index + 1
 				ComboBoxLibrary.Items.Add(enumLib.Current)
 				If strTemp = urStr Then
 					intLibIndex = index
