@@ -61,6 +61,44 @@ Public Class SONTests
     End Sub
 
     <Fact>
+    Public Sub The_stored_library_is_picked_when_the_library_list_holds_an_empty_entry()
+        Dim m = StartProgram()
+        Dim data = Path.Combine(Directory.GetCurrentDirectory(), "CAD Data")
+        Dim own = Path.Combine(data, "SON own.plb")
+        File.Copy(Path.Combine(data, "SMN7351A.plb"), own)
+        MainForm1.SessionLibFiles = "LibFile=" & Path.Combine(data, "SMN7351A.plb") & ";;" & own & ";" & Path.Combine(data, "BGA7351A.plb")
+        MainForm1.SONlib = "SONLib=" & own
+        Dim f = OpenFamily(Of SON)(m, "SON")
+        Assert.Equal(own, OnUi(Function() CStr(f.ComboBoxLibrary.SelectedItem)))
+    End Sub
+
+    <Fact>
+    Public Sub A_blank_library_line_is_reported_and_the_parts_before_it_stay_listed()
+        Dim m = StartProgram()
+        File.AppendAllText(Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "SMN7351A.plb"), vbCrLf)
+        Dim f = OpenFamily(Of SON)(m, "SON")
+        OnUi(Sub() f.ButtonSearch.PerformClick())
+        Assert.Contains("Error reading file", BoxText())
+        Assert.Equal(LibRows("SON").Where(Function(r) Plain(r)(1) = "F").Count(), OnUi(Function() f.ListView1.Items.Count))
+        Assert.Equal(Cursors.Default, OnUi(Function() f.Cursor))
+    End Sub
+
+    <Fact>
+    Public Sub After_a_search_in_a_missing_library_the_library_picked_next_is_searched()
+        Dim m = StartProgram()
+        Dim data = Path.Combine(Directory.GetCurrentDirectory(), "CAD Data")
+        Dim missing = Path.Combine(data, "Gone.plb")
+        MainForm1.SessionLibFiles = "LibFile=" & missing & ";" & Path.Combine(data, "SMN7351A.plb")
+        MainForm1.SONlib = "SONLib=" & missing
+        Dim f = OpenFamily(Of SON)(m, "SON")
+        OnUi(Sub() f.ButtonSearch.PerformClick())
+        Assert.Contains("File not found:" & missing, BoxText())
+        ' Picked with the keyboard: the list is not clicked first.
+        OnUi(Sub() f.ComboBoxLibrary.SelectedIndex = 2)
+        Assert.Equal(LibRows("SON").Where(Function(r) Plain(r)(1) = "F").Count(), OnUi(Function() f.ListView1.Items.Count))
+    End Sub
+
+    <Fact>
     Public Sub Licensed_calculation_demo_and_recalculate()
         Dim m = StartProgram()
         MainForm1.OptionCalculator = True
