@@ -135,6 +135,30 @@ Public Class SONTests
     End Sub
 
     <Fact>
+    Public Sub A_silk_outline_open_at_the_ends_is_drawn_without_a_message()
+        Dim m = StartProgram()
+        MainForm1.OptionCalculator = True
+        Dim f = OpenFamily(Of SON)(m, "SON")
+        ' A 1.00 pullback leaves the body 0.8 wider than the pads: six silk segments without R1, drawn once the
+        ' silk layer is switched on.
+        OnUi(Sub()
+                 f.CheckBoxPullback.Checked = True
+                 f.TextBoxPitch.Text = "0.50"
+                 f.TextBoxPins.Text = "8"
+                 f.TextBoxPullback.Text = "1.00"
+                 f.TextBoxAmin.Text = "2.90" : f.TextBoxAmax.Text = "3.10"
+                 f.TextBoxT1min.Text = "0.30" : f.TextBoxT1max.Text = "0.50"
+                 f.TextBoxW1min.Text = "0.18" : f.TextBoxW1max.Text = "0.30"
+                 f.TextBoxBmax.Text = "2.10" : f.TextBoxHmax.Text = "0.90"
+                 f.CheckBoxTab.Checked = False
+                 f.ButtonOK.PerformClick()
+                 f.CheckBoxSilkOn.Checked = True
+             End Sub)
+        Assert.True(OnUi(Function() Drawn(f.PictureBoxViewer.Image)))
+        Assert.Equal("", BoxText())
+    End Sub
+
+    <Fact>
     Public Sub An_empty_dimension_gets_the_forms_message()
         Dim m = StartProgram()
         MainForm1.OptionCalculator = True
