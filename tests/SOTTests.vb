@@ -58,6 +58,48 @@ Public Class SOTTests
         End If
     End Sub
 
+    <Theory, InlineData("SOT23"), InlineData("SOT223")>
+    Public Sub The_stored_library_is_picked_when_the_library_list_holds_an_empty_entry(code As String)
+        Dim data = Path.Combine(Directory.GetCurrentDirectory(), "CAD Data")
+        Dim own = Path.Combine(data, "SOT own.plb")
+        File.Copy(Path.Combine(data, "SMN7351A.plb"), own)
+        OnUi(Sub()
+                 MainForm1.SessionLibFiles = "LibFile=" & Path.Combine(data, "SMN7351A.plb") & ";;" & own & ";" & Path.Combine(data, "BGA7351A.plb")
+                 MainForm1.SOTlib = "SOTLib=" & own
+             End Sub)
+        Dim f = DualJobs.Open(main, code)
+        Assert.Equal(own, OnUi(Function() CStr(DualJobs.C(Of ComboBox)(f, "ComboBoxLibrary").SelectedItem)))
+    End Sub
+
+    <Theory, InlineData("SOT23"), InlineData("SOT223")>
+    Public Sub A_blank_first_library_row_is_reported_and_the_search_ends(code As String)
+        Dim plb = Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "SMN7351A.plb")
+        Dim lines = File.ReadAllLines(plb).ToList()
+        lines.Insert(2, "")
+        File.WriteAllLines(plb, lines)
+        Dim f = DualJobs.Open(main, code)
+        DualJobs.Click(f, "ButtonSearch")
+        Assert.Contains("rror reading", BoxText())
+        Assert.Empty(DualJobs.ListedNames(f))
+        Assert.Equal(Cursors.Default, OnUi(Function() f.Cursor))
+    End Sub
+
+    <Theory, InlineData("SOT23"), InlineData("SOT223")>
+    Public Sub After_a_search_in_a_missing_library_the_library_picked_next_is_searched(code As String)
+        Dim data = Path.Combine(Directory.GetCurrentDirectory(), "CAD Data")
+        Dim missing = Path.Combine(data, "Gone.plb")
+        OnUi(Sub()
+                 MainForm1.SessionLibFiles = "LibFile=" & missing & ";" & Path.Combine(data, "SMN7351A.plb")
+                 MainForm1.SOTlib = "SOTLib=" & missing
+             End Sub)
+        Dim f = DualJobs.Open(main, code)
+        DualJobs.Click(f, "ButtonSearch")
+        Assert.Contains("File not found:" & missing, BoxText())
+        ' Picked with the keyboard: the list is not clicked first.
+        OnUi(Sub() DualJobs.C(Of ComboBox)(f, "ComboBoxLibrary").SelectedIndex = 2)
+        Assert.Equal(2, DualJobs.ListedNames(f).Count)
+    End Sub
+
     ''' <summary>SOT223: a new tab width W2 after a calculation drops the name, and OK calculates with it.</summary>
     <Fact>
     Public Sub SOT223_a_new_tab_width_is_taken()
