@@ -164,6 +164,32 @@ Public Class WizardTests
         Assert.True(Directory.Exists(Path.Combine(folder, "Lib")))
     End Sub
 
+    <Fact>
+    Public Sub SOT223_decal_made_after_a_TO_decal_gives_the_pins_their_own_pad_shape()
+        Dim toCalc = OpenCalc("TO")
+        Click(toCalc, "ButtonDemo")
+        RunWizard(toCalc, Sub(w)
+                              PadsAscii(w)
+                              w.ButtonCreate.PerformClick()
+                          End Sub)
+        Dim calc = OpenCalc("SOT223")
+        Click(calc, "ButtonDemo")
+        ' Oval pads from the settings tab; the TO decal left its rectangular shape behind.
+        OnUi(Sub()
+                 CType(calc.Controls.Find("CheckBoxSettings", True)(0), CheckBox).Checked = True
+                 CType(calc.Controls.Find("RadioButtonOval", True)(0), RadioButton).Checked = True
+             End Sub)
+        Click(calc, "ButtonCalculate")
+        Dim shape = OnUi(Function() Wizard.W_strPadShape)
+        Assert.Equal("OF", shape)
+        RunWizard(calc, Sub(w)
+                            PadsAscii(w)
+                            w.ButtonCreate.PerformClick()
+                        End Sub)
+        Dim pins = Regex.Match(File.ReadAllText(Path.Combine(Plugins, "decal.d")), "PAD 0 6 N 0\r\n-2 \S+ (\S+) ")
+        Assert.Equal(shape, pins.Groups(1).Value)
+    End Sub
+
     ' ---------------------------------------------------------------- the checks before Create
 
     <Fact>
