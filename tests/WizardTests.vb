@@ -190,6 +190,23 @@ Public Class WizardTests
         Assert.Equal(shape, pins.Groups(1).Value)
     End Sub
 
+    <Fact>
+    Public Sub BGA_part_type_made_after_a_part_with_a_thermal_tab_counts_the_pins_of_its_decal()
+        Dim son = OpenCalc("SON")
+        Click(son, "ButtonDemo")
+        Assert.True(OnUi(Function() Wizard.W_ThermalTab))
+        Dim calc = OpenCalc("BGA")
+        Click(calc, "ButtonDemo")
+        RunWizard(calc, Sub(w)
+                            PadsAscii(w)
+                            w.ButtonCreate.PerformClick()
+                        End Sub)
+        Dim partHead = File.ReadAllLines(Path.Combine(Plugins, "part.p"))(2).Split(" "c)
+        Dim decalHead = File.ReadAllLines(Path.Combine(Plugins, "decal.d"))(2).Split(" "c)
+        ' name M 0 0 0 3 <pieces> 0 <terminals> ...; the part type ends in its pin total.
+        Assert.Equal(decalHead(8), partHead.Last())
+    End Sub
+
     ' ---------------------------------------------------------------- the checks before Create
 
     <Fact>
