@@ -371,6 +371,7 @@ Partial Public Class SOT23
         grGrid = scrGrid
 
 
+        If Gr IsNot Nothing Then Gr.Dispose()
         Gr = GetGRaphicsObject()
         Gr.Clear(Color.Black)
 
@@ -427,6 +428,7 @@ Partial Public Class SOT23
         EnablePreview = True
         Gr = GetGRaphicsObject()
         Gr.Clear(Color.Black)
+        If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New Font("System", 18, FontStyle.Regular)
         ' Half the measured text size is taken off the box centre so the text is centred.
         Dim TextSize As SizeF = Gr.MeasureString(txtPreview, TextFont)
@@ -434,7 +436,9 @@ Partial Public Class SOT23
         Dim TxtH As Integer = CInt(TextSize.Height / 2)
         Dim xwin As Integer = CInt(PictureBoxPreview.Width / 2)
         Dim yhin As Integer = CInt(PictureBoxPreview.Height / 2)
-        Gr.DrawString(txtPreview, TextFont, New SolidBrush(Color.LightGray), xwin - TxtV, yhin - TxtH)
+        Using TextBrush As New SolidBrush(Color.LightGray)
+            Gr.DrawString(txtPreview, TextFont, TextBrush, xwin - TxtV, yhin - TxtH)
+        End Using
         Me.Invalidate()
     End Sub
 
@@ -464,7 +468,9 @@ Partial Public Class SOT23
         Dim bm As Bitmap
         If EnablePreview = False Then
             bm = New Bitmap(PictureBoxViewer.Width, PictureBoxViewer.Height)
+            Dim OldViewerImage As Image = PictureBoxViewer.Image
             PictureBoxViewer.Image = bm
+            If OldViewerImage IsNot Nothing Then OldViewerImage.Dispose()
         Else
             bm = New Bitmap(PictureBoxPreview.Width, PictureBoxPreview.Height)
             PictureBoxPreview.Image = bm
