@@ -221,6 +221,10 @@ EndSearch:
                 w = pagescale * GrPrint.Width
                 Dim rect1 As New Rectangle(pageImageWidth, PatternYoffset, w, pageImageHeight)
                 e.Graphics.DrawImage(GrPrint, rect1)
+                Gr.Dispose()
+                HeaderFont.Dispose()
+                DataFont.Dispose()
+                FooterFont.Dispose()
                 ' Requests one more call, which prints page two.
                 e.HasMorePages = True
             Else 'page two
@@ -266,6 +270,10 @@ EndSearch:
                 w = pagescale * GrPrint.Width
                 Dim rect1 As New Rectangle(pageImageWidth, PatternYoffset, w, pageImageHeight)
                 e.Graphics.DrawImage(GrPrint, rect1)
+                Gr.Dispose()
+                HeaderFont.Dispose()
+                DataFont.Dispose()
+                FooterFont.Dispose()
                 e.HasMorePages = False
                 Exit Sub
             End If
@@ -437,6 +445,7 @@ EndSearch:
         GrX = 1 * WindowW
         ' With WindowH 600 this is 1950 pixels.
         GrY = 3.25 * WindowH
+        If Not GrPrint Is Nothing Then GrPrint.Dispose()
         GrPrint = New Bitmap(GrX, GrY)
         Gr = Graphics.FromImage(GrPrint)
         Return Gr
