@@ -163,6 +163,7 @@ Partial Public Class SOT223
                 PrintedImageRectangle = New Rectangle(PrintOriginX, PrintOriginY, PrintWidth, PrintHeight)
 
                 e.Graphics.DrawImage(GrPrint, PrintedImageRectangle)
+                Gr.Dispose()
 
                 ' Requesting another page causes this handler to run again with PageNumber at 2.
                 e.HasMorePages = True
@@ -210,11 +211,15 @@ Partial Public Class SOT223
                 PrintedImageRectangle = New Rectangle(PrintOriginX, PrintOriginY, PrintWidth, PrintHeight)
 
                 e.Graphics.DrawImage(GrPrint, PrintedImageRectangle)
+                Gr.Dispose()
 
                 ' Printing ends after the second page.
                 e.HasMorePages = False
 
             End If
+            BodyFont.Dispose()
+            DimensionsFont.Dispose()
+            FooterFont.Dispose()
 
 
         Catch ex As Exception 'Error encountered 
@@ -396,6 +401,7 @@ Partial Public Class SOT223
         h = 3.25 * WindowH
         Dim BMP As New System.Drawing.Bitmap(w, h)
 
+        If Not GrPrint Is Nothing Then GrPrint.Dispose()
         GrPrint = BMP
         Return System.Drawing.Graphics.FromImage(GrPrint)
 
