@@ -489,4 +489,41 @@ Public Class WizardTests
         End Try
     End Sub
 
+    <Theory, InlineData("SON"), InlineData("SOT23")>
+    Public Sub Batch_from_a_library_without_a_process_column_writes_rows_under_their_headings(code As String)
+        ' The shipped library without its .Process column (the second), each part twice under two names.
+        Dim shipped = Path.Combine(folder, "CAD Data", "SMN7351A.plb")
+        Dim rows = File.ReadAllLines(shipped).Select(Function(l) l.Split(vbTab(0)).Where(Function(c, j) j <> 1).ToArray()).ToList()
+        Dim copies = rows.Skip(2).Select(Function(r) r.Select(Function(c, j) If(j = 2, c & "B", c)).ToArray()).ToList()
+        File.WriteAllLines(shipped, {rows(0)(0)}.Concat(rows.Skip(1).Concat(copies).Select(Function(r) String.Join(vbTab, r))))
+        OnUi(Sub() MainForm1.ZENVEREXVersion = True)
+        Try
+            Dim calc = OpenCalc(code)
+            Click(calc, "ButtonSearch")
+            OnUi(Sub()
+                     For Each it As ListViewItem In CType(calc.Controls.Find("ListView1", True)(0), ListView).Items
+                         it.Selected = True
+                     Next
+                 End Sub)
+            Dim plb = Path.Combine(folder, "Batch.plb")
+            RunWizard(calc, Sub(w)
+                                PadsAscii(w)
+                                w.CheckBoxCAD.Checked = True
+                                w.TextBoxCADFile.Text = plb
+                                w.ButtonCreate.PerformClick()
+                            End Sub)
+            Dim lines = File.ReadAllLines(plb).Where(Function(l) l <> "").ToList()
+            Assert.StartsWith(".Component" & vbTab & ".Process" & vbTab & ".Land" & vbTab, lines(1))
+            Assert.True(lines.Count > 2)
+            For Each l In lines.Skip(2)
+                Assert.Equal(lines(1).Split(vbTab(0)).Length, l.Split(vbTab(0)).Length)
+            Next
+        Finally
+            OnUi(Sub()
+                     MainForm1.ZENVEREXVersion = Nothing
+                     MainForm1.BuildBatch = False
+                 End Sub)
+        End Try
+    End Sub
+
 End Class
