@@ -142,7 +142,7 @@ Partial Public Class SON
         ' If the file cannot be opened, control goes to Canceled, which exits before Closeit.
         ' Closeit would otherwise close readers that were never created.
         On Error GoTo Canceled
-        Dim RdrPartFile As New FileStream(PFileName, FileMode.Open)
+        Dim RdrPartFile As New FileStream(PFileName, FileMode.Open, FileAccess.Read)
         Dim oReaderPartFile As New StreamReader(RdrPartFile)
         PFileLastWriteTime = System.IO.File.GetLastWriteTimeUtc(PFileName)
         On Error GoTo FileErr
