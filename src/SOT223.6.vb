@@ -375,7 +375,7 @@ Partial Public Class SOT223
 		ListView1.Sorting = System.Windows.Forms.SortOrder.None
 		
 		On Error GoTo ErrHandler
-		Dim PFileStream As New System.IO.FileStream(PFileName, IO.FileMode.Open)
+		Dim PFileStream As New System.IO.FileStream(PFileName, IO.FileMode.Open, IO.FileAccess.Read)
 		Dim PFileReader As New IO.StreamReader(PFileStream)
 		Dim LineBuf As String, Db As String
 		Dim AData() As String
