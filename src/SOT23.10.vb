@@ -658,7 +658,7 @@ Public Sub GoSearch()
 
         ' An open failure goes to FileError, which exits before ProgReader is ever used.
         On Error GoTo FileError
-        Dim ProgFS As New System.IO.FileStream(PFileName, IO.FileMode.Open)
+        Dim ProgFS As New System.IO.FileStream(PFileName, IO.FileMode.Open, IO.FileAccess.Read)
         Dim ProgReader As New System.IO.StreamReader(ProgFS)
 
 		PFileLastWriteTime = System.IO.File.GetLastWriteTimeUtc(PFileName)
