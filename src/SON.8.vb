@@ -730,11 +730,11 @@ Partial Public Class SON
     End Sub
 
     Public Sub ZoomIn()
-        ' The offset moves by the mouse's pixel distance from the window centre, so the view
-        ' shifts toward the mouse point.
+        ' The offset moves by the mouse's distance from the window centre, divided by the scale
+        ' before the step, so the view shifts toward the mouse point.
+        OffsetH = OffsetH + CInt((CInt(WindowH / 2) - MouseY) / DrawScale)
+        OffsetW = OffsetW + CInt((CInt(WindowW / 2) - MouseX) / DrawScale)
         DrawScale = DrawScale * 1.25
-        OffsetH = OffsetH - MouseY + CInt(WindowH / 2)
-        OffsetW = OffsetW - MouseX + CInt(WindowW / 2)
         ResetOrigin()
         DrawObject()
         PictureBoxViewer.Select()   'Ensures keyboard events get trapped
