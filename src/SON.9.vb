@@ -39,11 +39,10 @@ Partial Public Class SON
     Public Sub ZoomOut()
         ' Each zoom out shrinks the scale to three quarters. Two steps give 0.5625 of the starting
         ' scale.
-        DrawScale = DrawScale * 0.75
-
         'Adjust the origin so that zoom appears to occur at the mouse pointer 
-        OffsetH = OffsetH - MouseY + CType(WindowH / 2, Integer)
-        OffsetW = OffsetW - MouseX + CType(WindowW / 2, Integer)
+        OffsetH = OffsetH + CInt((CInt(WindowH / 2) - MouseY) / DrawScale)
+        OffsetW = OffsetW + CInt((CInt(WindowW / 2) - MouseX) / DrawScale)
+        DrawScale = DrawScale * 0.75
 
         ResetOrigin()
         DrawObject()
