@@ -276,19 +276,19 @@ Partial Public Class SOT223
 	Sub ZoomIn()
 		' Zoom steps are not inverses: one zoom in and one zoom out leave 1.25 x 0.75 = 0.9375 of
 		' the scale.
-		DrawScale = DrawScale * 1.25
 		' This shifts the view so the point under the pointer moves toward the window centre.
-		OffsetH = OffsetH - MouseY + CInt(WindowH / 2)
-		OffsetW = OffsetW - MouseX + CInt(WindowW / 2)
+		OffsetH = OffsetH + CInt((CInt(WindowH / 2) - MouseY) / DrawScale)
+		OffsetW = OffsetW + CInt((CInt(WindowW / 2) - MouseX) / DrawScale)
+		DrawScale = DrawScale * 1.25
 		ResetOrigin()
 		DrawObject()
 		PictureBoxViewer.Select()
 	End Sub
 	
 	Sub ZoomOut()
+		OffsetH = OffsetH + CInt((CInt(WindowH / 2) - MouseY) / DrawScale)
+		OffsetW = OffsetW + CInt((CInt(WindowW / 2) - MouseX) / DrawScale)
 		DrawScale = DrawScale * 0.75
-		OffsetH = OffsetH - MouseY + CInt(WindowH / 2)
-		OffsetW = OffsetW - MouseX + CInt(WindowW / 2)
 		ResetOrigin()
 		DrawObject()
 		PictureBoxViewer.Select()
