@@ -544,10 +544,9 @@ Partial Public Class SOT23
 
         Public Sub ZoomIn()
             ' Zoom in and zoom out are not inverses: one of each leaves the scale at 0.9375 times.
+            OffsetH = OffsetH + CInt((CInt(WindowH / 2) - MouseY) / DrawScale)
+            OffsetW = OffsetW + CInt((CInt(WindowW / 2) - MouseX) / DrawScale)
             DrawScale = DrawScale * 1.25F
-
-            OffsetH = OffsetH - MouseY + CInt(WindowH / 2)
-            OffsetW = OffsetW - MouseX + CInt(WindowW / 2)
 
             ResetOrigin()
             DrawObject()
@@ -555,9 +554,9 @@ Partial Public Class SOT23
         End Sub
 
         Public Sub ZoomOut()
+            OffsetH = OffsetH + CInt((CInt(WindowH / 2) - MouseY) / DrawScale)
+            OffsetW = OffsetW + CInt((CInt(WindowW / 2) - MouseX) / DrawScale)
             DrawScale = DrawScale * 0.75F
-            OffsetH = OffsetH - MouseY + CInt(WindowH / 2)
-            OffsetW = OffsetW - MouseX + CInt(WindowW / 2)
 
             ResetOrigin()
             DrawObject()
