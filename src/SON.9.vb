@@ -443,8 +443,8 @@ Closeit:
             End With
 
             PrimaryH = TopMarg + 24  ' pixels (suitable spacing for Times New Roman 10 pt.)
-            ' 1100 is an 11-inch page height in hundredths of an inch. PageH is not used for this.
-            PrimaryDrawH = 1100 - TopMarg - BotMarg
+            ' PageH is the paper height in hundredths of an inch, 1100 on letter paper.
+            PrimaryDrawH = PageH - TopMarg - BotMarg
             PrimaryW = 450
             heading1 = New System.Drawing.Font("Times New Roman", 10)
             heading2 = New System.Drawing.Font("Courier New", 10)
@@ -464,7 +464,7 @@ Closeit:
 
                 e.Graphics.DrawString("Datasheet for: " & TextBoxlandName.Text & " (1 of 2)" & vbCrLf & heading, heading1, Brushes.Black, LeftMarg, TopMarg)
                 ' The footer sits one font height above the bottom margin.
-                PrimaryWindowH = 1100 - BotMarg - heading3.Height
+                PrimaryWindowH = PageH - BotMarg - heading3.Height
                 e.Graphics.DrawString(textlimits, heading1, Brushes.Black, LeftMarg, PrimaryWindowH)
                 e.Graphics.DrawString(DocAuxiliary, heading3, Brushes.Black, LeftMarg + 128, PrimaryWindowH)
 
@@ -554,7 +554,7 @@ Closeit:
             Else
                 '*** 2nd page of the Datasheet
                 e.Graphics.DrawString("Datasheet for: " & TextBoxlandName.Text & " (2 of 2)" & vbCrLf & heading, heading1, Brushes.Black, LeftMarg, TopMarg)
-                PrimaryWindowH = 1100 - BotMarg - heading3.Height
+                PrimaryWindowH = PageH - BotMarg - heading3.Height
                 e.Graphics.DrawString(textlimits, heading1, Brushes.Black, LeftMarg, PrimaryWindowH)
                 e.Graphics.DrawString(DocAuxiliary, heading3, Brushes.Black, LeftMarg + 128, PrimaryWindowH)
 
