@@ -58,9 +58,9 @@ Partial Public Class SOT223
             ' The image starts 24 hundredths below the top margin. This leaves room for the
             ' two-line title.
             PrintOriginY = TopMargin + 24
-            ' The page height is taken as 1100 hundredths of an inch (11 in) here and for the
-            ' footer, not from PaperHeight.
-            PrintHeight = 1100 - TopMargin - BottomMargin
+            ' The page height is PaperHeight, in hundredths of an inch (1100 on letter paper), here
+            ' and for the footer.
+            PrintHeight = PaperHeight - TopMargin - BottomMargin
             ' The image is fixed at 4.5 inches from the left edge, to the right of the text
             ' columns.
             PrintOriginX = 450    'Left edge of the printed image
@@ -85,7 +85,7 @@ Partial Public Class SOT223
                 'Print Page 1 prologue
                 e.Graphics.DrawString("Datasheet for: " + TextBoxlandName.Text + " (1 of 2)" + vbCrLf + DimensionsString, BodyFont, Brushes.Black, BodyMargin, TopMargin)
                 ' The footer sits one footer-font line above the bottom margin.
-                PrintOriginOffsetY = 1100 - BottomMargin - FooterFont.Height
+                PrintOriginOffsetY = PaperHeight - BottomMargin - FooterFont.Height
                 e.Graphics.DrawString(FooterString, BodyFont, Brushes.Black, BodyMargin, PrintOriginOffsetY)
                 ' The link is drawn at a fixed 128 hundredths to the right of the footer text. A
                 ' longer FooterString would overlap it.
@@ -170,7 +170,7 @@ Partial Public Class SOT223
             Else
                 'Print Page 2 prologue
                 e.Graphics.DrawString("Datasheet for: " + TextBoxlandName.Text + " (2 of 2)" + vbCrLf + DimensionsString, BodyFont, Brushes.Black, BodyMargin, TopMargin)
-                PrintOriginOffsetY = 1100 - BottomMargin - FooterFont.Height
+                PrintOriginOffsetY = PaperHeight - BottomMargin - FooterFont.Height
                 e.Graphics.DrawString(FooterString, BodyFont, Brushes.Black, BodyMargin, PrintOriginOffsetY)
                 e.Graphics.DrawString(FooterString2, FooterFont, Brushes.Black, BodyMargin + 128, PrintOriginOffsetY)
 
