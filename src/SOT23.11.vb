@@ -139,9 +139,9 @@ EndSearch:
             bottomMargin = PrintDocument1.DefaultPageSettings.Margins.Bottom
             ' The drawings start 24 units below the top margin, under the two-line header.
             PatternYoffset = topMargin + 24
-            ' 1100 is the 11-inch page height in the hundredths of an inch used by PrintDocument.
-            ' With top and bottom margins of 100, the image gets 900.
-            pageImageHeight = 1100 - topMargin - bottomMargin
+            ' pageHeight is the paper height in the hundredths of an inch used by PrintDocument.
+            ' On letter paper (1100) with top and bottom margins of 100, the image gets 900.
+            pageImageHeight = pageHeight - topMargin - bottomMargin
             ' Drawings sit at x = 450, to the right of the text column that starts at the left
             ' margin.
             pageImageWidth = 450
@@ -158,7 +158,7 @@ EndSearch:
             If PageNumber = 1 Then 'page 1
                 '--Draw the Header--
                 e.Graphics.DrawString("Datasheet for: " & TextBoxlandName.Text & " (1 of 2)" & vbCrLf & HeadLevel, HeaderFont, Brushes.Black, leftMargin, topMargin)
-                Ycoordy = 1100 - bottomMargin - FooterFont.Height
+                Ycoordy = pageHeight - bottomMargin - FooterFont.Height
                 e.Graphics.DrawString(FooterLeft, HeaderFont, Brushes.Black, leftMargin, Ycoordy)
                 e.Graphics.DrawString(FooterRight, FooterFont, Brushes.Black, leftMargin + 128, Ycoordy)
                 'Output Component data to page 1
@@ -230,7 +230,7 @@ EndSearch:
             Else 'page two
                 '--Draw the Header--
                 e.Graphics.DrawString("Datasheet for: " & TextBoxlandName.Text & " (2 of 2)" & vbCrLf & HeadLevel, HeaderFont, Brushes.Black, leftMargin, topMargin)
-                Ycoordy = 1100 - bottomMargin - FooterFont.Height
+                Ycoordy = pageHeight - bottomMargin - FooterFont.Height
                 e.Graphics.DrawString(FooterLeft, HeaderFont, Brushes.Black, leftMargin, Ycoordy)
                 e.Graphics.DrawString(FooterRight, FooterFont, Brushes.Black, leftMargin + 128, Ycoordy)
                 'Output Silkscreen data to page 2
