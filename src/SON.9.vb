@@ -219,6 +219,7 @@ Partial Public Class SON
                         If ListView1.Columns(intCol).Text.StartsWith(".Component") Then
                             strComponent = arrRow(intCol).ToString
                             CompareSON()
+                            If FatalError Then GoTo Closeit
                         End If
                     End If
 
