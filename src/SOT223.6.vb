@@ -456,6 +456,7 @@ Partial Public Class SOT223
 						If ListView1.Columns.Item(i).Text.StartsWith(".Component") Then
 							strComponent = LvItems(i).ToString
 							CompareSOT223()
+							If FatalError Then GoTo EndTryRead
 						End If
 					End If
 				Next
