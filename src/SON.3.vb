@@ -658,6 +658,7 @@ SkipErrorHandler:
                     ' are ignored.
                     If ListView1.Items(i).SubItems(LandNameColumn).Text = SearchLandName Then
                         ListView1.Items(i).Selected = True
+                        LItem = ListView1.Items(i)
                         GetOnePart()
                         Exit For
                     End If
