@@ -588,6 +588,7 @@ BatchCleanup:
                         ' Setting Selected raises SelectedIndexChanged, which returns at once
                         ' while Enableload is False, so GetOnePart is called here directly.
                         ListView1.Items.Item(i).Selected = True
+                        LItem = ListView1.Items.Item(i)
                         GetOnePart()
                         Exit For
                     End If
