@@ -549,6 +549,7 @@ BatchCleanup:
                     If ListView1.Items(I).SubItems(LandNameColumn).Text = SearchLandName Then
                         'found the Land name 
                         ListView1.Items(I).Selected = True
+                        LItem = ListView1.Items(I)
                         GetOnePart()
                         Exit For
                     End If
