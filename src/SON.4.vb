@@ -47,11 +47,11 @@ Partial Public Class SON
         ' CheckState gives 0, 1 or 2, and the fields are joined with no separator. For example,
         ' unchecked, pitch "0.50" and pins "10" begin "00.5010". The string serves for comparison
         ' and cannot be split back into fields.
-        NewSearchStr = CStr(CheckBoxPullback.CheckState) & TextBoxPitch.Text & TextBoxPins.Text & TextBoxPullback.Text _
-        & TextBoxAmin.Text & TextBoxAmax.Text & _
-        TextBoxT1min.Text & TextBoxT1max.Text & TextBoxW1min.Text & TextBoxW1max.Text _
-        & CStr(CheckBoxTab.CheckState) & TextBoxT2min.Text & TextBoxT2max.Text & TextBoxW2min.Text & TextBoxW2max.Text _
-        & TextBoxBmax.Text & TextBoxHmax.Text
+        NewSearchStr = CStr(CheckBoxPullback.CheckState) & vbTab & TextBoxPitch.Text & vbTab & TextBoxPins.Text & vbTab & TextBoxPullback.Text _
+        & vbTab & TextBoxAmin.Text & vbTab & TextBoxAmax.Text & vbTab & _
+        TextBoxT1min.Text & vbTab & TextBoxT1max.Text & vbTab & TextBoxW1min.Text & vbTab & TextBoxW1max.Text _
+        & vbTab & CStr(CheckBoxTab.CheckState) & vbTab & TextBoxT2min.Text & vbTab & TextBoxT2max.Text & vbTab & TextBoxW2min.Text & vbTab & TextBoxW2max.Text _
+        & vbTab & TextBoxBmax.Text & vbTab & TextBoxHmax.Text
 
         Exit Sub
 
