@@ -658,7 +658,7 @@ BatchCleanup:
 
         ' Joined in this fixed order with no separators; the result is compared with OldSearchStr
         ' to decide whether to search again.
-        NewSearchStr = TextBoxPitch.Text & TextBoxPins.Text & TextBoxLmin.Text & TextBoxLmax.Text & TextBoxTmin.Text & TextBoxTmax.Text & TextBoxW1min.Text & TextBoxW1max.Text & TextBoxW2min.Text & TextBoxW2max.Text & TextBoxAmax.Text & TextBoxBmax.Text & TextBoxHmax.Text
+        NewSearchStr = TextBoxPitch.Text & vbTab & TextBoxPins.Text & vbTab & TextBoxLmin.Text & vbTab & TextBoxLmax.Text & vbTab & TextBoxTmin.Text & vbTab & TextBoxTmax.Text & vbTab & TextBoxW1min.Text & vbTab & TextBoxW1max.Text & vbTab & TextBoxW2min.Text & vbTab & TextBoxW2max.Text & vbTab & TextBoxAmax.Text & vbTab & TextBoxBmax.Text & vbTab & TextBoxHmax.Text
 
     End Sub
 
