@@ -612,9 +612,9 @@ BatchCleanup:
 
         ' This is only a change key compared with OldSearchStr; the fields are joined with no
         ' separator.
-        NewSearchStr = TextBoxPitch.Text + ComboBoxPins.SelectedIndex.ToString + TextBoxLmin.Text + TextBoxLmax.Text _
-            + TextBoxTmin.Text + TextBoxTmax.Text + TextBoxWmin.Text _
-            + TextBoxWmax.Text + TextBoxAmax.Text + TextBoxBmax.Text + TextBoxHmax.Text
+        NewSearchStr = TextBoxPitch.Text + vbTab + ComboBoxPins.SelectedIndex.ToString + vbTab + TextBoxLmin.Text + vbTab + TextBoxLmax.Text _
+            + vbTab + TextBoxTmin.Text + vbTab + TextBoxTmax.Text + vbTab + TextBoxWmin.Text _
+            + vbTab + TextBoxWmax.Text + vbTab + TextBoxAmax.Text + vbTab + TextBoxBmax.Text + vbTab + TextBoxHmax.Text
     End Sub
     Private Sub ButtonCloseSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCloseSearch.Click
         SetUpForView()
