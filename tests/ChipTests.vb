@@ -379,10 +379,8 @@ Public Class ChipTests
         TwoPinJobs.Run("Chip PrefJob", Sub() TwoPinJobs.PrefJob(main, small))
     End Sub
 
-    ''' <summary>The batch wizard writes each built part's part type (Wizard.txtPartType) into the part-type file.</summary>
-    <Fact>
-    Public Sub Batch_wizard_writes_each_part_type_it_builds()
-        Dim folder = Directory.GetCurrentDirectory()
+    ''' <summary>As a librarian: open Chip, Search the library and select every listed part (a batch).</summary>
+    Private Function SearchAndSelectEveryPart() As Form
         OnUi(Sub()
                  MainForm1.OptionCalculator = False
                  MainForm1.OptionLibrarian = True
@@ -395,16 +393,29 @@ Public Class ChipTests
                      it.Selected = True
                  Next
              End Sub)
-        Assert.True(MainForm1.BuildBatch)
-        Dim parts = Path.Combine(folder, "batch.p")
+        Return f
+    End Function
+
+    ''' <summary>The batch wizard's dialog saves a PADS part-type and decal file and no CAD data file.</summary>
+    Private Shared Sub AnswerBatchWizard(partFile As String, decalFile As String)
         DialogHandlers.Enqueue(Sub(dlg)
                                    MainForm1.SaveBatch = True
                                    Wiz1_IO.TargetSystem = "PADS"
-                                   Wiz1_IO.PartFilename = parts
-                                   Wiz1_IO.DecalFilename = Path.Combine(folder, "batch.d")
+                                   Wiz1_IO.PartFilename = partFile
+                                   Wiz1_IO.DecalFilename = decalFile
                                    Wiz1_IO.CADFilename = ""
                                    dlg.DialogResult = DialogResult.OK
                                End Sub)
+    End Sub
+
+    ''' <summary>The batch wizard writes each built part's part type (Wizard.txtPartType) into the part-type file.</summary>
+    <Fact>
+    Public Sub Batch_wizard_writes_each_part_type_it_builds()
+        Dim folder = Directory.GetCurrentDirectory()
+        Dim f = SearchAndSelectEveryPart()
+        Assert.True(MainForm1.BuildBatch)
+        Dim parts = Path.Combine(folder, "batch.p")
+        AnswerBatchWizard(parts, Path.Combine(folder, "batch.d"))
         Try
             TwoPinJobs.Tool(f, 2)
         Catch
@@ -419,26 +430,8 @@ Public Class ChipTests
     <Fact>
     Public Sub Batch_wizard_reports_a_file_it_cannot_create()
         Dim folder = Directory.GetCurrentDirectory()
-        OnUi(Sub()
-                 MainForm1.OptionCalculator = False
-                 MainForm1.OptionLibrarian = True
-                 MainForm1.ZENVEREXVersion = True
-             End Sub)
-        Dim f = TwoPinJobs.Open(main, "CHP")
-        TwoPinJobs.Click(f, "ButtonSearch")
-        OnUi(Sub()
-                 For Each it As ListViewItem In TwoPinJobs.C(Of ListView)(f, "ListView1").Items
-                     it.Selected = True
-                 Next
-             End Sub)
-        DialogHandlers.Enqueue(Sub(dlg)
-                                   MainForm1.SaveBatch = True
-                                   Wiz1_IO.TargetSystem = "PADS"
-                                   Wiz1_IO.PartFilename = Path.Combine(folder, "missing", "batch.p")
-                                   Wiz1_IO.DecalFilename = Path.Combine(folder, "batch.d")
-                                   Wiz1_IO.CADFilename = ""
-                                   dlg.DialogResult = DialogResult.OK
-                               End Sub)
+        Dim f = SearchAndSelectEveryPart()
+        AnswerBatchWizard(Path.Combine(folder, "missing", "batch.p"), Path.Combine(folder, "batch.d"))
         TwoPinJobs.Tool(f, 2)
         Assert.Contains("Error saving data", BoxText())
     End Sub
