@@ -427,13 +427,6 @@ Module ModuleBGACalc
                     refBallType = MainForm1.refBGAProc(j, 3)
                 End If
                 refXRnd = MainForm1.refBGAProc(j, 4)
-                If LeastPitch > 1 Then
-                    refCYExcess = 2
-                ElseIf LeastPitch > 0.5 Then
-                    refCYExcess = 1
-                Else
-                    refCYExcess = 0.5
-                End If
                 refFabTol = MainForm1.refBGAProc(j, 5)
                 refAsyTol = MainForm1.refBGAProc(j, 6)
                 refMinGx = MainForm1.refBGAProc(j, 7)
@@ -444,18 +437,19 @@ Module ModuleBGACalc
                     refBallType = MainForm1.refBGAProc(j, 9)
                 End If
                 refXRnd = MainForm1.refBGAProc(j, 10)
-                If LeastPitch > 1 Then
-                    ' These pitch thresholds are repeated in VerifyLGA and ExtractBGAComponent,
-                    ' and all three must agree.
-                    refCYExcess = 2
-                ElseIf LeastPitch > 0.5 Then
-                    refCYExcess = 1
-                Else
-                    refCYExcess = 0.5
-                End If
                 refFabTol = MainForm1.refBGAProc(j, 11)
                 refAsyTol = MainForm1.refBGAProc(j, 12)
                 refMinGx = MainForm1.refBGAProc(j, 13)
+            End If
+            ' The courtyard excess depends only on the pitch, whichever columns the settings come from.
+            If LeastPitch > 1 Then
+                ' These pitch thresholds are repeated in VerifyLGA and ExtractBGAComponent,
+                ' and all three must agree.
+                refCYExcess = 2
+            ElseIf LeastPitch > 0.5 Then
+                refCYExcess = 1
+            Else
+                refCYExcess = 0.5
             End If
             ' Table goals are fractions, so they are scaled to match the integer percent in
             ' BallPercent.
