@@ -179,6 +179,8 @@ Public Module TestSupport
     Public Function NewProgramFolder(Optional folderName As String = "Program", Optional quietStart As Boolean = True) As String
         runNumber += 1
         Dim folder = Path.Combine(Path.GetTempPath(), "elmedex-tests", Process.GetCurrentProcess().Id & "-" & runNumber, folderName)
+        ' An earlier test host with the same process id may have left this folder; its files would stop File.Copy.
+        If Directory.Exists(folder) Then Directory.Delete(folder, True)
         Directory.CreateDirectory(folder)
         Dim data = Path.Combine(ShippedFolder, "CAD Data")
         If Directory.Exists(data) Then
