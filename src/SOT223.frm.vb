@@ -431,7 +431,7 @@ Partial Public Class SOT223
             StartH = OriginCYVH - 20
             EndWFit = OriginCYVW + CYV1
             EndHFit = StartH
-            EndHExtend = EndHFit + 40
+            EndWExtend = EndWFit + 40
             AlignTo = OriginCYVH - 60
             TextStr = "V1"
             DrawDimensH()
