@@ -426,6 +426,7 @@ Partial Public Class SOT23
         ' EnablePreview must be set before GetGRaphicsObject so the bitmap goes to the preview
         ' box.
         EnablePreview = True
+        If Gr IsNot Nothing Then Gr.Dispose()
         Gr = GetGRaphicsObject()
         Gr.Clear(Color.Black)
         If TextFont IsNot Nothing Then TextFont.Dispose()
@@ -473,7 +474,9 @@ Partial Public Class SOT23
             If OldViewerImage IsNot Nothing Then OldViewerImage.Dispose()
         Else
             bm = New Bitmap(PictureBoxPreview.Width, PictureBoxPreview.Height)
+            Dim OldPreviewImage As Image = PictureBoxPreview.Image
             PictureBoxPreview.Image = bm
+            If OldPreviewImage IsNot Nothing Then OldPreviewImage.Dispose()
         End If
         Dim grr As Graphics = Graphics.FromImage(bm)
         Return grr
