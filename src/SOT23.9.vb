@@ -46,6 +46,7 @@ Partial Public Class SOT23
             Next
         End If
 
+        Bs.Dispose()
         ' The side view starts 200 units below the bottom edge of the courtyard.
         CYV = OriginCYVH + CYV2 + 200
 
@@ -216,6 +217,7 @@ Partial Public Class SOT23
         End If
 
 
+        Pn.Dispose()
     End Sub
 
     Public Sub DrawGoals()
@@ -282,47 +284,55 @@ Partial Public Class SOT23
             ' on OriginH. Otherwise they point at the right lead of the last row.
             If PinCount < 4 Then
 
+                Pn.Dispose()
                 Pn = New Pen(grText)
                 Pn.Width = 5
+                If TextFont IsNot Nothing Then TextFont.Dispose()
                 TextFont = New Font("System", 48, FontStyle.Regular)
+                Dim Tb As New SolidBrush(grText)
                 Gr.DrawLine(Pn, OriginW + HalfL + 20, OriginH, OriginCYVW + CYV1 + 80, OriginH)
-                Gr.DrawString("TOE", TextFont, New SolidBrush(grText), OriginCYVW + CYV1 + 90, OriginH - 35)
+                Gr.DrawString("TOE", TextFont, Tb, OriginCYVW + CYV1 + 90, OriginH - 35)
 
                 Dim Ps1(2) As Point
                 Ps1(0) = New Point(OriginW + HalfL - TermT - 20, OriginH)
                 Ps1(1) = New Point(OriginW + HalfL - TermT - 130, OriginCYVH + CYV2 + 60)
                 Ps1(2) = New Point(OriginW + HalfL - TermT - 170, OriginCYVH + CYV2 + 60)
                 Gr.DrawLines(Pn, Ps1)
-                Gr.DrawString("HEEL", TextFont, New SolidBrush(grText), OriginW + HalfL - TermT - 370, OriginCYVH + CYV2 + 25)
+                Gr.DrawString("HEEL", TextFont, Tb, OriginW + HalfL - TermT - 370, OriginCYVH + CYV2 + 25)
 
                 Dim Ps2(2) As Point
                 Ps2(0) = New Point(OriginW + HalfL - HalfTermT, OriginH + HalfTermW)
                 Ps2(1) = New Point(OriginCYVW + CYV1 + 30, OriginCYVH + CYV2 + 60)
                 Ps2(2) = New Point(OriginCYVW + CYV1 + 80, OriginCYVH + CYV2 + 60)
                 Gr.DrawLines(Pn, Ps2)
-                Gr.DrawString("SIDE", TextFont, New SolidBrush(grText), OriginCYVW + CYV1 + 90, OriginCYVH + CYV2 + 25)
+                Gr.DrawString("SIDE", TextFont, Tb, OriginCYVW + CYV1 + 90, OriginCYVH + CYV2 + 25)
+                Tb.Dispose()
             Else
 
 
+                Pn.Dispose()
                 Pn = New Pen(grText)
                 Pn.Width = 5
+                If TextFont IsNot Nothing Then TextFont.Dispose()
                 TextFont = New Font("System", 48, FontStyle.Regular)
+                Dim Tb As New SolidBrush(grText)
                 Gr.DrawLine(Pn, OriginW + HalfL + 20, OriginLead1H + drawPitch * (PinCount2 - 1) + HalfTermW, OriginCYVW + CYV1 + 80, OriginLead1H + drawPitch * (PinCount2 - 1) + HalfTermW)
-                Gr.DrawString("TOE", TextFont, New SolidBrush(grText), OriginCYVW + CYV1 + 90, OriginLead1H + drawPitch * (PinCount2 - 1) + HalfTermW - 35)
+                Gr.DrawString("TOE", TextFont, Tb, OriginCYVW + CYV1 + 90, OriginLead1H + drawPitch * (PinCount2 - 1) + HalfTermW - 35)
 
                 Dim Ps1(2) As Point
                 Ps1(0) = New Point(OriginW + HalfL - TermT - 20, OriginLead1H + drawPitch * (PinCount2 - 1) + HalfTermW)
                 Ps1(1) = New Point(OriginW + HalfL - TermT - 130, OriginCYVH + CYV2 + 60)
                 Ps1(2) = New Point(OriginW + HalfL - TermT - 170, OriginCYVH + CYV2 + 60)
                 Gr.DrawLines(Pn, Ps1)
-                Gr.DrawString("HEEL", TextFont, New SolidBrush(grText), OriginW + HalfL - TermT - 370, OriginCYVH + CYV2 + 25)
+                Gr.DrawString("HEEL", TextFont, Tb, OriginW + HalfL - TermT - 370, OriginCYVH + CYV2 + 25)
 
                 Dim Ps2(2) As Point
                 Ps2(0) = New Point(OriginW + HalfL - HalfTermT, OriginLead1H + drawPitch * (PinCount2 - 1) + TermW)
                 Ps2(1) = New Point(OriginCYVW + CYV1 + 30, OriginCYVH + CYV2 + 60)
                 Ps2(2) = New Point(OriginCYVW + CYV1 + 80, OriginCYVH + CYV2 + 60)
                 Gr.DrawLines(Pn, Ps2)
-                Gr.DrawString("SIDE", TextFont, New SolidBrush(grText), OriginCYVW + CYV1 + 90, OriginCYVH + CYV2 + 25)
+                Gr.DrawString("SIDE", TextFont, Tb, OriginCYVW + CYV1 + 90, OriginCYVH + CYV2 + 25)
+                Tb.Dispose()
 
             End If
 
@@ -382,6 +392,7 @@ Partial Public Class SOT23
                 DrawDimensV()
             End If
         End If
+        Pn.Dispose()
 
     End Sub
 
@@ -499,7 +510,7 @@ Partial Public Class SOT23
             StartH = OriginCYVH - 20
             EndWFit = OriginCYVW + CYV1
             EndHFit = StartH
-            EndHExtend = EndHFit + 40
+            EndWExtend = EndWFit + 40
             AlignTo = OriginCYVH - 60
             TextStr = "V1"
             DrawDimensH()
