@@ -239,7 +239,7 @@ Partial Public Class Search
                     MainForm1.ZENVEREXLand = ""
                 End If
 
-                PatternName = LItem.SubItems(LandPatternCol).Text
+                PatternName = If(LandPatternCol <> -1, LItem.SubItems(LandPatternCol).Text, "")
                 txtDifference = ""
                 If ZENVEREXComponent <> "" Then
 
@@ -550,6 +550,8 @@ Partial Public Class Search
         Catch ex As Exception
             ' Any exception from the whole run, including writing the report file, ends here with
             ' no report opened.
+            Me.Cursor = Cursors.Default
+            ProgressBar1.Visible = False
             MsgBox("Unable to generate report", (MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly))
         End Try
     End Sub
