@@ -43,8 +43,8 @@ Partial Public Class Search
 
         'IF THE USER PRESSES F1
         If e.KeyCode = Keys.F1 And EnableWizard = True And MainForm1.ZENVEREXVersion = True Then
-            ' BuildBatch stays True for the whole batch and is cleared only at the end of this
-            ' block.
+            ' BuildBatch stays True for the whole batch and is cleared at the end of this block or
+            ' before an early exit.
             MainForm1.BuildBatch = True
             LItems = ListView1.SelectedItems
             MsgBox("Parts will be recreated using current calculator method." _
@@ -59,7 +59,7 @@ Partial Public Class Search
             RaiseEvent WizardSearch()
 
             'SaveBatch = new in PCBLW+
-            If MainForm1.SaveBatch = False Then Exit Sub
+            If MainForm1.SaveBatch = False Then MainForm1.BuildBatch = False : Exit Sub
 
 
             ComponentCol = -1
@@ -91,9 +91,9 @@ Partial Public Class Search
 
             Next
 
-            ' Every row's component and process text is read from these two columns, so the batch
-            ' cannot run without both.
-            If ComponentCol = -1 Or ProcessCol = -1 Then Exit Sub
+            ' Every row's component, process and land pattern text is read from these columns, so
+            ' the batch cannot run without all three.
+            If ComponentCol = -1 Or ProcessCol = -1 Or LandPatternCol = -1 Then MainForm1.BuildBatch = False : Exit Sub
 
             'PW60) 08/10/2010
             ModuleWizard.Wizard.PartFileName = PFileName
@@ -489,7 +489,7 @@ Partial Public Class Search
                             ColText = ListView1.Columns(I).Text.Trim
 
                             'IF NOT A SYSTEM HEADER
-                            If Not ColText.ToUpper.StartsWith(".") Then
+                            If Not (ColText.ToUpper = ".COMPONENT") And Not (ColText.ToUpper = ".PROCESS") And Not (ColText.ToUpper = ".LAND") Then
 
                                 Line &= LItem.SubItems(I).Text & vbTab
 
