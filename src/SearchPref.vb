@@ -74,9 +74,8 @@ Public Class SearchPref
 
 #End Region
     Sub UpdateFilePref()
-        Dim Delim() As Char = {";"c, "="c}
-        ' The stored form is "LibFile=" followed by paths separated by ";". Splitting also on "="
-        ' breaks any path that contains "=".
+        Dim Delim() As Char = {";"c}
+        ' The stored form is "LibFile=" followed by paths separated by ";".
         Dim s As String = MainForm1.usrLibFiles.Replace("LibFile=", "")
         Dim tokens() As String = s.Split(Delim)
         Dim token As System.Collections.IEnumerator = tokens.GetEnumerator()
@@ -125,6 +124,7 @@ Public Class SearchPref
             FileName = CStr(ListBoxLibFile.SelectedItem)
             ' With nothing selected, CStr gives Nothing, which compares equal to "".
             If FileName = "" Then
+                SelectedItem = -1
                 MsgBox("Nothing Selected.", MsgBoxStyle.Information)
                 Exit Sub
             End If
