@@ -137,9 +137,9 @@ Partial Public Class Wiz1_IO
 
             While Wenum.MoveNext
                 Dim Lineitem As String = Wenum.Current.ToString
-                ' A plain "Description" entry adds no row of its own, because that row is already
-                ' one of the four fixed ones.
-                If Lineitem.ToUpper = "DESCRIPTION" Then
+                ' A "Description" entry, checked or not, adds no row of its own, because that row is
+                ' already one of the four fixed ones.
+                If Lineitem.ToUpper = "DESCRIPTION" Or Lineitem.ToUpper = ".DESCRIPTION" Then
                     For i = 0 To ListView1.Items.Count - 1
                         If ListView1.Items(i).Text.ToUpper = "DESCRIPTION" Then
                             If Lineitem.StartsWith(".") Then
