@@ -615,14 +615,13 @@ error1:
         WizAttrib = ""
         AddNew = False
         PWADLG.ShowDialog()
-        MsgBox(WizAttrib)
         selItems = ListViewWizAttrib.SelectedItems
         Dim selected As Boolean
         selected = False
-        MsgBox("0")
-        For Each lvi In selItems
-            If lvi.Text = WizAttrib Then
+        For Each lvi In ListViewWizAttrib.Items
+            If AddNew And lvi.Text.ToUpper = WizAttrib.ToUpper Then
                 MsgBox("Attribute exists", MsgBoxStyle.Exclamation)
+                Exit Sub
             End If
         Next
         If AddNew Then ListViewWizAttrib.Items.Add(WizAttrib)
