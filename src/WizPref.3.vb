@@ -438,7 +438,7 @@ Partial Public Class WizPref
 
     ''' <summary>
     ''' Sets BadInput. Every early exit shows one message, selects the offending box and leaves
-    ''' BadInput True; only a full pass clears it. With None selected nothing is checked.
+    ''' BadInput True; only a full pass clears it. With None selected only the draw settings are checked.
     ''' </summary>
     Public Sub CheckInputs()
         BadInput = True
@@ -471,6 +471,7 @@ Partial Public Class WizPref
                     Exit Sub
                 End If
             End If
+        End If
             ' Fields are checked in a fixed order, and only the first invalid one is reported.
             If CheckBoxSettings.Checked Then
                 If Not IsNumeric(TextBoxSilkLine.Text) Then
@@ -544,6 +545,7 @@ Partial Public Class WizPref
                     Exit Sub
                 End If
             End If
+        If Not RadioButtonNone.Checked Then
             If bFilter Then
                 If Not IsNumeric(TextBoxSilkLayer.Text) Then
                     strMessage = "Silkscreen Layer"
