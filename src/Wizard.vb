@@ -279,14 +279,13 @@ Partial Module ModuleWizard
             PasteStartY = Math.Round(ShapePasteStartY - 0.5 * YSpacingDenuded, 3)
             X1 = 0
             Y1 = 0
-            ' X1 counts every shape drawn, not rows, and is only tested after a full row, so
-            ' PasteCount must be a whole multiple of X2PasteCount. With 3 per row, 6 gives two
-            ' rows, but 5 steps X1 from 3 to 6 and this loop never ends.
-            While X1 <> PasteCount
-                While Y1 <> X2PasteCount
+            ' X1 counts every shape drawn, not rows. With 3 per row, 6 gives two full rows, and
+            ' 5 gives a first row of three and a last row of two.
+            While X1 < PasteCount
+                While Y1 <> X2PasteCount AndAlso X1 < PasteCount
                     txtDecal = txtDecal & "COPCLS 5 0.01 23 " & AssociatePin & vbCrLf & PasteStartX & " " & PasteStartY _
                                & vbCrLf & Math.Round(PasteStartX + XWidthOfPaste, 3) & " " & PasteStartY _
-                               & vbCrLf & Math.Round(PasteStartX + XWidthOfPaste, 3) & " " & PasteStartY - YWidthOfPaste _
+                               & vbCrLf & Math.Round(PasteStartX + XWidthOfPaste, 3) & " " & Math.Round(PasteStartY - YWidthOfPaste, 3) _
                                & vbCrLf & PasteStartX & " " & Math.Round(PasteStartY - YWidthOfPaste, 3) _
                                & vbCrLf & PasteStartX & " " & PasteStartY & vbCrLf
                     PasteStartX = Math.Round(PasteStartX + XWidthOfPaste + XSpacingDenuded, 3)
