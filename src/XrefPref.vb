@@ -82,7 +82,7 @@ Public Class XrefPref
     ''' entries, in the same order.
     ''' </summary>
     Sub UpdateFilePref()
-        Dim separator As Char() = {"="c, ";"c}
+        Dim separator As Char() = {";"c}
         Dim path As String = MainForm1.usrXrefFiles
         Dim words As String() = path.Replace("XrefFile=", "").Split(separator)
         Dim i As Integer
