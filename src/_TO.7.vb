@@ -300,10 +300,10 @@ Partial Public Class _TO
             OffsetH = OffsetH + CInt((OldCentreY - NewCentreY) / DrawScale)
             ' CInt rounds each ratio to a whole factor, and the smaller one is used so the whole
             ' box fits. In an 800x600 window a 200x100 box gives 4 and 6, so DrawScale is
-            ' multiplied by 4. A box over about two thirds of the window rounds to 1, which only
+            ' multiplied by 4. A box over about two thirds of the window gives 1, which only
             ' recentres the view.
-            ScaleX = CInt(Math.Abs(WindowW / SizeX))
-            ScaleY = CInt(Math.Abs(WindowH / SizeY))
+            ScaleX = Math.Max(1, CInt(Math.Abs(WindowW / SizeX)))
+            ScaleY = Math.Max(1, CInt(Math.Abs(WindowH / SizeY)))
             If ScaleX < ScaleY Then
                 DrawScale = DrawScale * ScaleX
             Else
