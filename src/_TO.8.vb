@@ -51,9 +51,9 @@ Partial Public Class _TO
             ' The image starts 24 below the top margin, one step of the 24-unit grid that also
             ' places the text blocks.
             H1 = T + 24
-            ' The image fills the height between the top and bottom margins of the page. For
-            ' example, an 1100-high page with margins of 100 gives H2 = 900.
-            H2 = H - T - B
+            ' The image fills the height from H1 down to the bottom margin of the page. For
+            ' example, an 1100-high page with margins of 100 gives H2 = 876.
+            H2 = H - T - B - 24
             ' This is measured from the page edge, not from L, while the text columns start at L.
             W1 = 450 'allows room for output on left margin of printer output
 
@@ -161,8 +161,8 @@ Partial Public Class _TO
                 'calculate the vertical coordinates to position the PCB land pattern image
 
                 AspectRatio = H2 / GrPrint.Height
-                ' The bitmap aspect is kept. With H2 = 900 and a 600 by 1950 buffer, AspectRatio
-                ' is about 0.4615 and W2 is about 277.
+                ' The bitmap aspect is kept. With H2 = 876 and a 600 by 1950 buffer, AspectRatio
+                ' is about 0.4492 and W2 is about 270.
                 W2 = AspectRatio * GrPrint.Width
                 ImageSize = New Rectangle( _
                    W1, H1, _
