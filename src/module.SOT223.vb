@@ -22,7 +22,7 @@ Partial Public Class SOT223
       ' The format keeps a third decimal only when it is present, so 1.905 shows as "1.905" and
       ' 2.3 as "2.30".
       TextBoxPitch.Text = Pitch.ToString("0.00#")
-      TextBoxPins.Text = Pins.ToString("0.00")
+      TextBoxPins.Text = Pins.ToString("0")
       TextBoxLmin.Text = Lmin.ToString("0.00")
       TextBoxLmax.Text = Lmax.ToString("0.00")
       ' The library string carries no S values, so these fields are blanked rather than left from
