@@ -357,6 +357,7 @@ Partial Public Class SOT223
         ' This must be set before GetGRaphicsObject, so the new bitmap is made for the preview
         ' box.
         EnablePreview = True
+        If Gr IsNot Nothing Then Gr.Dispose()
         Gr = GetGRaphicsObject()
         Gr.Clear(Color.Black)
         If TextFont IsNot Nothing Then TextFont.Dispose()
@@ -536,7 +537,9 @@ Partial Public Class SOT223
             If OldViewerImage IsNot Nothing Then OldViewerImage.Dispose()
         Else
             GraphicsComponent2DBitmap = New System.Drawing.Bitmap(Me.PictureBoxPreview.Width, Me.PictureBoxPreview.Height)
+            Dim OldPreviewImage As System.Drawing.Image = PictureBoxPreview.Image
             PictureBoxPreview.Image = GraphicsComponent2DBitmap
+            If OldPreviewImage IsNot Nothing Then OldPreviewImage.Dispose()
         End If
 
         Dim GraphicsComponent2D As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(GraphicsComponent2DBitmap)
