@@ -60,7 +60,7 @@ Partial Public Class SOT223
             PrintOriginY = TopMargin + 24
             ' The page height is PaperHeight, in hundredths of an inch (1100 on letter paper), here
             ' and for the footer.
-            PrintHeight = PaperHeight - TopMargin - BottomMargin
+            PrintHeight = PaperHeight - TopMargin - BottomMargin - 24
             ' The image is fixed at 4.5 inches from the left edge, to the right of the text
             ' columns.
             PrintOriginX = 450    'Left edge of the printed image
@@ -154,8 +154,8 @@ Partial Public Class SOT223
                 PrintPage1()
 
                 ' The image is fitted to the printable height and then widened in proportion.
-                ' Example: margins of 100 give 900 / 1950, about 0.4615, so the 600-pixel width
-                ' prints at about 277.
+                ' Example: margins of 100 give 876 / 1950, about 0.4492, so the 600-pixel width
+                ' prints at about 270.
                 PrintAspectRatio = PrintHeight / GrPrint.Height
                 ' Math.Round returns a Double, which is narrowed to Integer here. Midpoint values
                 ' round to even.
