@@ -140,8 +140,8 @@ EndSearch:
             ' The drawings start 24 units below the top margin, under the two-line header.
             PatternYoffset = topMargin + 24
             ' pageHeight is the paper height in the hundredths of an inch used by PrintDocument.
-            ' On letter paper (1100) with top and bottom margins of 100, the image gets 900.
-            pageImageHeight = pageHeight - topMargin - bottomMargin
+            ' On letter paper (1100) with top and bottom margins of 100, the image gets 876.
+            pageImageHeight = pageHeight - topMargin - bottomMargin - 24
             ' Drawings sit at x = 450, to the right of the text column that starts at the left
             ' margin.
             pageImageWidth = 450
@@ -215,8 +215,8 @@ EndSearch:
                 Dim pagescale As Double
                 Dim w As Integer
                 ' PrintPage1 must run first because it creates GrPrint. The bitmap is fitted to
-                ' the image height and keeps its aspect ratio: 600 by 1950 into 900 gives about
-                ' 0.46, a width of 277.
+                ' the image height and keeps its aspect ratio: 600 by 1950 into 876 gives about
+                ' 0.45, a width of 270.
                 pagescale = pageImageHeight / GrPrint.Height
                 w = pagescale * GrPrint.Width
                 Dim rect1 As New Rectangle(pageImageWidth, PatternYoffset, w, pageImageHeight)
