@@ -30,6 +30,7 @@ Partial Public Class SOT223
         ' lead rows span LeadSpan. CInt rounds half to even: TermW2 5 gives 2.
         StartH = OriginH - CInt(TermW2 / 2)
         Gr.FillRectangle(brSolid, StartW, StartH, LeadL, TermW2)
+        brSolid.Dispose()
 
         ' The side view sits 200 units below the bottom edge of the courtyard.
         Badd = OriginCYVH + CYV2 + 200
@@ -185,6 +186,7 @@ Partial Public Class SOT223
             TextStr = "P"
             DrawDimensV()
         End If  'draw dimensions
+        Pn.Dispose()
     End Sub
     Public Sub DrawGoals()
         Pn = New System.Drawing.Pen(grGoal)
@@ -231,25 +233,29 @@ Partial Public Class SOT223
 
         'draw dimensions
         If DrawDimens And GoalIsTop Then
+            Pn.Dispose()
             Pn = New System.Drawing.Pen(grText)
             Pn.Width = 5
+            If TextFont IsNot Nothing Then TextFont.Dispose()
             TextFont = New System.Drawing.Font("System", 48, FontStyle.Regular)
+            Dim Tb As New System.Drawing.SolidBrush(grText)
             Gr.DrawLine(Pn, OriginPad1W + 20, OriginPad1H + drawPitch * (PinCount - 1) + HalfPadX, OriginCYVW - 80, OriginPad1H + drawPitch * (PinCount - 1) + HalfPadX)
-            Gr.DrawString("TOE", TextFont, New System.Drawing.SolidBrush(grText), OriginCYVW - 230, OriginPad1H + drawPitch * (PinCount - 1) + HalfPadX - 35)
+            Gr.DrawString("TOE", TextFont, Tb, OriginCYVW - 230, OriginPad1H + drawPitch * (PinCount - 1) + HalfPadX - 35)
 
             Dim ptsChip(2) As System.Drawing.Point
             ptsChip(0) = New Point(OriginPad1W + PadY - 20, OriginPad1H + drawPitch * (PinCount - 1) + HalfPadX)
             ptsChip(1) = New Point(OriginPad1W + PadY + 120, OriginCYVH + CYV2 + 60)
             ptsChip(2) = New Point(OriginPad1W + PadY + 180, OriginCYVH + CYV2 + 60)
             Gr.DrawLines(Pn, ptsChip)
-            Gr.DrawString("HEEL", TextFont, New System.Drawing.SolidBrush(grText), OriginPad1W + PadY + 190, OriginCYVH + CYV2 + 25)
+            Gr.DrawString("HEEL", TextFont, Tb, OriginPad1W + PadY + 190, OriginCYVH + CYV2 + 25)
 
             ReDim ptsChip(2)
             ptsChip(0) = New Point(OriginLead1W + HalfTermT, OriginPad1H + drawPitch * (PinCount - 1))
             ptsChip(1) = New Point(OriginLead1W + HalfTermT - 35, OriginPad1H + drawPitch * (PinCount - 1) - 35)
             ptsChip(2) = New Point(OriginCYVW - 80, OriginPad1H + drawPitch * (PinCount - 1) - 35)
             Gr.DrawLines(Pn, ptsChip)
-            Gr.DrawString("SIDE", TextFont, New System.Drawing.SolidBrush(grText), OriginCYVW - 250, OriginPad1H + drawPitch * (PinCount - 1) + HalfPadX - 120)
+            Gr.DrawString("SIDE", TextFont, Tb, OriginCYVW - 250, OriginPad1H + drawPitch * (PinCount - 1) + HalfPadX - 120)
+            Tb.Dispose()
 
             ' G runs between the inner pad edges and Z between the outer ones. E.g. HalfC 300 and
             ' HalfPadY 100 give G 400 and Z 800.
@@ -284,6 +290,7 @@ Partial Public Class SOT223
             DrawDimensV()
 
         End If  'draw dimensions
+        Pn.Dispose()
     End Sub
 
     Public Sub DrawAsy()
