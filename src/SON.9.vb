@@ -445,7 +445,7 @@ Closeit:
 
             PrimaryH = TopMarg + 24  ' pixels (suitable spacing for Times New Roman 10 pt.)
             ' PageH is the paper height in hundredths of an inch, 1100 on letter paper.
-            PrimaryDrawH = PageH - TopMarg - BotMarg
+            PrimaryDrawH = PageH - TopMarg - BotMarg - 24
             PrimaryW = 450
             heading1 = New System.Drawing.Font("Times New Roman", 10)
             heading2 = New System.Drawing.Font("Courier New", 10)
@@ -543,8 +543,8 @@ Closeit:
                 e.Graphics.DrawString(objString, heading2, Brushes.Black, PrimaryWindowW, PrimaryWindowH)
                 PrintPage1()
                 ' The bitmap is scaled to fill the printable height with its aspect ratio kept.
-                ' With 100 margins, PrimaryDrawH is 900. A 600 by 1950 bitmap then gives a factor
-                ' of about 0.46 and a width of about 277.
+                ' With 100 margins, PrimaryDrawH is 876. A 600 by 1950 bitmap then gives a factor
+                ' of about 0.45 and a width of about 270.
                 ScaleFactor = PrimaryDrawH / GrPrint.Height
                 PrimaryDrawW = CType((ScaleFactor * GrPrint.Width), Integer)
                 PrintDrawing = New Drawing.Rectangle(PrimaryW, PrimaryH, PrimaryDrawW, PrimaryDrawH)
