@@ -488,7 +488,7 @@ L2:
             FromOriginY = TopMargin + 24
 
             ' The page height is in hundredths of an inch, the default printing unit.
-            GrWriteHeight = PageHeight - TopMargin - BottomMargin
+            GrWriteHeight = PageHeight - TopMargin - BottomMargin - 24
             GReadX = 450
 
             ProjectFont = New Font("Times New Roman", 10)
