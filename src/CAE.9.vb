@@ -29,9 +29,9 @@ Partial Public Class CAE
 
             ' Set Area for print
             Dim grPrintTop As Integer = Top + 24
-            ' This is the printable height of the page in hundredths of an inch, and it is
-            ' used as the graphic's height. On an 11-inch page with margins of 100 each it is 900.
-            Dim grPrintLeft As Integer = Height - Top - Bottom
+            ' This is the height from grPrintTop down to the bottom margin in hundredths of an inch,
+            ' used as the graphic's height. On an 11-inch page with margins of 100 each it is 876.
+            Dim grPrintLeft As Integer = Height - Top - Bottom - 24
             Dim grPrintRight As Integer = 450
 
             ' Setup fonts for datasheet
@@ -129,7 +129,7 @@ Partial Public Class CAE
                 '~~~~~~~~~~~~~~~~~~~~~~~~~~~~~
                 Dim ld As Double = grPrintLeft / GrPrint.Height
                 ' The width keeps the bitmap's aspect ratio. For the 600 x 1950 bitmap at height
-                ' 900, the width is 0.4615 * 600, which rounds to 277.
+                ' 876, the width is 0.4492 * 600, which rounds to 270.
                 Dim rh As Integer = ld * GrPrint.Width
                 Dim rc As New Rectangle(grPrintRight, grPrintTop, rh, grPrintLeft)
                 e.Graphics.DrawImage(GrPrint, rc)
