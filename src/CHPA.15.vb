@@ -346,7 +346,7 @@ CloseSR1:
             Dim pntX As Integer = top + 24
             ' h is the page height in hundredths of an inch. This is the height of the
             ' drawing box. pntX, despite its name, is the box's top edge.
-            Dim pntY As Integer = h - top - bottom
+            Dim pntY As Integer = h - top - bottom - 24
             Dim pntDestWidth As Integer = 450
             Dim sysFont As New System.Drawing.Font("Times New Roman", 10)
             Dim noformatFont As New System.Drawing.Font("Courier New", 10)
