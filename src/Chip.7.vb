@@ -101,7 +101,7 @@ Partial Public Class Chip
             bottomMargin = CInt(pgMargin.Bottom)
             Gtop = topMargin + 24
             ' Height is the selected paper's height in hundredths of an inch, 1100 on letter paper.
-            GHeight = Hpg - topMargin - bottomMargin
+            GHeight = Hpg - topMargin - bottomMargin - 24
             GWidth = 450
 
             myFont = New Font("Times New Roman", 10)
@@ -179,7 +179,7 @@ Partial Public Class Chip
 
                 ' The bitmap is scaled to fill GHeight, and its width is scaled by the same ratio
                 ' to keep its shape. For example, a 600 x 1950 bitmap with 100 top and bottom
-                ' margins gives GHeight 900, a ratio of about 0.46, and a width of 277.
+                ' margins gives GHeight 876, a ratio of about 0.45, and a width of 270.
                 NewHeightPCT = GHeight / GrPrint.Height
                 GlineHeight = CInt((NewHeightPCT * GrPrint.Width))
                 Dim PrintRectangle2 As New Rectangle(GWidth, Gtop, GlineHeight, GHeight)
