@@ -171,8 +171,8 @@ Err_Routine:
 
             Dim pageStartY As Integer = pgtopmargin + 24
             ' Page height is PgH in hundredths of an inch. On letter paper with margins of 100 each,
-            ' the image is 900 high.
-            Dim ImageHeight As Integer = PgH - pgtopmargin - pgBottommargin
+            ' the image is 876 high, from pageStartY down to the bottom margin.
+            Dim ImageHeight As Integer = PgH - pgtopmargin - pgBottommargin - 24
             Dim imagestartX As Integer = 450
 
             Dim font10 As New Font("Times New Roman", 10)
@@ -263,8 +263,8 @@ Err_Routine:
 
                 'print image
                 PrintPage1()
-                ' The bitmap is 600 x 1950. With ImageHeight 900 the ratio is about 0.46, giving a
-                ' width of about 277, so the aspect ratio is kept.
+                ' The bitmap is 600 x 1950. With ImageHeight 876 the ratio is about 0.45, giving a
+                ' width of about 270, so the aspect ratio is kept.
                 Dim ratio As Double = ImageHeight / GrPrint.Height
                 Dim ImageWidth As Integer = ratio * GrPrint.Width
 
