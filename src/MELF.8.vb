@@ -408,8 +408,8 @@ ErrHandler1: ModuleMessages.Messages.MessageErrDataStream(strComponent)
             ' the title line.
             vClipT = MarginT + 24
             ' PageH is the height of the chosen paper in hundredths of an inch. On a letter page
-            ' (1100) with 100 top and bottom margins the height is 900.
-            vClipb = PageH - MarginT - MarginB
+            ' (1100) with 100 top and bottom margins the height down to the bottom margin is 876.
+            vClipb = PageH - MarginT - MarginB - 24
             ' The picture starts 4.5 inches from the left edge, to the right of the text column.
             vClipL = 450
             FontTextN = New Font("Times New Roman", 10)
@@ -470,8 +470,8 @@ ErrHandler1: ModuleMessages.Messages.MessageErrDataStream(strComponent)
                 e.Graphics.DrawString((Text1), FontMonoN, Brushes.Black, vMarginL, vMarginT)
                 PrintPage1()  'Draw the graphic with the desired scale
                 ' The tall bitmap is scaled to fit the clip height, and the width keeps the same
-                ' ratio. A 1950-pixel bitmap into 900 gives about 0.46, so 600 pixels become about
-                ' 277.
+                ' ratio. A 1950-pixel bitmap into 876 gives about 0.45, so 600 pixels become about
+                ' 270.
                 viewScale = vClipb / (GrPrint.Height)
                 Dim vClipNewW As Integer = CInt(viewScale * GrPrint.Width)
 
