@@ -66,8 +66,8 @@ Partial Public Class MLD
 
             Dim PrimaryBoundaryTM As Integer = marginTop + 24
             ' Page height is read from the paper size, in hundredths of an inch. An 11-inch page
-            ' with 100 margins top and bottom gives 900.
-            Dim PrimaryBoundaryHeight As Integer = (pageHeight - marginTop - marginBottom)
+            ' with 100 margins top and bottom gives 876 below PrimaryBoundaryTM.
+            Dim PrimaryBoundaryHeight As Integer = (pageHeight - marginTop - marginBottom - 24)
             Dim PrimaryBoundaryLM As Integer = 450
             Dim PrimaryBoundaryWidth As Integer
 
@@ -141,8 +141,8 @@ Partial Public Class MLD
 
 
                 ' The bitmap is scaled by height only, and the same factor sets the width so the
-                ' pictures keep their aspect ratio. With 100 margins the height is 900 and the 600
-                ' x 1950 bitmap prints about 277 wide, placed 450 in from the left.
+                ' pictures keep their aspect ratio. With 100 margins the height is 876 and the 600
+                ' x 1950 bitmap prints about 270 wide, placed 450 in from the left.
                 Dim ScaleH As Double = PrimaryBoundaryHeight / GrPrint.Height
                 Dim PrimBoundaryW As Integer = ScaleH * GrPrint.Width
                 Dim PrimaryBoundary As New Rectangle(PrimaryBoundaryLM, PrimaryBoundaryTM, PrimBoundaryW, PrimaryBoundaryHeight)
