@@ -64,7 +64,7 @@ Partial Public Class OSC
 
             baseY = topMargin + 24
             ' Both the footer position and the image height depend on the paper's height.
-            printH = pageHeight - topMargin - bottomMargin
+            printH = pageHeight - topMargin - bottomMargin - 24
             ' This is the left edge of the drawing. The text blocks sit to its left at x =
             ' leftMargin.
             printW = 450
@@ -215,8 +215,8 @@ Partial Public Class OSC
 
                 Dim ratio As Double
                 ' The bitmap is scaled to the printable height while keeping its aspect ratio.
-                ' With margins of 100, printH is 900, ratio is 900 / 1950, and imageH, which holds
-                ' the width, is about 277.
+                ' With margins of 100, printH is 876, ratio is 876 / 1950, and imageH, which holds
+                ' the width, is about 270.
                 ratio = printH / GrPrint.Height
 
                 Dim imageH As Integer
