@@ -424,7 +424,7 @@ closefile:
             'Set print parameters
             Dim ImageTop As Integer = topmargin + 24
             ' Vertical positions follow the paper height read above.
-            Dim ImageHeight As Integer = pheight - topmargin - bottommargin
+            Dim ImageHeight As Integer = pheight - topmargin - bottommargin - 24
             ' Drawings start 4.5 in from the left edge, to the right of the text column.
             Dim ImageLeft As Integer = 450
             Dim f As New Font("Times New Roman", 10)
