@@ -437,8 +437,9 @@ ErrHandler:
                 LowerMargin = PageSettingsMargins.Bottom
             End With
             YCoordinate = UpperMargin + 24
-            ' The height comes from PaperSize. On an 11-inch page, margins of 100 each leave 900.
-            PageHeightPrintable = PrintableHeight - UpperMargin - LowerMargin
+            ' The height comes from PaperSize. On an 11-inch page, margins of 100 each leave 876
+            ' below the image's top.
+            PageHeightPrintable = PrintableHeight - UpperMargin - LowerMargin - 24
             ' Drawings start 4.5 inches from the left edge, which leaves the left column for the
             ' text blocks.
             PageWidthPrintable = 450
