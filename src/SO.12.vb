@@ -55,8 +55,8 @@ Partial Public Class SO
             ' before the image starts.
             topPageBoundary = (topMargin + 24) ' 24 allows 1 blank line for header
             ' Page units are hundredths of an inch, e.g. an 11-inch page with margins of 100
-            ' gives imageHeight = 1100 - 100 - 100 = 900.
-            imageHeight = (bottomPageBoundary - topMargin - bottomMargin)
+            ' gives imageHeight = 1100 - 100 - 100 - 24 = 876, down to the bottom margin.
+            imageHeight = (bottomPageBoundary - topMargin - bottomMargin - 24)
             leftPageBoundary = (4.5 * 100) ' 4.5 inch's at 100 dpi.
             Dim blankSpace As Integer    'Blank Space at top of image.
             Dim fontConsolas_10_pt As New Font("Times New Roman", 10)
@@ -143,8 +143,8 @@ Partial Public Class SO
                 yPos = topMargin + 792
                 e.Graphics.DrawString(strOutput3, fontLucida_12_pt, Brushes.Black, xPos, yPos)
                 PrintPage1()
-                ' The bitmap is scaled to fill imageHeight while keeping its aspect, e.g. 900 /
-                ' 1950 = 0.4615, so a 600-wide bitmap prints 277 wide, starting 4.5 inches in.
+                ' The bitmap is scaled to fill imageHeight while keeping its aspect, e.g. 876 /
+                ' 1950 = 0.4492, so a 600-wide bitmap prints 270 wide, starting 4.5 inches in.
                 Dim WHratio As Double = CDbl((imageHeight) / GrPrint.Height)
                 Dim newÏmageWidth As Integer = CInt(WHratio * GrPrint.Width)
                 Dim imgArea As New Rectangle(leftPageBoundary, topPageBoundary, newÏmageWidth, imageHeight)
