@@ -54,9 +54,9 @@ Partial Public Class MainForm1
                 ElseIf GenLine.StartsWith("AutoChk") Then
                     DfltAutoChk = GenLine
                 ElseIf GenLine.StartsWith("Lib") Then
-                    LibAddrUser = LibAddrUser & ";" & CompFields(1)
+                    LibAddrUser = LibAddrUser & ";" & GenLine.Split(CompParam, 2)(1)
                 ElseIf GenLine.StartsWith("Xref") Then
-                    XrefAddrUser = XrefAddrUser & ";" & CompFields(1)
+                    XrefAddrUser = XrefAddrUser & ";" & GenLine.Split(CompParam, 2)(1)
                     'BGA
 
                 ElseIf CompFields(0) = "BGA60" Then
