@@ -342,7 +342,7 @@ Public Class PLCPref
         Dim strParseArray() As String
         Dim intParseCounter As Integer = 0
         Dim intCountDefaultLib As Integer = 0
-        strParseArray = strStringtoParse.Split(ArraySeparator)
+        strParseArray = strStringtoParse.Split(";"c)
         ModeArray = strParseArray.GetEnumerator
         Me.ComboBoxLibrary.Items.Clear()
         ' Item 0 is a placeholder. When no library matches the default, index 0 stays selected and
