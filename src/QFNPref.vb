@@ -308,8 +308,8 @@ Public Class QFNPref
         Delimiter(1) = "="c
         itemIndex = 0
         libNo = itemIndex
-        ' Splits on both ';' and '=', so every key and value becomes its own token.
-        temp = t0.Split(Delimiter)
+        ' Splits on ';', so every library becomes its own token.
+        temp = t0.Split(";"c)
         [Lib] = temp.GetEnumerator
         ComboBoxLibrary.Items.Clear()
         ComboBoxLibrary.Items.Add("Select a library")
