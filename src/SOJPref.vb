@@ -264,7 +264,7 @@ Partial Public Class SOJPref
         SOJlib2 = MainForm1.SOJlib.Replace("SOJLib=", "")
         charSpaceSet = New Char() {";"c, "="c}
         n = 0
-        Dim ValLibs() As String = SOJlib1.Split(charSpaceSet)
+        Dim ValLibs() As String = SOJlib1.Split(";"c)
         Dim FileEnum As System.Collections.IEnumerator = ValLibs.GetEnumerator()
 
         With ComboBoxLibrary
