@@ -401,7 +401,7 @@ Public Class OSCPref
         ' parse library list and fill combobox
         Dim libtotal As Integer = 0
         Dim libIndex As Integer = 0
-        Dim strEntries() As String = strLib.Split(Delims)
+        Dim strEntries() As String = strLib.Split(";"c)
         Dim e As System.Collections.IEnumerator = strEntries.GetEnumerator()
 
         ComboBoxLibrary.Items.Clear()
