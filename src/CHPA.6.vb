@@ -397,9 +397,9 @@ BatchDone:
 
         Dim LibFiles As String = MainForm1.SessionLibFiles.Replace("LibFile=", "")
         Dim CHPALib As String = MainForm1.CHPAlib.Replace("CHPALib=", "")
-        ' Both ';' and '=' split the list, and empty pieces are never added. If no piece matches
+        ' ';' splits the list, and empty pieces are never added. If no piece matches
         ' CHPALib, T stays 0 and the "Select a library" entry is selected.
-        Dim sep As Char() = {";"c, "="c}
+        Dim sep As Char() = {";"c}
         Dim I As Integer = 0
         Dim T As Integer = 0
         Dim [Lib] As String
