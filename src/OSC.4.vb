@@ -482,8 +482,8 @@ lblEnd:                 'Normal Exit
         Dim SL As String = MainForm1.SessionLibFiles.Replace("LibFile=", "")
         Dim LibX As String = MainForm1.OSClib.Replace("OSCLib=", "")
 
-        ' Splitting on both ';' and '=' turns every token into a candidate entry.
-        Dim sep() As Char = {CType(";", Char), CType("=", Char)}
+        ' Splitting on ';' turns every token into a candidate entry.
+        Dim sep() As Char = {CType(";", Char)}
 
 
         ' Fields counts the non-empty tokens. Item 0 is the placeholder, so if
