@@ -336,7 +336,7 @@ Public Class QFPPref
 
         strLine = MainForm1.SessionLibFiles.Replace("LibFile" + "=", "")
         strCurrentLib = MainForm1.QFPlib.Replace("QFPLib" + "=", "")
-        strLibLines = strLine.Split(separatorSettings)
+        strLibLines = strLine.Split(";"c)
 
         Dim index As Integer = 0
         Dim strIndex As Integer = index
