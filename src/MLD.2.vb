@@ -367,7 +367,7 @@ batchDone:
 
     Sub SelectLibrary()
 
-        Dim Separators() As Char = {";"c, "="c}
+        Dim Separators() As Char = {";"c}
         Dim Splts() As String
         Dim buf As String = MainForm1.SessionLibFiles.Replace("LibFile=", "")
         Dim slib As String = MainForm1.MLDlib.Replace("MLDLib=", "")
