@@ -299,7 +299,7 @@ Public Class MLFPref
         ' 0 selects the placeholder when the stored library is not in the list.
         Dim selIndex As Integer = Cnt
 
-        Dim strs() As String = LibText.Split(Delim)
+        Dim strs() As String = LibText.Split(";"c)
         Dim vars As System.Collections.IEnumerator = strs.GetEnumerator()
 
         ComboBoxLibrary.Items.Clear()
