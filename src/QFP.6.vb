@@ -524,7 +524,7 @@ batchDone:
 
         Dim LibItem As String
         Dim OneLib As String
-        Dim Delim(1) As Char
+        Dim Delim(0) As Char
         Dim myEnum As System.Collections.IEnumerator
         Dim cnt As Integer
         Dim index As Integer
@@ -534,11 +534,8 @@ batchDone:
         LibItem = MainForm1.SessionLibFiles.Replace("LibFile=", "")
         OneLib = MainForm1.QFPlib.Replace("QFPLib=", "")
 
-        'delimit on ';' and '='
+        'delimit on ';'
         Delim(0) = Chr(59)
-        ' Splitting on '=' as well as ';' makes each side of any remaining key=value pair a
-        ' separate entry.
-        Delim(1) = Chr(61)
 
         'fill library combo
         cnt = 0
@@ -574,7 +571,7 @@ batchDone:
 
         Dim LibItem As String
         Dim OneLib As String
-        Dim Delim(1) As Char
+        Dim Delim(0) As Char
         Dim myEnum As System.Collections.IEnumerator
         Dim cnt As Integer
         Dim index As Integer
@@ -584,9 +581,8 @@ batchDone:
         LibItem = MainForm1.SessionLibFiles.Replace("LibFile=", "")
         OneLib = MainForm1.PLClib.Replace("PLCLib=", "")
 
-        'delimit on ';' and '='
+        'delimit on ';'
         Delim(0) = Chr(59)
-        Delim(1) = Chr(61)
 
         'fill library combo
         cnt = 0
