@@ -452,7 +452,7 @@ BatchDone:
         LibFiles = MainForm1.SessionLibFiles.Replace("LibFile=", "")
         SOLib = MainForm1.SOlib.Replace("SOLib=", "")
 
-        Dim delimiterChars() As Char = {";", "="}
+        Dim delimiterChars() As Char = {";"}
         Dim lines As String
         Dim words() As String
         Dim SelectIndex As Integer
@@ -461,7 +461,7 @@ BatchDone:
         SelectIndex = 0
         lines = LibFiles
 
-        ' Tokens come from splitting the session library list on both ';' and '='. Empty tokens
+        ' Tokens come from splitting the session library list on ';'. Empty tokens
         ' are neither counted by i nor added to the list.
         words = lines.Split(delimiterChars)
         Dim word
@@ -495,7 +495,7 @@ BatchDone:
         Dim SOJlib As String
         LibFiles = MainForm1.SessionLibFiles.Replace("LibFile=", "")
         SOJlib = MainForm1.SOJlib.Replace("SOJLib=", "")
-        Dim delimiterChars() As Char = {";", "="}
+        Dim delimiterChars() As Char = {";"}
         Dim lines As String
         Dim words() As String
         Dim SelectIndex As Integer
