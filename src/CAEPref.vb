@@ -292,7 +292,7 @@ Public Class CAEPref
         l = 0
         libfound = l
         Dim p As System.Collections.IEnumerator
-        p = tempref.Split(c).GetEnumerator()
+        p = tempref.Split(";"c).GetEnumerator()
         ' Replaces the designer's list with the session libraries, with a placeholder at index 0.
         ComboBoxLibrary.Items.Clear()
         ComboBoxLibrary.Items.Add("Select a library")
