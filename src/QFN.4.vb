@@ -405,9 +405,9 @@ batchDone:
         Dim SessionLib As String = MainForm1.SessionLibFiles.Replace("LibFile=", "")
         Dim QFNLib As String = MainForm1.QFNlib.Replace("QFNLib=", "")
 
-        ' Splitting on both ';' and '=' turns "a.lib;b.lib" into "a.lib" and "b.lib", listed at
+        ' Splitting on ';' turns "a.lib;b.lib" into "a.lib" and "b.lib", listed at
         ' indexes 1 and 2 after the placeholder.
-        Dim Separate() As Char = {";"c, "="c}   'separators used to identify all areas that might need to be searched
+        Dim Separate() As Char = {";"c}   'separators used to identify all areas that might need to be searched
         Dim Item As Integer = 0
         ' This stays 0, the "Select a library" entry, when no listed file matches the QFN library.
         Dim ItemSelected As Integer
