@@ -295,7 +295,7 @@ Public Class CHPAPref
 		sepStr = New Char() {";"c, "="c}
 		CHPAMessage = 0
 		x = CHPAMessage
-		strDat = dat.Split(sepStr)
+		strDat = dat.Split(";"c)
 		Me.ComboBoxLibrary.Items.Clear()
 		Me.ComboBoxLibrary.Items.Add("Select a library")
 		For Each tmpS In strDat
