@@ -245,7 +245,7 @@ Public Class LCCPref
         Dim c() As Char
         Dim ansarr() As String
         Dim indx, libindx As Integer
-        ' Splitting on both ';' and '=' separates the entries. Index 0 of the combo is a
+        ' Splitting on ';' separates the entries. Index 0 of the combo is a
         ' placeholder that stays selected when no entry matches the current library.
         Dim tmpstr As String = MainForm1.SessionLibFiles.Replace("LibFile=", "")
         Dim tmplib As String = MainForm1.LCClib.Replace("LCCLib=", "")
@@ -253,7 +253,7 @@ Public Class LCCPref
         c = New Char(1) {";"c, "="c}
         indx = 0
         libindx = indx
-        ansarr = tmpstr.Split(c)
+        ansarr = tmpstr.Split(";"c)
         objE = ansarr.GetEnumerator
         ComboBoxLibrary.Items.Clear()
         ComboBoxLibrary.Items.Add("Select a library")
