@@ -76,9 +76,9 @@ Public Class LGAPref
         delims = New Char() {";"c, "="c}
         y = 0
         CurrentIndex = y
-        ' Splitting on both ';' and '=' gives one entry per library: "a.lib;b.lib;" yields
+        ' Splitting on ';' gives one entry per library: "a.lib;b.lib;" yields
         ' "a.lib", "b.lib" and "". Empty entries are not added.
-        strLibs = tmpLibFile.Split(delims)
+        strLibs = tmpLibFile.Split(";"c)
         e = strLibs.GetEnumerator
         Me.ComboBoxLibrary.Items.Clear()
         Me.ComboBoxLibrary.Items.Add("Select a library")
