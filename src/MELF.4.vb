@@ -426,9 +426,9 @@ batchDone:
     Public Sub SelectLibrary()
         Dim LibFile As String = MainForm1.SessionLibFiles.Replace("LibFile=", "")
         Dim selectLibFile As String = MainForm1.MLFlib.Replace("MLFLib=", "")
-        ' Both ';' and '=' split the list, and index 0 of the combo is the "Select a library"
+        ' ';' splits the list, and index 0 of the combo is the "Select a library"
         ' item, so the first piece counts as 1.
-        Dim sepChars As Char() = New Char(1) {";", "="}
+        Dim sepChars As Char() = New Char(0) {";"}
         Dim i As Integer = 0
         Dim SelectIndx As Integer = 0
         ComboBoxLibrary.Items.Clear()
