@@ -434,7 +434,7 @@ BatchError:
 		tempstr = MainForm1.SessionLibFiles.Replace("LibFile=", "")
 		LibraryStr = MainForm1.BGAlib.Replace("BGALib=", "")
 
-		Dim TempArray() As Char = {";", "="}
+		Dim TempArray() As Char = {";"}
 		Delimiter = TempArray
 
 		Count = 0
@@ -477,7 +477,7 @@ BatchError:
 		tempstr = MainForm1.SessionLibFiles.Replace("LibFile=", "")
 		LibraryStr = MainForm1.LGAlib.Replace("LGALib=", "")
 
-		Dim TempArray() As Char = {";", "="}
+		Dim TempArray() As Char = {";"}
 		Delimiter = TempArray
 
 		Count = 0
