@@ -402,12 +402,11 @@ NormalReturn:
 		LibPath = MainForm1.SessionLibFiles.Replace("LibFile=", "") 'Remove the Session
 		CAELib = MainForm1.CAElib.Replace("CAELib=", "")
 
-		ReDim Delimeters(1)
+		ReDim Delimeters(0)
 		Delimeters(0) = ";"c
-		Delimeters(1) = "="c
 		i = 0
 		CurrentLibIndex = i
-		' Both ";" and "=" split the session string, so names and values become separate entries.
+		' ";" splits the session string into its entries.
 		' Empty entries are skipped.
 		Items = LibPath.Split(Delimeters)
 
