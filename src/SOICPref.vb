@@ -319,7 +319,7 @@ Public Class SOICPref
 
         n = 0
         intIndex = n
-        strLibFiles = SessionLIB.Split(arrCharSeparator)
+        strLibFiles = SessionLIB.Split(";"c)
         intArray = strLibFiles.GetEnumerator
         ComboBoxLibrary.Items.Clear()
         ' Entry 0 is a placeholder; intIndex stays 0 when no file matches the saved SOLib value.
