@@ -394,12 +394,12 @@ SaveErrors:
     SessionFiles = MainForm1.SessionLibFiles.Replace("LibFile=", "")
     ' The prefix is stripped so the configured library compares equal to a listed file name.
     FileName = MainForm1.CHPlib.Replace("CHPLib=", "")
-    seps = {";"c, "="c}
+    seps = {";"c}
     I = 0
     SelIntLib = I   ' Set the default to 0 entry of the list
     ComboBoxLibrary.Items.Clear()
     ComboBoxLibrary.Items.Add("Select a library")
-    ' Entries may be separated by ";" or "=", and empty entries are not listed; entry 0 of the
+    ' Entries are separated by ";", and empty entries are not listed; entry 0 of the
     ' combo is always the "Select a library" placeholder.
     For Each Lin As Object In SessionFiles.Split(seps)
       SessionFiles = Lin.ToString
