@@ -439,13 +439,12 @@ SaveDone:
         Temp = MainForm1.SessionLibFiles.Replace("LibFile=", "")
         ActiveLib = MainForm1.LCClib.Replace("LCCLib=", "")
 
-        ReDim Delimiters(1)
+        ReDim Delimiters(0)
         Delimiters(0) = ";"
-        Delimiters(1) = "="
         I = 0
         ActiveItem = I
 
-        ' Both ";" and "=" split entries, and empty tokens are skipped. Index 0 is the "Select a
+        ' ";" splits entries, and empty tokens are skipped. Index 0 is the "Select a
         ' library" prompt, which stays selected when no entry equals the active library.
         libs = Temp.Split(Delimiters)
         Dim enumLibs As System.Collections.IEnumerator = libs.GetEnumerator()
