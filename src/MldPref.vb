@@ -343,7 +343,7 @@ Public Class MldPref
         EnableSave = False
 
         'Fist set up the default library
-        tempString = MainForm1.SessionLibFiles.Replace("LibFile=", "").Split(delimiter)
+        tempString = MainForm1.SessionLibFiles.Replace("LibFile=", "").Split(";"c)
         tempMLDlib = MainForm1.MLDlib.Replace("MLDLib=", "")
         libCnt = 0
         defaultLib = libCnt
