@@ -220,7 +220,7 @@ Public Class BGAPref
 
         Count = 0
         Index = Count
-        Dim parts() As String = tempstring.Split(delims)
+        Dim parts() As String = tempstring.Split(";"c)
         ComboBoxLibrary.Items.Clear()
         ComboBoxLibrary.Items.Add("Select a library")
         For Each value In parts
