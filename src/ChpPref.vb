@@ -261,7 +261,7 @@ Public Class ChpPref
         char_sep(1) = "="
         iFile = 0
         iLib = iFile
-        macroStr = strLibFiles.Split(char_sep)
+        macroStr = strLibFiles.Split(";"c)
         With macroStr.GetEnumerator
             ' Index 0 is the placeholder, so iLib staying 0 means no listed library matched the
             ' saved one.
