@@ -451,4 +451,111 @@ Public Class SearchTests
         Assert.Contains(xrf2, dat)
     End Sub
 
+    ' Writes a copy of the shipped library holding the part with the given land pattern, each line changed by edit.
+    Private Function ShippedCopy(name As String, pattern As String, edit As Func(Of String, String)) As String
+        Dim shipped = File.ReadAllLines(Path.Combine(folder, "CAD Data", "SMN7351A.plb"))
+        Dim row = shipped.First(Function(l) l.Contains(vbTab & pattern & vbTab))
+        Dim copy = WriteFile(name, shipped(0), edit(shipped(1)), edit(row))
+        OnUi(Sub() MainForm1.usrLibFiles = "LibFile=" & copy)
+        Return copy
+    End Function
+
+    ' Answers the Power Wizard's dialog: PADS ASCII files and the CAD data file cad, then Create.
+    Private Sub AnswerWizard(cad As String)
+        OnUi(Sub() MainForm1.ZENVEREXVersion = True)
+        DialogHandlers.Enqueue(Sub(f)
+                                   Dim w = CType(f, Wiz1_IO)
+                                   w.RadioButtonPadsAscii.Checked = True
+                                   w.CheckBoxCAD.Checked = True
+                                   w.TextBoxCADFile.Text = cad
+                                   w.TextBoxPartName.Text = "rebuilt"
+                                   w.TextBoxLibDir.Text = Path.Combine(folder, "Lib")
+                                   w.BeginInvoke(New MethodInvoker(Sub() w.ButtonCreate.PerformClick()))
+                               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A_library_without_a_Land_Pattern_column_is_verified_and_F1_builds_nothing_and_leaves_batch_mode()
+        ShippedCopy("NoName.plb", "SOIC127P600X175-8N", Function(l) String.Join(vbTab, l.Split(vbTab(0)).Where(Function(f, k) k <> 3)))
+        Dim s = OpenSearch()
+        OnUi(Sub()
+                 s.ComboBoxLibrary.SelectedIndex = 1
+                 s.ButtonGo.PerformClick()
+                 s.ListView1.Items(0).Selected = True
+                 ClickBar(s.ToolBar1, 5)
+             End Sub)
+        Assert.Contains("No discrepancies", File.ReadAllText(Path.Combine(folder, "Report.txt")))
+        Assert.Equal("", BoxText())
+        Dim cad = Path.Combine(folder, "Rebuilt.plb")
+        AnswerWizard(cad)
+        OnUi(Sub() Raise(s.ListView1, "OnKeyDown", New KeyEventArgs(Keys.F1)))
+        Assert.Equal({"Wiz1_IO"}, Dialogs)
+        Assert.False(File.Exists(cad))
+        Assert.False(MainForm1.BuildBatch)
+    End Sub
+
+    <Fact>
+    Public Sub F1_writes_a_user_column_whose_name_starts_with_a_dot_under_its_header()
+        ShippedCopy("Noted.plb", "SOIC127P600X175-8N", Function(l) l & vbTab & If(l.StartsWith(".Component"), ".Note", "n1"))
+        Dim s = OpenSearch()
+        OnUi(Sub()
+                 s.ComboBoxLibrary.SelectedIndex = 1
+                 s.ButtonGo.PerformClick()
+                 s.ListView1.Items(0).Selected = True
+             End Sub)
+        Dim cad = Path.Combine(folder, "Rebuilt.plb")
+        AnswerWizard(cad)
+        OnUi(Sub() Raise(s.ListView1, "OnKeyDown", New KeyEventArgs(Keys.F1)))
+        Dim rows = File.ReadAllLines(cad)
+        Dim note = Array.IndexOf(rows(1).Split(vbTab(0)), ".Note")
+        Assert.Equal("n1", rows(2).Split(vbTab(0))(note))
+    End Sub
+
+    ''' <summary>Paths holding "=" stay whole in both preferences, in the profile and at the next start; Up with nothing
+    ''' selected, after the library moved down to the end was removed, only says so.</summary>
+    <Fact>
+    Public Sub Library_and_cross_reference_paths_with_an_equals_sign_stay_whole_through_the_preferences_and_the_next_start()
+        Dim other = WriteFile("A=B.plb", "PrivaRio V4 text Libfile", "Land Pattern", "X")
+        Dim xrf = WriteFile("C=D.xrf", "PrivaRio V4 text Xreffile", "Manufacturer" & vbTab & "Land Pattern", "Acme" & vbTab & "X")
+        OnUi(Sub()
+                 MainForm1.usrLibFiles = "LibFile=" & libPath & ";" & other
+                 MainForm1.usrXrefFiles = "XrefFile=" & xrf
+             End Sub)
+        Dim s = OpenSearch()
+        Dim libs As String() = Nothing, lists As String() = Nothing, upError As Exception = Nothing
+        Answers.Enqueue(MsgBoxResult.Yes)
+        DialogHandlers.Enqueue(Sub(f)
+                                   Dim p = CType(f, SearchPref)
+                                   libs = p.ListBoxLibFile.Items.Cast(Of Object)().Select(Function(o) o.ToString()).ToArray()
+                                   p.ListBoxLibFile.SelectedIndex = 0
+                                   p.ButtonDown.PerformClick()
+                                   p.ButtonRemove.PerformClick()
+                                   Try
+                                       p.ButtonUp.PerformClick()
+                                   Catch ex As Exception
+                                       upError = ex
+                                   End Try
+                                   p.SaveChanges()
+                                   p.Close()
+                               End Sub)
+        DialogHandlers.Enqueue(Sub(f)
+                                   Dim p = CType(f, XrefPref)
+                                   lists = p.ListBoxXrefFile.Items.Cast(Of Object)().Select(Function(o) o.ToString()).ToArray()
+                                   p.SaveChanges()
+                                   p.Close()
+                               End Sub)
+        OnUi(Sub()
+                 ClickBar(s.ToolBar1, 7)
+                 ClickBar(s.ToolBar1, 0)
+                 ClickBar(s.ToolBarXRef, 4)
+             End Sub)
+        Assert.Equal({libPath, other}, libs)
+        Assert.Equal({xrf}, lists)
+        Assert.Null(upError)
+        Assert.Equal("Remove " & libPath & "?" & vbLf & "Nothing Selected.", BoxText())
+        StartProgram(folder)
+        Assert.Equal("LibFile=" & other, MainForm1.usrLibFiles)
+        Assert.Equal("XrefFile=" & xrf, MainForm1.usrXrefFiles)
+    End Sub
+
 End Class
