@@ -414,6 +414,7 @@ Public Class WizardTests
                                                      p.MenuItemAdd.PerformClick()
                                                      Dim found = p.ListViewWizAttrib.Items.Cast(Of ListViewItem)().Any(Function(i) i.Text = "Supplier")
                                                      Assert.True(found, "Supplier not added")
+                                                     p.ListViewWizAttrib.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Description").Checked = True
                                                      ClickBar(p, 1)
                                                      Assert.False(p.ToolBarButtonSave.Enabled)
                                                  End Sub, failures)
@@ -422,6 +423,8 @@ Public Class WizardTests
                             Assert.True(w.RadioButtonPADS.Checked)
                             Assert.Equal("29", w.TextBoxSilkLayer.Text)
                             Assert.Contains(w.ListView1.Items.Cast(Of ListViewItem)(), Function(i) i.Text = "Supplier")
+                            ' The checked Description, stored as ".Description", checks the fixed row and adds none.
+                            Assert.True(w.ListView1.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Description").Checked)
                         End Sub)
         If failures.Count > 0 Then Throw failures(0)
         Assert.Contains("WizPref", Dialogs)
@@ -435,6 +438,27 @@ Public Class WizardTests
         Assert.Equal("WizCADType=PDS", MainForm1.usrWizCADType)
         Assert.StartsWith("WizPADS=29;", MainForm1.usrWizPADS)
         Assert.Equal("WizLibNam=PrefName", MainForm1.usrWizLibName)
+    End Sub
+
+    <Fact>
+    Public Sub Wizard_preferences_without_a_CAD_format_refuse_a_draw_size_that_is_not_a_number()
+        Dim calc = OpenCalc("CHP")
+        Click(calc, "ButtonDemo")
+        ClearBoxes()
+        Dim failures As New List(Of Exception)
+        RunWizard(calc, Sub(w)
+                            InDialog(Of WizPref)(Sub(p)
+                                                     p.RadioButtonNone.Checked = True
+                                                     p.CheckBoxSettings.Checked = True
+                                                     p.TextBoxSilkLine.Text = "wide"
+                                                     ClickBar(p, 1)
+                                                     ' Closing then asks to save the changes; No leaves them.
+                                                     Answers.Enqueue(MsgBoxResult.No)
+                                                 End Sub, failures)
+                            ClickBar(w, 2)
+                        End Sub)
+        If failures.Count > 0 Then Throw failures(0)
+        Assert.Contains("Invalid entry for Silkscreen Line Width.  Changes not Saved", BoxText())
     End Sub
 
     ' ---------------------------------------------------------------- batch
