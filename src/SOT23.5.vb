@@ -409,15 +409,14 @@ BatchCleanup:
 
         SStr2 = MainForm1.SOTlib.Replace("SOTLib=", "")
 
-        Dim Del(1) As Char
+        Dim Del(0) As Char
         Del(0) = ";"
-        Del(1) = "="
 
         Dim I As Integer = 0
         Dim J As Integer
         Dim N As Integer
 
-        ' Splitting on both ';' and '=' makes every piece a candidate; empty pieces are not added.
+        ' Splitting on ';' makes every piece a candidate; empty pieces are not added.
         Dim Tokens() As String = SStr1.Split(Del)
         Dim Token As Object
 
