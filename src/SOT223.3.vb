@@ -412,7 +412,7 @@ BatchCleanup:
     Public Sub SelectLibrary()
         'load the libraries into selection Combobox
         Dim ParseString As String
-        Dim SOTCode As Char() = New Char(1) {";", "="}
+        Dim SOTCode As Char() = New Char(0) {";"}
         Dim LibCount As Integer = 0
         Dim Pos As Integer = 0
         Dim PCBString() As String
@@ -423,7 +423,7 @@ BatchCleanup:
         ParseString = MainForm1.SessionLibFiles.Replace("LibFile=", "")
         StartupLibString = MainForm1.SOTlib.Replace("SOTLib=", "")
 
-        ' Entries are split on ";" or "=", e.g. "LibFile=a.lib;b.lib" becomes "a.lib" and "b.lib";
+        ' Entries are split on ";", e.g. "LibFile=a.lib;b.lib" becomes "a.lib" and "b.lib";
         ' empty entries are not added.
         PCBString = ParseString.Split(SOTCode)
         strEnumerator = PCBString.GetEnumerator()
