@@ -283,7 +283,7 @@ Public Class SOTPref
 		'POPULATE LIBRARY COMBO BOX AND SELECT CURRENT SETTING
 		strTemp = MainForm1.SessionLibFiles.Replace("LibFile=", "")
 		urStr = MainForm1.SOTlib.Replace("SOTLib=", "")
-		Dim enumLib As System.Collections.IEnumerator = strTemp.Split(seperator).GetEnumerator
+		Dim enumLib As System.Collections.IEnumerator = strTemp.Split(";"c).GetEnumerator
 		ComboBoxLibrary.Items.Clear()
 		' Item 0 is a placeholder; SaveChanges writes the library only when a real entry (index >
 		' 0) is selected.
