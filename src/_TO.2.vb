@@ -374,14 +374,12 @@ BatchDone:
         SearchString = MainForm1.SessionLibFiles.Replace("LibFile=", "")
         TOSearchString = MainForm1.TOlib.Replace("TOLib=", "")
 
-        ReDim TokenDelimiters(1)
+        ReDim TokenDelimiters(0)
         TokenDelimiters(0) = ";"
-        TokenDelimiters(1) = "="
         n = 0
         i = n
 
-        ' Splitting on "=" as well as ";" turns any leftover "key=value" text into separate
-        ' tokens. Empty tokens are not added to the list.
+        ' Splitting on ";" gives one token a library. Empty tokens are not added to the list.
         SearchStrArray = SearchString.Split(TokenDelimiters)
         ComboBoxLibrary.Items.Clear()
         ComboBoxLibrary.Items.Add("Select a library")
