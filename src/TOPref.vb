@@ -293,7 +293,7 @@ Public Class TOPref
         'Fill the ComboBoxLibrary with Library selections.
         idx = 0
         intLibLoc = idx
-        LibFiles = strSessionLib.Split(sepArray)
+        LibFiles = strSessionLib.Split(";"c)
         EnumStrFiles = LibFiles.GetEnumerator
         ComboBoxLibrary.Items.Clear()
         ComboBoxLibrary.Items.Add("Select a library")
