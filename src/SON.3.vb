@@ -427,9 +427,8 @@ SkipErrorHandler:
 		filename = MainForm1.SONlib.Replace("SONLib=", "")
 		
 		'create character array for Splitting
-		ReDim strArray(1)
+		ReDim strArray(0)
 		strArray(0) = ";"
-		strArray(1) = "="
 
 		'Split string by every sped semicolin
 		LibNumber = 0
