@@ -394,7 +394,7 @@ Public Class SONPref
         iDloop = 0
         iDSel = iDloop
 
-        Dim LibArray() As String = LibList.Split(Delim)
+        Dim LibArray() As String = LibList.Split(";"c)
         Dim LibEnumerator As IEnumerator = LibArray.GetEnumerator
         ComboBoxLibrary.Items.Clear()
         ComboBoxLibrary.Items.Add("Select a library")
