@@ -1116,6 +1116,7 @@ Module ModuleDualCalc
             Wizard.W_pitch = Pitch
             Wizard.W_PinsTotal = Pins
             Wizard.W_ThermalTab = ThermalTab
+            Wizard.W_HasFiducials = False
             ' Pad shape "O" maps to "OF". Every other value maps to "RF".
             If txtPadShape = "O" Then
                 Wizard.W_strPadShape = "OF"
