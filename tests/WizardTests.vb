@@ -207,6 +207,24 @@ Public Class WizardTests
         Assert.Equal(decalHead(8), partHead.Last())
     End Sub
 
+    <Fact>
+    Public Sub SOIC_part_type_made_after_a_BGA_with_fiducials_counts_the_pins_of_its_decal()
+        Dim bga = OpenCalc("BGA")
+        Click(bga, "ButtonDemo")
+        OnUi(Sub() CType(bga.Controls.Find("CheckBoxFid", True)(0), CheckBox).Checked = True)
+        Click(bga, "ButtonOK")
+        Assert.True(OnUi(Function() Wizard.W_HasFiducials))
+        Dim calc = OpenCalc("SOIC")
+        Click(calc, "ButtonDemo")
+        RunWizard(calc, Sub(w)
+                            PadsAscii(w)
+                            w.ButtonCreate.PerformClick()
+                        End Sub)
+        Dim partHead = File.ReadAllLines(Path.Combine(Plugins, "part.p"))(2).Split(" "c)
+        Dim decalHead = File.ReadAllLines(Path.Combine(Plugins, "decal.d"))(2).Split(" "c)
+        Assert.Equal(decalHead(8), partHead.Last())
+    End Sub
+
     ' ---------------------------------------------------------------- the checks before Create
 
     <Fact>
