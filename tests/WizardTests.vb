@@ -197,14 +197,7 @@ Public Class WizardTests
         Assert.True(OnUi(Function() Wizard.W_ThermalTab))
         Dim calc = OpenCalc("BGA")
         Click(calc, "ButtonDemo")
-        RunWizard(calc, Sub(w)
-                            PadsAscii(w)
-                            w.ButtonCreate.PerformClick()
-                        End Sub)
-        Dim partHead = File.ReadAllLines(Path.Combine(Plugins, "part.p"))(2).Split(" "c)
-        Dim decalHead = File.ReadAllLines(Path.Combine(Plugins, "decal.d"))(2).Split(" "c)
-        ' name M 0 0 0 3 <pieces> 0 <terminals> ...; the part type ends in its pin total.
-        Assert.Equal(decalHead(8), partHead.Last())
+        CreatePartTypeWithTheDecalsPinTotal(calc)
     End Sub
 
     <Fact>
@@ -216,12 +209,18 @@ Public Class WizardTests
         Assert.True(OnUi(Function() Wizard.W_HasFiducials))
         Dim calc = OpenCalc("SOIC")
         Click(calc, "ButtonDemo")
+        CreatePartTypeWithTheDecalsPinTotal(calc)
+    End Sub
+
+    ''' <summary>Creates the calculator's part as PADS ASCII files; its part type must end in the decal's terminal count.</summary>
+    Private Sub CreatePartTypeWithTheDecalsPinTotal(calc As Form)
         RunWizard(calc, Sub(w)
                             PadsAscii(w)
                             w.ButtonCreate.PerformClick()
                         End Sub)
         Dim partHead = File.ReadAllLines(Path.Combine(Plugins, "part.p"))(2).Split(" "c)
         Dim decalHead = File.ReadAllLines(Path.Combine(Plugins, "decal.d"))(2).Split(" "c)
+        ' name M 0 0 0 3 <pieces> 0 <terminals> ...; the part type ends in its pin total.
         Assert.Equal(decalHead(8), partHead.Last())
     End Sub
 
