@@ -324,17 +324,7 @@ Public Class SearchTests
     Public Sub F1_runs_the_Power_Wizard_through_the_wizard_dialog_and_writes_the_CAD_data_and_report()
         Dim s = ShippedParts("SOIC127P600X175-8N", "SOIC127P1031X265-16N")
         Dim cad = Path.Combine(folder, "Rebuilt.plb")
-        ' The multipart edition (licence option) carries the Power Wizard.
-        OnUi(Sub() MainForm1.ZENVEREXVersion = True)
-        DialogHandlers.Enqueue(Sub(f)
-                                   Dim w = CType(f, Wiz1_IO)
-                                   w.RadioButtonPadsAscii.Checked = True
-                                   w.CheckBoxCAD.Checked = True
-                                   w.TextBoxCADFile.Text = cad
-                                   w.TextBoxPartName.Text = "rebuilt"
-                                   w.TextBoxLibDir.Text = Path.Combine(folder, "Lib")
-                                   w.BeginInvoke(New MethodInvoker(Sub() w.ButtonCreate.PerformClick()))
-                               End Sub)
+        AnswerWizard(cad)
         OnUi(Sub() Raise(s.ListView1, "OnKeyDown", New KeyEventArgs(Keys.F1)))
         Assert.Equal({"Wiz1_IO"}, Dialogs)
         Dim rows = File.ReadAllLines(cad)
@@ -416,20 +406,14 @@ Public Class SearchTests
              End Sub)
     End Sub
 
-    <Fact>
-    Public Sub Library_and_cross_reference_lists_after_an_empty_entry_stay_in_the_preferences()
-        Dim other = WriteFile("Other.plb", "PrivaRio V4 text Libfile", "Land Pattern", "X")
-        Dim xrf = WriteFile("Test.xrf", "PrivaRio V4 text Xreffile", "Manufacturer" & vbTab & "Land Pattern", "Acme" & vbTab & "X")
-        Dim xrf2 = WriteFile("Other.xrf", "PrivaRio V4 text Xreffile", "Manufacturer" & vbTab & "Land Pattern", "Acme" & vbTab & "Y")
-        OnUi(Sub()
-                 MainForm1.usrLibFiles = "LibFile=" & libPath & ";;" & other
-                 MainForm1.usrXrefFiles = "XrefFile=" & xrf & ";;" & xrf2
-             End Sub)
-        Dim s = OpenSearch()
+    ''' <summary>Opens the library and then the cross reference preferences from Search; each shows its list, the
+    ''' library one then runs edit (when given), and each is saved and closed. Returns the two lists as shown.</summary>
+    Private Function ListsInPreferences(s As Search, edit As Action(Of SearchPref)) As (Libs As String(), Lists As String())
         Dim libs As String() = Nothing, lists As String() = Nothing
         DialogHandlers.Enqueue(Sub(f)
                                    Dim p = CType(f, SearchPref)
                                    libs = p.ListBoxLibFile.Items.Cast(Of Object)().Select(Function(o) o.ToString()).ToArray()
+                                   If edit IsNot Nothing Then edit(p)
                                    p.SaveChanges()
                                    p.Close()
                                End Sub)
@@ -444,8 +428,21 @@ Public Class SearchTests
                  ClickBar(s.ToolBar1, 0)
                  ClickBar(s.ToolBarXRef, 4)
              End Sub)
-        Assert.Equal({libPath, other}, libs)
-        Assert.Equal({xrf, xrf2}, lists)
+        Return (libs, lists)
+    End Function
+
+    <Fact>
+    Public Sub Library_and_cross_reference_lists_after_an_empty_entry_stay_in_the_preferences()
+        Dim other = WriteFile("Other.plb", "PrivaRio V4 text Libfile", "Land Pattern", "X")
+        Dim xrf = WriteFile("Test.xrf", "PrivaRio V4 text Xreffile", "Manufacturer" & vbTab & "Land Pattern", "Acme" & vbTab & "X")
+        Dim xrf2 = WriteFile("Other.xrf", "PrivaRio V4 text Xreffile", "Manufacturer" & vbTab & "Land Pattern", "Acme" & vbTab & "Y")
+        OnUi(Sub()
+                 MainForm1.usrLibFiles = "LibFile=" & libPath & ";;" & other
+                 MainForm1.usrXrefFiles = "XrefFile=" & xrf & ";;" & xrf2
+             End Sub)
+        Dim shown = ListsInPreferences(OpenSearch(), Nothing)
+        Assert.Equal({libPath, other}, shown.Libs)
+        Assert.Equal({xrf, xrf2}, shown.Lists)
         Dim dat = File.ReadAllText(Path.Combine(MainForm1.DATPath, MainForm1.DatFile))
         Assert.Contains(other, dat)
         Assert.Contains(xrf2, dat)
@@ -462,6 +459,7 @@ Public Class SearchTests
 
     ' Answers the Power Wizard's dialog: PADS ASCII files and the CAD data file cad, then Create.
     Private Sub AnswerWizard(cad As String)
+        ' The multipart edition (licence option) carries the Power Wizard.
         OnUi(Sub() MainForm1.ZENVEREXVersion = True)
         DialogHandlers.Enqueue(Sub(f)
                                    Dim w = CType(f, Wiz1_IO)
@@ -521,36 +519,20 @@ Public Class SearchTests
                  MainForm1.usrLibFiles = "LibFile=" & libPath & ";" & other
                  MainForm1.usrXrefFiles = "XrefFile=" & xrf
              End Sub)
-        Dim s = OpenSearch()
-        Dim libs As String() = Nothing, lists As String() = Nothing, upError As Exception = Nothing
+        Dim upError As Exception = Nothing
         Answers.Enqueue(MsgBoxResult.Yes)
-        DialogHandlers.Enqueue(Sub(f)
-                                   Dim p = CType(f, SearchPref)
-                                   libs = p.ListBoxLibFile.Items.Cast(Of Object)().Select(Function(o) o.ToString()).ToArray()
-                                   p.ListBoxLibFile.SelectedIndex = 0
-                                   p.ButtonDown.PerformClick()
-                                   p.ButtonRemove.PerformClick()
-                                   Try
-                                       p.ButtonUp.PerformClick()
-                                   Catch ex As Exception
-                                       upError = ex
-                                   End Try
-                                   p.SaveChanges()
-                                   p.Close()
-                               End Sub)
-        DialogHandlers.Enqueue(Sub(f)
-                                   Dim p = CType(f, XrefPref)
-                                   lists = p.ListBoxXrefFile.Items.Cast(Of Object)().Select(Function(o) o.ToString()).ToArray()
-                                   p.SaveChanges()
-                                   p.Close()
-                               End Sub)
-        OnUi(Sub()
-                 ClickBar(s.ToolBar1, 7)
-                 ClickBar(s.ToolBar1, 0)
-                 ClickBar(s.ToolBarXRef, 4)
-             End Sub)
-        Assert.Equal({libPath, other}, libs)
-        Assert.Equal({xrf}, lists)
+        Dim shown = ListsInPreferences(OpenSearch(), Sub(p)
+                                                         p.ListBoxLibFile.SelectedIndex = 0
+                                                         p.ButtonDown.PerformClick()
+                                                         p.ButtonRemove.PerformClick()
+                                                         Try
+                                                             p.ButtonUp.PerformClick()
+                                                         Catch ex As Exception
+                                                             upError = ex
+                                                         End Try
+                                                     End Sub)
+        Assert.Equal({libPath, other}, shown.Libs)
+        Assert.Equal({xrf}, shown.Lists)
         Assert.Null(upError)
         Assert.Equal("Remove " & libPath & "?" & vbLf & "Nothing Selected.", BoxText())
         StartProgram(folder)
