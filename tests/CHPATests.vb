@@ -38,8 +38,8 @@ Public Class CHPATests
         Assert.Contains("doesn't match current calculation", OnUi(Function() f.TextBoxMessage.Text))
     End Sub
 
-    <Fact>
-    Public Sub Licensed_calculation_demo_and_recalculate()
+    ' Starts the licensed calculator and calculates a 0.80-pitch array of 4 pins a side (RESCAV80P...-8N), L2 from l2min to l2max.
+    Private Function CalculateEightPinArray(l2min As String, l2max As String) As CHPA
         Dim m = StartProgram()
         MainForm1.OptionCalculator = True
         Dim f = Open(Of CHPA)(m, "CHPA")
@@ -50,8 +50,8 @@ Public Class CHPATests
                  f.TextBoxPinsL2.Text = "4"
                  f.TextBoxL1min.Text = "1.45"
                  f.TextBoxL1max.Text = "1.75"
-                 f.TextBoxL2min.Text = "3.00"
-                 f.TextBoxL2max.Text = "3.40"
+                 f.TextBoxL2min.Text = l2min
+                 f.TextBoxL2max.Text = l2max
                  f.TextBoxT1min.Text = "0.20"
                  f.TextBoxT1max.Text = "0.60"
                  f.TextBoxW1min.Text = "0.25"
@@ -59,6 +59,12 @@ Public Class CHPATests
                  f.TextBoxHmax.Text = "1.00"
                  f.ButtonOK.PerformClick()
              End Sub)
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub Licensed_calculation_demo_and_recalculate()
+        Dim f = CalculateEightPinArray("3.00", "3.40")
         Assert.Equal("RESCAV80P160X320X100-8N", OnUi(Function() f.TextBoxlandName.Text))
         Assert.NotEqual("", OnUi(Function() f.txtZ1max.Text))
         Assert.True(OnUi(Function() Drawn(f.PictureBoxViewer.Image)))
@@ -169,25 +175,7 @@ Public Class CHPATests
 
     <Fact>
     Public Sub Courtyard_covers_a_pad_column_wider_than_the_body()
-        Dim m = StartProgram()
-        MainForm1.OptionCalculator = True
-        Dim f = Open(Of CHPA)(m, "CHPA")
-        OnUi(Sub()
-                 f.ComboBoxLeadStyle.SelectedIndex = 1
-                 f.ComboBoxFamily.SelectedIndex = 3
-                 f.TextBoxPitch.Text = "0.80"
-                 f.TextBoxPinsL2.Text = "4"
-                 f.TextBoxL1min.Text = "1.45"
-                 f.TextBoxL1max.Text = "1.75"
-                 f.TextBoxL2min.Text = "2.50"
-                 f.TextBoxL2max.Text = "2.70"
-                 f.TextBoxT1min.Text = "0.20"
-                 f.TextBoxT1max.Text = "0.60"
-                 f.TextBoxW1min.Text = "0.25"
-                 f.TextBoxW1max.Text = "0.60"
-                 f.TextBoxHmax.Text = "1.00"
-                 f.ButtonOK.PerformClick()
-             End Sub)
+        Dim f = CalculateEightPinArray("2.50", "2.70")
         ' The pad column (3 pitches plus one pad width) is wider than the 2.70 body.
         Dim column = 3 * 0.8 + CDbl(OnUi(Function() f.txtX1.Text))
         Assert.True(column > 2.7)
