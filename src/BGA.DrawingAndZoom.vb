@@ -591,7 +591,7 @@ Partial Public Class BGA
         Os3 = AlignTo - (TSize.Height / 2)
 
         'draws the extension lines
-        DrawExtesionH()
+        DrawExtensionH()
 
         'swaps the values for Max and Min in case StartW/H > EndW/H
         If StartW > EndW Then
@@ -644,7 +644,7 @@ Partial Public Class BGA
     End Sub
 
     'draw horizontal dimension extension line
-    Public Sub DrawExtesionH()
+    Public Sub DrawExtensionH()
         ' Extension lines overshoot the dimension line by 20 units on the side away from the
         ' feature. Only StartH is compared, so both ends are taken to lie on the same side. The
         ' end ticks are 45-degree slashes 20 units across.
@@ -695,7 +695,7 @@ Partial Public Class BGA
         W2 = (0.5 * TSize.Height) + 20
 
         'draw extension lines
-        DrawExtesionV()
+        DrawExtensionV()
 
         'swaps the values for Max and Min in case StartW/H > EndW/H
         If StartH > EndH Then
@@ -779,7 +779,7 @@ Partial Public Class BGA
     End Sub
 
     'draw vertical dimention extension lines
-    Public Sub DrawExtesionV()
+    Public Sub DrawExtensionV()
         Dim Orientation As Single = 20
         If AlignTo < StartW Then Orientation = -20 'checks to see if the points are abuv or below the dimension point
 
