@@ -187,7 +187,7 @@ Partial Public Class BGA
         grText = scrText : grGrid = scrGrid
         ' Each call creates a new bitmap sized to the active picture box and assigns it as that
         ' box's image.
-        Gr = GetGRaphicsObject()
+        Gr = GetGraphicsObject()
         'CLEAR DRAWING AREA
         Gr.Clear(grBackcolor)
         ' SCALE THE DRAWING TO PIXEL AMOUNT
@@ -228,7 +228,7 @@ Partial Public Class BGA
         Dim txtSize As Drawing.SizeF
         '************************************************************
         EnablePreview = True
-        Gr = GetGRaphicsObject()
+        Gr = GetGraphicsObject()
         Gr.Clear(grBackcolor)
 
         ' The preview text is centred by subtracting half its measured size from the box centre.
@@ -251,7 +251,7 @@ Partial Public Class BGA
     ''' EnablePreview selects the target. It is True after PreviewGraphic or SetUpForSearch and
     ''' False after SetUpForView.
     ''' </summary>
-    Public Function GetGRaphicsObject() As Drawing.Graphics
+    Public Function GetGraphicsObject() As Drawing.Graphics
         Dim NewPicture As System.Drawing.Bitmap
         Dim OldPicture As System.Drawing.Image
         '**********************************************************************************

@@ -664,7 +664,7 @@ L2:
 
         ' A new bitmap replaces GrPrint on each call. The page handler draws whichever bitmap was
         ' created last.
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
 
         Gr.Clear(grBackcolor)
         ' Drawing coordinates are now in part units, and DrawScale converts them to bitmap pixels.
@@ -713,7 +713,7 @@ L2:
 
         'Draw the land pattern and print the dimension labels and pin numbers
         grBackcolor = ptrBackcolor
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
 
         Gr.Clear(grBackcolor)
         Gr.ScaleTransform(DrawScale, DrawScale)
@@ -800,7 +800,7 @@ L2:
 
     End Sub
 
-    Public Function GetPrintGRaphicsObject() As Graphics
+    Public Function GetPrintGraphicsObject() As Graphics
 
         Dim espace As Graphics
         Dim WidthP, HeightP As Integer
