@@ -916,7 +916,7 @@ Partial Public Class BGA
 
     End Sub
 
-    Public Sub PicturboxViewer_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxViewer.MouseLeave
+    Public Sub PictureBoxViewer_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxViewer.MouseLeave
 
         ' This parks the zoom point at the centre. Keyboard and menu zooms after the mouse leaves
         ' then leave the view where it is, as long as WindowW and WindowH match the box size.
