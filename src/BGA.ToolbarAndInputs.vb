@@ -138,7 +138,7 @@ Partial Public Class BGA
 
 	' Event FormActivate:  Re-loads the search file if it has changed
 	'
-	Private Sub Search_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+	Private Sub BGA_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
 		Dim NewFileFound As VB.MsgBoxResult
 		' Without a loaded file there is nothing to check.
 		If PFileName = "" Then
