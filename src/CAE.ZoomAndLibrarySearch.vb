@@ -386,7 +386,7 @@ Partial Public Class CAE
             myLE = myTS * 0.5 + 20
 
             myTH = AlignTo - CInt(myTextSize.Height / 2)
-            DrawExtesionH()
+            DrawExtensionH()
             myOffset = EndWExtend + 10
             ' Ordered so myFS is the smaller end. Text placed outside goes 10 units to the right
             ' of EndWExtend, or to its left by its width plus 10 when the points are reversed.
@@ -414,7 +414,7 @@ Partial Public Class CAE
         End If
     End Sub
 
-    Public Sub DrawExtesionH()
+    Public Sub DrawExtensionH()
         Dim myFudge As Integer = 20 'default for above hole
         ' The fudge makes each extension line overshoot the dimension line by 20 units on
         ' whichever side it lies.
@@ -450,7 +450,7 @@ Partial Public Class CAE
             myTH = myTextSize.Height
             myOffset = 0.5 * myTH
             myLE = myTH * 0.5 + 20
-            DrawExtesionV()
+            DrawExtensionV()
             If StartH > EndHFit Then
                 ' swap start and end
                 myFS = EndHFit
@@ -481,7 +481,7 @@ Partial Public Class CAE
         End If
     End Sub
 
-    Public Sub DrawExtesionV()
+    Public Sub DrawExtensionV()
         Dim myFudge As Integer = 20 'default for right of hole
         If AlignTo < StartW Then
             'extensions for dimensions left of the hole
