@@ -119,7 +119,7 @@ Partial Public Class CAE
         EnablePreview = True
         ' EnablePreview is set first so the new bitmap is sized to, and shown in, the preview box.
         ' This Graphics is never scaled, so the text is placed in pixels.
-        Gr = GetGRaphicsObject()                                                    ' If gr is not a Graphics Object, this will make it one.
+        Gr = GetGraphicsObject()                                                    ' If gr is not a Graphics Object, this will make it one.
         Gr.Clear(Color.Black)
 
         ' Calculations to center the text in the Picture Box.
@@ -140,7 +140,7 @@ Partial Public Class CAE
         GroupBoxVeiwer.Visible = False
         GroupBoxSearch.Visible = True
         PictureBoxPreview.Visible = True
-        ' Set so GetGRaphicsObject and InitView target the preview box.
+        ' Set so GetGraphicsObject and InitView target the preview box.
         EnablePreview = True
     End Sub
 
@@ -152,7 +152,7 @@ Partial Public Class CAE
         GroupBoxVeiwer.Visible = True
         GroupBoxSearch.Visible = False
         PictureBoxPreview.Visible = False
-        ' Set so GetGRaphicsObject and InitView target the viewer box.
+        ' Set so GetGraphicsObject and InitView target the viewer box.
         EnablePreview = False
     End Sub
 
@@ -161,7 +161,7 @@ Partial Public Class CAE
     ''' picked up. New Bitmap throws if the box has zero width or height. The returned Graphics has
     ''' no transform yet.
     ''' </summary>
-    Function GetGRaphicsObject() As Graphics
+    Function GetGraphicsObject() As Graphics
         ' Dimension any needed variables.
         Dim GrBitMap As Bitmap
         Dim OldImage As Image
@@ -240,9 +240,9 @@ Partial Public Class CAE
         grText = scrText
         grGrid = scrGrid
 
-        Gr = GetGRaphicsObject()                                                    ' If gr is not a Graphics Object, this will make it one. 
-        Gr.Clear(grBackcolor)                                                       ' Or it gets passed to the getGraphicsObject and passs one back.
-        ' GetGRaphicsObject returns a new Graphics with no transform, so this scale does not
+        Gr = GetGraphicsObject()                                                    ' If gr is not a Graphics Object, this will make it one. 
+        Gr.Clear(grBackcolor)                                                       ' Or it gets passed to the GetGraphicsObject and passs one back.
+        ' GetGraphicsObject returns a new Graphics with no transform, so this scale does not
         ' compound across redraws. Every draw sub then works in drawing units, which are the
         ' calculated sizes times 100.
         Gr.ScaleTransform(DrawScale, DrawScale)

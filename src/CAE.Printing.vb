@@ -206,7 +206,7 @@ Partial Public Class CAE
         grBackcolor = ptrBackcolor
         'Get graphics
         '~~~~~~~~~~~~
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
 
         'Paint backcolor
         '~~~~~~~~~~~~~~~
@@ -284,7 +284,7 @@ Partial Public Class CAE
 
         'Get graphics
         '~~~~~~~~~~~~
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
 
         'Paint backcolor
         '~~~~~~~~~~~~~~~
@@ -393,7 +393,7 @@ Partial Public Class CAE
     ''' <summary>
     ''' Returns a Graphics object for a new 600 x 1950 bitmap, which is stored in GrPrint.
     ''' </summary>
-    Public Function GetPrintGRaphicsObject() As System.Drawing.Graphics
+    Public Function GetPrintGraphicsObject() As System.Drawing.Graphics
         Dim g As System.Drawing.Graphics
         Dim W, H As Integer
         W = 1 * WindowW
