@@ -194,7 +194,7 @@ Partial Public Class CAE
         Call DrawObject()
     End Sub
 
-    Public Sub PicturboxViewer_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) _
+    Public Sub PictureBoxViewer_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles PictureBoxViewer.MouseLeave
         ' Park the mouse position at the centre so keyboard zoom and Center act about the middle
         ' of the view after the pointer leaves.
