@@ -104,7 +104,7 @@ Partial Public Class CAE
 		End If
 	End Sub
 
-	Private Sub Search_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+	Private Sub CAE_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
 		' This subroutine check whether the file has been updated
 
 		If PFileName = "" Then Exit Sub
