@@ -3,7 +3,7 @@ Option Explicit On
 
 Partial Public Class CAE
 	Inherits System.Windows.Forms.Form
-    Public Sub ListView1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown
+    Public Sub ListView1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown
         If e.KeyCode = 13 Then 'Enter to OK
             OK()
         End If
