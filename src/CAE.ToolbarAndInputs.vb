@@ -432,7 +432,7 @@ NormalReturn:
 		ComboBoxLibrary.SelectedIndex = CurrentLibIndex
 		Enableload = True
 	End Sub
-	Private Sub TabControl1_SelectedIndexClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TabControl1.Click
+	Private Sub TabControl1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TabControl1.Click
 
 		'The tabs check component or land pattern radio button
 
