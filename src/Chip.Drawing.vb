@@ -802,9 +802,9 @@ Partial Public Class Chip
         ' of true centre.
         LineOffset = CInt(0.5 * TextWidth) + 20
         TextOffsetH = AlignTo - CInt(sz.Height / 2.0)
-        ' DrawExtesionH reads the shared StartW, StartH, EndWFit and extend fields, so callers
+        ' DrawExtensionH reads the shared StartW, StartH, EndWFit and extend fields, so callers
         ' must set all of them before calling here.
-        DrawExtesionH()
+        DrawExtensionH()
         ExtendedLinesAt = EndWExtend + 10
 
         ' if reversed

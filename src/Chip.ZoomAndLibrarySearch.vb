@@ -46,7 +46,7 @@ Partial Public Class Chip
     Private SizeX As Integer
     Private SizeY As Integer
 
-    Public Sub DrawExtesionH()
+    Public Sub DrawExtensionH()
         ' Extension lines overshoot the dimension line by 20 on the far side, away from the start
         ' point.
         Dim x As Integer = 20
@@ -94,7 +94,7 @@ Partial Public Class Chip
             txtHt2 = CInt(0.5 * textH)
             LineA = CInt(0.5 * textH) + 20
 
-            DrawExtesionV()
+            DrawExtensionV()
 
             'Switch in event start is lower
             If StartH > EndHFit Then
@@ -136,7 +136,7 @@ Partial Public Class Chip
         End If
 
     End Sub
-    Public Sub DrawExtesionV()
+    Public Sub DrawExtensionV()
         Dim x As Integer = 20
         If AlignTo < StartW Then x = -20
         'Draw extension lines
