@@ -83,7 +83,7 @@ Partial Public Class Chip
         grText = scrText
 
         grGrid = scrGrid
-        Gr = GetGRaphicsObject()
+        Gr = GetGraphicsObject()
         Gr.Clear(grBackcolor)
         ' Everything drawn after this is in drawing units, where 100 stands for one unit of the
         ' tabular values.
@@ -198,7 +198,7 @@ Partial Public Class Chip
 
         ' EnablePreview is set first so the new bitmap is sized for and attached to
         ' PictureBoxPreview.
-        Gr = GetGRaphicsObject()
+        Gr = GetGraphicsObject()
 
         'Set background color
         Gr.Clear(Color.Black)
@@ -240,7 +240,7 @@ Partial Public Class Chip
         EnablePreview = False
     End Sub
 
-    Public Function GetGRaphicsObject() As Graphics
+    Public Function GetGraphicsObject() As Graphics
         Dim MyBitmap As Bitmap
         Dim OldImage As Image = Nothing
 

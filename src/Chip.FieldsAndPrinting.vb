@@ -286,7 +286,7 @@ Partial Public Class Chip
         grBackcolor = ptrBackcolor
 
         ' setup the print graphics
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
         Gr.Clear(grBackcolor)
         ' After this transform the drawing routines work in unscaled units, so window offsets
         ' below are divided by DrawScale to convert them.
@@ -332,7 +332,7 @@ Partial Public Class Chip
         grBackcolor = ptrBackcolor
 
         ' set up the graphics for printing
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
         Gr.Clear(grBackcolor)
         Gr.ScaleTransform(DrawScale, DrawScale)
 
@@ -409,7 +409,7 @@ Partial Public Class Chip
 
     End Sub
 
-    Public Function GetPrintGRaphicsObject() As Graphics
+    Public Function GetPrintGraphicsObject() As Graphics
         Dim ImageWidth, ImageHeight As Integer
         ImageWidth = 1 * WindowW
         ' A bitmap 3.25 windows tall holds the three stacked views, the last starting at 2.2
@@ -420,7 +420,7 @@ Partial Public Class Chip
         If GrPrint IsNot Nothing Then GrPrint.Dispose()
         GrPrint = New Bitmap(ImageWidth, ImageHeight)
         GrPrintGraphics = Graphics.FromImage(GrPrint)
-        GetPrintGRaphicsObject = GrPrintGraphics
+        GetPrintGraphicsObject = GrPrintGraphics
     End Function
 
 #End Region
