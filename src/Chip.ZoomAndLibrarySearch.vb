@@ -260,7 +260,7 @@ FinishZoom1:
         MouseMoved = False
         DrawObject()
     End Sub
-    Public Sub PicturboxViewer_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxViewer.MouseLeave
+    Public Sub PictureBoxViewer_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxViewer.MouseLeave
         'Set zoom center to center screen
         MouseX = CInt(PictureBoxViewer.Width / 2)
         MouseY = CInt(PictureBoxViewer.Height / 2)
