@@ -102,7 +102,7 @@ Partial Public Class Chip
         End If
     End Sub
 
-    Private Sub Search_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub Chip_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         ' Look to see if the file has changed while in the background.
         Const FileChanged As Integer = 1
         ' An empty PFileName means no library is loaded, so there is nothing to watch.
