@@ -551,7 +551,7 @@ The_End:
   Private Sub ListView1_DblClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.DoubleClick
     OK()
   End Sub
-  Public Sub ListView1_KeyPress(ByVal sender As Object, ByVal e As KeyEventArgs) Handles ListView1.KeyDown
+  Public Sub ListView1_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles ListView1.KeyDown
     If e.KeyCode = Keys.Enter Then OK()
 
   End Sub
