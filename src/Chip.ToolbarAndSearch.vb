@@ -420,7 +420,7 @@ SaveErrors:
     Enableload = True
 
   End Sub
-  Private Sub TabControl1_SelectedIndexClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl1.Click
+  Private Sub TabControl1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl1.Click
     If TabControl1.SelectedTab Is TabPageComp Then
       RadioButtonCompTop.Checked = True
     Else
