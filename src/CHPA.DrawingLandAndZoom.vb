@@ -428,7 +428,7 @@ Partial Public Class CHPA
             TextHt = CInt((AlignTo - (TextSize.Height / 2)))
 
             'draw Extension Lines
-            DrawExtesionH()
+            DrawExtensionH()
             ExtLineW = EndWExtend + 10
             ' This orders the span so StartHorW is the left end. For a leftward dimension, the
             ' side text is placed to end 10 units before EndWExtend instead of starting 10 units
@@ -465,7 +465,7 @@ Partial Public Class CHPA
     ''' Extension lines run from the two measured points to 20 units past the dimension line. The
     ''' two short diagonals are 20-unit tick marks at each end.
     ''' </summary>
-    Sub DrawExtesionH()
+    Sub DrawExtensionH()
         Dim Scale As Int32 = 20
         If AlignTo < StartH Then Scale = -20
         Gr.DrawLine(Pn, StartW, StartH, StartW, AlignTo + Scale)
@@ -502,7 +502,7 @@ Partial Public Class CHPA
             DimArrow = CInt((0.5 * TextVerHL + 20))
 
             'draw Extension Lines
-            DrawExtesionV()
+            DrawExtensionV()
 
             'Draw Dimension Line with pointers and center text or just on the side
             If StartH > EndHFit Then
@@ -540,7 +540,7 @@ Partial Public Class CHPA
         End If
     End Sub
 
-    Sub DrawExtesionV()
+    Sub DrawExtensionV()
         Dim Scale As Int32 = 20
         If AlignTo < StartW Then Scale = -20
         Gr.DrawLine(Pn, StartW, StartH, AlignTo + Scale, StartH)
