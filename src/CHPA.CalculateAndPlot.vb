@@ -397,13 +397,13 @@ Partial Public Class CHPA
 
     ''' <summary>
     ''' Shows centred text on black in the preview box. Setting EnablePreview first makes
-    ''' GetGRaphicsObject draw into the preview bitmap.
+    ''' GetGraphicsObject draw into the preview bitmap.
     ''' </summary>
     Sub PreviewGraphic()
 
         EnablePreview = True
 
-        Gr = GetGRaphicsObject()
+        Gr = GetGraphicsObject()
         Gr.Clear(Color.Black)
         If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New Font("System", 18, FontStyle.Regular)
@@ -539,7 +539,7 @@ Partial Public Class CHPA
         grText = scrText
         grGrid = scrGrid
 
-        Gr = GetGRaphicsObject()
+        Gr = GetGraphicsObject()
         Gr.Clear(grBackcolor)
 
         ' Each call gets a fresh Graphics, so this scale never accumulates.
@@ -632,7 +632,7 @@ Partial Public Class CHPA
 
 
     'used to draw component and Goals
-    Function GetGRaphicsObject() As Graphics
+    Function GetGraphicsObject() As Graphics
 
         ' A new bitmap matching the box's current size replaces the previous image on every call.
         Dim bmp As Bitmap

@@ -534,7 +534,7 @@ CloseSR1:
         DrawScale = DrawScaleInit
 
         grBackcolor = ptrBackcolor
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
         Gr.Clear(grBackcolor)
 
 
@@ -586,7 +586,7 @@ CloseSR1:
 
        
         grBackcolor = ptrBackcolor
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
         Gr.Clear(grBackcolor)
 
 
@@ -671,7 +671,7 @@ CloseSR1:
         grGrid = ptrPrimaryForecolor
     End Sub
 
-    Function GetPrintGRaphicsObject() As System.Drawing.Graphics
+    Function GetPrintGraphicsObject() As System.Drawing.Graphics
         Dim Scale_2 As Integer = CInt(1 * WindowW)
         ' The bitmap is 600 x 1950 pixels, tall enough for three drawings stacked about 1.1 to 1.2
         ' window heights apart.
@@ -684,7 +684,7 @@ CloseSR1:
         GrPrint = New Bitmap(Scale_2, Scale_3)
         Dim objGraphics As Graphics = Graphics.FromImage(GrPrint)
         GrPrintGraphics = objGraphics
-        GetPrintGRaphicsObject = objGraphics
+        GetPrintGraphicsObject = objGraphics
     End Function
 
 End Class
