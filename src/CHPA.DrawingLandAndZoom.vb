@@ -653,7 +653,7 @@ Partial Public Class CHPA
         DrawObject()
     End Sub
 
-    Public Sub PicturboxViewer_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxViewer.MouseLeave
+    Public Sub PictureBoxViewer_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxViewer.MouseLeave
         'If mouse is ouside the Picturebox, don't zoom toward the mouse but to the center
         MouseX = PictureBoxViewer.Width / 2
         MouseY = PictureBoxViewer.Height / 2
