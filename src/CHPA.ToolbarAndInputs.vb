@@ -115,7 +115,7 @@ Partial Public Class CHPA
     End Sub
 #End Region
 
-    Private Sub Search_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub CHPA_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         'This subroutine checks to see if the file has changed since lasst time it
         'was read, if so, it asks the user if they want to open the new file
 
