@@ -138,7 +138,7 @@ Partial Public Class CHPA
         OK()
     End Sub
 	
-    Sub ListView1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown
+    Sub ListView1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown
         If e.KeyCode = Keys.Enter Then OK()
     End Sub
 	
