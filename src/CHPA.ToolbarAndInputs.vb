@@ -436,7 +436,7 @@ BatchDone:
     ''' The top-side radio button follows the tab: component tab gives component on top, any other
     ''' tab gives land on top.
     ''' </summary>
-    Private Sub TabControl1_SelectedIndexClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Click
+    Private Sub TabControl1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Click
 
         If TabControl1.SelectedTab Is TabPageComp Then RadioButtonCompTop.Checked = True Else RadioButtonLandTop.Checked = True
 
