@@ -127,7 +127,7 @@ Partial Public Class CAE
 		End If
 	End Sub
 
-	Private Sub ToolBar1_ButtonClick_(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
+	Private Sub ToolBar1_ButtonClick(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
 		Dim Buttonindex As Integer = ToolBar1.Buttons.IndexOf(eventArgs.Button)
 		Dim EquivalentStr, TmpStr As String
 		Dim LandComponent As String
