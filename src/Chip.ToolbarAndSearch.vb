@@ -128,7 +128,7 @@ Partial Public Class Chip
             End If
         End If
     End Sub
-  Private Sub ToolBar1_ButtonClick_(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
+  Private Sub ToolBar1_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
     Select Case ToolBar1.Buttons.IndexOf(e.Button)
       Case 0
         ' A print error jumps to PrintFailed, which reports it, and a normal print falls through to
