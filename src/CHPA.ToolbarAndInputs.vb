@@ -141,7 +141,7 @@ Partial Public Class CHPA
 
 #Region " Code for Toolbar "
 
-    Private Sub ToolBar1_ButtonClick_(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
+    Private Sub ToolBar1_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
         Select Case ToolBar1.Buttons.IndexOf(e.Button)
             'Print
             Case 0 'print
