@@ -56,7 +56,7 @@ Public Class CAEPref
         ComboBoxCAEType.Select()
     End Sub
 
-    Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub Pref_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' The enabled Save button serves as the unsaved-changes flag.
         If ToolBarButtonSave.Enabled Then
             txtMsg = ModuleMessages.Messages.MessageSaveChanges()
