@@ -42,7 +42,7 @@ Public Class ChpPref
         LabelUserProfile.Text = "Current User Profile: " & MainForm1.DatFile
         TextBoxCHPFabTol.Select()
     End Sub
-    Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub Pref_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         If ToolBarButtonSave.Enabled Then
             txtMsg = CStr(ModuleMessages.Messages.MessageSaveChanges())
             If txtMsg = "Y" Then
@@ -57,7 +57,7 @@ Public Class ChpPref
     End Sub
     Private Sub ToolBar1_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
         ' Indices follow the order in ToolBar1.Buttons: 0 is Close and 1 is Save. Close goes
-        ' through Form1_Closing and its save prompt.
+        ' through Pref_Closing and its save prompt.
         Select Case ToolBar1.Buttons.IndexOf(e.Button)
             Case 0
                 Me.Close()
