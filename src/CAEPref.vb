@@ -88,16 +88,16 @@ Public Class CAEPref
         If EnableSave Then ToolBarButtonSave.Enabled = True
     End Sub
 
-    Private Sub ComboBoxCAEType_SelectedIndexChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxCAEType.SelectedIndexChanged
+    Private Sub ComboBoxCAEType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxCAEType.SelectedIndexChanged
         'when you switch from type 1 to type 2 will automatically loose changes unless you save them
         If ToolBarButtonSave.Enabled Then
             txtMsg = ModuleMessages.Messages.MessageSaveChanges()
             If txtMsg = "Y" Then
                 SaveChanges()
                 If Saved = False Then
-                    RemoveHandler ComboBoxCAEType.SelectedIndexChanged, AddressOf ComboBoxCAEType_SelectedIndexChanged_1
+                    RemoveHandler ComboBoxCAEType.SelectedIndexChanged, AddressOf ComboBoxCAEType_SelectedIndexChanged
                     ComboBoxCAEType.SelectedIndex = CAETypeIndex - 1
-                    AddHandler ComboBoxCAEType.SelectedIndexChanged, AddressOf ComboBoxCAEType_SelectedIndexChanged_1
+                    AddHandler ComboBoxCAEType.SelectedIndexChanged, AddressOf ComboBoxCAEType_SelectedIndexChanged
                     Exit Sub
                 End If
             End If
@@ -114,7 +114,7 @@ Public Class CAEPref
     End Sub
 
  
-    Private Sub TextBoxCAEFabTol_TextChanged_(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxCAEFabTol.TextChanged
+    Private Sub TextBoxCAEFabTol_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxCAEFabTol.TextChanged
         If EnableSave Then ToolBarButtonSave.Enabled = True
     End Sub
 
@@ -133,7 +133,7 @@ Public Class CAEPref
         If EnableSave Then ToolBarButtonSave.Enabled = True
     End Sub
 
-    Private Sub CheckBoxCAESettings_CheckedChanged_(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxCAESettings.CheckedChanged
+    Private Sub CheckBoxCAESettings_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxCAESettings.CheckedChanged
         If EnableSave Then ToolBarButtonSave.Enabled = True
         SetCAESettings()
     End Sub
