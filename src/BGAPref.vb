@@ -18,7 +18,7 @@ Public Class BGAPref
     ''' </summary>
     Dim valBGA(5, 13) As Double
     Dim BGAProcessStart As Integer = 8
-    Dim BGAPitchIndex As Integer
+    Dim BGABallIndex As Integer
     Dim txtMsg As String
     Dim EnableSave As Boolean
     Dim Saved As Boolean
@@ -79,24 +79,24 @@ Public Class BGAPref
         If EnableSave Then ToolBarButtonSave.Enabled = True
     End Sub
 
-    Private Sub ComboBoxBGAPitch_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxBGABall.SelectedIndexChanged
+    Private Sub ComboBoxBGABall_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxBGABall.SelectedIndexChanged
         If ToolBarButtonSave.Enabled = True Then
             txtMsg = Messages.MessageSaveChanges
-            ' BGAPitchIndex still holds the previous ball size here, so pending edits are saved
+            ' BGABallIndex still holds the previous ball size here, so pending edits are saved
             ' under the old key before it is updated below.
             If txtMsg = "Y" Then
                 SaveChanges()
                 If InputsOK = False Then
-                    RemoveHandler ComboBoxBGABall.SelectedIndexChanged, AddressOf ComboBoxBGAPitch_SelectedIndexChanged
-                    ComboBoxBGABall.SelectedIndex = BGAPitchIndex - 1
-                    AddHandler ComboBoxBGABall.SelectedIndexChanged, AddressOf ComboBoxBGAPitch_SelectedIndexChanged
+                    RemoveHandler ComboBoxBGABall.SelectedIndexChanged, AddressOf ComboBoxBGABall_SelectedIndexChanged
+                    ComboBoxBGABall.SelectedIndex = BGABallIndex - 1
+                    AddHandler ComboBoxBGABall.SelectedIndexChanged, AddressOf ComboBoxBGABall_SelectedIndexChanged
                     Exit Sub
                 End If
             End If
             ToolBarButtonSave.Enabled = False
         End If
         EnableSave = False
-        BGAPitchIndex = ComboBoxBGABall.SelectedIndex + 1
+        BGABallIndex = ComboBoxBGABall.SelectedIndex + 1
         UpdateBGAPref()
         SetBGASettings()
         EnableSave = True
@@ -294,7 +294,7 @@ Public Class BGAPref
         Else
             Saved = False
             'Save BGA settings
-            Count = BGAPitchIndex
+            Count = BGABallIndex
             If Count = 1 Then
                 NewString = "BGA60="
             ElseIf Count = 2 Then
