@@ -654,9 +654,9 @@ L2:
         widthFactor = WindowW / MaxW
         heightFactor = WindowH / MaxH
         If widthFactor < heightFactor Then
-            DrawScaleInit = CType(widthFactor, System.Single)
+            DrawScaleInit = widthFactor
         Else
-            DrawScaleInit = CType(heightFactor, System.Single)
+            DrawScaleInit = heightFactor
         End If
 
         DrawScale = DrawScaleInit
@@ -802,7 +802,6 @@ L2:
 
     Public Function GetPrintGraphicsObject() As Graphics
 
-        Dim espace As Graphics
         Dim WidthP, HeightP As Integer
 
 
@@ -817,9 +816,7 @@ L2:
         If GrPrint IsNot Nothing Then GrPrint.Dispose()
         GrPrint = New Bitmap(WidthP, HeightP)
 
-        espace = Graphics.FromImage(GrPrint)
-
-        Return espace
+        Return Graphics.FromImage(GrPrint)
 
     End Function
 

@@ -694,7 +694,7 @@ Partial Public Class BGA
         ResetLandPattern()
         ' The land pattern is always reset, but Recalculate is enabled only while the viewer is
         ' shown.
-        If CType(PictureBoxViewer, Control).Visible Then ButtonRecalculate.Enabled = True
+        If PictureBoxViewer.Visible Then ButtonRecalculate.Enabled = True
     End Sub
     Private Sub ButtonRecalculate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonRecalculate.Click
         CheckSettings()
@@ -827,7 +827,7 @@ Partial Public Class BGA
         If MainForm1.ZENVEREXComponent <> "" Then Exit Sub
         If MainForm1.InputFromSearch = False Then
             PictureBoxWarn.Visible = False
-            CType(PanelMsgbox, Control).Visible = False
+            PanelMsgbox.Visible = False
             ButtonMsgboxSize.ImageIndex = 1
             PanelMsgbox.Width = 120
             TextBoxMessage.Text = ""
