@@ -543,7 +543,7 @@ Partial Public Class CHPA
         Gr.Clear(grBackcolor)
 
         ' Each call gets a fresh Graphics, so this scale never accumulates.
-        Gr.ScaleTransform(CType(DrawScale, Single), CType(DrawScale, Single))
+        Gr.ScaleTransform(DrawScale, DrawScale)
 
         If CheckBoxCompOn.Checked And Not RadioButtonCompTop.Checked Then
             DrawCompCalculated()

@@ -447,8 +447,8 @@ Partial Public Class CHPA
             'draw 2 small lines and text
             If DrawOffsetHD > 0 Then
                 TextHorW = CInt((StartW + 0.5 * (EndWFit - StartW)))
-                Gr.DrawLine(Pn, CType(StartHorW, Int32), CType(AlignTo, Int32), CType(TextHorW - DimArrow, Int32), CType(AlignTo, Int32))
-                Gr.DrawLine(Pn, CType(EndHorW, Int32), CType(AlignTo, Int32), CType(TextHorW + DimArrow, Int32), CType(AlignTo, Int32))
+                Gr.DrawLine(Pn, CType(StartHorW, Int32), AlignTo, TextHorW - DimArrow, AlignTo)
+                Gr.DrawLine(Pn, CType(EndHorW, Int32), AlignTo, TextHorW + DimArrow, AlignTo)
                 Gr.DrawString(TextStr, TextFont, TextBrush, TextHorW - TextOffset, TextHt)
                 TextBrush.Dispose()
                 Exit Sub
@@ -515,8 +515,8 @@ Partial Public Class CHPA
 
             If DrawOffsetVD > 0 Then
                 TextVerH = CInt(StartH + 0.5 * (EndHFit - StartH))
-                Gr.DrawLine(Pn, CType(AlignTo, Int32), CType(StartVerH, Int32), CType(AlignTo, Int32), CType(TextVerH - DimArrow, Int32))
-                Gr.DrawLine(Pn, CType(AlignTo, Int32), CType(EndVerH, Int32), CType(AlignTo, Int32), CType(TextVerH + DimArrow, Int32))
+                Gr.DrawLine(Pn, AlignTo, StartVerH, AlignTo, TextVerH - DimArrow)
+                Gr.DrawLine(Pn, AlignTo, EndVerH, AlignTo, TextVerH + DimArrow)
                 Gr.DrawString(TextStr, TextFont, TextBrush, AlignTo - HalfTextVerWL, TextVerH - TextOffset)
             Else
                 ' When the span is too short to split, one line runs from StartH to EndHExtend,
