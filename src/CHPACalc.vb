@@ -582,7 +582,7 @@ Module ModuleCHPACalc
             ' End ZENVEREXComponent parameter
 
             ' Description parameter
-            Description = CStr(L1nom.ToString("0.00")) & "mm L X " & CStr(L2nom.ToString("0.00")) & "mm W X " & CStr(Hmax.ToString("0.00")) & "mm H"
+            Description = L1nom.ToString("0.00") & "mm L X " & L2nom.ToString("0.00") & "mm W X " & Hmax.ToString("0.00") & "mm H"
             Description = Replace(Description, ",", ".")
             If PinsA > 0 Then
                 Description = TypeC & " pin," & TypeA & " pin X " & TypeB & " pin, " & Description
