@@ -188,7 +188,7 @@ CloseSR1:
 
             If DestC = "" Then Exit Sub  'not sure how blank got here - 4-4-18
             'just do the count of the semicolons first - 3/22/2018
-            For Each foo As String In DestC.Split(";")
+            For Each Segment As String In DestC.Split(";")
                 J += 1
             Next
 
