@@ -401,13 +401,13 @@ Partial Public Class Chip
         Dim BodyWHGoal As Integer = CInt(BodyW * DrawScale)
         Dim BodyWTGoal As Integer = CInt(TermW * DrawScale)
         Dim TermtGoal As Integer = CInt(TermT * DrawScale)
-        Dim CentertGoal As Integer = CInt(OriginW * DrawScale)
+        Dim CenterGoal As Integer = CInt(OriginW * DrawScale)
 
         Gr.DrawRectangle(Pn, BodyWGoal, BodyHGoal, BodyWHGoal, BodyWTGoal)
         Gr.DrawRectangle(Pn, BodyWGoal, BodyHGoal, TermtGoal, BodyWTGoal) 'Left
         ' OriginW plus half the body minus one terminal gives the right terminal's left edge. This
         ' matches the body rectangle drawn from OriginBodyW.
-        StartW = CentertGoal + CInt(BodyWHGoal / 2.0) - TermtGoal
+        StartW = CenterGoal + CInt(BodyWHGoal / 2.0) - TermtGoal
         Gr.DrawRectangle(Pn, StartW, BodyHGoal, TermtGoal, BodyWTGoal) 'Right
         Gr.ScaleTransform(DrawScale, DrawScale)  'Reset scale transformation
 
