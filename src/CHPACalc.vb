@@ -338,8 +338,7 @@ Module ModuleCHPACalc
                     If PinsB = 2 Then
                         If W2nom > 0.66 * Pitch Then
                             ValueToRound = (X2 - X1) / 2
-                            Dim XScole2 As Double = Utilities.Round(ValueToRound, 0.005)
-                            Extra = XScole2
+                            Extra = Utilities.Round(ValueToRound, 0.005)
                         Else
                             Extra = 0
                         End If
