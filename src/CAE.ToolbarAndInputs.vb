@@ -392,7 +392,7 @@ NormalReturn:
 	Public Sub SelectLibrary()
 		' The library is stored in the zenverex.ini file in the Session
 		Dim CAELib As String
-		Dim Delimeters() As Char
+		Dim Delimiters() As Char
 		Dim i As Integer
 		Dim MyEnumerator As System.Collections.IEnumerator
 		Dim Items() As String
@@ -402,13 +402,13 @@ NormalReturn:
 		LibPath = MainForm1.SessionLibFiles.Replace("LibFile=", "") 'Remove the Session
 		CAELib = MainForm1.CAElib.Replace("CAELib=", "")
 
-		ReDim Delimeters(0)
-		Delimeters(0) = ";"c
+		ReDim Delimiters(0)
+		Delimiters(0) = ";"c
 		i = 0
 		CurrentLibIndex = i
 		' ";" splits the session string into its entries.
 		' Empty entries are skipped.
-		Items = LibPath.Split(Delimeters)
+		Items = LibPath.Split(Delimiters)
 
 		MyEnumerator = Items.GetEnumerator
 
