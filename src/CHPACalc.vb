@@ -950,9 +950,7 @@ Module ModuleCHPACalc
             ExtractError = False
 
             Dim strParameters() As String
-            Dim sProcess As String = txtProcess
-            Dim sTemp As String = sProcess
-            strParameters = sTemp.Split(";")
+            strParameters = txtProcess.Split(";")
             Dim e1 As IEnumerator
             e1 = strParameters.GetEnumerator
             Dim k1 As String
@@ -995,9 +993,7 @@ FatalErrorHandler:
             ExtractError = False
 
             Dim strParameters() As String
-            Dim sLand As String = txtLand
-            Dim sTemp As String = sLand
-            strParameters = sTemp.Split(";")
+            strParameters = txtLand.Split(";")
             Dim e1 As IEnumerator
             e1 = strParameters.GetEnumerator
             Dim k1 As String
