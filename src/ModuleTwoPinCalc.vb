@@ -946,8 +946,7 @@ Module ModuleTwoPinCalc
             ' txtComponent is overwritten with the decrypted text. Each call therefore needs
             ' freshly loaded encrypted text.
             txtComponent = Utilities.DecryptComponent(txtComponent, Utilities.ComponentPW)
-            Dim text As String = txtComponent
-            Dim words() As String = text.Split(New Char() {";"c})
+            Dim words() As String = txtComponent.Split(New Char() {";"c})
             For Each word As String In words
                 i = i + 1
                 If i = 1 Then
@@ -999,8 +998,7 @@ errTag:
             Dim i As Integer = 0
             Dim d As Double
             txtComponent = Utilities.DecryptComponent(txtComponent, Utilities.ComponentPW)
-            Dim text As String = txtComponent
-            Dim words() As String = text.Split(New Char() {";"c})
+            Dim words() As String = txtComponent.Split(New Char() {";"c})
             For Each word As String In words
                 i = i + 1
                 If i = 1 Then
@@ -1048,8 +1046,7 @@ errTag:
             Dim i As Integer = 0
             Dim d As Double
             txtComponent = Utilities.DecryptComponent(txtComponent, Utilities.ComponentPW)
-            Dim text As String = txtComponent
-            Dim words() As String = text.Split(New Char() {";"c})
+            Dim words() As String = txtComponent.Split(New Char() {";"c})
             For Each word As String In words
                 i = i + 1
                 If i = 1 Then
@@ -1097,8 +1094,7 @@ errTag:
             Dim i As Integer = 0
             Dim d As Double
             txtComponent = Utilities.DecryptComponent(txtComponent, Utilities.ComponentPW)
-            Dim text As String = txtComponent
-            Dim words() As String = text.Split(New Char() {";"c})
+            Dim words() As String = txtComponent.Split(New Char() {";"c})
             For Each word As String In words
                 i = i + 1
                 If i = 1 Then
@@ -1146,8 +1142,7 @@ errTag:
             Dim i As Integer = 0
             ' The process string is parsed as plain text, without the decryption applied to
             ' component strings.
-            Dim text As String = txtProcess
-            Dim words() As String = text.Split(New Char() {";"c})
+            Dim words() As String = txtProcess.Split(New Char() {";"c})
             For Each word As String In words
                 i = i + 1
                 If i = 1 Then
@@ -1196,8 +1191,7 @@ errTag:
             Dim w As String
             Dim origX1 As Double, origY1 As Double, origC1 As Double
             Dim origV1 As Double, origV2 As Double
-            Dim text As String = txtLand
-            Dim words() As String = text.Split(New Char() {";"c})
+            Dim words() As String = txtLand.Split(New Char() {";"c})
             For Each word As String In words
                 i = i + 1
                 w = word.ToString
