@@ -950,7 +950,7 @@ Module ModuleTwoPinCalc
             For Each word As String In words
                 i = i + 1
                 If i = 1 Then
-                    If word.ToString <> "CAE" Then GoTo errTag
+                    If word <> "CAE" Then GoTo errTag
                     [Type] = "CAE"
                 Else
                     If i > 1 Then
@@ -1002,11 +1002,11 @@ errTag:
             For Each word As String In words
                 i = i + 1
                 If i = 1 Then
-                    If word.ToString <> "CHP" Then GoTo errTag
+                    If word <> "CHP" Then GoTo errTag
                     [Type] = "CHP"
                 Else
                     If i = 2 Then
-                        LandPrefix = word.ToString
+                        LandPrefix = word
                     Else
                         d = CInt(word)
                         d = Math.Round(MainForm1.ConvFactor_u2mm * d, 2)
@@ -1050,11 +1050,11 @@ errTag:
             For Each word As String In words
                 i = i + 1
                 If i = 1 Then
-                    If word.ToString <> "MELF" Then GoTo errTag
+                    If word <> "MELF" Then GoTo errTag
                     [Type] = "MELF"
                 Else
                     If i = 2 Then
-                        LandPrefix = word.ToString
+                        LandPrefix = word
                     Else
                         d = CInt(word)
                         d = Math.Round(MainForm1.ConvFactor_u2mm * d, 2)
@@ -1098,11 +1098,11 @@ errTag:
             For Each word As String In words
                 i = i + 1
                 If i = 1 Then
-                    If word.ToString <> "MLD" Then GoTo errTag
+                    If word <> "MLD" Then GoTo errTag
                     [Type] = "MLD"
                 Else
                     If i = 2 Then
-                        LandPrefix = word.ToString
+                        LandPrefix = word
                     Else
                         d = CInt(word)
                         d = Math.Round(MainForm1.ConvFactor_u2mm * d, 2)
@@ -1146,10 +1146,10 @@ errTag:
             For Each word As String In words
                 i = i + 1
                 If i = 1 Then
-                    UseMySettings = word.ToString
+                    UseMySettings = word
                 Else
                     If i = 2 Then
-                        Environment = word.ToString
+                        Environment = word
                     Else
                         d = CInt(word) 'for subsequent index see ExtractLand below
                         d = Math.Round(MainForm1.ConvFactor_u2mm * d, 2)
@@ -1194,7 +1194,7 @@ errTag:
             Dim words() As String = txtLand.Split(New Char() {";"c})
             For Each word As String In words
                 i = i + 1
-                w = word.ToString
+                w = word
                 If i = 1 Then
                     SWVersion = w
                 Else
