@@ -195,7 +195,7 @@ CloseSR1:
 
             For Each Dat As String In DestC.Split(";")
                 I += 1
-                tempstr = Dat.ToString
+                tempstr = Dat
 
                 'if there are 20 fields, the 4th field is read as the 5th - 7-17-18
                 If I = 4 And J = 20 Then
