@@ -649,10 +649,7 @@ Partial Public Class CHPA
         End If
         If oldImage IsNot Nothing Then oldImage.Dispose()
 
-        Dim gxx As Graphics
-        gxx = Graphics.FromImage(bmp)
-
-        Return gxx
+        Return Graphics.FromImage(bmp)
 
     End Function
 
