@@ -259,10 +259,7 @@ Partial Public Class Chip
         If Gr IsNot Nothing Then Gr.Dispose()
         If OldImage IsNot Nothing Then OldImage.Dispose()
 
-        Dim DetailsGr As Graphics
-        DetailsGr = Graphics.FromImage(MyBitmap)
-
-        Return DetailsGr
+        Return Graphics.FromImage(MyBitmap)
     End Function
 
     'This code draws the component to an approximately standard SMT 0805 style resitor  
