@@ -394,7 +394,6 @@ Partial Public Class CAE
     ''' Returns a Graphics object for a new 600 x 1950 bitmap, which is stored in GrPrint.
     ''' </summary>
     Public Function GetPrintGraphicsObject() As System.Drawing.Graphics
-        Dim g As System.Drawing.Graphics
         Dim W, H As Integer
         W = 1 * WindowW
         ' The bitmap is tall enough for three drawings stacked at offsets 0, 660 to 720, and 1320
@@ -402,7 +401,6 @@ Partial Public Class CAE
         H = 3.25 * WindowH
         If GrPrint IsNot Nothing Then GrPrint.Dispose()
         GrPrint = New Bitmap(W, H)
-        g = System.Drawing.Graphics.FromImage(GrPrint)
-        Return g
+        Return System.Drawing.Graphics.FromImage(GrPrint)
     End Function
 End Class
