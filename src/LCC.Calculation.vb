@@ -392,7 +392,7 @@ Partial Public Class LCC
         grGrid = scrGrid
 
         If Gr IsNot Nothing Then Gr.Dispose()
-        Gr = GetGRaphicsObject()
+        Gr = GetGraphicsObject()
         ' The screen colours are copied into the drawing colours before any layer is drawn.
         Gr.Clear(grBackcolor)
         Gr.ScaleTransform(DrawScale, DrawScale)
@@ -441,10 +441,10 @@ Partial Public Class LCC
 
     Public Sub PreviewGraphic()
 
-        ' This must be set before GetGRaphicsObject, which chooses the target box by this flag.
+        ' This must be set before GetGraphicsObject, which chooses the target box by this flag.
         EnablePreview = True
         If Gr IsNot Nothing Then Gr.Dispose()
-        Gr = GetGRaphicsObject()
+        Gr = GetGraphicsObject()
         Gr.Clear(Color.Black)
 
         If TextFont IsNot Nothing Then TextFont.Dispose()
@@ -469,7 +469,7 @@ Partial Public Class LCC
 
     End Sub
 
-    Public Function GetGRaphicsObject() As System.Drawing.Graphics
+    Public Function GetGraphicsObject() As System.Drawing.Graphics
 
         'This function can be called when InputFromSearch is True but the buffer
         'is not cleared.  The following logic must create the graphics object

@@ -350,7 +350,7 @@ Err_Routine:
         'Reset Backcolor
         grBackcolor = ptrBackcolor
 
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
 
         Gr.Clear(grBackcolor)
         ' The scale is applied before drawing. Offsets are therefore added in unscaled units and
@@ -401,7 +401,7 @@ Err_Routine:
 
         ' Page 2 reuses DrawScale from PrintPage1, so PrintPage1 must run first in the same job.
         ' OffsetW is also left as PrintPage1 set it, which is OffsetWHome.
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
 
         Gr.Clear(grBackcolor)
         Gr.ScaleTransform(DrawScale, DrawScale)
@@ -488,7 +488,7 @@ Err_Routine:
 
     End Sub
 
-    Public Function GetPrintGRaphicsObject() As Graphics
+    Public Function GetPrintGraphicsObject() As Graphics
         Dim PainterPrintW As Integer
         Dim PainterPrintH As Integer
 
@@ -500,7 +500,7 @@ Err_Routine:
         If GrPrint IsNot Nothing Then GrPrint.Dispose()
         GrPrint = New Bitmap(PainterPrintW, PainterPrintH)
 
-        GetPrintGRaphicsObject = Graphics.FromImage(GrPrint)
+        GetPrintGraphicsObject = Graphics.FromImage(GrPrint)
 
     End Function
 

@@ -291,7 +291,7 @@ Partial Public Class LCC
 			'				|			|				|
 			'				o===========+         o=========o
 
-			DrawExtesionH()
+			DrawExtensionH()
 
 			Dim TextW As Integer = EndWExtend + 10
 			'Distance between dimension cross bars
@@ -332,7 +332,7 @@ Partial Public Class LCC
 
 	End Sub
 
-	Public Sub DrawExtesionH()
+	Public Sub DrawExtensionH()
 		'Dimension(StartW, EndWFit, AlignTo)
 
 		Dim ExtensionOffsetH As Single = 20
@@ -401,7 +401,7 @@ Partial Public Class LCC
 			' For a vertical line the break is sized by the text height, not its width.
 			HR2 = CInt(0.5 * VSize) + 20
 
-			DrawExtesionV()
+			DrawExtensionV()
 
 			'Distance between dimension cross bars
 			Dim DxV As Integer
@@ -454,7 +454,7 @@ Partial Public Class LCC
 
 	End Sub
 
-	Public Sub DrawExtesionV()
+	Public Sub DrawExtensionV()
 		'Dimension(StartH, EndHFit, AlignTo)
 
 		Dim ExtensionOffsetV As Single = 20
@@ -596,7 +596,7 @@ Partial Public Class LCC
 	End Sub
 
 	'Picturebox.MouseLeave
-	Public Sub PicturboxViewer_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxViewer.MouseLeave
+	Public Sub PictureBoxViewer_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxViewer.MouseLeave
 
 		' Placing the mouse at the centre makes keyboard zoom and Center leave the offset
 		' unchanged after the pointer leaves.
