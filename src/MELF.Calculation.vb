@@ -510,9 +510,9 @@ Partial Public Class MELF
 
 	Public Sub PreviewGraphic()
 
-		' This is set before GetGRaphicsObject so the text goes onto the preview box bitmap.
+		' This is set before GetGraphicsObject so the text goes onto the preview box bitmap.
 		EnablePreview = True
-		Gr = GetGRaphicsObject()
+		Gr = GetGraphicsObject()
 		Gr.Clear(Color.Black)
 
 		If TextFont IsNot Nothing Then TextFont.Dispose()
@@ -544,7 +544,7 @@ Partial Public Class MELF
 		GroupBoxSearch.Visible = True
 
 		PictureBoxPreview.Visible = True
-		' EnablePreview decides which picture box InitView measures and GetGRaphicsObject draws
+		' EnablePreview decides which picture box InitView measures and GetGraphicsObject draws
 		' on.
 		EnablePreview = True
 
@@ -563,7 +563,7 @@ Partial Public Class MELF
 
 	End Sub
 
-	Public Function GetGRaphicsObject() As Graphics
+	Public Function GetGraphicsObject() As Graphics
 		Dim ImageObject As Bitmap
 		Dim OldImage As Image
 		If Gr IsNot Nothing Then Gr.Dispose()
@@ -630,7 +630,7 @@ Partial Public Class MELF
 		grText = scrText
 		grGrid = scrGrid
 
-		Gr = GetGRaphicsObject()
+		Gr = GetGraphicsObject()
 
 		Gr.Clear(Color.Black)
 		' Everything drawn after this uses the hundredth units from Plot and is scaled to pixels

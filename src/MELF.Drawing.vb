@@ -693,7 +693,7 @@ Partial Public Class MELF
         textHOffset = AlignTo - CInt(textHeight.Height / 2)
 
         'Draw Extensions
-        DrawExtesionH()
+        DrawExtensionH()
 
         'Expand for short dimensions
         If StartW > EndWFit Then
@@ -720,7 +720,7 @@ Partial Public Class MELF
 #End Region
 
 #Region " DRAW EXTENSION HORIZONTAL "
-    Sub DrawExtesionH()
+    Sub DrawExtensionH()
         'Draws right angle exensions
 
         Dim overlap As Integer = 20
@@ -771,7 +771,7 @@ Partial Public Class MELF
         Dim TextHeightOffset As Integer = 0.5 * txtHHalf + 20
 
         'Draw Extensions
-        DrawExtesionV()
+        DrawExtensionV()
 
         'Expand for short dimensions
         If StartH > EndHFit Then
@@ -802,8 +802,8 @@ Partial Public Class MELF
     End Sub
 #End Region
 
-#Region " DRAW EXTESION VERTICAL "
-    Sub DrawExtesionV()
+#Region " DRAW EXTENSION VERTICAL "
+    Sub DrawExtensionV()
 
         Dim overLap As Integer = 20
         ' X grows rightward, so a dimension line left of the feature gets extension lines
@@ -958,7 +958,7 @@ Partial Public Class MELF
 
 #End Region
 
-    Sub PicturboxViewer_MouseLeave(ByVal sender As Object, ByVal e As EventArgs) Handles PictureBoxViewer.MouseLeave
+    Sub PictureBoxViewer_MouseLeave(ByVal sender As Object, ByVal e As EventArgs) Handles PictureBoxViewer.MouseLeave
         MouseX = PictureBoxViewer.Width / 2
         MouseY = PictureBoxViewer.Height / 2
     End Sub

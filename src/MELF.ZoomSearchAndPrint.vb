@@ -542,7 +542,7 @@ ErrHandler1: ModuleMessages.Messages.MessageErrDataStream(strComponent)
         End If
         DrawScale = DrawScaleInit
         grBackcolor = ptrBackcolor
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
 
         Gr.Clear(grBackcolor)
         ' All drawing after this is in drawing units, not pixels.
@@ -588,7 +588,7 @@ ErrHandler1: ModuleMessages.Messages.MessageErrDataStream(strComponent)
     ''' </summary>
     Sub PrintPage2()
         grBackcolor = ptrBackcolor
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
         Gr.Clear(grBackcolor)
         Gr.ScaleTransform(DrawScale, DrawScale)
 
@@ -656,7 +656,7 @@ ErrHandler1: ModuleMessages.Messages.MessageErrDataStream(strComponent)
 
     End Sub  ' resets the relative origin to absolute coordinates on the screen
 
-    Function GetPrintGRaphicsObject() As Graphics 'sets the Graphics object to a bitmap print object
+    Function GetPrintGraphicsObject() As Graphics 'sets the Graphics object to a bitmap print object
         Dim GrW, Grw3 As Integer
         ' Each call creates a new bitmap and replaces GrPrint. With a 600 window it is 600 by 1950
         ' pixels.
@@ -666,7 +666,7 @@ ErrHandler1: ModuleMessages.Messages.MessageErrDataStream(strComponent)
         If GrPrint IsNot Nothing Then GrPrint.Dispose()
         GrPrint = New System.Drawing.Bitmap(GrW, Grw3)
         GrPrintGraphics = System.Drawing.Graphics.FromImage(GrPrint)
-        GetPrintGRaphicsObject = GrPrintGraphics
+        GetPrintGraphicsObject = GrPrintGraphics
     End Function ' formats a bitmap for 3 letter size sheets of paper
 
 #End Region
