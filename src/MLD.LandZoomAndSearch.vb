@@ -287,7 +287,7 @@ Partial Public Class MLD
         HalfBarSize = CInt((0.5 * BarSize)) - 5
         DimensHalfGap = CInt((0.5 * BarSize)) + 20
         TextOriginY = AlignTo - CInt((MeasureStr.Height / 2))
-        DrawExtesionH()
+        DrawExtensionH()
         ExtendedBarSize = EndWExtend + 10
         ' For ends given right to left they are swapped so the segments run left to right. The
         ' outside label then moves left of EndWExtend by its own width.
@@ -317,7 +317,7 @@ Partial Public Class MLD
     End Sub
 
     ' Draw x1 extension lines on section dimens
-    Public Sub DrawExtesionH()
+    Public Sub DrawExtensionH()
         ' Draws extension lines for any dimens
         Dim SpaceGap As Integer = 20  ' gap from end to AlignTo height
         ' Extension lines run 20 past the dimension line on the side away from the feature,
@@ -362,7 +362,7 @@ Partial Public Class MLD
         BarSize = CInt(MeasureStr.Height)
         HalfBarSize = CInt((0.5 * BarSize))
         DimensHalfGap = CInt((0.5 * BarSize)) + 20
-        DrawExtesionV()
+        DrawExtensionV()
         If StartH > EndHFit Then
             StartHFromHere = EndHFit
             EndHToHere = CInt(StartH)
@@ -399,7 +399,7 @@ Partial Public Class MLD
     End Sub
 
     ' Draw y1 extension lines on section dimens
-    Public Sub DrawExtesionV()
+    Public Sub DrawExtensionV()
         ' Draws extension lines for any dimens
         Dim SpaceGap As Integer = 20 ' gap from end to AlignTo width
         ' Extension lines run 20 past the dimension line on the side away from the feature.
@@ -520,7 +520,7 @@ Partial Public Class MLD
         DrawObject()
     End Sub
 
-    Public Sub PicturboxViewer_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxViewer.MouseLeave
+    Public Sub PictureBoxViewer_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxViewer.MouseLeave
         ' Keyboard view controls. Mouse coords reset back to center
         MouseX = CInt(PictureBoxViewer.Width / 2)
         MouseY = CInt(PictureBoxViewer.Height / 2)

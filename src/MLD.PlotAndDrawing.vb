@@ -100,11 +100,11 @@ Partial Public Class MLD
         Dim WText, HText As Integer
         Dim HalfPreviewW, HalfPreviewH As Integer
 
-        ' This must be set before GetGRaphicsObject so the bitmap is made for the preview box, not
+        ' This must be set before GetGraphicsObject so the bitmap is made for the preview box, not
         ' the viewer.
         EnablePreview = True
         If Gr IsNot Nothing Then Gr.Dispose()
-        Gr = GetGRaphicsObject()
+        Gr = GetGraphicsObject()
         Gr.Clear(Color.Black)
         If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New Drawing.Font("System", 18, FontStyle.Regular)
@@ -150,7 +150,7 @@ Partial Public Class MLD
     ''' anything drawn before is discarded. A box of zero width or height makes the Bitmap
     ''' constructor throw.
     ''' </summary>
-    Function GetGRaphicsObject() As Drawing.Graphics
+    Function GetGraphicsObject() As Drawing.Graphics
         Dim W, H As Integer
         Dim ViewerBitMap As Bitmap
         Dim OldImage As Drawing.Image
@@ -221,7 +221,7 @@ Partial Public Class MLD
         grGrid = scrGrid
 
         If Gr IsNot Nothing Then Gr.Dispose()
-        Gr = GetGRaphicsObject()
+        Gr = GetGraphicsObject()
         Gr.Clear(Color.Black)
 
         ' From here on all coordinates are in drawing units. At scale 0.4, a 160-unit body is 64

@@ -219,7 +219,7 @@ Partial Public Class MLD
 
         grBackcolor = ptrBackcolor
 
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
         Gr.Clear(grBackcolor)
         Gr.ScaleTransform(DrawScale, DrawScale)
 
@@ -267,7 +267,7 @@ Partial Public Class MLD
 
         grBackcolor = ptrBackcolor
 
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
         Gr.Clear(grBackcolor)
         Gr.ScaleTransform(DrawScale, DrawScale)
 
@@ -346,7 +346,7 @@ Partial Public Class MLD
 
     End Sub
 
-    Public Function GetPrintGRaphicsObject() As Graphics
+    Public Function GetPrintGraphicsObject() As Graphics
         Dim w As Integer = 1 * WindowW
         Dim h As Integer = 3.25 * WindowH
         ' Each call replaces GrPrint with a new 600 x 1950 bitmap (3.25 x 600). That holds three
