@@ -355,7 +355,7 @@ Partial Public Class OSC
 
     Sub PreviewGraphic()
         EnablePreview = True
-        Gr = GetGRaphicsObject()
+        Gr = GetGraphicsObject()
         Gr.Clear(System.Drawing.Color.Black)
         Dim textWidth As Integer
         Dim textHeight As Integer
@@ -429,7 +429,7 @@ Partial Public Class OSC
         grLand = scrLand
         grText = scrText
         grGrid = scrGrid
-        Gr = GetGRaphicsObject()
+        Gr = GetGraphicsObject()
         Gr.Clear(grBackcolor)
         ' Any scaling must be set before the layers are drawn, since it only affects later drawing
         ' calls.
@@ -516,7 +516,7 @@ Partial Public Class OSC
     ''' earlier drawing is discarded. The Bitmap constructor throws if the box has zero width or
     ''' height.
     ''' </summary>
-    Public Function GetGRaphicsObject() As System.Drawing.Graphics
+    Public Function GetGraphicsObject() As System.Drawing.Graphics
         Dim g As System.Drawing.Graphics
         Dim myBitmap As Bitmap
         Dim oldImage As System.Drawing.Image
@@ -532,7 +532,7 @@ Partial Public Class OSC
         End If
         If oldImage IsNot Nothing Then oldImage.Dispose()
         g = Graphics.FromImage(myBitmap)
-        GetGRaphicsObject = g
+        GetGraphicsObject = g
     End Function
 
 

@@ -640,9 +640,9 @@ Partial Public Class OSC
             ' Top edge that centres the text vertically on the dimension line.
             TextH = AlignTo - CInt(TextSize.Height / 2)
 
-            ' Extension lines use the points as passed, before the swap below. DrawExtesionH draws
+            ' Extension lines use the points as passed, before the swap below. DrawExtensionH draws
             ' with the pen set above.
-            DrawExtesionH()
+            DrawExtensionH()
             WExtendLabel = EndWExtend + 10
 
             ' Swap so WOrigin is the left end. The outside label then goes left of EndWExtend by
@@ -673,7 +673,7 @@ Partial Public Class OSC
     '*******************************************************************************************************
     '* DrawDimensDraw Horizontal Extension                                                                 *
     '*******************************************************************************************************
-    Public Sub DrawExtesionH()
+    Public Sub DrawExtensionH()
         'Determine direction of the offset
         Dim ExtOffset As Integer
         ExtOffset = 20
@@ -723,7 +723,7 @@ Partial Public Class OSC
             HOffsetText = 0.5 * TextH + 20
 
 
-            DrawExtesionV()
+            DrawExtensionV()
 
             'Initialize
             HOrigin = StartH
@@ -764,11 +764,11 @@ Partial Public Class OSC
     '*******************************************************************************************************
     '* DrawDimensDraw Vertical Extension                                                                 *
     '*******************************************************************************************************
-    Public Sub DrawExtesionV()
+    Public Sub DrawExtensionV()
         'Determine direction of the offset
         Dim ExtOffset As Integer
         ExtOffset = 20
-        ' Mirror of DrawExtesionH: overshoot and slashes are horizontal-to-vertical swapped.
+        ' Mirror of DrawExtensionH: overshoot and slashes are horizontal-to-vertical swapped.
         If AlignTo < StartW Then
             ExtOffset = -20
         End If
@@ -922,7 +922,7 @@ Partial Public Class OSC
     '*                                                                                                  *
     '* Created: 5/20/2011                                                                               *
     '****************************************************************************************************
-    Public Sub PicturboxViewer_MouseLeave(ByVal sender As Object, ByVal e As EventArgs) Handles PictureBoxViewer.MouseLeave
+    Public Sub PictureBoxViewer_MouseLeave(ByVal sender As Object, ByVal e As EventArgs) Handles PictureBoxViewer.MouseLeave
         ' Only the stored coordinates are reset. The cursor itself is not moved.
         MouseX = PictureBoxViewer.Width / 2
         MouseY = PictureBoxViewer.Height / 2

@@ -32,7 +32,7 @@ Partial Public Class OSC
     Dim DrawPinNumbers As Boolean
 
     ''' <summary>
-    ''' This holds the bitmap for the page being printed. GetPrintGRaphicsObject rebuilds it for
+    ''' This holds the bitmap for the page being printed. GetPrintGraphicsObject rebuilds it for
     ''' each page.
     ''' </summary>
     Dim GrPrint As Bitmap
@@ -326,7 +326,7 @@ Partial Public Class OSC
 
         grBackcolor = ptrBackcolor
 
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
 
         Gr.Clear(grBackcolor)
         Gr.ScaleTransform(DrawScale, DrawScale)
@@ -373,7 +373,7 @@ Partial Public Class OSC
 
         grBackcolor = ptrBackcolor
 
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
 
         Gr.Clear(grBackcolor)
         Gr.ScaleTransform(DrawScale, DrawScale)
@@ -463,7 +463,7 @@ Partial Public Class OSC
     ''' Each call replaces GrPrint with a new blank bitmap. A height of 3.25 window heights (1950
     ''' pixels) fits three panels stacked 660 or 720 pixels apart.
     ''' </summary>
-    Function GetPrintGRaphicsObject() As Graphics
+    Function GetPrintGraphicsObject() As Graphics
 
         Dim grObject As Graphics
         Dim GrWidth, GrHeight As Integer
