@@ -6,7 +6,7 @@ Imports System.IO
 Partial Public Class LCC
 	Inherits System.Windows.Forms.Form
 
-    Private Sub SO_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub LCC_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         CalculateEnabled = False
         SetUpForView()
@@ -101,7 +101,7 @@ Partial Public Class LCC
 
     End Sub
 
-    Private Sub Search_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub LCC_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         If PFileName <> "" Then
             ' A result of 1 from CheckFileStatus means the library file changed since it was
             ' loaded. Reloading is offered only while the search panel is visible.
@@ -124,7 +124,7 @@ Partial Public Class LCC
         End If
     End Sub
 
-    Private Sub ToolBar1_ButtonClick_(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
+    Private Sub ToolBar1_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
 
         Dim strComponentString As String
 
@@ -475,7 +475,7 @@ SaveDone:
 
     End Sub
 
-    Private Sub TabControl1_SelectedIndexClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Click
+    Private Sub TabControl1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Click
         ' Keeps the top view matching the tab: the component tab shows the component on top, any
         ' other tab the land pattern.
         If TabControl1.SelectedTab Is TabPageComp Then
@@ -485,7 +485,7 @@ SaveDone:
         End If
     End Sub
 
-    Private Sub ComboBoxPitch_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxPitch.TextChanged
+    Private Sub TextBoxPitch_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxPitch.TextChanged
 
         Call ComponentChanged()
 
@@ -788,7 +788,7 @@ SaveDone:
 
     End Sub
 
-    Sub ListView1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown
+    Sub ListView1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown
 
         If e.KeyCode = Keys.Enter Then
             OK()
@@ -796,7 +796,7 @@ SaveDone:
 
     End Sub
 
-    Private Sub ListView1_SelectedIndexChanged_(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.SelectedIndexChanged
+    Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.SelectedIndexChanged
 
         Dim ItemCounter As Integer
         Dim ItemEnumerator As System.Collections.IEnumerator
