@@ -59,7 +59,7 @@ Public Class LCCPref
         End If
     End Sub
 
-    Private Sub ToolBar1_ButtonClick_(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
+    Private Sub ToolBar1_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
 
         ' These indexes follow the order the buttons were added to ToolBar1.Buttons, with Close
         ' first and Save second.
@@ -210,7 +210,7 @@ Public Class LCCPref
         End If
     End Sub
 
-    Private Sub TextBoxCYExcess_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxLCCCYExcess.TextChanged
+    Private Sub TextBoxLCCCYExcess_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxLCCCYExcess.TextChanged
         If EnableSave = True Then ToolBarButtonSave.Enabled = True
     End Sub
     Private Sub TextBoxLCCToeGoal_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxLCCToeGoal.TextChanged
