@@ -114,7 +114,7 @@ Partial Public Class MELF
 
     End Sub
 
-    Private Sub Search_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub MELF_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
 
 
         ' When the form is reactivated, the user is asked to reload the library if the file
@@ -140,7 +140,7 @@ Partial Public Class MELF
         End If
     End Sub
 
-    Private Sub ToolBar1_ButtonClick_(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
+    Private Sub ToolBar1_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
         Dim cadFile, cadfso, fso, fileptr, filePTR1, fso1 As Object
 
         Select Case ToolBar1.Buttons.IndexOf(e.Button)
@@ -453,7 +453,7 @@ batchDone:
         Enableload = True
     End Sub
 
-    Private Sub TabControl1_SelectedIndexClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Click
+    Private Sub TabControl1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Click
         'grab selected tab
         If TabControl1.SelectedTab Is TabPageComp Then
 
@@ -470,7 +470,7 @@ batchDone:
 
     End Sub
 
-    Private Sub ButtonClr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonReset.Click
+    Private Sub ButtonReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonReset.Click
 
 
         Reset()

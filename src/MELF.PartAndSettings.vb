@@ -121,7 +121,7 @@ Partial Public Class MELF
     ''' <summary>
     ''' Handles KeyDown; Enter in the result list acts like OK.
     ''' </summary>
-    Sub ListView1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown
+    Sub ListView1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown
         If e.KeyCode = System.Windows.Forms.Keys.Enter Then
             OK()
         End If
