@@ -92,7 +92,7 @@ Partial Public Class MLD
         End If
     End Sub
 
-    Private Sub Search_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub MLD_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         Dim x As MsgBoxResult
         ' The reload offer appears only when the loaded file has changed on disk and the search
         ' panel is showing.
@@ -111,7 +111,7 @@ Partial Public Class MLD
             End If
         End If
     End Sub
-    Private Sub ToolBar1_ButtonClick_( _
+    Private Sub ToolBar1_ButtonClick( _
     ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) _
     Handles ToolBar1.ButtonClick
         Dim buttonIndex As Integer = ToolBar1.Buttons.IndexOf(e.Button)
@@ -402,7 +402,7 @@ batchDone:
     ''' <summary>
     ''' The top layer follows the chosen tab: component on the component tab, land on any other.
     ''' </summary>
-    Private Sub TabControl1_SelectedIndexClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Click
+    Private Sub TabControl1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Click
         If TabControl1.SelectedTab Is TabPageComp Then
             RadioButtonCompTop.Checked = True
         Else
@@ -583,7 +583,7 @@ batchDone:
         OK()
     End Sub
 
-    Public Sub ListView1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown
+    Public Sub ListView1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown
         ' Close the dialog form when the "Enter" key is pressed.  
         If e.KeyCode = Keys.Enter Then OK()
     End Sub
