@@ -134,7 +134,7 @@ Partial Public Class OSC
 
     End Sub
 
-    Private Sub Search_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub OSC_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
 
         '--- Offer to re-load the input file if it has changed since it was loaded
         If PFileName <> "" Then
@@ -158,7 +158,7 @@ Partial Public Class OSC
 
     End Sub
 
-    Private Sub ToolBar1_ButtonClick_(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
+    Private Sub ToolBar1_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
 
         ' Cases go by the button's position in the toolbar, so reordering the buttons changes
         ' which action runs.
@@ -226,7 +226,7 @@ GetOut:
                     '--- Raise an event to return the calling form to the OSC Wizard form
                     RaiseEvent OpenOSCWizard()
 
-                    ' Activating the form fires Search_Activated, which may offer to reload a
+                    ' Activating the form fires OSC_Activated, which may offer to reload a
                     ' changed input file before the batch starts.
                     Me.Activate()
 
@@ -522,7 +522,7 @@ lblEnd:                 'Normal Exit
     ''' Handles Click, not SelectedIndexChanged, so only a click on the tab strip switches the view
     ''' side.
     ''' </summary>
-    Private Sub TabControl1_SelectedIndexClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl1.Click
+    Private Sub TabControl1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl1.Click
 
         If TabControl1.SelectedTab Is TabPageComp Then
             RadioButtonCompTop.Checked = True
@@ -830,7 +830,7 @@ lblEnd:                 'Normal Exit
     End Sub
 
 
-    Private Sub TextBoxTCnom_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxJLTCnom.TextChanged
+    Private Sub TextBoxJLTCnom_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxJLTCnom.TextChanged
 
 
         ComponentChanged()

@@ -147,7 +147,7 @@ Partial Public Class OSC
     Private Sub ListView1_DblClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListView1.DoubleClick
         OK()
     End Sub
-    Sub ListView1_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown
+    Sub ListView1_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown
         ' Key code 13 is Enter.
         If e.KeyCode = 13 Then
             OK()
