@@ -63,7 +63,7 @@ Public Class MLFPref
 
     End Sub
 
-    Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub Pref_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 
         If ToolBarButtonSave.Enabled = True Then
             txtMsg = ModuleMessages.Messages.MessageSaveChanges()
