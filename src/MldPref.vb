@@ -55,7 +55,7 @@ Public Class MldPref
     End Sub
 
 
-    Private Sub Form1_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub Pref_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 
         If ToolBarButtonSave.Enabled Then
 
@@ -595,7 +595,7 @@ Public Class MldPref
         UpdateMLDPref()
         EnableSave = True
 
-        ' Set only after the reload, so Form1_Closing cancels the close if any check above failed.
+        ' Set only after the reload, so Pref_Closing cancels the close if any check above failed.
         Saved = True
 
         'reset focus
