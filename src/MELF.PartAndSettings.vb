@@ -45,20 +45,20 @@ Partial Public Class MELF
             End If
 
             'Set fabrication and assembly tolerance
-            TextBoxFabTol.Text = CStr(Format(FabTol, "0.00"))
-            TextBoxAsyTol.Text = CStr(Format(AsyTol, "0.00"))
+            TextBoxFabTol.Text = Format(FabTol, "0.00")
+            TextBoxAsyTol.Text = Format(AsyTol, "0.00")
 
             ' Set the Rounding, Minimum gap and Courtyard excess values in the screen
-            TextBoxZGRnd.Text = CStr(Format(ZGrnd, "0.00"))
-            TextBoxXRnd.Text = CStr(Format(Xrnd, "0.00"))
-            TextBoxMinG.Text = CStr(Format(MinG, "0.00"))
-            TextBoxCYExcess.Text = CStr(Format(CYExcess, "0.00"))
+            TextBoxZGRnd.Text = Format(ZGrnd, "0.00")
+            TextBoxXRnd.Text = Format(Xrnd, "0.00")
+            TextBoxMinG.Text = Format(MinG, "0.00")
+            TextBoxCYExcess.Text = Format(CYExcess, "0.00")
 
             ' The goal boxes are written after the environment index is set. If the index change
             ' has already refilled them through SetEnvironment, the extracted values still win.
-            TextBoxToeGoal.Text = CStr(Format(OutsideGoal, "0.00"))
-            TextBoxHeelGoal.Text = CStr(Format(InsideGoal, "0.00"))
-            TextBoxSideGoal.Text = CStr(Format(SideGoal, "0.00"))
+            TextBoxToeGoal.Text = Format(OutsideGoal, "0.00")
+            TextBoxHeelGoal.Text = Format(InsideGoal, "0.00")
+            TextBoxSideGoal.Text = Format(SideGoal, "0.00")
         End If
         On Error Resume Next
     End Sub
@@ -531,14 +531,14 @@ Partial Public Class MELF
         If MainForm1.ZENVEREXComponent = "" Then
             ComboBoxFamily.SelectedIndex = 1
             ComboBoxFamily.SelectedIndex = 1
-            TextBoxLmin.Text = CStr(Format(3.3, "0.00"))
-            TextBoxLmax.Text = CStr(Format(3.7, "0.00"))
+            TextBoxLmin.Text = Format(3.3, "0.00")
+            TextBoxLmax.Text = Format(3.7, "0.00")
             txtSmin.Text = ""
             txtSmax.Text = ""
-            TextBoxTmin.Text = CStr(Format(0.41, "0.00"))
-            TextBoxTmax.Text = CStr(Format(0.55, "0.00"))
-            TextBoxWmin.Text = CStr(Format(1.6, "0.00"))
-            TextBoxWmax.Text = CStr(Format(1.7, "0.00"))
+            TextBoxTmin.Text = Format(0.41, "0.00")
+            TextBoxTmax.Text = Format(0.55, "0.00")
+            TextBoxWmin.Text = Format(1.6, "0.00")
+            TextBoxWmax.Text = Format(1.7, "0.00")
         End If
         Call FirstDraw()
 
@@ -603,28 +603,28 @@ Partial Public Class MELF
 
         If ComboBoxEnvironment.SelectedIndex = 0 Then 'Most dense
             PanelEnvironment.Enabled = False 'Maximum material condition
-            TextBoxToeGoal.Text = CStr(Format(MELFProc(MLFProcessStart), "0.00"))
-            TextBoxHeelGoal.Text = CStr(Format(MELFProc(MLFProcessStart + 1), "0.00"))
-            TextBoxSideGoal.Text = CStr(Format(MELFProc(MLFProcessStart + 2), "0.00"))
-            TextBoxCYExcess.Text = CStr(Format(MELFProc(MLFProcessStart + 3), "0.00"))
+            TextBoxToeGoal.Text = Format(MELFProc(MLFProcessStart), "0.00")
+            TextBoxHeelGoal.Text = Format(MELFProc(MLFProcessStart + 1), "0.00")
+            TextBoxSideGoal.Text = Format(MELFProc(MLFProcessStart + 2), "0.00")
+            TextBoxCYExcess.Text = Format(MELFProc(MLFProcessStart + 3), "0.00")
         ElseIf ComboBoxEnvironment.SelectedIndex = 1 Then 'Nominal
             PanelEnvironment.Enabled = False 'Nominal condition
-            TextBoxToeGoal.Text = CStr(Format(MELFProc(MLFProcessStart + 4), "0.00"))
-            TextBoxHeelGoal.Text = CStr(Format(MELFProc(MLFProcessStart + 5), "0.00"))
-            TextBoxSideGoal.Text = CStr(Format(MELFProc(MLFProcessStart + 6), "0.00"))
-            TextBoxCYExcess.Text = CStr(Format(MELFProc(MLFProcessStart + 7), "0.00"))
+            TextBoxToeGoal.Text = Format(MELFProc(MLFProcessStart + 4), "0.00")
+            TextBoxHeelGoal.Text = Format(MELFProc(MLFProcessStart + 5), "0.00")
+            TextBoxSideGoal.Text = Format(MELFProc(MLFProcessStart + 6), "0.00")
+            TextBoxCYExcess.Text = Format(MELFProc(MLFProcessStart + 7), "0.00")
         ElseIf ComboBoxEnvironment.SelectedIndex = 2 Then 'Least dense
             PanelEnvironment.Enabled = False 'Minimum material condition
-            TextBoxToeGoal.Text = CStr(Format(MELFProc(MLFProcessStart + 8), "0.00"))
-            TextBoxHeelGoal.Text = CStr(Format(MELFProc(MLFProcessStart + 9), "0.00"))
-            TextBoxSideGoal.Text = CStr(Format(MELFProc(MLFProcessStart + 10), "0.00"))
-            TextBoxCYExcess.Text = CStr(Format(MELFProc(MLFProcessStart + 11), "0.00"))
+            TextBoxToeGoal.Text = Format(MELFProc(MLFProcessStart + 8), "0.00")
+            TextBoxHeelGoal.Text = Format(MELFProc(MLFProcessStart + 9), "0.00")
+            TextBoxSideGoal.Text = Format(MELFProc(MLFProcessStart + 10), "0.00")
+            TextBoxCYExcess.Text = Format(MELFProc(MLFProcessStart + 11), "0.00")
         Else 'User can set the Environment
             PanelEnvironment.Enabled = True
-            TextBoxToeGoal.Text = CStr(Format(MELFProc(3), "0.00"))
-            TextBoxHeelGoal.Text = CStr(Format(MELFProc(4), "0.00"))
-            TextBoxSideGoal.Text = CStr(Format(MELFProc(5), "0.00"))
-            TextBoxCYExcess.Text = CStr(Format(MELFProc(6), "0.00"))
+            TextBoxToeGoal.Text = Format(MELFProc(3), "0.00")
+            TextBoxHeelGoal.Text = Format(MELFProc(4), "0.00")
+            TextBoxSideGoal.Text = Format(MELFProc(5), "0.00")
+            TextBoxCYExcess.Text = Format(MELFProc(6), "0.00")
         End If
 
     End Sub
@@ -757,26 +757,26 @@ Partial Public Class MELF
         'CheckBoxSettings
         If Not CheckBoxSettings.Checked Then
             TextBoxFabTol.Enabled = False
-            TextBoxFabTol.Text = CStr(Format(MELFProc(MLFProcessStart + 12), "0.00"))
+            TextBoxFabTol.Text = Format(MELFProc(MLFProcessStart + 12), "0.00")
             TextBoxAsyTol.Enabled = False
-            TextBoxAsyTol.Text = CStr(Format(MELFProc(MLFProcessStart + 13), "0.00"))
+            TextBoxAsyTol.Text = Format(MELFProc(MLFProcessStart + 13), "0.00")
             TextBoxXRnd.Enabled = False
-            TextBoxXRnd.Text = CStr(Format(MELFProc(MLFProcessStart + 14), "0.00"))
+            TextBoxXRnd.Text = Format(MELFProc(MLFProcessStart + 14), "0.00")
             TextBoxZGRnd.Enabled = False
-            TextBoxZGRnd.Text = CStr(Format(MELFProc(MLFProcessStart + 15), "0.00"))
+            TextBoxZGRnd.Text = Format(MELFProc(MLFProcessStart + 15), "0.00")
             TextBoxMinG.Enabled = False
-            TextBoxMinG.Text = CStr(Format(MELFProc(MLFProcessStart + 16), "0.00"))
+            TextBoxMinG.Text = Format(MELFProc(MLFProcessStart + 16), "0.00")
         Else
             TextBoxFabTol.Enabled = True
-            TextBoxFabTol.Text = CStr(Format(MELFProc(7), "0.00"))
+            TextBoxFabTol.Text = Format(MELFProc(7), "0.00")
             TextBoxAsyTol.Enabled = True
-            TextBoxAsyTol.Text = CStr(Format(MELFProc(8), "0.00"))
+            TextBoxAsyTol.Text = Format(MELFProc(8), "0.00")
             TextBoxXRnd.Enabled = True
-            TextBoxXRnd.Text = CStr(Format(MELFProc(9), "0.00"))
+            TextBoxXRnd.Text = Format(MELFProc(9), "0.00")
             TextBoxZGRnd.Enabled = True
-            TextBoxZGRnd.Text = CStr(Format(MELFProc(10), "0.00"))
+            TextBoxZGRnd.Text = Format(MELFProc(10), "0.00")
             TextBoxMinG.Enabled = True
-            TextBoxMinG.Text = CStr(Format(MELFProc(11), "0.00"))
+            TextBoxMinG.Text = Format(MELFProc(11), "0.00")
         End If
 
         ' Only "T" turns on the check box.
