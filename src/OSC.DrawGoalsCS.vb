@@ -54,7 +54,7 @@ Partial Public Class OSC
         q4BodyW = CType(P / 2, Int32)
         ' HalfBodyW is the diameter of each corner arc, so the arcs have radius P.
         HalfBodyW = P * 2
-        Ti = CType(30, Int32)
+        Ti = 30
         H = CType(S * OSCCalc.L1nom, Int32)
         W = CType(S * OSCCalc.L2nom, Int32)
         HalfH = CType(H / 2, Int32)
