@@ -172,11 +172,11 @@ Partial Public Class OSC
         txtWarning = ""
 
         If MainForm1.InputFromSearch = True Or InputFromLocalSearch = True Then
-            Dim searchPACKAGE_NAMEmessage As String
-            searchPACKAGE_NAMEmessage = OSCCalc.VerifyOSC()
-            If searchPACKAGE_NAMEmessage <> "" Then
-                searchPACKAGE_NAMEmessage = Messages.MessageLandDifference(OSCCalc.SWVersion, OSCCalc.BuildDate, searchPACKAGE_NAMEmessage)
-                txtWarning = txtWarning & searchPACKAGE_NAMEmessage
+            Dim warning As String
+            warning = OSCCalc.VerifyOSC()
+            If warning <> "" Then
+                warning = Messages.MessageLandDifference(OSCCalc.SWVersion, OSCCalc.BuildDate, warning)
+                txtWarning = txtWarning & warning
             End If
             ' A search result is titled as a view with the calculated name. A local search keeps
             ' SearchLandName and is titled as a calculation.
