@@ -93,14 +93,14 @@ Module ModuleOSCCalc
             Dim txtTnom, txtTTolerance, txtWnom, txtWTolerance, txtTCnom, txtAmax, txtBmax As String
             Dim txtC1, txtY1, txtX1, txtV1, txtV2 As String
             Dim strGminLand, strOALand, txtGminLand, txtOALand As String
-            Dim ComponentSeatingPlaneHight As String
+            Dim ComponentSeatingPlaneHeight As String
             Dim TChamferRadians, TChamferLength As Double
             Dim TChamferSign As Integer
 
             PinsString = Pins.ToString("0")
             ' Stored text holds whole numbers in the user unit, while the mm values stay unrounded
             ' for drawing.
-            ComponentSeatingPlaneHight = (MainForm1.ConvFactor_mm2u * Hmax).ToString("0")
+            ComponentSeatingPlaneHeight = (MainForm1.ConvFactor_mm2u * Hmax).ToString("0")
             'Calculate all dimensions in mm for drawing and round at the very end
 
             If PinLayoutType = "CV" Then
@@ -268,7 +268,7 @@ Module ModuleOSCCalc
                     txtTTolerance = (MainForm1.ConvFactor_mm2u * TTolerance).ToString("0")
                     txtWnom = (MainForm1.ConvFactor_mm2u * Wnom).ToString("0")
                     txtWTolerance = (MainForm1.ConvFactor_mm2u * WTolerance).ToString("0")
-                    ComponentSeatingPlaneHight = (MainForm1.ConvFactor_mm2u * Hmax).ToString("0")
+                    ComponentSeatingPlaneHeight = (MainForm1.ConvFactor_mm2u * Hmax).ToString("0")
 
                     strGminLand = Math.Round(100 * L1nom, 0).ToString("0")
                     strOALand = Math.Round(100 * L2nom, 0).ToString("0")
@@ -299,7 +299,7 @@ Module ModuleOSCCalc
                     ' point.
                     txtAmax = (MainForm1.ConvFactor_mm2u * Amax).ToString("0")
                     txtBmax = (MainForm1.ConvFactor_mm2u * Bmax).ToString("0")
-                    ComponentSeatingPlaneHight = (MainForm1.ConvFactor_mm2u * Hmax).ToString("0")
+                    ComponentSeatingPlaneHeight = (MainForm1.ConvFactor_mm2u * Hmax).ToString("0")
 
                     strGminLand = Math.Round(100 * Amax, 0).ToString("0")
                     strOALand = Math.Round(100 * Bmax, 0).ToString("0")
@@ -452,7 +452,7 @@ Module ModuleOSCCalc
                 PinsString & ";" & txtL1nom & ";" & txtL1Tolerance & ";" & _
                 txtL2nom1 & ";" & txtL2Tolerance & ";" & txtS1nom & ";" & _
                 txtS1Tolerance & ";" & txtS2nom & ";" & txtS2Tolerance & ";" & _
-                ComponentSeatingPlaneHight
+                ComponentSeatingPlaneHeight
 
                 ComponentWTolerance = L1nom.ToString("0.00") & "mm L X " & _
                 L2nom.ToString("0.00") & "mm W X " & _
@@ -503,7 +503,7 @@ Module ModuleOSCCalc
                 End If
 
                 ' Thirteen fields, the only count that triggers the 2V shift on read.
-                ComponentString = "OSC;" & PinLayoutType & ";" & txtPitch & ";" & PinsString & ";" & txtL1nom & ";" & txtL1Tolerance & ";" & txtL2nom1 & ";" & txtL2Tolerance & ";" & txtTnom & ";" & txtTTolerance & ";" & txtWnom & ";" & txtWTolerance & ";" & ComponentSeatingPlaneHight
+                ComponentString = "OSC;" & PinLayoutType & ";" & txtPitch & ";" & PinsString & ";" & txtL1nom & ";" & txtL1Tolerance & ";" & txtL2nom1 & ";" & txtL2Tolerance & ";" & txtTnom & ";" & txtTTolerance & ";" & txtWnom & ";" & txtWTolerance & ";" & ComponentSeatingPlaneHeight
 
                 ComponentWTolerance = L1nom.ToString("0.00") & "mm L X " & _
                 L2nom.ToString("0.00") & "mm W X " & _
@@ -559,7 +559,7 @@ Module ModuleOSCCalc
 
                 ' Twelve fields, in the order of the leaded slots in ExtractOSCComponent.
                 ComponentString = "OSC;" & PinLayoutType & ";" & txtPitch & ";" & PinsString & ";" & txtL1nom & ";" & txtL1Tolerance & ";" & _
-                txtTCnom & ";" & txtWnom & ";" & txtWTolerance & ";" & txtAmax & ";" & txtBmax & ";" & ComponentSeatingPlaneHight
+                txtTCnom & ";" & txtWnom & ";" & txtWTolerance & ";" & txtAmax & ";" & txtBmax & ";" & ComponentSeatingPlaneHeight
 
                 ComponentWTolerance = Amax.ToString("0.00") & "mm L X " & _
                 Bmax.ToString("0.00") & "mm W X " & _
