@@ -326,29 +326,29 @@ CloseNcont: srLibFile.Close()
         ' If decryption returns an empty string, the row counts as not matched.
         If strComponent = "" Then Return
         Dim E As System.Collections.IEnumerator ' pointer to data
-        Dim Stuff() As String ' substrings
-        Dim Stuff2 As String
+        Dim Fields() As String ' substrings
+        Dim Field As String
         Dim sR() As Char = {";"c}
-        Stuff = strComponent.Split(sR) ' parse the string at the new delimiters
-        E = Stuff.GetEnumerator 'set the iterator
+        Fields = strComponent.Split(sR) ' parse the string at the new delimiters
+        E = Fields.GetEnumerator 'set the iterator
         Do While E.MoveNext
             i += 1
-            Stuff2 = E.Current.ToString 'pointer to the new data item
+            Field = E.Current.ToString 'pointer to the new data item
             'Family, Case, Pin Counts, Dimensions
-            If (i = 1) Then If (Stuff2 <> "MELF") Then Return
+            If (i = 1) Then If (Field <> "MELF") Then Return
             If (i = 2) Then ''only the selected fam is compared
                 'compare to the user preference
                 If (ComboBoxFamily.SelectedIndex = 1) Then
-                    If (Stuff2 <> ModuleTwoPinCalc.TwoPinCalc.DioMELFFamily) Then Return
+                    If (Field <> ModuleTwoPinCalc.TwoPinCalc.DioMELFFamily) Then Return
                 ElseIf (ComboBoxFamily.SelectedIndex = 2) Then
-                    If (Stuff2 <> ModuleTwoPinCalc.TwoPinCalc.ResMELFFamily) Then Return
+                    If (Field <> ModuleTwoPinCalc.TwoPinCalc.ResMELFFamily) Then Return
                 End If
             End If
 
             If (i > 2) Then ' dimensions
                 'compare each dimension and lookup values to the tolerance band
-                min = (MainForm1.ConvFactor_u2mm * CDbl(Stuff2)) - MatchTol
-                max = (MainForm1.ConvFactor_u2mm * CDbl(Stuff2)) + MatchTol
+                min = (MainForm1.ConvFactor_u2mm * CDbl(Field)) - MatchTol
+                max = (MainForm1.ConvFactor_u2mm * CDbl(Field)) + MatchTol
                 ' A blank or non-numeric user entry skips that dimension, so it never rules a row
                 ' out.
                 If (i = 3) And (IsNumeric(TextBoxLmin.Text)) Then ' L min
