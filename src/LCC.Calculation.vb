@@ -450,12 +450,12 @@ Partial Public Class LCC
         If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New Font("System", 18, FontStyle.Regular)
         Dim Siz As SizeF = Gr.MeasureString(txtPreview, TextFont)
-        Dim HalfTextWidth, HalfTexthHight As Integer
-        Dim HalfPreviewWidth, HalfPreviewHight As Integer
+        Dim HalfTextWidth, HalfTextHeight As Integer
+        Dim HalfPreviewWidth, HalfPreviewHeight As Integer
         HalfTextWidth = CInt(Siz.Width / 2)
-        HalfTexthHight = CInt(Siz.Height / 2)
+        HalfTextHeight = CInt(Siz.Height / 2)
         HalfPreviewWidth = CInt(PictureBoxPreview.Width / 2)
-        HalfPreviewHight = CInt(PictureBoxPreview.Height / 2)
+        HalfPreviewHeight = CInt(PictureBoxPreview.Height / 2)
 
         ' The text is centred by offsetting half its measured size from the centre of the preview
         ' box.
@@ -463,7 +463,7 @@ Partial Public Class LCC
             Gr.DrawString(txtPreview, TextFont, _
                 PreviewBrush, _
                 HalfPreviewWidth - HalfTextWidth, _
-                HalfPreviewHight - HalfTexthHight)
+                HalfPreviewHeight - HalfTextHeight)
         End Using
         Invalidate()
 
