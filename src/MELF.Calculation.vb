@@ -580,8 +580,7 @@ Partial Public Class MELF
 		End If
 		If OldImage IsNot Nothing Then OldImage.Dispose()
 
-		Dim grobject As Graphics = Graphics.FromImage(ImageObject)
-		Return grobject
+		Return Graphics.FromImage(ImageObject)
 	End Function
 
 	''' <summary>
