@@ -169,8 +169,7 @@ Partial Public Class MLD
         End If
         If OldImage IsNot Nothing Then OldImage.Dispose()
 
-        Dim Grobject As Drawing.Graphics = Drawing.Graphics.FromImage(ViewerBitMap)
-        Return Grobject
+        Return Drawing.Graphics.FromImage(ViewerBitMap)
         'Done
     End Function
     Sub SetObjectOrigins()
