@@ -498,7 +498,7 @@ Partial Public Class MELF
 		' units, not pixels. The terms reduce to window centre + (MaxW - BodyW) / 2 + OffsetW; for
 		' example a 600 px window at scale 0.5 with MaxW 1350 and BodyW 350 gives 600 + 675 - 175
 		' = 1100 + OffsetW.
-		OriginW = CInt(CDbl(0.5) * WindowW / DrawScale + MaxW / 2 - MaxW * facOffset + OffsetW)
+		OriginW = CInt(0.5 * WindowW / DrawScale + MaxW / 2 - MaxW * facOffset + OffsetW)
 
 
 		facOffset = TermW / 2 / MaxH

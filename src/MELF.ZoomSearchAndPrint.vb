@@ -223,7 +223,7 @@ Partial Public Class MELF
             ElseIf Field.ToUpper.StartsWith(".") Then
                 ' Names starting with "." get width 0, so the column exists but is hidden. The
                 ' ".Component" column is one of these, and its cell is still filled and searched.
-                ListView1.Columns.Add(Field, CInt(0), System.Windows.Forms.HorizontalAlignment.Left)
+                ListView1.Columns.Add(Field, 0, System.Windows.Forms.HorizontalAlignment.Left)
             Else
                 If Field.ToUpper = "DESCRIPTION" Then
                     ListView1.Columns.Add(Field, 240, System.Windows.Forms.HorizontalAlignment.Left)
