@@ -210,7 +210,7 @@ Partial Public Class OSC
 
             ' These values are recomputed without DrawScale to suit the restored transform. They
             ' must stay in step with the scaled values above, or the callouts miss the pads.
-            P = CType(30, Int32)
+            P = 30
             q4BodyW = CType(P / 2, Int32)
             H = CType(100 * OSCCalc.L1nom, Int32)
             W = CType(100 * OSCCalc.L2nom, Int32)
