@@ -1,4 +1,0 @@
-Partial Public Class QFN
-    Inherits System.Windows.Forms.Form
-
-End Class
