@@ -180,7 +180,7 @@ skip:
 
     End Sub
 
-    Private Sub Search_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub QFP_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
 
         If PFileName <> "" Then
             ' The reload prompt appears only while the search group is visible; otherwise a
@@ -209,7 +209,7 @@ skip:
 
     End Sub
 
-    Private Sub ToolBar1_ButtonClick_(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
+    Private Sub ToolBar1_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
         'handles clicking of buttons on toolbar
         Select Case ToolBar1.Buttons.IndexOf(e.Button)
                     'Print Calculation Sheet
@@ -614,7 +614,7 @@ batchDone:
 
     End Sub
 
-    Private Sub TabControl1_SelectedIndexClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Click
+    Private Sub TabControl1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Click
 
         ' The view radio button follows the chosen tab, component or land.
         If TabControl1.SelectedTab Is TabPageComp Then
@@ -662,7 +662,7 @@ batchDone:
 
     End Sub
 
-    Private Sub TextBoxTotalPins_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxPinsTotal.TextChanged
+    Private Sub TextBoxPinsTotal_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxPinsTotal.TextChanged
 
         Call ComponentChanged()
 

@@ -204,7 +204,7 @@ Partial Public Class QFP
         OK()
     End Sub
 
-    Public Sub ListView1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown
+    Public Sub ListView1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown
         'if user hits Enter key, OK button is pressed
         If e.KeyCode = Keys.Enter Then
             OK()
