@@ -101,7 +101,7 @@ Partial Public Class QFN
 
     End Sub
 
-    Private Sub Search_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub QFN_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         ' Only a loaded search file is watched. A reload is offered only when the file changed on
         ' disk and the search box is showing.
         If PFileName <> Nothing Then
@@ -122,7 +122,7 @@ Partial Public Class QFN
         End If
     End Sub
 
-    Private Sub ToolBar1_ButtonClick_(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
+    Private Sub ToolBar1_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
         Select Case ToolBar1.Buttons.IndexOf(e.Button)
             'KEY   - Functionality
             '0     - Print
@@ -442,7 +442,7 @@ batchDone:
 
     End Sub
 
-    Private Sub TabControl1_SelectedIndexClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Click
+    Private Sub TabControl1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Click
         ' The radio buttons follow the tab, so the drawing shows the view that matches the open
         ' page.
         If TabControl1.SelectedTab Is TabPageComp Then
