@@ -161,7 +161,7 @@ Partial Public Class SO
     End Sub
 
 
-    Private Sub Search_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub SO_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         Dim ReturnValue As Short
         ' With no file loaded there is nothing to watch for changes.
         If PFileName = "" Then Exit Sub
@@ -184,7 +184,7 @@ Partial Public Class SO
 
     End Sub
 
-    Private Sub ToolBar1_ButtonClick_(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
+    Private Sub ToolBar1_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
         ' Cases follow the toolbar button positions, so reordering the buttons changes what each
         ' one does.
         Select Case ToolBar1.Buttons.IndexOf(e.Button)
@@ -527,7 +527,7 @@ BatchDone:
     ''' Switching tabs picks the matching top layer, component for the component tab and land for
     ''' the others.
     ''' </summary>
-    Private Sub TabControl1_SelectedIndexClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Click
+    Private Sub TabControl1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Click
         If TabControl1.SelectedTab Is TabPageComp Then
             RadioButtonCompTop.Checked = True
         Else

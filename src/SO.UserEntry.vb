@@ -24,10 +24,10 @@ Partial Public Class SO
 		If PlotEnabled Then DrawObject()
 	End Sub
 
-	Private Sub TextBoxT1min_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxW2min.TextChanged
+	Private Sub TextBoxW2min_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxW2min.TextChanged
 		ComponentChanged()
 	End Sub
-	Private Sub TextBoxT1max_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxW2max.TextChanged
+	Private Sub TextBoxW2max_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxW2max.TextChanged
 		ComponentChanged()
 	End Sub
 	Private Sub TextBoxT2min_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxT2min.TextChanged
@@ -166,7 +166,7 @@ Partial Public Class SO
 	Private Sub ListView1_DblClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListView1.DoubleClick
 		OK()
 	End Sub
-	Sub ListView1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown
+	Sub ListView1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown
 		If e.KeyCode = Keys.Enter Then OK()
 	End Sub
 
