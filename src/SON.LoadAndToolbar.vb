@@ -3,7 +3,7 @@ Option Explicit On
 Partial Public Class SON
 	Inherits System.Windows.Forms.Form
 
-	Private Sub SO_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+	Private Sub SON_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 		
 		CalculateEnabled = False
 		
@@ -101,7 +101,7 @@ Partial Public Class SON
 		End If
 	End Sub
 	
-	Private Sub Search_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+	Private Sub SON_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
 		'if the file is open and a component is selected
 		
 		If PFileName <> "" Then
@@ -125,7 +125,7 @@ Partial Public Class SON
 		End If
 	End Sub
 	
-	Private Sub ToolBar1_ButtonClick_(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
+	Private Sub ToolBar1_ButtonClick(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
 		
 		Select Case ToolBar1.Buttons.IndexOf(eventArgs.Button)
 			Case 0 ' Print doc
@@ -464,7 +464,7 @@ SkipErrorHandler:
 		
 	End Sub
 	
-	Private Sub TabControl1_SelectedIndexClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TabControl1.Click
+	Private Sub TabControl1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TabControl1.Click
 
 		If TabControl1.SelectedTab Is TabPageComp Then
 			RadioButtonCompTop.Checked = True
@@ -482,7 +482,7 @@ SkipErrorHandler:
 	End Sub
 
 	Private Sub CheckBoxPullback_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CheckBoxPullback.CheckedChanged
-		'used by Reset, SO_Load
+		'used by Reset, SON_Load
 		
 		If CheckBoxPullback.Checked = True Then
 			
