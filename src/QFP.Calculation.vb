@@ -431,7 +431,7 @@ Partial Public Class QFP
         grGrid = scrGrid
 
         ' Each draw gets a fresh bitmap, so nothing from the previous frame remains.
-        Gr = GetGRaphicsObject()
+        Gr = GetGraphicsObject()
         Gr.Clear(System.Drawing.Color.Black)
         
         Gr.ScaleTransform(DrawScale, DrawScale)
@@ -479,9 +479,9 @@ Partial Public Class QFP
     '---------------------------------------------------------------------------
     Public Sub PreviewGraphic()
 
-        ' Setting EnablePreview first makes GetGRaphicsObject draw into the preview box.
+        ' Setting EnablePreview first makes GetGraphicsObject draw into the preview box.
         EnablePreview = True
-        Gr = GetGRaphicsObject()
+        Gr = GetGraphicsObject()
         Gr.Clear(System.Drawing.Color.Black)
 
         If TextFont IsNot Nothing Then TextFont.Dispose()
@@ -506,7 +506,7 @@ Partial Public Class QFP
 
     End Sub
     '---------------------------------------------------------------------------
-    Public Function GetGRaphicsObject() As System.Drawing.Graphics
+    Public Function GetGraphicsObject() As System.Drawing.Graphics
         'This function is used to get a graphics object - gr
 
         Dim Bmap As System.Drawing.Bitmap
@@ -526,7 +526,7 @@ Partial Public Class QFP
             If PictureBoxPreview.Image IsNot Nothing Then PictureBoxPreview.Image.Dispose()
             PictureBoxPreview.Image = Bmap
         End If
-        GetGRaphicsObject = System.Drawing.Graphics.FromImage(Bmap)
+        GetGraphicsObject = System.Drawing.Graphics.FromImage(Bmap)
 
     End Function
     '---------------------------------------------------------------------------

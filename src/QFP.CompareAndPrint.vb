@@ -667,9 +667,9 @@ ErrHandler:
         ' Initialize Back Color
         grBackcolor = ptrBackcolor
 
-        ' Set Back Color of Drawing Area using Gr from GetPrintGRaphicsObject()
+        ' Set Back Color of Drawing Area using Gr from GetPrintGraphicsObject()
 
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
         Gr.Clear(grBackcolor)
 
         ' Scale the Drawing area as desired
@@ -733,9 +733,9 @@ ErrHandler:
         ' Initialize Back Color
         grBackcolor = ptrBackcolor
 
-        ' Set Back Color of Drawing Area using Gr from GetPrintGRaphicsObject()
+        ' Set Back Color of Drawing Area using Gr from GetPrintGraphicsObject()
 
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
         ' The scale reused here is the DrawScale from PrintPage1. OffsetW is left as page 1 set
         ' it.
         Gr.Clear(grBackcolor)

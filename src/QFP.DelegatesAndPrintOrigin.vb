@@ -70,7 +70,7 @@ Partial Public Class QFP
 
     Private GrPrintGraphics As Graphics
 
-    Public Function GetPrintGRaphicsObject() As Graphics
+    Public Function GetPrintGraphicsObject() As Graphics
         Dim GrTmp As Graphics
 
         Dim nWidth As Integer = 1 * WindowW

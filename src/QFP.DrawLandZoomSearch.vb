@@ -397,7 +397,7 @@ Partial Public Class QFP
 
             ' Extension lines are drawn before the swap below, so they follow the caller's order
             ' of ends.
-            Call DrawExtesionH()
+            Call DrawExtensionH()
 
             TextPosW = EndWExtend + 10
 
@@ -428,7 +428,7 @@ Partial Public Class QFP
     End Sub ' draw a horizontal  dimension extension object
 
     ' Draw a horizontal dimension extension and leader lines
-    Public Sub DrawExtesionH() ' draw a horizontal  dimension extension object
+    Public Sub DrawExtensionH() ' draw a horizontal  dimension extension object
 
         ' Extension lines run from both measured points to 20 units past the dimension line, on
         ' the far side from the points. A 45 degree tick marks each end.
@@ -479,7 +479,7 @@ Partial Public Class QFP
             ' is not a W coordinate.
             CenterPointW = 0.5 * H + 20 '    1/2 height of dimension text = center point for leader lines
 
-            Call DrawExtesionV()
+            Call DrawExtensionV()
 
             ' Swapped so the fit test below works on a positive span.
             If StartH > EndHFit Then
@@ -518,7 +518,7 @@ Partial Public Class QFP
     End Sub ' draw a Vertical dimension extension object
 
     ' Draw a vertical dimension extension and leader lines
-    Public Sub DrawExtesionV() ' draw a vertical dimension extension object
+    Public Sub DrawExtensionV() ' draw a vertical dimension extension object
 
         ' Extension lines run from both measured points to 20 units past the dimension line, on
         ' the far side from the points. A 45 degree tick marks each end.
@@ -644,7 +644,7 @@ Partial Public Class QFP
     End Sub
 
     ' initialize the mouse X and Y coordinates
-    Public Sub PicturboxViewer_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxViewer.MouseLeave
+    Public Sub PictureBoxViewer_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxViewer.MouseLeave
         ' After the pointer leaves, keyboard zoom and Center act on the middle of the box.
         MouseX = PictureBoxViewer.Width / 2
         MouseY = PictureBoxViewer.Height / 2
