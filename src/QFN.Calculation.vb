@@ -480,7 +480,7 @@ Partial Public Class QFN
         grText = scrText
         grGrid = scrGrid
 
-        Gr = GetGRaphicsObject()
+        Gr = GetGraphicsObject()
         ' The scale transform affects only drawing done after it. Clearing the bitmap first fills
         ' the whole bitmap regardless of zoom.
         Gr.Clear(Color.Black)
@@ -558,10 +558,10 @@ Partial Public Class QFN
         Dim CentW As Integer
         Dim TextSize As System.Drawing.SizeF
 
-        ' EnablePreview must be set before GetGRaphicsObject so the new bitmap goes to the preview
+        ' EnablePreview must be set before GetGraphicsObject so the new bitmap goes to the preview
         ' box.
         EnablePreview = True
-        Gr = GetGRaphicsObject()
+        Gr = GetGraphicsObject()
         Gr.Clear(Color.Black)
 
         If TextFont IsNot Nothing Then TextFont.Dispose()
@@ -588,7 +588,7 @@ Partial Public Class QFN
     ''' earlier drawing is discarded. A box with zero width or height makes the Bitmap constructor
     ''' throw.
     ''' </summary>
-    Public Function GetGRaphicsObject() As Graphics
+    Public Function GetGraphicsObject() As Graphics
 
         Dim bm As Bitmap
         If Gr IsNot Nothing Then Gr.Dispose()
@@ -602,7 +602,7 @@ Partial Public Class QFN
             If PictureBoxPreview.Image IsNot Nothing Then PictureBoxPreview.Image.Dispose()
             PictureBoxPreview.Image = bm
         End If
-        GetGRaphicsObject = Graphics.FromImage(bm)
+        GetGraphicsObject = Graphics.FromImage(bm)
 
     End Function
 

@@ -343,7 +343,7 @@ Partial Public Class QFN
         strh = CInt(0.5 * wdth) + 20
         ' Centres the label vertically on the dimension line.
         aligne = AlignTo - CInt(textSize.Height / 2)
-        DrawExtesionH()
+        DrawExtensionH()
         EndE = EndWExtend + 10
 
         ' Orders the ends low to high. The label goes left of EndWExtend when StartW is the right
@@ -369,7 +369,7 @@ Partial Public Class QFN
     ''' Extension lines run from each measured point to 20 units past the dimension line. Both use
     ''' StartH to decide whether that overshoot goes up or down. Short diagonals mark both ends.
     ''' </summary>
-    Public Sub DrawExtesionH()
+    Public Sub DrawExtensionH()
         Dim lineOffset As Integer
         'vertical lines
         lineOffset = 20
@@ -409,7 +409,7 @@ Partial Public Class QFN
         strh = 0.5 * aligne
         ' Half height of the label gap: half the text height plus 20.
         EndE = 0.5 * aligne + 20
-        DrawExtesionV()
+        DrawExtensionV()
 
         If StartH > EndHFit Then
             StartF = EndHFit
@@ -441,7 +441,7 @@ Partial Public Class QFN
         End If
         BrushText.Dispose()
     End Sub
-    Public Sub DrawExtesionV()
+    Public Sub DrawExtensionV()
         Dim lineOffset As Integer
 
         'horizontal lines
@@ -546,7 +546,7 @@ Partial Public Class QFN
         MouseMoved = False
         DrawObject()
     End Sub
-    Public Sub PicturboxViewer_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxViewer.MouseLeave
+    Public Sub PictureBoxViewer_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxViewer.MouseLeave
         ' With the pointer gone, keyboard and menu zooms and Center act on the viewer centre.
         ' There the pointer shift is zero when WindowW and WindowH match the viewer size.
         MouseX = PictureBoxViewer.Width / 2

@@ -629,7 +629,7 @@ closefile:
         grBackcolor = ptrBackcolor
         ' The bitmap is sized from WindowW and WindowH, so they must be set before this call. Each
         ' call replaces GrPrint with a new blank image.
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
         Gr.Clear(grBackcolor)
 
 
@@ -677,7 +677,7 @@ closefile:
     ''' </summary>
     Sub PrintPage2()
         grBackcolor = ptrBackcolor
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
         Gr.Clear(grBackcolor)
         Gr.ScaleTransform(DrawScale, DrawScale)
         OffsetH = OffsetHHome
@@ -756,7 +756,7 @@ closefile:
 
     Private GrPrintGraphics As Graphics
 
-    Function GetPrintGRaphicsObject() As Graphics
+    Function GetPrintGraphicsObject() As Graphics
         'Create a new graphics image and graphics object
         'using the given height and width of the sketch window
         'returns the graphies object Gr
@@ -768,7 +768,7 @@ closefile:
         If GrPrint IsNot Nothing Then GrPrint.Dispose()
         GrPrint = New Bitmap(GrPrintWidth, GrPrintHeight)
         GrPrintGraphics = Graphics.FromImage(GrPrint)
-        GetPrintGRaphicsObject = GrPrintGraphics
+        GetPrintGraphicsObject = GrPrintGraphics
     End Function
 
 
