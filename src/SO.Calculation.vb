@@ -359,10 +359,10 @@ Partial Public Class SO
 
     End Sub
     Public Sub PreviewGraphic()
-        ' EnablePreview must be set before GetGRaphicsObject so the bitmap is made at the preview
+        ' EnablePreview must be set before GetGraphicsObject so the bitmap is made at the preview
         ' box size.
         EnablePreview = True
-        Gr = GetGRaphicsObject()
+        Gr = GetGraphicsObject()
         Gr.Clear(Color.Black)
         If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New Font("System", 18, FontStyle.Regular)
@@ -453,7 +453,7 @@ Partial Public Class SO
         grGrid = scrGrid
 
         'Start the drawing
-        Gr = GetGRaphicsObject()
+        Gr = GetGraphicsObject()
         Gr.Clear(Color.Black)
         ' The scale is applied once here, and all the drawing calls below work in the x100 drawing
         ' units.
@@ -526,7 +526,7 @@ Partial Public Class SO
         Me.Invalidate()
 
     End Sub
-    Public Function GetGRaphicsObject() As Graphics
+    Public Function GetGraphicsObject() As Graphics
 
         'Set the drawing images
         Dim bmp1 As Bitmap

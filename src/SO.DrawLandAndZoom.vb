@@ -514,7 +514,7 @@ Partial Public Class SO
       ncx = CInt(0.5 * TextWd) - 5
       d = CInt(0.5 * TextWd + 20)
       ncy = AlignTo - CInt(CSZ.Height / 2)
-      DrawExtesionH()
+      DrawExtensionH()
       StopWExt = EndWExtend + 10
       ' A dimension may be given right to left, as Y1 is. The span is then reordered, and the
       ' outside label is placed left of EndWExtend by its own width plus 10 so it does not cover
@@ -543,7 +543,7 @@ Partial Public Class SO
     End If
   End Sub
 
-  Public Sub DrawExtesionH()
+  Public Sub DrawExtensionH()
     Dim AdjustOffset As Integer
     AdjustOffset = 20
     ' Extension lines overshoot the dimension line by 20 on the side away from the measured point.
@@ -588,7 +588,7 @@ Partial Public Class SO
       TextHt = CInt(CSZ.Height)
       ncy = CInt(0.5 * TextHt)
       d = CInt(0.5 * TextHt) + 20
-      DrawExtesionV()
+      DrawExtensionV()
       If StartH > EndHFit Then
         Start = EndHFit
         StopH = StartH
@@ -625,7 +625,7 @@ Partial Public Class SO
     End If
   End Sub
 
-  Public Sub DrawExtesionV()
+  Public Sub DrawExtensionV()
     Dim AdjustOffset As Integer
     AdjustOffset = 20
     If AlignTo < StartW Then AdjustOffset = -AdjustOffset

@@ -213,7 +213,7 @@ Partial Public Class SO
         End If
         DrawScale = DrawScaleInit
         grBackcolor = ptrBackcolor
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
         Gr.Clear(grBackcolor)
         ' After this, drawing coordinates are in millimetres and are multiplied by DrawScale to
         ' reach bitmap pixels.
@@ -256,7 +256,7 @@ Partial Public Class SO
     ''' </summary>
     Sub PrintPage2()       'Additional steps for Print
         grBackcolor = ptrBackcolor
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
         Gr.Clear(grBackcolor)
         Gr.ScaleTransform(DrawScale, DrawScale)
         ' Only the vertical offset returns home; OffsetW keeps the value PrintPage1 set.
@@ -324,7 +324,7 @@ Partial Public Class SO
         grGrid = ptrPrimaryForecolor
     End Sub
 
-    Function GetPrintGRaphicsObject() As Graphics
+    Function GetPrintGraphicsObject() As Graphics
         Dim h, w As Integer
 
         w = CInt(1 * WindowW)
@@ -337,7 +337,7 @@ Partial Public Class SO
         If GrPrint IsNot Nothing Then GrPrint.Dispose()
         GrPrint = New Bitmap(w, h)        'create new image & assign to bitmap object
         GrPrintGraphics = Graphics.FromImage(GrPrint)
-        GetPrintGRaphicsObject = GrPrintGraphics
+        GetPrintGraphicsObject = GrPrintGraphics
     End Function
 
 #End Region

@@ -125,7 +125,7 @@ Partial Public Class SO
 		DrawObject()
 	End Sub
 	
-	Sub PicturboxViewer_MouseLeave(Byval sender As Object, Byval e As System.EventArgs) Handles PictureBoxViewer.MouseLeave
+	Sub PictureBoxViewer_MouseLeave(Byval sender As Object, Byval e As System.EventArgs) Handles PictureBoxViewer.MouseLeave
 		' With the mouse outside, keyboard and menu zoom and Center use the picture center, so the
 		' view zooms about the middle.
 		MouseX = PictureBoxViewer.Width / 2
