@@ -342,14 +342,14 @@ Partial Public Class SON
 
 
     ''' <summary>
-    ''' Drawing goes to the preview box only while EnablePreview is set, and GetGRaphicsObject
+    ''' Drawing goes to the preview box only while EnablePreview is set, and GetGraphicsObject
     ''' checks this flag.
     ''' </summary>
     Public Sub PreviewGraphic()
         EnablePreview = True
         ' Build the initial PCB Land Pattern graphic
         If Gr IsNot Nothing Then Gr.Dispose()
-        Gr = GetGRaphicsObject()
+        Gr = GetGraphicsObject()
         Gr.Clear(Color.Black)
 
         If TextFont IsNot Nothing Then TextFont.Dispose()
@@ -445,7 +445,7 @@ Partial Public Class SON
 
         ' Build the land pattern graphic
         If Gr IsNot Nothing Then Gr.Dispose()
-        Gr = GetGRaphicsObject()
+        Gr = GetGraphicsObject()
         Gr.Clear(Color.Black)
         ' All later drawing uses unscaled units; the transform applies the zoom.
         Gr.ScaleTransform(DrawScale, DrawScale)
@@ -516,7 +516,7 @@ Partial Public Class SON
     ''' A new bitmap sized to the active picture box is created and attached on every call, so
     ''' earlier drawing is discarded.
     ''' </summary>
-    Public Function GetGRaphicsObject() As Graphics
+    Public Function GetGraphicsObject() As Graphics
         Dim bm As Bitmap
 
         If Not EnablePreview Then

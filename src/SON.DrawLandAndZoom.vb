@@ -439,7 +439,7 @@ Partial Public Class SON
         TextHeight = AlignTo - CInt(sizef.Height / 2)
 
         'Draw Extended Lines
-        DrawExtesionH()
+        DrawExtensionH()
 
         'Adjust Text if beyond end line
         ExtraLine = EndWExtend + 10
@@ -471,7 +471,7 @@ Partial Public Class SON
         End If
     End Sub
 
-    Public Sub DrawExtesionH()
+    Public Sub DrawExtensionH()
         'Draws Horizontal Extension Lines and Axis markers
 
         'Set if Offset necessary
@@ -514,7 +514,7 @@ Partial Public Class SON
         ' TextHeight and not on the width.
         TextRight = (0.5 * TextHeight) + 20
         'Set Offsets
-        DrawExtesionV()
+        DrawExtensionV()
 
         'Adjust for left > right   'Added to co-ordinates
         If StartH > EndHFit Then
@@ -560,7 +560,7 @@ Partial Public Class SON
         End If
     End Sub
 
-    Public Sub DrawExtesionV()
+    Public Sub DrawExtensionV()
         'Draws Vertical Extension Lines and Axis markers
 
         'Set if Extention Offset necessary
@@ -674,7 +674,7 @@ Partial Public Class SON
         DrawObject()
     End Sub
 
-    Public Sub PicturboxViewer_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxViewer.MouseLeave
+    Public Sub PictureBoxViewer_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxViewer.MouseLeave
         'Mouse off screen reset Mouse position
         MouseX = PictureBoxViewer.Width / 2
         MouseY = PictureBoxViewer.Height / 2

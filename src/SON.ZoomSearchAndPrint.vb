@@ -621,7 +621,7 @@ Closeit:
 
         grBackcolor = ptrBackcolor
 
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
 
         Gr.Clear(grBackcolor)
         Gr.ScaleTransform(DrawScale, DrawScale)
@@ -664,7 +664,7 @@ Closeit:
 
         grBackcolor = ptrBackcolor
 
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
 
         Gr.Clear(grBackcolor)
         Gr.ScaleTransform(DrawScale, DrawScale)
@@ -734,7 +734,7 @@ Closeit:
 
 #Region " Utility functions "
 
-    Public Function GetPrintGRaphicsObject() As Drawing.Graphics
+    Public Function GetPrintGraphicsObject() As Drawing.Graphics
         '*** 
         '*** The Picturebox has a PBox.Width of 556 which results in WindowW = 5.78", i.e., O.58" less than the full screen width
         '*** For the PBox.Height of 430, WindowH = 4.19, or 5.88" for full screen height
