@@ -49,7 +49,7 @@ Public Class SOICPref
         ComboBoxSOPitch.Select()
     End Sub
 
-    Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub Pref_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         'user preferences are saved by sub SaveChanges()
         'so after saving no prompt
         'but after roud off error no save and e.cancel is set to true
