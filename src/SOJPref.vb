@@ -29,7 +29,7 @@ Partial Public Class SOJPref
         LabelUserProfile.Text = "Current User Profile: " & MainForm1.DatFile
         TextBoxSOJFabTol.Select()
     End Sub
-    Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub Pref_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         If ToolBarButtonSave.Enabled Then
             txtMsg = ModuleMessages.Messages.MessageSaveChanges()
             If txtMsg = "Y" Then
@@ -45,7 +45,7 @@ Partial Public Class SOJPref
 #End Region
 
 #Region "Tool Bar Functions"
-    Private Sub ToolBar1_ButtonClick_1(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
+    Private Sub ToolBar1_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
         ' The indices follow the AddRange order in the designer: 0 is Close, 1 is Save.
         Select Case ToolBar1.Buttons.IndexOf(e.Button)
             Case 0 : 'Close Current Form
