@@ -70,7 +70,7 @@ Public Class SONPref
     
     Public Event SONPrefSave()
 
-    Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub Pref_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         If ToolBarButtonSave.Enabled = True Then
             txtMsg = ModuleMessages.Messages.MessageSaveChanges
 
@@ -103,7 +103,7 @@ Public Class SONPref
         End If
     End Sub
 
-    Private Sub ComboBoxSONNType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxSONType.SelectedIndexChanged
+    Private Sub ComboBoxSONType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxSONType.SelectedIndexChanged
         ' Any answer other than Y drops the edits, and the type switches in every case.
         If ToolBarButtonSave.Enabled = True Then
             txtMsg = ModuleMessages.Messages.MessageSaveChanges
