@@ -156,7 +156,7 @@ Public Class QFPPref
     ''' <summary>
     ''' Values are swapped even while loading, so the fields always match the checkbox.
     ''' </summary>
-    Private Sub CheckBoxQFP_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBoxQFPSettings.CheckedChanged
+    Private Sub CheckBoxQFPSettings_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBoxQFPSettings.CheckedChanged
         SetQFPSettings()
         If EnableSave Then
             ToolBarButtonSave.Enabled = True
