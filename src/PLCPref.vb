@@ -81,7 +81,7 @@ Public Class PLCPref
 
     'This procedure checks if there are changes to save
     '------------------------------------------------------------------------
-    Private Sub MyBaseClose(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub Pref_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         If ToolBarButtonSave.Enabled Then
             'toolbarbuttonsave is enabled only when there are changes to be saved
             AskToSave()
