@@ -12,12 +12,12 @@ Partial Public Class QFP
         ' The pen width is centred on the path, so half of it falls outside each outline.
         Pn.Width = 10
         Dim gBrushself As New SolidBrush(grComponentTermA)
-        Dim i, OfsetOuterLeads, OfsetSide, PinOneLead As Integer
-        OfsetSide = OriginCYVH + CYVH + 300
+        Dim i, OffsetOuterLeads, OffsetSide, PinOneLead As Integer
+        OffsetSide = OriginCYVH + CYVH + 300
         PinOneLead = OriginCYVW - 400
         ' The side-A strip starts 400 beyond OriginCYVH + CYVH, and the side-B profile ends 400
         ' before OriginCYVW, so neither overlaps the top view.
-        OfsetOuterLeads = OriginCYVH + CYVH + 400
+        OffsetOuterLeads = OriginCYVH + CYVH + 400
 
         ' Draw the leads
         StartW = OriginLead1BW ' draw outer leads
@@ -39,9 +39,9 @@ Partial Public Class QFP
         If DrawPLC = True Then
             ' Integer plus Double gives a Double, and assigning it to an Integer rounds to
             ' nearest, ties to even. With BodyZ 500, q and r lie 200 and 400 below
-            ' OfsetOuterLeads.
-            q = OfsetOuterLeads + (0.4 * BodyZ)
-            r = OfsetOuterLeads + (0.8 * BodyZ)
+            ' OffsetOuterLeads.
+            q = OffsetOuterLeads + (0.4 * BodyZ)
+            r = OffsetOuterLeads + (0.8 * BodyZ)
             PinOneLead = OriginCYVW - 400
             ' With BodyZ 500, s is 200 and t is 400 left of PinOneLead, so this profile is 0.8 *
             ' BodyZ wide.
@@ -145,8 +145,8 @@ Partial Public Class QFP
             pt5(0) = New Point(OriginBodyW, q + 20)
             pt5(1) = New Point(OriginBodyW, q - 20)
 
-            pt5(2) = New Point(OriginBodyW + 20, OfsetOuterLeads)
-            pt5(3) = New Point(OriginBodyW + BodyA - 20, OfsetOuterLeads)
+            pt5(2) = New Point(OriginBodyW + 20, OffsetOuterLeads)
+            pt5(3) = New Point(OriginBodyW + BodyA - 20, OffsetOuterLeads)
 
             pt5(4) = New Point(OriginBodyW + BodyA, q - 20)
             pt5(5) = New Point(OriginBodyW + BodyA, q + 20)
@@ -185,18 +185,18 @@ Partial Public Class QFP
             Gr.DrawArc(Pn, StartW, StartH, TermT - 20, EightyOne - 20, 0, 180)
 
             StartW = OriginLead1BW
-            StartH = OfsetOuterLeads + BodyZ
+            StartH = OffsetOuterLeads + BodyZ
             For i = 1 To PinCountA
-                ' Strips start at q and run 0.6 * BodyZ down, ending at OfsetOuterLeads + BodyZ.
+                ' Strips start at q and run 0.6 * BodyZ down, ending at OffsetOuterLeads + BodyZ.
                 Gr.FillRectangle(gBrushself, StartW, q, TermW, EightyTwo)
                 StartW += drawPitch
             Next i
 
             If DrawDimens = True And ComponentIsTop Then 'add dimensions
                 StartW = OriginLead1AW + 30
-                StartH = OfsetOuterLeads + BodyZ
+                StartH = OffsetOuterLeads + BodyZ
                 EndWFit = OriginBodyW - 10
-                EndHFit = OfsetOuterLeads
+                EndHFit = OffsetOuterLeads
                 EndHExtend = EndHFit - 40
                 AlignTo = OriginLead1AW - 60
                 Offset = 0
@@ -206,20 +206,20 @@ Partial Public Class QFP
                 ' Any dimension field not assigned before a call keeps its previous value, as
                 ' Offset does here after the H dimension.
                 StartW = OriginLead1AW + TermT
-                StartH = OfsetOuterLeads + BodyZ - 20
+                StartH = OffsetOuterLeads + BodyZ - 20
                 EndWFit = OriginLead1AW
                 EndWExtend = EndWFit - 40
                 EndHFit = StartH
-                AlignTo = OfsetOuterLeads + BodyZ + 60
+                AlignTo = OffsetOuterLeads + BodyZ + 60
                 TextStr = "T1"
                 DrawDimensH()
 
                 StartW = OriginLead1AW + LeadSpanW - TermT
-                StartH = OfsetOuterLeads + BodyZ - 20
+                StartH = OffsetOuterLeads + BodyZ - 20
                 EndWFit = OriginLead1AW + TermT
                 EndWExtend = EndWFit - 40
                 EndHFit = StartH
-                AlignTo = OfsetOuterLeads + BodyZ + 60
+                AlignTo = OffsetOuterLeads + BodyZ + 60
                 TextStr = "S1"
                 DrawDimensH()
 
@@ -363,7 +363,7 @@ Partial Public Class QFP
             For i = 1 To PinCountA
                 ' These inner lead parts are drawn for both the ceramic and the plain body. Each
                 ' is half of BodyZ long and ends at the bottom of the side-A strip.
-                Gr.FillRectangle(gBrushself, StartW, OfsetOuterLeads + HalfBodyZ, TermW, HalfBodyZ)
+                Gr.FillRectangle(gBrushself, StartW, OffsetOuterLeads + HalfBodyZ, TermW, HalfBodyZ)
                 StartW += drawPitch
             Next i
 
@@ -397,14 +397,14 @@ Partial Public Class QFP
                 Gr.DrawPolygon(Pn, p)
 
                 ' draw side A leads
-                StartH = OfsetOuterLeads + BodyZ
+                StartH = OffsetOuterLeads + BodyZ
                 p(0) = New Point(OriginBodyW + 20, StartH - 25)
                 p(1) = New Point(OriginBodyW, StartH - HalfBodyZ)
                 p(2) = New Point(OriginBodyW, StartH - HalfBodyZ - 20)
-                p(3) = New Point(OriginBodyW + 20, OfsetOuterLeads)
+                p(3) = New Point(OriginBodyW + 20, OffsetOuterLeads)
                 StartW = OriginBodyW + BodyA
-                p(4) = New Point(StartW - 20, OfsetOuterLeads)
-                p(5) = New Point(StartW - 20, OfsetOuterLeads)
+                p(4) = New Point(StartW - 20, OffsetOuterLeads)
+                p(5) = New Point(StartW - 20, OffsetOuterLeads)
                 p(6) = New Point(StartW, StartH - HalfBodyZ - 20)
                 p(7) = New Point(StartW, StartH - HalfBodyZ)
                 p(8) = New Point(StartW - 20, StartH - 25)
@@ -433,22 +433,22 @@ Partial Public Class QFP
                 ' draw side 2 chamfers 
                 ci = 0.5 * (LeadL1 - TermT) ' size of chamfer
                 StartW = OriginW - HalfL1
-                StartH = OfsetOuterLeads + BodyZ
-                p(0) = New Point(StartW, OfsetOuterLeads + BodyZ - 5)
-                p(1) = New Point(StartW + TermT - 10, OfsetOuterLeads + BodyZ - 5)
+                StartH = OffsetOuterLeads + BodyZ
+                p(0) = New Point(StartW, OffsetOuterLeads + BodyZ - 5)
+                p(1) = New Point(StartW + TermT - 10, OffsetOuterLeads + BodyZ - 5)
                 StartW = OriginW - HalfBodyA
-                StartH = OfsetOuterLeads + BodyZ - HalfBodyZ
+                StartH = OffsetOuterLeads + BodyZ - HalfBodyZ
                 ' ci now holds half of LeadL1 less TermT; LeadL1 1200 and TermT 400 give a 400
                 ' chamfer.
                 p(2) = New Point(StartW - ci, StartH)
                 p(3) = New Point(StartW, StartH)
                 Gr.DrawLines(Pn, p)
                 StartW = OriginW + HalfL1
-                StartH = OfsetOuterLeads + BodyZ
+                StartH = OffsetOuterLeads + BodyZ
                 p(0) = New Point(StartW, StartH - 5)
                 p(1) = New Point(StartW - TermT + 10, StartH - 5)
                 StartW = OriginW + HalfBodyA
-                StartH = OfsetOuterLeads + BodyZ - HalfBodyZ - 10
+                StartH = OffsetOuterLeads + BodyZ - HalfBodyZ - 10
                 p(2) = New Point(StartW + ci, StartH)
                 p(3) = New Point(StartW, StartH)
                 Gr.DrawLines(Pn, p)
@@ -463,7 +463,7 @@ Partial Public Class QFP
                 Gr.DrawRectangle(Pn, PinOneLead - BodyZ + 20, OriginBodyH, BodyZ - 20, BodyB)
 
                 ' draw side A leads
-                Gr.DrawRectangle(Pn, OriginBodyW, OfsetOuterLeads, BodyA, BodyZ - 20)
+                Gr.DrawRectangle(Pn, OriginBodyW, OffsetOuterLeads, BodyA, BodyZ - 20)
                 ' draw A and B side non-connectors
                 Dim pt4(2) As Point
                 StartH = OriginBodyH - 10
@@ -478,24 +478,24 @@ Partial Public Class QFP
                 pt4(2) = New Point(PinOneLead - HalfBodyZ, StartH)
                 Gr.DrawLines(Pn, pt4)
 
-                StartH = OfsetOuterLeads + BodyZ - 5
+                StartH = OffsetOuterLeads + BodyZ - 5
                 StartW = OriginBodyW - 10
                 pt4(0) = New Point(OriginW - HalfL1, StartH)
                 pt4(1) = New Point(OriginBodyW - 10, StartH)
-                pt4(2) = New Point(OriginBodyW - 10, OfsetOuterLeads + HalfBodyZ)
+                pt4(2) = New Point(OriginBodyW - 10, OffsetOuterLeads + HalfBodyZ)
                 Gr.DrawLines(Pn, pt4)
                 StartW = OriginBodyW + BodyA + 10
                 pt4(0) = New Point(OriginW + HalfL1, StartH)
                 pt4(1) = New Point(StartW, StartH)
-                pt4(2) = New Point(StartW, OfsetOuterLeads + HalfBodyZ)
+                pt4(2) = New Point(StartW, OffsetOuterLeads + HalfBodyZ)
                 Gr.DrawLines(Pn, pt4)
             End If
             If DrawDimens = True And ComponentIsTop Then 'add dimensions
 
                 StartW = OriginLead1AW - 20
-                StartH = OfsetOuterLeads + BodyZ
+                StartH = OffsetOuterLeads + BodyZ
                 EndWFit = OriginBodyW - 20
-                EndHFit = OfsetOuterLeads
+                EndHFit = OffsetOuterLeads
                 EndHExtend = EndHFit - 40
                 AlignTo = OriginCYVW - 60
                 Offset = 0
@@ -504,11 +504,11 @@ Partial Public Class QFP
 
 
                 StartW = OriginLead1AW + TermT
-                StartH = OfsetOuterLeads + BodyZ + 20
+                StartH = OffsetOuterLeads + BodyZ + 20
                 EndWFit = OriginW + HalfL1 - TermT
                 EndWExtend = EndWFit + 40
                 EndHFit = StartH
-                AlignTo = OfsetOuterLeads + BodyZ + 60
+                AlignTo = OffsetOuterLeads + BodyZ + 60
                 TextStr = "S1"
                 DrawDimensH()
 
@@ -550,11 +550,11 @@ Partial Public Class QFP
             DrawDimensV()
 
             StartW = OriginBodyW
-            StartH = OfsetOuterLeads - 20
+            StartH = OffsetOuterLeads - 20
             EndWFit = OriginBodyW + BodyA
             EndWExtend = EndWFit + 40
             EndHFit = StartH
-            AlignTo = OfsetOuterLeads - 60
+            AlignTo = OffsetOuterLeads - 60
             TextStr = "A"
             DrawDimensH()
 

@@ -103,10 +103,10 @@ Partial Public Class QFP
         Dim y As Integer
         Dim z As Integer
         Dim PinOneLocation As String
-        Dim PinOppositLocation As String
+        Dim PinOppositeLocation As String
 
         PinOneLocation = "HEEL"
-        PinOppositLocation = "TOE"
+        PinOppositeLocation = "TOE"
 
         Dim xBodyA As Integer
         Dim xBodyB As Integer
@@ -204,7 +204,7 @@ Partial Public Class QFP
             ' PLC bodies swap the callout labels, so the outer leader reads HEEL and the inner one
             ' TOE.
             PinOneLocation = "TOE"
-            PinOppositLocation = "HEEL"
+            PinOppositeLocation = "HEEL"
 
             ' Draw Rectangular Body
         Else
@@ -269,7 +269,7 @@ Partial Public Class QFP
             Line(1) = New Point(OriginPadnBW + HalfPadX + 90, (OriginH + HalfL2) + 110)
             Line(2) = New Point(OriginCYVW + CYVW + 40, OriginH + HalfL2 + 110)
             Gr.DrawLines(Pn, Line)
-            Gr.DrawString(PinOppositLocation, TextFont, TxtBr, (OriginCYVW + CYVW + 60), (OriginH + HalfL2) + 75)
+            Gr.DrawString(PinOppositeLocation, TextFont, TxtBr, (OriginCYVW + CYVW + 60), (OriginH + HalfL2) + 75)
 
             Line(0) = New Point(OriginPadnBW + HalfPadX, (OriginH + HalfL2 - TermT) - 20)
             Line(1) = New Point(OriginPadnBW + HalfPadX + 90, (OriginH + HalfL2 - TermT) - 110)
