@@ -49,8 +49,8 @@ Partial Public Class QFP
             Dim t As Integer = PinOneLead - (0.8 * BodyZ)
 
             ' Additional variables required for PLC component outlines
-            Dim EightyOne As Integer = 0.4 * BodyZ
-            Dim EightyTwo As Integer = 0.6 * BodyZ
+            Dim ArcWidth As Integer = 0.4 * BodyZ
+            Dim StripLength As Integer = 0.6 * BodyZ
 
             ' Dim pt(4) holds five points, and the top-left corner is cut 50 units along each
             ' edge.
@@ -104,12 +104,12 @@ Partial Public Class QFP
             pt3(2) = New Point(t, OriginH - HalfL2 + 10)
 
             Gr.DrawLines(Pn, pt3)
-            ' The arc box is EightyOne - 20 wide and starts half of EightyOne left of t, plus 10,
+            ' The arc box is ArcWidth - 20 wide and starts half of ArcWidth left of t, plus 10,
             ' so its centre sits on t. The 90-to-180 sweep draws the left half, from the bottom
             ' through the left to the top, where the tail line ends.
-            StartW = t - CInt(0.5 * EightyOne) + 10
+            StartW = t - CInt(0.5 * ArcWidth) + 10
             StartH = OriginH - HalfL2 + 10
-            Gr.DrawArc(Pn, StartW, StartH, EightyOne - 20, TermT - 20, 90, 180)
+            Gr.DrawArc(Pn, StartW, StartH, ArcWidth - 20, TermT - 20, 90, 180)
 
             ' draw B side non-connectors
             Dim pt4(2) As Point
@@ -118,11 +118,11 @@ Partial Public Class QFP
             pt4(2) = New Point(t, OriginH + HalfL2 - 10)
 
             Gr.DrawLines(Pn, pt4)
-            StartW = t - CInt(0.5 * EightyOne) + 10
+            StartW = t - CInt(0.5 * ArcWidth) + 10
             ' Starting TermT - 10 above the tip puts the arc's bottom at OriginH + HalfL2 - 10,
             ' the same height as the tail drawn by pt4.
             StartH = OriginH + HalfL2 - TermT + 10
-            Gr.DrawArc(Pn, StartW, StartH, EightyOne - 20, TermT - 20, 90, 180)
+            Gr.DrawArc(Pn, StartW, StartH, ArcWidth - 20, TermT - 20, 90, 180)
 
             StartH = OriginLead1AH
             ' Strips are 0.6 * BodyZ long from PinOneLead - BodyZ, so they end at PinOneLead - 0.4
@@ -131,7 +131,7 @@ Partial Public Class QFP
             StartW = PinOneLead - BodyZ
 
             For i = 1 To PinCountB
-                Gr.FillRectangle(gBrushself, StartW, StartH, EightyTwo, TermW)
+                Gr.FillRectangle(gBrushself, StartW, StartH, StripLength, TermW)
                 StartH += drawPitch
             Next i
 
@@ -170,8 +170,8 @@ Partial Public Class QFP
             StartW = OriginW - HalfL1 + 10
             ' Centres the arc box on r. The 0-to-180 sweep draws the lower half, from the right
             ' through the bottom to the left.
-            StartH = r - CInt(0.5 * EightyOne) + 10
-            Gr.DrawArc(Pn, StartW, StartH, TermT - 20, EightyOne - 20, 0, 180)
+            StartH = r - CInt(0.5 * ArcWidth) + 10
+            Gr.DrawArc(Pn, StartW, StartH, TermT - 20, ArcWidth - 20, 0, 180)
 
             ' draw B side non-connectors
             Dim pt7(2) As Point
@@ -182,13 +182,13 @@ Partial Public Class QFP
             StartW = OriginW + HalfL1 - TermT + 10
             ' StartH still holds the value set for the left arc, so both curls share one vertical
             ' position; keep that assignment ahead of this call.
-            Gr.DrawArc(Pn, StartW, StartH, TermT - 20, EightyOne - 20, 0, 180)
+            Gr.DrawArc(Pn, StartW, StartH, TermT - 20, ArcWidth - 20, 0, 180)
 
             StartW = OriginLead1BW
             StartH = OffsetOuterLeads + BodyZ
             For i = 1 To PinCountA
                 ' Strips start at q and run 0.6 * BodyZ down, ending at OffsetOuterLeads + BodyZ.
-                Gr.FillRectangle(gBrushself, StartW, q, TermW, EightyTwo)
+                Gr.FillRectangle(gBrushself, StartW, q, TermW, StripLength)
                 StartW += drawPitch
             Next i
 
