@@ -516,19 +516,19 @@ Partial Public Class QFN
         Dim NewCenterW, NewCenterH As Integer
         Dim CurrentCenterW, CurrentCenterH As Integer
         Dim SetScaleX, SetScaleY As Single
-        Dim WindoWHalfW, WindowHalfH As Integer
+        Dim WindowHalfW, WindowHalfH As Integer
         ' A click without a drag only redraws. A zero size would make the scale ratios below
         ' infinite.
         If Not SizeX = 0 And Not SizeY = 0 And MouseMoved Then
             WindowW = PictureBoxViewer.Width
             WindowH = PictureBoxViewer.Height
-            WindoWHalfW = WindowW / 2
+            WindowHalfW = WindowW / 2
             WindowHalfH = WindowH / 2
             CurrentCenterW = StartZoomX + SizeX / 2
             CurrentCenterH = StartZoomY + SizeY / 2
             ' Moves the rectangle centre to the window centre. The pixel shift is divided by the
             ' old DrawScale, so this must come before the scale changes.
-            OffsetW = OffsetW + (WindoWHalfW - CurrentCenterW) / DrawScale
+            OffsetW = OffsetW + (WindowHalfW - CurrentCenterW) / DrawScale
             OffsetH = OffsetH + (WindowHalfH - CurrentCenterH) / DrawScale
             ' Abs covers drags up or left, where SizeX or SizeY is negative. The smaller ratio is
             ' used so the whole rectangle fits: a window of 800 by 600 and a rectangle of 200 by
