@@ -301,14 +301,14 @@ L0:
 
 
                         ' create the encrypted component entry
-                        Dim Userid As String
+                        Dim EncryptedComponent As String
                         ' The component is encrypted with ComponentPW before it goes into the
                         ' table row.
-                        Userid = ModuleUtility.Utilities.EncryptComponent(ModuleWizard.Wizard.ZENVEREXComponent, ModuleUtility.Utilities.ComponentPW)
+                        EncryptedComponent = ModuleUtility.Utilities.EncryptComponent(ModuleWizard.Wizard.ZENVEREXComponent, ModuleUtility.Utilities.ComponentPW)
                         ' The row starts with component, process and land, the same three leading
                         ' fields as the header.
-                        Dim LoginInfo() As String = {Userid, vbTab, ModuleWizard.Wizard.ZENVEREXProcess, vbTab, ModuleWizard.Wizard.ZENVEREXLand, vbTab}
-                        Temp = String.Concat(LoginInfo)
+                        Dim RecordStart() As String = {EncryptedComponent, vbTab, ModuleWizard.Wizard.ZENVEREXProcess, vbTab, ModuleWizard.Wizard.ZENVEREXLand, vbTab}
+                        Temp = String.Concat(RecordStart)
 
                         'load part info
                         Dim CurrCol2 As Integer
