@@ -271,7 +271,7 @@ PrintError:
                         Dim AsyColumn As Integer
                         Dim AttribHeader As String = ""
                         Dim CADDataString As String = ""
-                        Dim ErrorString As String
+                        Dim CADRecord As String
                         Dim Index As Integer
                         Dim PartName As String
                         Dim CurrentColumn As Integer
@@ -368,15 +368,15 @@ PrintError:
                             ' Each row starts with the encrypted component, process and land, each
                             ' followed by a tab. The remaining columns then follow in the same
                             ' order as the header.
-                            ErrorString = PartName & vbTab & ModuleWizard.Wizard.ZENVEREXProcess & vbTab & ModuleWizard.Wizard.ZENVEREXLand & vbTab
+                            CADRecord = PartName & vbTab & ModuleWizard.Wizard.ZENVEREXProcess & vbTab & ModuleWizard.Wizard.ZENVEREXLand & vbTab
                             For CurrentColumn = 0 To ListView1.Columns.Count - 1
                                 ColText = ListView1.Columns(CurrentColumn).Text.Trim
                                 If Not ColText.ToUpper = ".COMPONENT" And Not ColText.ToUpper = ".PROCESS" And _
                                         Not ColText.ToUpper = ".LAND" Then
                                     If CurrentColumn = LandPatternColumn Then
-                                        ErrorString = ErrorString & ModuleWizard.Wizard.AsciiDecalName & vbTab
+                                        CADRecord = CADRecord & ModuleWizard.Wizard.AsciiDecalName & vbTab
                                     Else
-                                        ErrorString = ErrorString & LItem.SubItems(CurrentColumn).Text & vbTab
+                                        CADRecord = CADRecord & LItem.SubItems(CurrentColumn).Text & vbTab
                                     End If
                                 End If
                             Next CurrentColumn
@@ -388,7 +388,7 @@ PrintError:
                                 PartFileObject.write(ModuleWizard.Wizard.txtPartType)
                             End If
                             If Wiz1_IO.CADFilename <> "" Then
-                                CADDataString = ErrorString
+                                CADDataString = CADRecord
                                 ' The row always ends with a tab, so dropping the last one leaves
                                 ' a clean tab-separated line.
                                 Index = CADDataString.LastIndexOf(ControlChars.Tab)
