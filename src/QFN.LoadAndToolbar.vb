@@ -39,8 +39,8 @@ Partial Public Class QFN
         Dim I As Integer
         For I = 0 To ListView1.Columns.Count - 1
             ' I + 1 keeps column 0 in slot 1 to match that 1-based layout.
-            Attributes(I + 1) = CStr(ListView1.Columns.Item(I).Text.ToUpper)
-            ColumnText(I + 1) = CStr(ListView1.Columns.Item(I).Text)
+            Attributes(I + 1) = ListView1.Columns.Item(I).Text.ToUpper
+            ColumnText(I + 1) = ListView1.Columns.Item(I).Text
         Next
 
         SelectLibrary()
@@ -108,7 +108,7 @@ Partial Public Class QFN
             If ModuleUtility.Utilities.CheckFileStatus(PFileLastWriteTime, PFileName) = 1 Then
                 If GroupBoxSearch.Visible = True Then
                     Dim Response As MsgBoxResult
-                    Response = MsgBox(CStr("File " & CStr(PFileName) & " has changed." & vbCrLf & "Would you like to re-load this file?"), MsgBoxStyle.YesNo)
+                    Response = MsgBox("File " & PFileName & " has changed." & vbCrLf & "Would you like to re-load this file?", MsgBoxStyle.YesNo)
                     If Response = MsgBoxResult.Yes Then
                         ClearInputs()
                         GetSearchStr()
