@@ -510,11 +510,11 @@ batchDone:
         ComponentChanged()
     End Sub
 
-    Private Sub TextBoxbmin_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxBmin.TextChanged
+    Private Sub TextBoxBmin_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxBmin.TextChanged
         ComponentChanged()
     End Sub
 
-    Private Sub TextBoxbmax_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxBmax.TextChanged
+    Private Sub TextBoxBmax_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxBmax.TextChanged
         ComponentChanged()
     End Sub
 
