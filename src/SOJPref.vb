@@ -351,7 +351,7 @@ Partial Public Class SOJPref
 
     Sub SaveChanges()
         Dim strTemp As String
-        Dim valSpoof() As Double
+        Dim saveSOJ() As Double
         Dim n As Integer, charSpaceSet() As Char
         ' Cleared first so that every validation exit leaves Saved False, which makes the closing
         ' handler cancel the close.
@@ -359,18 +359,18 @@ Partial Public Class SOJPref
         'SOJ
         strTemp = "SOJ127="
 
-        ReDim valSpoof(SOJProcessStart - 1)
+        ReDim saveSOJ(SOJProcessStart - 1)
 
         If CheckBoxSOJSettings.Checked Then
-            valSpoof(1) = 1
+            saveSOJ(1) = 1
             If RadioButtonOval.Checked Then
-                valSpoof(3) = 0
+                saveSOJ(3) = 0
             Else
-                valSpoof(3) = 1
+                saveSOJ(3) = 1
             End If
 
             If IsNumeric(TextBoxSOJFabTol.Text) Then
-                valSpoof(9) = CDbl(TextBoxSOJFabTol.Text)
+                saveSOJ(9) = CDbl(TextBoxSOJFabTol.Text)
             Else
                 ModuleMessages.Messages.MessageInvalidInput("Fab Tol")
                 ' SelectAll before Select gives the invalid field focus with its text highlighted.
@@ -380,7 +380,7 @@ Partial Public Class SOJPref
             End If
 
             If IsNumeric(TextBoxSOJAsyTol.Text) Then
-                valSpoof(10) = CDbl(TextBoxSOJAsyTol.Text)
+                saveSOJ(10) = CDbl(TextBoxSOJAsyTol.Text)
             Else
                 ModuleMessages.Messages.MessageInvalidInput("Asy Tol")
                 TextBoxSOJAsyTol.SelectAll()
@@ -398,7 +398,7 @@ Partial Public Class SOJPref
                     TextBoxSOJZGRnd.Select()
                     Exit Sub
                 Else
-                    valSpoof(11) = CDbl(TextBoxSOJZGRnd.Text)
+                    saveSOJ(11) = CDbl(TextBoxSOJZGRnd.Text)
                 End If
             Else
                 ModuleMessages.Messages.MessageInvalidRoundoff(txtMsg)
@@ -408,7 +408,7 @@ Partial Public Class SOJPref
             End If
 
             If IsNumeric(TextBoxSOJMinG.Text) Then
-                valSpoof(12) = CDbl(TextBoxSOJMinG.Text)
+                saveSOJ(12) = CDbl(TextBoxSOJMinG.Text)
             Else
                 ModuleMessages.Messages.MessageInvalidInput("MinG")
                 TextBoxSOJMinG.SelectAll()
@@ -417,7 +417,7 @@ Partial Public Class SOJPref
             End If
 
             If IsNumeric(TextBoxSOJMinGx.Text) Then
-                valSpoof(13) = CDbl(TextBoxSOJMinGx.Text)
+                saveSOJ(13) = CDbl(TextBoxSOJMinGx.Text)
             Else
                 ModuleMessages.Messages.MessageInvalidInput("MinGX")
                 TextBoxSOJMinGx.SelectAll()
@@ -427,21 +427,21 @@ Partial Public Class SOJPref
         Else
             ' With own settings off, the stored user values are carried over, so the defaults
             ' shown in the boxes and the forced Oval button never overwrite them.
-            valSpoof(1) = 0
-            valSpoof(3) = valSOJ(3)
-            valSpoof(8) = valSOJ(8)
-            valSpoof(9) = valSOJ(9)
-            valSpoof(10) = valSOJ(10)
-            valSpoof(11) = valSOJ(11)
-            valSpoof(12) = valSOJ(12)
-            valSpoof(13) = valSOJ(13)
+            saveSOJ(1) = 0
+            saveSOJ(3) = valSOJ(3)
+            saveSOJ(8) = valSOJ(8)
+            saveSOJ(9) = valSOJ(9)
+            saveSOJ(10) = valSOJ(10)
+            saveSOJ(11) = valSOJ(11)
+            saveSOJ(12) = valSOJ(12)
+            saveSOJ(13) = valSOJ(13)
         End If
         ' The combo index is saved as flag 2; index 3 (USER) is the only case where the heel, toe,
         ' side, courtyard and roundoff boxes are read back.
-        valSpoof(2) = ComboBoxSOJEnviron.SelectedIndex
-        If valSpoof(2) = 3 Then
+        saveSOJ(2) = ComboBoxSOJEnviron.SelectedIndex
+        If saveSOJ(2) = 3 Then
             If IsNumeric(TextBoxSOJHeelGoal.Text) Then
-                valSpoof(4) = CDbl(TextBoxSOJHeelGoal.Text)
+                saveSOJ(4) = CDbl(TextBoxSOJHeelGoal.Text)
             Else
                 ModuleMessages.Messages.MessageInvalidInput("Heel Goal")
                 TextBoxSOJHeelGoal.SelectAll()
@@ -450,7 +450,7 @@ Partial Public Class SOJPref
             End If
 
             If IsNumeric(TextBoxSOJToeGoal.Text) Then
-                valSpoof(5) = CDbl(TextBoxSOJToeGoal.Text)
+                saveSOJ(5) = CDbl(TextBoxSOJToeGoal.Text)
             Else
                 ModuleMessages.Messages.MessageInvalidInput("Toe Goal")
                 TextBoxSOJToeGoal.SelectAll()
@@ -459,7 +459,7 @@ Partial Public Class SOJPref
             End If
 
             If IsNumeric(TextBoxSOJSideGoal.Text) Then
-                valSpoof(6) = CDbl(TextBoxSOJSideGoal.Text)
+                saveSOJ(6) = CDbl(TextBoxSOJSideGoal.Text)
             Else
                 ModuleMessages.Messages.MessageInvalidInput("Side Goal")
                 TextBoxSOJSideGoal.SelectAll()
@@ -468,7 +468,7 @@ Partial Public Class SOJPref
             End If
 
             If IsNumeric(TextBoxSOJCYExcess.Text) Then
-                valSpoof(7) = CDbl(TextBoxSOJCYExcess.Text)
+                saveSOJ(7) = CDbl(TextBoxSOJCYExcess.Text)
             Else
                 ModuleMessages.Messages.MessageInvalidInput("Courtyard Excess")
                 TextBoxSOJCYExcess.SelectAll()
@@ -484,7 +484,7 @@ Partial Public Class SOJPref
                     TextBoxSOJXRnd.Select()
                     Exit Sub
                 Else
-                    valSpoof(8) = CDbl(TextBoxSOJXRnd.Text)
+                    saveSOJ(8) = CDbl(TextBoxSOJXRnd.Text)
                 End If
             Else
                 ModuleMessages.Messages.MessageInvalidRoundoff(txtMsg)
@@ -493,11 +493,11 @@ Partial Public Class SOJPref
                 Exit Sub
             End If
         Else
-            valSpoof(4) = valSOJ(4)
-            valSpoof(5) = valSOJ(5)
-            valSpoof(6) = valSOJ(6)
-            valSpoof(7) = valSOJ(7)
-            valSpoof(8) = valSOJ(8)
+            saveSOJ(4) = valSOJ(4)
+            saveSOJ(5) = valSOJ(5)
+            saveSOJ(6) = valSOJ(6)
+            saveSOJ(7) = valSOJ(7)
+            saveSOJ(8) = valSOJ(8)
         End If
 
         ' Only indices 1 to 13 are written, so the preset blocks from SOJProcessStart on never
@@ -507,9 +507,9 @@ Partial Public Class SOJPref
                 ' Flags 1 to 3 are written unscaled; everything from 4 on goes back to stored
                 ' units and ToString("0") rounds it to a whole number, so a converted 49.6 is
                 ' written as 50.
-                valSpoof(n) = MainForm1.ConvFactor_mm2u * valSpoof(n)
+                saveSOJ(n) = MainForm1.ConvFactor_mm2u * saveSOJ(n)
             End If
-            strTemp &= valSpoof(n).ToString("0") & ";"
+            strTemp &= saveSOJ(n).ToString("0") & ";"
         Next
         charSpaceSet = New Char() {";"c}
         ' Every field ends with ';', so the last one is trimmed to leave "SOJ127=a;b;...;m" with
