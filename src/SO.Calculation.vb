@@ -546,8 +546,7 @@ Partial Public Class SO
             PictureBoxPreview.Image = bmp1
         End If
         If oldImage IsNot Nothing Then oldImage.Dispose()
-        Dim Gr1 As Graphics = Graphics.FromImage(bmp1)
-        Return Gr1
+        Return Graphics.FromImage(bmp1)
     End Function
 
 End Class
