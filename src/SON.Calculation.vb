@@ -530,9 +530,7 @@ Partial Public Class SON
             PictureBoxPreview.Image = bm
             If oldPreviewImage IsNot Nothing Then oldPreviewImage.Dispose()
         End If
-        Dim returngraphic As Graphics = Graphics.FromImage(bm)
-
-        Return returngraphic
+        Return Graphics.FromImage(bm)
     End Function
 
 #End Region

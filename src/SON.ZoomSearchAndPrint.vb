@@ -754,9 +754,7 @@ Closeit:
         PrinterImageHeight = CType(3.25 * WindowH, Integer)
         If Not GrPrint Is Nothing Then GrPrint.Dispose()
         GrPrint = New Bitmap(PrinterImageWidth, PrinterImageHeight)
-        Dim PrinterGraphics As Drawing.Graphics = System.Drawing.Graphics.FromImage(GrPrint)
-
-        Return PrinterGraphics
+        Return System.Drawing.Graphics.FromImage(GrPrint)
     End Function
 
 #End Region
