@@ -146,8 +146,8 @@ Partial Public Class SO
                 ' The bitmap is scaled to fill imageHeight while keeping its aspect, e.g. 876 /
                 ' 1950 = 0.4492, so a 600-wide bitmap prints 270 wide, starting 4.5 inches in.
                 Dim WHratio As Double = CDbl((imageHeight) / GrPrint.Height)
-                Dim newÏmageWidth As Integer = CInt(WHratio * GrPrint.Width)
-                Dim imgArea As New Rectangle(leftPageBoundary, topPageBoundary, newÏmageWidth, imageHeight)
+                Dim newImageWidth As Integer = CInt(WHratio * GrPrint.Width)
+                Dim imgArea As New Rectangle(leftPageBoundary, topPageBoundary, newImageWidth, imageHeight)
                 e.Graphics.DrawImage(GrPrint, imgArea)
                 ' Setting HasMorePages makes the print framework raise PrintPage again, which
                 ' takes the page-two branch because PageNumber is now 2.
@@ -185,8 +185,8 @@ Partial Public Class SO
                 e.Graphics.DrawString(strOutput6, fontLucida_12_pt, Brushes.Black, xPos, yPos)
                 PrintPage2()
                 Dim WHratio As Double = CDbl((imageHeight) / GrPrint.Height)
-                Dim newÏmageWidth As Integer = CInt(WHratio * GrPrint.Width)
-                Dim imgArea As New Rectangle(leftPageBoundary, topPageBoundary, newÏmageWidth, imageHeight)
+                Dim newImageWidth As Integer = CInt(WHratio * GrPrint.Width)
+                Dim imgArea As New Rectangle(leftPageBoundary, topPageBoundary, newImageWidth, imageHeight)
                 e.Graphics.DrawImage(GrPrint, imgArea)
                 e.HasMorePages = False
             End If
