@@ -145,7 +145,7 @@ Partial Public Class SO
                 PrintPage1()
                 ' The bitmap is scaled to fill imageHeight while keeping its aspect, e.g. 876 /
                 ' 1950 = 0.4492, so a 600-wide bitmap prints 270 wide, starting 4.5 inches in.
-                Dim WHratio As Double = CDbl((imageHeight) / GrPrint.Height)
+                Dim WHratio As Double = (imageHeight) / GrPrint.Height
                 Dim newImageWidth As Integer = CInt(WHratio * GrPrint.Width)
                 Dim imgArea As New Rectangle(leftPageBoundary, topPageBoundary, newImageWidth, imageHeight)
                 e.Graphics.DrawImage(GrPrint, imgArea)
@@ -184,7 +184,7 @@ Partial Public Class SO
                 yPos = topMargin + 792
                 e.Graphics.DrawString(strOutput6, fontLucida_12_pt, Brushes.Black, xPos, yPos)
                 PrintPage2()
-                Dim WHratio As Double = CDbl((imageHeight) / GrPrint.Height)
+                Dim WHratio As Double = (imageHeight) / GrPrint.Height
                 Dim newImageWidth As Integer = CInt(WHratio * GrPrint.Width)
                 Dim imgArea As New Rectangle(leftPageBoundary, topPageBoundary, newImageWidth, imageHeight)
                 e.Graphics.DrawImage(GrPrint, imgArea)
