@@ -254,7 +254,7 @@ ErrHandler:
 
                     'if batch mode then
                     'get user inputs for Display parameters and save in registry
-                    Wiz1_IO.dfltAssyTextH = 0 ' fix bug 799 
+                    Wiz1_IO.dfltAssyTextH = 0
                     RaiseEvent OpenQFPWizard()
 
                     Me.Activate()
