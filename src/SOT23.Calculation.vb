@@ -372,7 +372,7 @@ Partial Public Class SOT23
 
 
         If Gr IsNot Nothing Then Gr.Dispose()
-        Gr = GetGRaphicsObject()
+        Gr = GetGraphicsObject()
         Gr.Clear(Color.Black)
 
         Gr.ScaleTransform(DrawScale, DrawScale)
@@ -423,11 +423,11 @@ Partial Public Class SOT23
     End Sub
 
     Public Sub PreviewGraphic()
-        ' EnablePreview must be set before GetGRaphicsObject so the bitmap goes to the preview
+        ' EnablePreview must be set before GetGraphicsObject so the bitmap goes to the preview
         ' box.
         EnablePreview = True
         If Gr IsNot Nothing Then Gr.Dispose()
-        Gr = GetGRaphicsObject()
+        Gr = GetGraphicsObject()
         Gr.Clear(Color.Black)
         If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New Font("System", 18, FontStyle.Regular)
@@ -464,7 +464,7 @@ Partial Public Class SOT23
     ''' A new bitmap the size of the active picture box is made on each call and replaces its image,
     ''' so a resized box is picked up on the next draw.
     ''' </summary>
-    Public Function GetGRaphicsObject() As Graphics
+    Public Function GetGraphicsObject() As Graphics
 
         Dim bm As Bitmap
         If EnablePreview = False Then

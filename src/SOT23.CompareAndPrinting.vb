@@ -307,9 +307,9 @@ EndSearch:
 
         'Need to reset origin and offsets : upper left corner of target
         grBackcolor = ptrBackcolor
-        ' GetPrintGRaphicsObject replaces GrPrint, so the clear and the scale transform must
+        ' GetPrintGraphicsObject replaces GrPrint, so the clear and the scale transform must
         ' follow it on the new object.
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
         Gr.Clear(grBackcolor)
         Gr.ScaleTransform(DrawScale, DrawScale)
         OffsetW = OffsetWHome
@@ -352,7 +352,7 @@ EndSearch:
     ''' </summary>
     Public Sub PrintPage2()
         grBackcolor = ptrBackcolor
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
         Gr.Clear(grBackcolor)
         Gr.ScaleTransform(DrawScale, DrawScale)
 
@@ -437,7 +437,7 @@ EndSearch:
     ''' Each call makes a new bitmap and replaces GrPrint. One window wide and 3.25 windows high
     ''' holds the three bands of one page.
     ''' </summary>
-    Public Function GetPrintGRaphicsObject() As Graphics
+    Public Function GetPrintGraphicsObject() As Graphics
         '1:  Picture image is 1 page wide and 3 1/4 pages high
         Dim GrX, GrY As Integer
         Dim Gr As Graphics

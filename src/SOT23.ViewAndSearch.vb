@@ -244,7 +244,7 @@ Partial Public Class SOT23
             TextV = AlignTo - CInt(.Height / 2)
         End With
 	
-		DrawExtesionH()
+		DrawExtensionH()
 	
 		' The text starts 10 units beyond the extended end.
 		End3 = EndWExtend + 10
@@ -272,7 +272,7 @@ Partial Public Class SOT23
 		
 	End Sub
 	
-	Public Sub DrawExtesionH()
+	Public Sub DrawExtensionH()
 	
         Dim Up As Integer
 		
@@ -321,7 +321,7 @@ Partial Public Class SOT23
             ExtStart = CInt(0.5 * TextV) + 20
         End With
 
-        DrawExtesionV()
+        DrawExtensionV()
         'End of extension lines on the same side so we draw the dimension line 
         If StartH > EndHFit Then
             DimensStart = EndHFit
@@ -360,7 +360,7 @@ Partial Public Class SOT23
 
     End Sub
 
-    Public Sub DrawExtesionV()
+    Public Sub DrawExtensionV()
 
         Dim Up As Integer
 
@@ -493,7 +493,7 @@ Partial Public Class SOT23
 
         End Sub
 
-        Public Sub PicturboxViewer_MouseLeave(ByVal sender As Object, _
+        Public Sub PictureBoxViewer_MouseLeave(ByVal sender As Object, _
                             ByVal e As System.EventArgs) Handles PictureBoxViewer.MouseLeave
             ' After the mouse leaves, keyboard zoom and Center act around the middle of the
             ' viewer.
