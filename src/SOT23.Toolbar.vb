@@ -100,7 +100,7 @@ Partial Public Class SOT23
             End If
         End If
     End Sub
-    Private Sub Search_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub SOT23_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Activated
         If PFileName <> "" Then
             ' A status of 1 is treated as a change to the loaded library file. Reload is offered
             ' only while the search panel is visible.
@@ -119,7 +119,7 @@ Partial Public Class SOT23
             End If
         End If
     End Sub
-    Private Sub ToolBar1_ButtonClick_(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
+    Private Sub ToolBar1_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
         Select Case ToolBar1.Buttons.IndexOf(e.Button)
             Case 0
                 ' Any error in the print setup jumps to Home. Home also runs after a normal print,
@@ -446,7 +446,7 @@ BatchCleanup:
         ComboBoxLibrary.SelectedIndex = J
         Enableload = True
     End Sub
-    Private Sub TabControl1_SelectedIndexClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl1.Click
+    Private Sub TabControl1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl1.Click
         If TabControl1.SelectedTab Is TabPageComp Then
             RadioButtonCompTop.Checked = True
         Else
@@ -573,7 +573,7 @@ BatchCleanup:
 
     Private Sub ComboBoxLibrary_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxLibrary.SelectedIndexChanged
         If Enableload = False Then Exit Sub
-        ' Index 0 clears the list and forgets the library file, so Search_Activated no longer
+        ' Index 0 clears the list and forgets the library file, so SOT23_Activated no longer
         ' checks it.
         If ComboBoxLibrary.SelectedIndex = 0 Then
             ListView1.Clear()
@@ -624,7 +624,7 @@ BatchCleanup:
     End Sub
 
 
-    Sub ListView1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown
+    Sub ListView1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown
         ' Enter acts like a double-click.
         If e.KeyCode = Keys.Enter Then OK()
     End Sub
