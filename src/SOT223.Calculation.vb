@@ -354,11 +354,11 @@ Partial Public Class SOT223
         Dim HalfTextW As Integer
         Dim HalfTextH As Integer
 
-        ' This must be set before GetGRaphicsObject, so the new bitmap is made for the preview
+        ' This must be set before GetGraphicsObject, so the new bitmap is made for the preview
         ' box.
         EnablePreview = True
         If Gr IsNot Nothing Then Gr.Dispose()
-        Gr = GetGRaphicsObject()
+        Gr = GetGraphicsObject()
         Gr.Clear(Color.Black)
         If TextFont IsNot Nothing Then TextFont.Dispose()
         TextFont = New System.Drawing.Font("System", 18, FontStyle.Regular)
@@ -456,7 +456,7 @@ Partial Public Class SOT223
 
         'Create Graphics Object for the Drawing
         If Gr IsNot Nothing Then Gr.Dispose()
-        Gr = GetGRaphicsObject()
+        Gr = GetGraphicsObject()
         Gr.Clear(Color.Black)
 
         ' Apply drawing scale.
@@ -524,7 +524,7 @@ Partial Public Class SOT223
 
     End Sub
 
-    Public Function GetGRaphicsObject() As System.Drawing.Graphics
+    Public Function GetGraphicsObject() As System.Drawing.Graphics
 
         Dim GraphicsComponent2DBitmap As System.Drawing.Bitmap
 

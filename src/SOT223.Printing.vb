@@ -249,7 +249,7 @@ Partial Public Class SOT223
         'Print Page 1 graphics images
         '----------------------------
 
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
         ' Clearing to the printer background colour gives each page an image that does not carry
         ' drawing from the previous page.
         Gr.Clear(grBackcolor)
@@ -308,7 +308,7 @@ Partial Public Class SOT223
         'Establish colors for printing
         grBackcolor = ptrBackcolor  'Use printer settings
 
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
         Gr.Clear(grBackcolor)
         Gr.ScaleTransform(DrawScale, DrawScale)
 
@@ -390,7 +390,7 @@ Partial Public Class SOT223
     End Sub
 
 
-    Public Function GetPrintGRaphicsObject() As Graphics
+    Public Function GetPrintGraphicsObject() As Graphics
         'Print a 600 x 1950 pixels image of land pattern, goals, courtyard, and assembly drawing
         'printers use 100ths of an inch, so image would be 6 inches wide and 19.5 high
 

@@ -28,7 +28,7 @@ Partial Public Class SOT223
 			AlignText = AlignTo - CInt(TextSize.Height / 2)
 			
 			' Pn must be created before this call, because the call draws with it.
-			DrawExtesionH()
+			DrawExtensionH()
 			Dim AlignTextExt As Integer
 			AlignTextExt = EndWExtend + 10
 			' The ends are ordered so tmp1 is the left one. When the dimension runs right to left,
@@ -56,7 +56,7 @@ Partial Public Class SOT223
 		End If
 	End Sub
 	
-	Sub DrawExtesionH()
+	Sub DrawExtensionH()
 		Dim Line As Integer
 		Line = 20
 		' Extension lines overshoot the dimension line by 20 on the side away from the feature.
@@ -90,7 +90,7 @@ Partial Public Class SOT223
 			AlignText = CInt(0.5 * GetTextHeight)
 			LineValue = CInt(0.5 * GetTextHeight) + 20
 			
-			DrawExtesionV()
+			DrawExtensionV()
 			If StartH > EndHFit Then
 				tmp3 = EndHFit
 				tmp4 = CInt(StartH)
@@ -119,7 +119,7 @@ Partial Public Class SOT223
 		End If
 	End Sub
 	
-	Sub DrawExtesionV()
+	Sub DrawExtensionV()
 		Dim Line As Integer
 		Line = 20
 		If AlignTo < StartW Then Line = -20
@@ -223,7 +223,7 @@ Partial Public Class SOT223
 		DrawObject()
 	End Sub
 	
-	Sub PicturboxViewer_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxViewer.MouseLeave
+	Sub PictureBoxViewer_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxViewer.MouseLeave
 		' The pointer position is parked at the view centre, so keyboard and menu zoom then work
 		' about the centre.
 		MouseX = PictureBoxViewer.Width / 2
