@@ -101,7 +101,7 @@ Partial Public Class SOT223
     '******************************************************************************
     'Handles the problem of what happens if the user models the file outside ZENVEREX
     '******************************************************************************
-    Private Sub Search_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub SOT223_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Activated
         Dim response As MsgBoxResult
         'perform check each time form is activated.
         If PFileName <> "" Then
@@ -127,7 +127,7 @@ Partial Public Class SOT223
     '******************************************************************************
     'Toolbar handler
     '******************************************************************************
-    Private Sub ToolBar1_ButtonClick_(ByVal sender As Object, ByVal e As ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
+    Private Sub ToolBar1_ButtonClick(ByVal sender As Object, ByVal e As ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
         Dim CADLibrary As Object
         Dim CADPartNames As String = ""
         Dim ButtonIndex As Integer
@@ -193,7 +193,7 @@ Err_PrintSOT:
                     RaiseEvent OpenSOTWizard()
 
                     ' If the form is not already active, this raises Activated, which reruns the
-                    ' file-changed check in Search_Activated.
+                    ' file-changed check in SOT223_Activated.
                     Me.Activate()
 
                     If MainForm1.SaveBatch = False Then
@@ -459,7 +459,7 @@ BatchCleanup:
     '*********************************************************************************
     'This changes the Rb by clicking on the tab
     '*********************************************************************************
-    Private Sub TabControl1_SelectedIndexClick(ByVal sender As Object, ByVal e As EventArgs) Handles TabControl1.Click
+    Private Sub TabControl1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TabControl1.Click
         ' The component tab selects the component-top view; any other tab selects land-top.
         If TabControl1.SelectedTab Is TabPageComp Then
             RadioButtonCompTop.Checked = True
@@ -670,7 +670,7 @@ BatchCleanup:
         OK()
     End Sub
 
-    Sub ListView1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown
+    Sub ListView1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown
 
         ' Wired to KeyDown, so Enter accepts the selection as a double click does.
         If e.KeyCode = Keys.Enter Then OK()
