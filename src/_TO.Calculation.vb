@@ -325,7 +325,7 @@ Partial Public Class _TO
         grText = scrText
         grGrid = scrGrid
 
-        Gr = GetGRaphicsObject()
+        Gr = GetGraphicsObject()
 
         Gr.Clear(grBackcolor)
         Gr.ScaleTransform(DrawScale, DrawScale)
@@ -376,10 +376,10 @@ Partial Public Class _TO
 
     Public Sub PreviewGraphic()
 
-        ' Setting this first makes GetGRaphicsObject target the preview box.
+        ' Setting this first makes GetGraphicsObject target the preview box.
         EnablePreview = True
 
-        Gr = GetGRaphicsObject()
+        Gr = GetGraphicsObject()
 
         Gr.Clear(Color.Black)
 
@@ -421,7 +421,7 @@ Partial Public Class _TO
         EnablePreview = False
     End Sub
 
-    Public Function GetGRaphicsObject() As Graphics
+    Public Function GetGraphicsObject() As Graphics
         Dim BMP As Bitmap
         Dim OldImage As Image
         If Gr IsNot Nothing Then Gr.Dispose()
@@ -437,8 +437,8 @@ Partial Public Class _TO
             PictureBoxPreview.Image = BMP
         End If
         If OldImage IsNot Nothing Then OldImage.Dispose()
-        GetGRaphicsObject = System.Drawing.Graphics.FromImage(BMP)
-        Return GetGRaphicsObject
+        GetGraphicsObject = System.Drawing.Graphics.FromImage(BMP)
+        Return GetGraphicsObject
     End Function
 
 End Class

@@ -293,7 +293,7 @@ Partial Public Class _TO
         '=============================================================
 
         grBackcolor = ptrBackcolor
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
 
         ' Clear fills the whole bitmap whatever transform is set, so it can run before or after
         ' ScaleTransform.
@@ -357,7 +357,7 @@ Partial Public Class _TO
     ''' </summary>
     Sub PrintPage2()
         grBackcolor = ptrBackcolor
-        Gr = GetPrintGRaphicsObject()
+        Gr = GetPrintGraphicsObject()
 
         Gr.Clear(grBackcolor)
 
@@ -460,7 +460,7 @@ Partial Public Class _TO
     ''' Each call makes a new bitmap and stores it in GrPrint. The returned Graphics draws into that
     ''' bitmap, which PrintDocument1_PrintPage then scales onto the page.
     ''' </summary>
-    Function GetPrintGRaphicsObject() As Graphics
+    Function GetPrintGraphicsObject() As Graphics
 
         Dim WindowWPrinted As Int32
         Dim WindowHPrinted As Int32

@@ -88,7 +88,7 @@ Partial Public Class _TO
 
     ''' <summary>
     ''' This draws a horizontal dimension between StartW and EndWFit at height AlignTo, using the
-    ''' shared fields set by the caller. Pn must be created before DrawExtesionH, which draws with
+    ''' shared fields set by the caller. Pn must be created before DrawExtensionH, which draws with
     ''' it.
     ''' </summary>
     Sub DrawDimensH()
@@ -110,7 +110,7 @@ Partial Public Class _TO
             margin = CInt(0.5 * sw) - 5
             limit = CInt(0.5 * sw) + 20
             TextTop = AlignTo - CInt(TextSizeF.Height / 2)
-            DrawExtesionH()
+            DrawExtensionH()
 
             ' With too little room, the line runs to EndWExtend and the text sits 10 units beyond
             ' it. The text goes to the right, or to the left when the dimension runs right to
@@ -145,7 +145,7 @@ Partial Public Class _TO
 
     End Sub
 
-    Sub DrawExtesionH()
+    Sub DrawExtensionH()
         Dim sa As Integer = 20
         ' Extension lines overshoot AlignTo by 20 on the side away from StartH; only StartH
         ' decides the side for both lines.
@@ -177,7 +177,7 @@ Partial Public Class _TO
             ' on pt.
             Center_Line = CInt(0.5 * sh)
             limit = CInt(0.5 * sh) + 20
-            DrawExtesionV()
+            DrawExtensionV()
 
             If StartH > EndHFit Then
                 lineAv = EndHFit
@@ -215,7 +215,7 @@ Partial Public Class _TO
 
     End Sub
 
-    Sub DrawExtesionV()
+    Sub DrawExtensionV()
         Dim sa As Integer = 20
         If AlignTo < StartW Then sa = -20
         Gr.DrawLine(Pn, StartW, StartH, AlignTo + sa, StartH)
@@ -317,7 +317,7 @@ Partial Public Class _TO
         DrawObject()
     End Sub
 
-    Sub PicturboxViewer_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxViewer.MouseLeave
+    Sub PictureBoxViewer_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxViewer.MouseLeave
         ' After the mouse leaves, keyboard zoom and Center anchor on the viewer centre.
         MouseX = PictureBoxViewer.Width / 2
         MouseY = PictureBoxViewer.Height / 2
