@@ -92,7 +92,7 @@ Partial Public Class _TO
         End If
 
     End Sub
-    Private Sub Search_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub TO_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         Dim Answer As MsgBoxResult
 
         If PFileName <> "" Then
@@ -116,7 +116,7 @@ Partial Public Class _TO
             End If
         End If
     End Sub
-    Private Sub ToolBar1_ButtonClick_(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
+    Private Sub ToolBar1_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
 
         Dim CADFile As Object
         Dim DecalFile As Object
@@ -411,7 +411,7 @@ BatchDone:
     ''' <summary>
     ''' The selected tab decides which layer is drawn on top.
     ''' </summary>
-    Private Sub TabControl1_SelectedIndexClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Click
+    Private Sub TabControl1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Click
         If TabControl1.SelectedTab Is TabPageComp Then
             RadioButtonCompTop.Checked = True
         Else
