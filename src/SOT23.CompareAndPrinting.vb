@@ -406,12 +406,12 @@ EndSearch:
         ' If the pattern were drawn at the origin, the objects would be 1/3 window off the page.
         OriginW = 0.5 * WindowW / DrawScale + OffsetW
 
-        Dim evil As Double
-        ' MaxH * evil equals BodyB / 2, so OriginH = half window - MaxH / 2 + BodyB / 2 + OffsetH.
+        Dim HalfBodyRatio As Double
+        ' MaxH * HalfBodyRatio equals BodyB / 2, so OriginH = half window - MaxH / 2 + BodyB / 2 + OffsetH.
         ' With window 600, scale 150, MaxH 3 and BodyB 2, this gives 2 - 1.5 + 1 = 1.5 plus
         ' OffsetH. MaxH must be nonzero.
-        evil = (BodyB / 2) / MaxH
-        OriginH = 0.5 * WindowH / DrawScale - (MaxH / 2) + MaxH * evil + OffsetH
+        HalfBodyRatio = (BodyB / 2) / MaxH
+        OriginH = 0.5 * WindowH / DrawScale - (MaxH / 2) + MaxH * HalfBodyRatio + OffsetH
 
         ComponentIsTop = False
         GoalIsTop = False

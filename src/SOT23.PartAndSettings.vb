@@ -8,10 +8,10 @@ Partial Public Class SOT23
 
     Public Sub GetOnePart()
         Dim i As Integer
-        Dim landName As String
+        Dim landData As String
 
         ' Column headers are matched case-insensitively. If the row has no ".LAND" column,
-        ' landName stays Nothing and that is what gets passed to MainForm1.ZENVEREXLand.
+        ' landData stays Nothing and that is what gets passed to MainForm1.ZENVEREXLand.
         For i = 0 To ListView1.Columns.Count - 1
             Select Case ListView1.Columns.Item(i).Text.ToUpper
                 Case ".COMPONENT"
@@ -19,7 +19,7 @@ Partial Public Class SOT23
                 Case ".PROCESS"
                     ZENVEREXProcess = LItem.SubItems.Item(i).Text
                 Case ".LAND"
-                    landName = LItem.SubItems.Item(i).Text
+                    landData = LItem.SubItems.Item(i).Text
                 Case "LAND PATTERN"
                     SearchLandName = LItem.SubItems.Item(i).Text
                     LandNameColumn = i
@@ -40,7 +40,7 @@ Partial Public Class SOT23
         ' Set before FirstDraw so it keeps the process and settings read from the library row
         ' instead of building a default process.
         InputFromLocalSearch = True
-        MainForm1.ZENVEREXLand = landName
+        MainForm1.ZENVEREXLand = landData
         FirstDraw()
         Me.Refresh()
     End Sub
