@@ -713,7 +713,7 @@ BatchCleanup:
 
     Public Sub GetOnePart()
         Dim CNum As Integer
-        Dim tmpProcess As String
+        Dim landData As String
         Dim TitleField As String
 
         'get values from list box and put into data fields for the SOT223 Component
@@ -725,7 +725,7 @@ BatchCleanup:
             ElseIf TitleField.ToUpper = ".PROCESS" Then
                 ZENVEREXProcess = LItem.SubItems(CNum).Text
             ElseIf TitleField.ToUpper = ".LAND" Then
-                tmpProcess = LItem.SubItems(CNum).Text
+                landData = LItem.SubItems(CNum).Text
             ElseIf TitleField.ToUpper = "LAND PATTERN" Then
                 SearchLandName = LItem.SubItems(CNum).Text
                 LandNameColumn = CNum
@@ -751,7 +751,7 @@ BatchCleanup:
         InputFromLocalSearch = True
 
         ' Set only after the part and process were read without error.
-        MainForm1.ZENVEREXLand = tmpProcess 'mobility class
+        MainForm1.ZENVEREXLand = landData 'mobility class
         ' display the part
         FirstDraw()
         Me.Refresh()
