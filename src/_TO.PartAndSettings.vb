@@ -10,12 +10,12 @@ Partial Public Class _TO
     ''' <summary>
     ''' Reads the selected library row by matching column headers, case-insensitively, so column
     ''' order in the list file does not matter. Headers that match nothing are ignored, and a
-    ''' missing ".LAND" column leaves BOOTSTRAP as Nothing.
+    ''' missing ".LAND" column leaves landData as Nothing.
     ''' </summary>
     Public Sub GetOnePart()
         Dim icol As Integer
         Dim xStr As String
-        Dim BOOTSTRAP As String
+        Dim landData As String
 
         For icol = 0 To ListView1.Columns.Count - 1
             xStr = ListView1.Columns(icol).Text
@@ -27,7 +27,7 @@ Partial Public Class _TO
                 ZENVEREXProcess = LItem.SubItems(icol).Text
 
             ElseIf xStr.ToUpper = ".LAND" Then
-                BOOTSTRAP = LItem.SubItems(icol).Text
+                landData = LItem.SubItems(icol).Text
 
             ElseIf xStr.ToUpper = "LAND PATTERN" Then
                 SearchLandName = Me.LItem.SubItems(icol).Text
@@ -51,7 +51,7 @@ Partial Public Class _TO
         InputFromLocalSearch = True
         ' This is only reached when both the part and the process parsed, so a failed row never
         ' changes the main form's land name.
-        MainForm1.ZENVEREXLand = BOOTSTRAP
+        MainForm1.ZENVEREXLand = landData
 
         FirstDraw()
 
