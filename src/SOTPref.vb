@@ -535,7 +535,7 @@ Public Class SOTPref
 			End If
 			' "0" rounds each value to a whole number of profile units, the same integer form
 			' UpdateSOTPref reads with CInt.
-			arrTemp = arrTemp & CStr(tempArray(i).ToString("0")) & ";"
+			arrTemp = arrTemp & tempArray(i).ToString("0") & ";"
 		Next
 		arrTemp = arrTemp.TrimEnd(";"c)
 		MainForm1.usrSOTGW(SOTPitchIndex) = arrTemp
