@@ -36,7 +36,7 @@ Public Class SOTPref
 		ComboBoxSOTPitch.Select()
 	End Sub
 
-	Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+	Private Sub Pref_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 		If ToolBarButtonSave.Enabled Then
 			'ASK IF USER WANTS TO SAVE
 			txtMsg = Messages.MessageSaveChanges()
@@ -368,7 +368,7 @@ Public Class SOTPref
 		SetSOTEnvironment()
 	End Sub
 	Sub SaveChanges()
-		' Cleared first so every validation Exit Sub below reports failure to Form1_Closing.
+		' Cleared first so every validation Exit Sub below reports failure to Pref_Closing.
 		Saved = False
 		Dim i As Integer
 		Dim arrTemp As String
