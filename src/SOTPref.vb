@@ -260,7 +260,7 @@ Public Class SOTPref
 		End If
 	End Sub
 	Sub UpdateSOTPref()
-		Dim seperator() As Char
+		Dim separator() As Char
 		Dim inputstr As String
 		Dim strTemp As String
 		Dim intLibIndex As Integer = 0
@@ -273,12 +273,12 @@ Public Class SOTPref
 		' Left False on purpose; every caller sets EnableSave back to True after the reload.
 		EnableSave = False
 
-		'Set up seperator characters 
-		ReDim seperator(1)
+		'Set up separator characters 
+		ReDim separator(1)
 		' Splitting on both ';' and '=' puts the key at element 0. For example,
 		' "SOTGW100=1;2;0;..." gives "SOTGW100", "1", "2", "0", so values start at index 1.
-		seperator(0) = ";"c
-		seperator(1) = "="c
+		separator(0) = ";"c
+		separator(1) = "="c
 
 		'POPULATE LIBRARY COMBO BOX AND SELECT CURRENT SETTING
 		strTemp = MainForm1.SessionLibFiles.Replace("LibFile=", "")
@@ -314,7 +314,7 @@ Public Class SOTPref
 		index = ComboBoxSOTPitch.SelectedIndex + 1
 		ReDim tempArray(34)
 		arrTemp = strSOT(index)
-		tempArray = arrTemp.Split(seperator)
+		tempArray = arrTemp.Split(separator)
 		'Assign array to SOT values
 		For n = 1 To 33
 			'Do not convert this properties
@@ -332,7 +332,7 @@ Public Class SOTPref
 
 		'Get name suffix
 		arrTemp = MainForm1.usrNameSuffix
-		tempArray = arrTemp.Split(seperator)
+		tempArray = arrTemp.Split(separator)
 		' Element 0 is the "User" key written by SaveChanges.
 		usrNameSuffix = tempArray(1)
 
