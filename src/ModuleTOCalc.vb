@@ -43,7 +43,7 @@ Module ModuleTOCalc
             Dim strT1min As String, strT1max As String, strT2min As String, strT2max As String
             Dim strW1min As String, strW1max As String, strW2min As String, strW2max As String
             Dim strT3min As String, strA As String, strB As String, strH As String
-            Dim strWiz As String, strContinue As String, strProces As String
+            Dim strWiz As String, strContinue As String, strProcess As String
             Dim strC1 As String, strC2 As String, strX1 As String, strX2 As String
             Dim strY1 As String, strY2 As String, strV1 As String, strV2 As String
             Dim strMinG As String, strMinGX As String, strFabTol As String, strAsyTol As String
@@ -282,12 +282,12 @@ Module ModuleTOCalc
 
             ' Field order must match ExtractProcess, which reads the first two fields as text and
             ' the rest as whole units.
-            strProces = UseMySettings & ";" & Environment & ";" & strFabTol & ";" & strAsyTol & ";" & strZgrnd & ";" _
+            strProcess = UseMySettings & ";" & Environment & ";" & strFabTol & ";" & strAsyTol & ";" & strZgrnd & ";" _
                         & strXgrnd & ";" & strMinG & ";" & strMinGX & ";" & strCYExcess & ";" & strToeG _
                         & ";" & strHeelG & ";" & strSideG
 
             Wizard.ZENVEREXComponent = strWiz
-            Wizard.ZENVEREXProcess = strProces
+            Wizard.ZENVEREXProcess = strProcess
 
             strC1 = (MainForm1.ConvFactor_mm2u * C1).ToString("0")
             strY1 = (MainForm1.ConvFactor_mm2u * Y1).ToString("0")
