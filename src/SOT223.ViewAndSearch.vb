@@ -38,11 +38,11 @@ Partial Public Class SOT223
 				tmp2 = CInt(StartW)
 				AlignTextExt = EndWExtend - GetTextWidth - 10
 			End If
-			Dim GetLineToSmall As Integer
+			Dim SpaceAvail As Integer
 			'if length of line is not high enough the extend the line to the right
-			GetLineToSmall = tmp2 - tmp1 - (GetTextWidth + 100)
+			SpaceAvail = tmp2 - tmp1 - (GetTextWidth + 100)
 			
-			If GetLineToSmall > 0 Then
+			If SpaceAvail > 0 Then
 				Dim Pos As Integer
 				Pos = StartW + CInt(0.5 * (EndWFit - StartW))
 				Gr.DrawLine(Pn, tmp1, AlignTo, Pos - LineValue, AlignTo)
@@ -95,9 +95,9 @@ Partial Public Class SOT223
 				tmp3 = EndHFit
 				tmp4 = CInt(StartH)
 			End If
-			Dim GetLineToSmall As Integer
-			GetLineToSmall = tmp4 - tmp3 - (GetTextHeight + 100)
-			If GetLineToSmall > 0 Then
+			Dim SpaceAvail As Integer
+			SpaceAvail = tmp4 - tmp3 - (GetTextHeight + 100)
+			If SpaceAvail > 0 Then
 				Dim Pos As Integer
 				Pos = StartH + CInt(0.5 * (EndHFit - StartH))
 				Gr.DrawLine(Pn, AlignTo, tmp3, AlignTo, Pos - LineValue)
