@@ -478,8 +478,7 @@ Partial Public Class SOT23
             PictureBoxPreview.Image = bm
             If OldPreviewImage IsNot Nothing Then OldPreviewImage.Dispose()
         End If
-        Dim grr As Graphics = Graphics.FromImage(bm)
-        Return grr
+        Return Graphics.FromImage(bm)
 
     End Function
 

@@ -440,15 +440,13 @@ EndSearch:
     Public Function GetPrintGraphicsObject() As Graphics
         '1:  Picture image is 1 page wide and 3 1/4 pages high
         Dim GrX, GrY As Integer
-        Dim Gr As Graphics
 
         GrX = 1 * WindowW
         ' With WindowH 600 this is 1950 pixels.
         GrY = 3.25 * WindowH
         If Not GrPrint Is Nothing Then GrPrint.Dispose()
         GrPrint = New Bitmap(GrX, GrY)
-        Gr = Graphics.FromImage(GrPrint)
-        Return Gr
+        Return Graphics.FromImage(GrPrint)
     End Function
 #End Region
 
