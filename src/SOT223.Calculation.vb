@@ -542,8 +542,7 @@ Partial Public Class SOT223
             If OldPreviewImage IsNot Nothing Then OldPreviewImage.Dispose()
         End If
 
-        Dim GraphicsComponent2D As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(GraphicsComponent2DBitmap)
-        Return GraphicsComponent2D
+        Return System.Drawing.Graphics.FromImage(GraphicsComponent2DBitmap)
 
     End Function
 
