@@ -437,8 +437,7 @@ Partial Public Class _TO
             PictureBoxPreview.Image = BMP
         End If
         If OldImage IsNot Nothing Then OldImage.Dispose()
-        GetGraphicsObject = System.Drawing.Graphics.FromImage(BMP)
-        Return GetGraphicsObject
+        Return System.Drawing.Graphics.FromImage(BMP)
     End Function
 
 End Class
