@@ -252,7 +252,7 @@ Partial Public Class SOT23
 		' The ends are ordered so DimensStart is the smaller. In that case the text goes left of
 		' EndWExtend instead of right of it.
 		If StartW > EndWFit Then
-            DimensStart = CInt(EndWFit)
+            DimensStart = EndWFit
             DimensEnd = CInt(StartW)
 			End3 = EndWExtend - TextLen - 10
         End If
