@@ -129,7 +129,7 @@ Partial Public Class _TO
             If D > 0 Then
                 Dim Center_Line As Integer
 
-                Center_Line = CSng(StartW) + CInt(0.5 * (EndWFit - StartW))
+                Center_Line = StartW + CInt(0.5 * (EndWFit - StartW))
 
                 'Close Space for Dimension Text
                 Gr.DrawLine(Pn, lineAh, AlignTo, Center_Line - limit, AlignTo)
