@@ -124,7 +124,7 @@ Partial Public Class SOT23
             Case 0
                 ' Any error in the print setup jumps to Home. Home also runs after a normal print,
                 ' but not after Cancel in the page setup dialog.
-                On Error GoTo Err_Renamed
+                On Error GoTo Err_Print
                 'initialize the page margins for this print job before start it 
                 'because (MSDN)the PrintPreviewControl and PrintPreviewDialog controls do not support 
                 'the PrintDocument.PrintPage event, so they will not report bounds larger than 
@@ -154,7 +154,7 @@ Partial Public Class SOT23
 
                 PrintDocument1.Print()
 
-Err_Renamed:
+Err_Print:
                 If Err.Number <> 0 Then MsgBox("Printing failed: " & Err.Description)
                 Home()
             Case 1
