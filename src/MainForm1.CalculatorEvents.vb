@@ -197,7 +197,7 @@ Partial Public Class MainForm1
 #End Region
 
 #Region " QFP Event Handlers "
-  Private Sub OpenPLCPPref() Handles childformQFP.OpenPLCPref
+  Private Sub OpenPLCPref() Handles childformQFP.OpenPLCPref
     PLCPDLG.ShowDialog()
   End Sub
 
@@ -577,11 +577,11 @@ Partial Public Class MainForm1
     End If
   End Sub
 
-  Private Sub PictureBox1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxZENVEREX.Click
+  Private Sub PictureBoxZENVEREX_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxZENVEREX.Click
     VisitUs()
   End Sub
 
-  Private Sub PictureBox2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxIPC.Click
+  Private Sub PictureBoxIPC_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxIPC.Click
     dataLink = IPCWebHomeAddr
     WebLink()
   End Sub

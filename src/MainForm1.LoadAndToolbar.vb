@@ -270,7 +270,7 @@ Partial Public Class MainForm1
 
     End Sub
 
-    Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+    Private Sub MainForm1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
 
         ' Help cleanup runs only if Load got as far as clearing FatalError. Any failure while
         ' killing the process is ignored.
@@ -288,7 +288,7 @@ Partial Public Class MainForm1
 
     End Sub
 
-    Private Sub Form1_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
+    Private Sub MainForm1_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
         'disables startup panel during run mode and when resizing the window
         If EnablePanelOff Then
             DirectCast(PanelStart, System.ComponentModel.IComponent).Dispose()

@@ -757,7 +757,7 @@ Partial Public Class MainForm1
 #End Region
 
 #Region " Chip Array Events "
-    Private Sub OpenCHPref() Handles childformCHPA.OpenCHPAPref
+    Private Sub OpenCHPAPref() Handles childformCHPA.OpenCHPAPref
         'This subroutine is initiated when the ChipFormPref window is initiated
         CHPAPDLG.ShowDialog()
     End Sub
