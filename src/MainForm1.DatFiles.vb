@@ -171,7 +171,7 @@ Partial Public Class MainForm1
             str = str.Replace(strDatFileHeader & "Version ", "")
             datver = str
 
-            If datver < DatCompatability Then
+            If datver < DatCompatibility Then
                 mbstr = ModuleMessages.Messages.MessageYN("Default data file: " & vbCrLf & DfltFile & vbCrLf & "may not be compatable with the current software." & vbCrLf & "Would you like to create a new default data file?")
                 If mbstr = "Y" Then
                     DatFileHeader = DfltDatFileHeader
@@ -212,7 +212,7 @@ Partial Public Class MainForm1
                 str = str.Replace(strDatFileHeader & "Version ", "")
                 datver = str
 
-                If datver < DatCompatability Then
+                If datver < DatCompatibility Then
                     mbstr = ModuleMessages.Messages.MessageYN("Prefered user .dat file: " & vbCrLf & DefaultFile & vbCrLf & "may not be compatable with the current software." & vbCrLf & "Would you like to load the default data file?")
                     If mbstr = "Y" Then
                         Throw New ArgumentOutOfRangeException

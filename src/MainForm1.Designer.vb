@@ -5,7 +5,7 @@ Partial Class MainForm1
 
     Public Sub New()
         MyBase.New()
-        DatCompatability = 4.1
+        DatCompatibility = 4.1
         Viewer = True
         REGDLG = New Register()
         ABTDLG = New About()

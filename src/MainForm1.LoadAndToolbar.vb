@@ -432,8 +432,8 @@ Partial Public Class MainForm1
                         DatFile = OpenFileDialog1.FileName
                         ' Only the first line is read here. ReadDat loads the rest once the
                         ' version check passes.
-                        Dim fstremRead As New FileStream(DatFile, FileMode.Open)
-                        Dim sRead As New StreamReader(fstremRead)
+                        Dim fstreamRead As New FileStream(DatFile, FileMode.Open)
+                        Dim sRead As New StreamReader(fstreamRead)
 
                         'save default dat file header
                         Dim dHead As String
@@ -442,14 +442,14 @@ Partial Public Class MainForm1
                         DatFileHeader = dHead 'save dat file header for file updates
 
                         sRead.Close()
-                        fstremRead.Close()
+                        fstreamRead.Close()
 
                         ' What remains should be a number, for example "4.2", which gives 4.2.
                         ' CType parses it with the current culture's decimal separator.
                         dHead = dHead.Replace(strDatFileHeader & "Version ", "")
                         Dim fDatVersion As Double = CType((dHead), Double)
                         ' Older files are opened only if the user confirms.
-                        If fDatVersion < DatCompatability Then
+                        If fDatVersion < DatCompatibility Then
                             Dim msg As String = Messages.MessageYN("Selected user .dat file: " & vbCrLf & _
                                                                    DatFile & vbCrLf & _
                                                                    "may not be compatable with the current software...continue?")

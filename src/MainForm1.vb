@@ -20,7 +20,7 @@ Partial Public Class MainForm1
 
 #Region " Global Variables "
 
-    Private DatCompatability As Double
+    Private DatCompatibility As Double
     Private Viewer As Boolean
     Private EnablePanelOff As Boolean
     Private frmOpenCalculator As System.Windows.Forms.Form
