@@ -291,7 +291,7 @@ Partial Public Class MainForm1
     Private Sub MainForm1_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
         'disables startup panel during run mode and when resizing the window
         If EnablePanelOff Then
-            DirectCast(PanelStart, System.ComponentModel.IComponent).Dispose()
+            PanelStart.Dispose()
             ' Cleared so the start panel is disposed only once.
             EnablePanelOff = False
         End If
