@@ -506,7 +506,7 @@ Partial Public Class Search
                             ' instead of ending the whole report. ToShortDateString formats it in
                             ' the current culture.
                             Try
-                                BuildDate = CStr(CDate("#" & BuildDate & "#").ToShortDateString)
+                                BuildDate = CDate("#" & BuildDate & "#").ToShortDateString
                             Catch ex As Exception
                                 BuildDate = "[missing date]"
                             End Try
