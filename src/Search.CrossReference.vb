@@ -36,17 +36,15 @@ Partial Public Class Search
         Try
             Dim arrXrefFiles As String()
             Dim xreffiles As String
-            Dim ThisIniFile As String
             Dim splitChar(0) As Char
             splitChar(0) = ";"c
 
             ComboBoxSearchList.Items.Clear()
             ComboBoxSearchList.SelectedIndex = -1
 
-            ThisIniFile = MainForm1.usrXrefFiles
             ' Every "XrefFile=" prefix is removed, leaving a ";"-separated list; empty entries
             ' from doubled or trailing separators are skipped below.
-            xreffiles = ThisIniFile.Replace("XrefFile=", "")
+            xreffiles = MainForm1.usrXrefFiles.Replace("XrefFile=", "")
             arrXrefFiles = xreffiles.Split(splitChar)
             Dim el As IEnumerator = arrXrefFiles.GetEnumerator
             ComboBoxSearchList.Items.Clear()
