@@ -20,7 +20,7 @@ Public Class SelType
 		
 		Dim I As Integer
 		Dim J As Integer
-		Dim Test As String
+		Dim ItemFamilyType As String
 		Cancel = False
 		ListView1.Items.Clear()
 		Me.Text = "Select Component Family"
@@ -61,17 +61,17 @@ Public Class SelType
         ' Outline Transistor (SOT23 type)" becomes "SOT23 type" once the parentheses are stripped,
         ' then "SOT23" at the space.
         For I = 0 To ListView1.Items.Count - 1
-            Test = ListView1.Items.Item(I).Text
-            J = Test.IndexOf("(")
-            Test = Test.Remove(0, J + 1)
-            Test = Test.Replace(")", "")
-            Test = Test.Trim()
-            J = Test.IndexOf(" ")
+            ItemFamilyType = ListView1.Items.Item(I).Text
+            J = ItemFamilyType.IndexOf("(")
+            ItemFamilyType = ItemFamilyType.Remove(0, J + 1)
+            ItemFamilyType = ItemFamilyType.Replace(")", "")
+            ItemFamilyType = ItemFamilyType.Trim()
+            J = ItemFamilyType.IndexOf(" ")
             If J > -1 Then
-                Test = Test.Remove(J, Test.Length - J)
+                ItemFamilyType = ItemFamilyType.Remove(J, ItemFamilyType.Length - J)
             End If
             ' Reselects the family last used; if no code matches, the top item stays selected.
-            If Test = MainForm1.UseCalculator Then
+            If ItemFamilyType = MainForm1.UseCalculator Then
                 ListView1.TopItem.Selected = False
                 ListView1.Items.Item(I).Selected = True
                 ListView1.TopItem.BackColor = System.Drawing.SystemColors.Window
