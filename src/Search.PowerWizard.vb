@@ -29,8 +29,8 @@ Partial Public Class Search
         Dim FailCount As Integer
         Dim FileStream As FileStream
         Dim StreamWriter As StreamWriter
+        Dim ReportText As String
         Dim ReportPath As String
-        Dim M As String
 
         Dim Measure As Integer
 
@@ -561,15 +561,15 @@ Partial Public Class Search
             If Wiz1_IO.FatalError = False Then
 
                 ' Builds the report text. Process now equals the number of selected rows.
-                ReportPath = System.String.Concat("PrivaRio Power Wizard Report" & vbNewLine & vbNewLine, Process.ToString, " parts were selected.", vbNewLine & vbNewLine)
+                ReportText = System.String.Concat("PrivaRio Power Wizard Report" & vbNewLine & vbNewLine, Process.ToString, " parts were selected.", vbNewLine & vbNewLine)
 
                 'TELL THE USER HOW MANY DECALS WERE STORED
                 If FailCount > 0 Then
 
                     ' FailText is still empty at this point, so only the counts and file names are
                     ' added.
-                    ReportPath = System.String.Concat(ReportPath, FailText & FailCount, " Parts saved to file:", Wiz1_IO.PartPFile, vbNewLine, FailCount, " Decals saved to file:", Wiz1_IO.DecalDFile)
-                    ReportPath &= vbNewLine & vbNewLine
+                    ReportText = System.String.Concat(ReportText, FailText & FailCount, " Parts saved to file:", Wiz1_IO.PartPFile, vbNewLine, FailCount, " Decals saved to file:", Wiz1_IO.DecalDFile)
+                    ReportText &= vbNewLine & vbNewLine
 
                 End If
 
@@ -577,22 +577,22 @@ Partial Public Class Search
                 ' built gives 3 listed in DecalFailed.
                 If Not FailCount = Process Then
 
-                    ReportPath &= System.String.Concat("The following " & (Process - FailCount).ToString("0") & " parts could not be built:" & vbNewLine, DecalFailed)
+                    ReportText &= System.String.Concat("The following " & (Process - FailCount).ToString("0") & " parts could not be built:" & vbNewLine, DecalFailed)
 
                 End If
 
-                M = System.IO.Path.Combine(MainForm1.ProgramPath, "Report.txt")
+                ReportPath = System.IO.Path.Combine(MainForm1.ProgramPath, "Report.txt")
                 ' FileMode.Create replaces the report from any earlier run.
-                FileStream = New FileStream(M, FileMode.Create)
+                FileStream = New FileStream(ReportPath, FileMode.Create)
                 StreamWriter = New StreamWriter(FileStream)
-                StreamWriter.Write(ReportPath)
+                StreamWriter.Write(ReportText)
 
                 StreamWriter.Close()
                 FileStream.Close()
 
                 ' Process.Start does not wait for Notepad to close, so the cleanup below runs
                 ' straight away.
-                System.Diagnostics.Process.Start("notepad.exe", M)
+                System.Diagnostics.Process.Start("notepad.exe", ReportPath)
 
             End If
 
