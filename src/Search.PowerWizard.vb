@@ -17,12 +17,12 @@ Partial Public Class Search
         Dim Process As Integer
         'Used to process parts in batch mode
         Dim Components As ArrayList
-        Dim DF As Object
+        Dim DecalFSO As Object
         Dim Split() As String
 
-        Dim B, Bf As Object
-        Dim PF As Object
-        Dim C, CF As Object
+        Dim PartFile, DecalFile As Object
+        Dim PartFSO As Object
+        Dim CADFile, CADFSO As Object
         Dim ColText As String
         Dim Line As String
         Dim DecalFailed As String
@@ -107,32 +107,32 @@ Partial Public Class Search
 
                 ' The second argument True overwrites an existing file, and the headers must be
                 ' written before any part is appended.
-                PF = CreateObject("scripting.filesystemobject")
-                DF = CreateObject("scripting.filesystemobject")
+                PartFSO = CreateObject("scripting.filesystemobject")
+                DecalFSO = CreateObject("scripting.filesystemobject")
 
                 'CREATE THE PART FILE
-                B = PF.createtextfile(Wiz1_IO.PartFilename, True)
+                PartFile = PartFSO.createtextfile(Wiz1_IO.PartFilename, True)
 
                 'CREATE THE DECAL FILE
-                Bf = DF.createtextfile(Wiz1_IO.DecalFilename, True)
+                DecalFile = DecalFSO.createtextfile(Wiz1_IO.DecalFilename, True)
 
                 'IF OUTPUT TO PADS VIEWPOINT, ADD THE HEADER TEXTS
-                Bf.Write(ModuleWizard.Wizard.DecalFileHeader)
-                B.write(ModuleWizard.Wizard.PartTypeFileHeader)
+                DecalFile.Write(ModuleWizard.Wizard.DecalFileHeader)
+                PartFile.write(ModuleWizard.Wizard.PartTypeFileHeader)
 
             End If
 
 
-            ' An empty CADFilename means no CAD data file is written; every later write to C is
+            ' An empty CADFilename means no CAD data file is written; every later write to CADFile is
             ' guarded by the same test.
             If Not Wiz1_IO.CADFilename = "" Then
 
-                CF = CreateObject("scripting.filesystemobject")
+                CADFSO = CreateObject("scripting.filesystemobject")
 
-                C = CF.createtextfile(Wiz1_IO.CADFilename, True)
+                CADFile = CADFSO.createtextfile(Wiz1_IO.CADFilename, True)
 
                 'PW60) 08/10/2010
-                C.Write(ModuleWizard.Wizard.CADDataFileHeader4 & vbNewLine)
+                CADFile.Write(ModuleWizard.Wizard.CADDataFileHeader4 & vbNewLine)
 
             End If
 
@@ -190,7 +190,7 @@ Partial Public Class Search
             'ADD THE EXTRACTED COLUMN HEADER LINE TO THE CAD FILE
             If Not Wiz1_IO.CADFilename = "" Then
 
-                C.Write(Line)
+                CADFile.Write(Line)
 
             End If
 
@@ -468,7 +468,7 @@ Partial Public Class Search
                         I = Line.LastIndexOf(ControlChars.Tab)
                         Line = Line.Remove(I, 1)
                         Line &= vbNewLine
-                        C.write(Line)
+                        CADFile.write(Line)
 
                     End If
 
@@ -511,8 +511,8 @@ Partial Public Class Search
                         ' although it has already been counted at 457.
                         If ModuleWizard.Wizard.FatalError = False Then
 
-                            B.write(ModuleWizard.Wizard.txtPartType)
-                            Bf.write(ModuleWizard.Wizard.txtDecal)
+                            PartFile.write(ModuleWizard.Wizard.txtPartType)
+                            DecalFile.write(ModuleWizard.Wizard.txtDecal)
 
                         End If
 
@@ -523,7 +523,7 @@ Partial Public Class Search
                         I = Line.LastIndexOf(ControlChars.Tab)
                         Line = Line.Remove(I, 1)
                         Line &= vbNewLine
-                        C.write(Line)
+                        CADFile.write(Line)
 
                     End If
 
@@ -539,17 +539,17 @@ Partial Public Class Search
             ' "*END*" closes both files before Translate runs on them.
             If Not Wiz1_IO.TargetSystem = "" Then
 
-                Bf.write("*END*")
-                B.write("*END*")
-                Bf.close()
-                B.close()
+                DecalFile.write("*END*")
+                PartFile.write("*END*")
+                DecalFile.close()
+                PartFile.close()
                 Wiz1_IO.Translate()
 
             End If
 
             If Not Wiz1_IO.CADFilename = "" Then
 
-                C.close()
+                CADFile.close()
 
             End If
 
