@@ -95,14 +95,12 @@ Partial Public Class Search
             ' the batch cannot run without all three.
             If ComponentCol = -1 Or ProcessCol = -1 Or LandPatternCol = -1 Then MainForm1.BuildBatch = False : Exit Sub
 
-            'PW60) 08/10/2010
             ModuleWizard.Wizard.PartFileName = PFileName
 
             ' Turns off any active error handler, so a failure from here on is raised to the
             ' caller.
             On Error GoTo 0
 
-            'PW57) Moved file creation functions up
             If Not Wiz1_IO.TargetSystem = "" Then
 
                 ' The second argument True overwrites an existing file, and the headers must be
@@ -131,7 +129,6 @@ Partial Public Class Search
 
                 CADFile = CADFSO.createtextfile(Wiz1_IO.CADFilename, True)
 
-                'PW60) 08/10/2010
                 CADFile.Write(ModuleWizard.Wizard.CADDataFileHeader4 & vbNewLine)
 
             End If
@@ -424,7 +421,6 @@ Partial Public Class Search
                         ModuleDualCalc.DualCalc.CalculateIPC()
                         ModuleWizard.Wizard.SOWizard()
 
-                        'PW60) 08/10/2010
                     ElseIf Split(0) = "TO" Then
 
                         ModuleTOCalc.TOCalc.txtComponent = ZENVEREXComponent
