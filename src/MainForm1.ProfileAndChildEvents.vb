@@ -21,7 +21,7 @@ Partial Public Class MainForm1
         Dim LibAddrUser As String
         Dim XrefAddrUser As String
         Dim WizAddrUser As String
-        Dim Usr As String
+        Dim OldDatFileName As String
         Dim fs As FileStream
         Dim sr As StreamReader
         Dim i As Integer
@@ -272,10 +272,10 @@ Partial Public Class MainForm1
             sr.Close()
             fs.Close()
             MsgBox("Incompatable or corrupted .dat file." & ControlChars.CrLf & "Creating New .dat File", MsgBoxStyle.Information)
-            Usr = DatFileNameUsedforData.Replace(".dat", ".old")
+            OldDatFileName = DatFileNameUsedforData.Replace(".dat", ".old")
             ' Rename fails when the target already exists, so any earlier .old copy is deleted
             ' first.
-            If File.Exists(Usr) Then Kill(Usr)
+            If File.Exists(OldDatFileName) Then Kill(OldDatFileName)
             Rename(DatFileNameUsedforData, DatFileNameUsedforData.Replace(".dat", ".old"))
             ' The damaged file has been moved aside, so a fresh user file is written in its place.
             WriteNewUser()
