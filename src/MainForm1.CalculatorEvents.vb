@@ -244,7 +244,7 @@ Partial Public Class MainForm1
     SOJPDLG.ShowDialog()
   End Sub
 
-  Private Sub OpenSOICWizard() Handles childformSO.OpenSOWizard
+  Private Sub OpenSOWizard() Handles childformSO.OpenSOWizard
     WIZDLG.ShowDialog()
   End Sub
 
@@ -411,11 +411,11 @@ Partial Public Class MainForm1
   ''' <summary>
   ''' The toolbar button is enabled again once this form has closed.
   ''' </summary>
-  Private Sub EditPTHCalcClose(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles childformPTHCalc.Closed
+  Private Sub PTHCalcClose(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles childformPTHCalc.Closed
     ToolBarButtonPTHCalc.Enabled = True
   End Sub
 
-  Private Sub EditviaCalcClose(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles childformViaCalc.Closed
+  Private Sub ViaCalcClose(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles childformViaCalc.Closed
     ToolBarButtonViaCalc.Enabled = True
   End Sub
 #End Region

@@ -517,7 +517,7 @@ Partial Public Class MainForm1
         OpenCalculator()
     End Sub
 
-    Private Sub EditSelTypeClose(ByVal sender As Object, ByVal e As EventArgs) Handles childformSelType.Closed
+    Private Sub SelTypeClose(ByVal sender As Object, ByVal e As EventArgs) Handles childformSelType.Closed
         'Enable the SMD Calculator Button
         ToolBarButtonSMDCalc.Enabled = True
         Me.Refresh()
