@@ -268,7 +268,6 @@ Public Class EditPart
                 'new attribute
                 Dim LItem As ListViewItem
                 LItem = New ListViewItem
-                LItem = New ListViewItem
                 LItem.Text = TextBox1.Text
                 ' A new attribute starts with an empty value.
                 LItem.SubItems.Add("")
@@ -402,7 +401,6 @@ Public Class EditPart
         Dim OffsetX As Integer
         Dim OffsetXX As Integer = ListView1.Left
         OffsetX = ButtonOk.Width
-        OffsetXX = ListView1.Left
         TextBox1.Text = strAttrib
         Panel1.Size = New Size(ListView1.Columns(0).Width + OffsetX, OffsetY)
         Panel1.Location = New System.Drawing.Point(OffsetXX, MouseY)
