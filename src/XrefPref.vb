@@ -51,7 +51,7 @@ Public Class XrefPref
         End If
     End Sub
     Sub AskToSave()
-        Dim DResult As System.Windows.Forms.MessageBoxOptions
+        Dim DResult As MsgBoxResult
         DResult = MsgBox("Save new Settings?", MsgBoxStyle.YesNo)
         If DResult = MsgBoxResult.Yes Then
             SaveChanges()
