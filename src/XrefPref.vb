@@ -83,8 +83,7 @@ Public Class XrefPref
     ''' </summary>
     Sub UpdateFilePref()
         Dim separator As Char() = {";"c}
-        Dim path As String = MainForm1.usrXrefFiles
-        Dim words As String() = path.Replace("XrefFile=", "").Split(separator)
+        Dim words As String() = MainForm1.usrXrefFiles.Replace("XrefFile=", "").Split(separator)
         Dim i As Integer
 
         Dim enumerator As IEnumerator = words.GetEnumerator()
