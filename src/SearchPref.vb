@@ -76,8 +76,7 @@ Public Class SearchPref
     Sub UpdateFilePref()
         Dim Delim() As Char = {";"c}
         ' The stored form is "LibFile=" followed by paths separated by ";".
-        Dim s As String = MainForm1.usrLibFiles.Replace("LibFile=", "")
-        Dim tokens() As String = s.Split(Delim)
+        Dim tokens() As String = MainForm1.usrLibFiles.Replace("LibFile=", "").Split(Delim)
         Dim token As System.Collections.IEnumerator = tokens.GetEnumerator()
         Dim ctr = 0
         Dim li As ListViewItem
