@@ -25,9 +25,9 @@ Partial Module ModuleWizard
 
             ''''' Assembly and silk layer
             txtDecal = txtDecal & AsciiDecalName & " M 0 0 0 3 " & Shapecount & " 0 2 1 0" & vbCrLf & _
-                "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer & " 17 42" & vbCrLf & _
+                "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer & " 17 42" & vbCrLf & _
                 "REF-DES" & vbCrLf & _
-                "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer & " 17 43" & vbCrLf & _
+                "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer & " 17 43" & vbCrLf & _
                 "PART-TYPE" & vbCrLf & _
                 "0 0 0 0 " & AssyTextH & " " & AssyTextW & " " & AssemblyLayer & " 17 42" & vbCrLf & _
                 "REF-DES" & vbCrLf
@@ -83,25 +83,25 @@ Partial Module ModuleWizard
             If a > DimensX / 2 Then
                 ' The chamfer point -DimensX + DimensY / 2 on top and -DimensX / 2 on the bottom
                 ' only agree because DimensY equals DimensX at 114.
-                txtDecal = txtDecal & "OPEN 5 " & "0.2" & " " & SilksceenLayer & vbCrLf & _
+                txtDecal = txtDecal & "OPEN 5 " & "0.2" & " " & SilkscreenLayer & vbCrLf & _
                     -DimensX & Space & Math.Round(0.4 + HalfPadX, 3) & vbCrLf & _
                     -DimensX & Space & (DimensY / 2) & vbCrLf & _
                     -DimensX + DimensY / 2 & Space & (DimensY) & vbCrLf & _
                     DimensX & Space & (DimensY) & vbCrLf & _
                     DimensX & Space & Math.Round(0.4 + HalfPadX, 3) & vbCrLf & _
-                    "OPEN 5 " & "0.2" & " " & SilksceenLayer & vbCrLf & _
+                    "OPEN 5 " & "0.2" & " " & SilkscreenLayer & vbCrLf & _
                     -DimensX & Space & Math.Round(-0.4 - HalfPadX, 3) & vbCrLf & _
                     -DimensX & Space & -(DimensY / 2) & vbCrLf & _
                     -DimensX / 2 & Space & -(DimensY) & vbCrLf & _
                     DimensX & Space & -(DimensY) & vbCrLf & _
                     DimensX & Space & Math.Round(-0.4 - HalfPadX, 3) & vbCrLf
             Else
-                txtDecal = txtDecal & "OPEN 4 " & "0.2" & " " & SilksceenLayer & vbCrLf & _
+                txtDecal = txtDecal & "OPEN 4 " & "0.2" & " " & SilkscreenLayer & vbCrLf & _
                     -DimensX + DimensY / 2 - a & Space & Math.Round(0.4 + HalfPadX, 3) & vbCrLf & _
                     -DimensX + DimensY / 2 & Space & (DimensY) & vbCrLf & _
                     DimensX & Space & (DimensY) & vbCrLf & _
                     DimensX & Space & Math.Round(0.4 + HalfPadX, 3) & vbCrLf & _
-                    "OPEN 4 " & "0.2" & " " & SilksceenLayer & vbCrLf & _
+                    "OPEN 4 " & "0.2" & " " & SilkscreenLayer & vbCrLf & _
                     -DimensX + DimensY / 2 - a & Space & -Math.Round(0.4 + HalfPadX, 3) & vbCrLf & _
                     -DimensX + DimensY / 2 & Space & -(DimensY) & vbCrLf & _
                     DimensX & Space & -(DimensY) & vbCrLf & _
@@ -186,9 +186,9 @@ Err_Renamed:
             Dim i As Integer
 
             txtDecal = txtDecal & AsciiDecalName & " M 0 0 0 3 " & Shapecount & " 0 2 1 0" & vbCrLf & _
-                    "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer & " 17 42" & vbCrLf & _
+                    "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer & " 17 42" & vbCrLf & _
                     "REF-DES" & vbCrLf & _
-                    "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer & " 17 43" & vbCrLf & _
+                    "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer & " 17 43" & vbCrLf & _
                     "PART-TYPE" & vbCrLf & _
                     "0 0 " & a & " 0 " & AssyTextH & " " & AssyTextW & " " & AssemblyLayer & " 17 42" & vbCrLf & _
                     "REF-DES" & vbCrLf
@@ -240,15 +240,15 @@ Err_Renamed:
 
             If c - y < 0.6 Then
             ElseIf c - y > 0.8 Then
-                txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                     -DimensX & " " & -DimensY & vbCrLf & _
                     DimensX & " " & -DimensY & vbCrLf & _
-                    "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                    "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                     -DimensX & " " & DimensY & vbCrLf & _
                     DimensX & " " & DimensY & vbCrLf
             Else
                 ' A single centre line between the pads, kept 0.1 short of ±R2 at each end.
-                txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                     0 & " " & Math.Round(DimensY - 0.1, 3) & vbCrLf & _
                     0 & " " & Math.Round(-DimensY + 0.1, 3) & vbCrLf
             End If
@@ -256,14 +256,14 @@ Err_Renamed:
             If W_HasPolarity And (ModuleTwoPinCalc.TwoPinCalc.G1min > 1.4) Then
                 '''''polarity mark sllkscreen decals
                 Dim x As Double
-                txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                     -DimensX & Space & (DimensY) & vbCrLf & _
                     -DimensX & Space & -(DimensY) & vbCrLf
                 ' The three bars step 0.15 inward, so R1 = 1.0 gives x = -0.85, -0.7 and -0.55.
                 x = -DimensX
                 For i = 1 To 3
                     x = Math.Round(x + 0.15, 3)
-                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                     x & Space & (-DimensY) & vbCrLf & _
                     x & Space & (DimensY) & vbCrLf
                 Next

@@ -54,8 +54,8 @@ Partial Module ModuleWizard
             'SilkScreen (part type)
             txtDecal = txtDecal & AsciiDecalName _
                 & " M 0 0 0 3 " & Shapecount & " 0 " & CHPACalc.PadArray & " " & TotalPadstackCount _
-                & " 0" & vbCrLf & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer _
-                & " 17 42" & vbCrLf & "REF-DES" & vbCrLf & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer _
+                & " 0" & vbCrLf & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer _
+                & " 17 42" & vbCrLf & "REF-DES" & vbCrLf & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer _
                 & " 17 43" & vbCrLf & "PART-TYPE" & vbCrLf & "0 0 90 0 " & AssyTextH & " " & AssyTextW & " " & AssemblyLayer _
                 & " 17 42" & vbCrLf & "REF-DES" & vbCrLf
 
@@ -110,13 +110,13 @@ Partial Module ModuleWizard
                 If CHPACalc.NumberOfSegments = 8 Then
                     ' Four L-shaped corners, each from the side at PostY to the corner and along
                     ' to PostX, leaving the middle of each side open around the pads.
-                    txtDecal = txtDecal & "OPEN 3 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                    txtDecal = txtDecal & "OPEN 3 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                          -DimensX & " " & PostY & vbCrLf & -DimensX & " " & DimensY & vbCrLf & -PostX & " " & DimensY & _
-                         vbCrLf & "OPEN 3 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                         vbCrLf & "OPEN 3 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                          -DimensX & " " & -PostY & vbCrLf & -DimensX & " " & -DimensY & vbCrLf & -PostX & " " & -DimensY & _
-                         vbCrLf & "OPEN 3 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                         vbCrLf & "OPEN 3 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                          DimensX & " " & PostY & vbCrLf & DimensX & " " & DimensY & vbCrLf & PostX & " " & DimensY & _
-                         vbCrLf & "OPEN 3 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                         vbCrLf & "OPEN 3 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                          DimensX & " " & -PostY & vbCrLf & DimensX & " " & -DimensY & vbCrLf & PostX & " " & -DimensY & vbCrLf
 
                     '       |_______  _______ ________|
@@ -132,35 +132,35 @@ Partial Module ModuleWizard
                     '
                 ElseIf CHPACalc.NumberOfSegments = 6 And CHPACalc.DrawR1 Then
                     ' Top and bottom outlines that run down each side only as far as PostY.
-                    txtDecal = txtDecal & "OPEN 4 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                    txtDecal = txtDecal & "OPEN 4 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                         -DimensX & " " & PostY & vbCrLf & -DimensX & " " & DimensY & vbCrLf & DimensX & " " & DimensY & vbCrLf & _
                         DimensX & " " & PostY & _
-                        vbCrLf & "OPEN 4 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                        vbCrLf & "OPEN 4 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                         -DimensX & " " & -PostY & vbCrLf & -DimensX & " " & -DimensY & vbCrLf & DimensX & " " & -DimensY & vbCrLf & _
                         DimensX & " " & -PostY & vbCrLf
                 ElseIf CHPACalc.NumberOfSegments = 4 Then
                     Shapecount = Shapecount + 4
                     ' Four short lines from each corner inward along the top and bottom edges to
                     ' PostX.
-                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                          -DimensX & " " & DimensY & vbCrLf & -PostX & " " & DimensY & _
-                         vbCrLf & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                         vbCrLf & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                          -DimensX & " " & -DimensY & vbCrLf & -PostX & " " & -DimensY & _
-                         vbCrLf & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                         vbCrLf & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                          DimensX & " " & DimensY & vbCrLf & PostX & " " & DimensY & _
-                         vbCrLf & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                         vbCrLf & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                          DimensX & " " & -DimensY & vbCrLf & PostX & " " & -DimensY & vbCrLf
                 ElseIf CHPACalc.NumberOfSegments = 2 And CHPACalc.DrawR1 Then
-                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                          -DimensX & " " & DimensY & vbCrLf & DimensX & " " & DimensY & _
-                         vbCrLf & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                         vbCrLf & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                          -DimensX & " " & -DimensY & vbCrLf & DimensX & " " & -DimensY & vbCrLf
                 ElseIf CHPACalc.NumberOfSegments = 1 Then
-                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                          "0 " & DimensY & vbCrLf & "0 " & -DimensY & vbCrLf
                 Else
                     ' Five points, the first repeated last, close the rectangle.
-                    txtDecal = txtDecal & "Closed 5 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                    txtDecal = txtDecal & "Closed 5 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                         -DimensX & " " & DimensY & vbCrLf & DimensX & " " & DimensY & vbCrLf & DimensX & " " & -DimensY & vbCrLf & _
                         -DimensX & " " & -DimensY & vbCrLf & -DimensX & " " & DimensY & vbCrLf
                 End If

@@ -5,7 +5,7 @@ Partial Module ModuleWizard
 
         ' Part Library Wizard
         Public Shared SilkLineWidth, SilkTextW, SilkTextH, AssyTextW, AssyTextH As Double, _
-        SilksceenLayer, AssemblyLayer, SoldermaskLayer, PastemaskLayer As Integer, _
+        SilkscreenLayer, AssemblyLayer, SoldermaskLayer, PastemaskLayer As Integer, _
         Shapecount As Double, TotalPincount, TotalPadstackCount As Integer
 
         Public Shared Sub PLCWizard()
@@ -26,8 +26,8 @@ Partial Module ModuleWizard
             ' Appends to txtDecal rather than resetting it. The header carries Shapecount (11), so
             ' adding or removing shapes below must change that value too.
             txtDecal = txtDecal & AsciiDecalName & " M 0 0 0 3 " & Shapecount & " 0 " & TotalPincount & " " & TotalPadstackCount
-            txtDecal = txtDecal & " 0" & vbCrLf & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer
-            txtDecal = txtDecal & " 17 42" & vbCrLf & "REF-DES" & vbCrLf & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer
+            txtDecal = txtDecal & " 0" & vbCrLf & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer
+            txtDecal = txtDecal & " 17 42" & vbCrLf & "REF-DES" & vbCrLf & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer
             txtDecal = txtDecal & " 17 43" & vbCrLf & "PART-TYPE" & vbCrLf & "0 0 0 0 " & AssyTextH & " " & AssyTextW & " " & AssemblyLayer
             ' shape 17, ref des
             txtDecal = txtDecal & " 17 42" & vbCrLf & "REF-DES" & vbCrLf
@@ -77,15 +77,15 @@ Partial Module ModuleWizard
             DimensY = W_R2
             HalfPadX = W_X1 / 2
 
-            txtDecal = txtDecal & "CLOSED 6 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & -DimensX & " " & -DimensY _
+            txtDecal = txtDecal & "CLOSED 6 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & -DimensX & " " & -DimensY _
             & vbCrLf & DimensX & " " & -DimensY _
             & vbCrLf & DimensX & " " & DimensY _
             & vbCrLf & -Math.Round(DimensX - 1, 5) & " " & DimensY _
             & vbCrLf & -DimensX & " " & Math.Round(DimensY - 1, 5) _
             & vbCrLf & -DimensX & " " & -DimensY
-            txtDecal = txtDecal & vbCrLf & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+            txtDecal = txtDecal & vbCrLf & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
             -DimensX & " " & Math.Round(DimensY - 1, 5) & vbCrLf & DimensX & " " & Math.Round(DimensY - 1, 5) & _
-             vbCrLf & "CIRCLE 2 0.6 " & SilksceenLayer & vbCrLf
+             vbCrLf & "CIRCLE 2 0.6 " & SilkscreenLayer & vbCrLf
 
             ' Silkscreen mark: a 0.6-wide circle, 2 units below the silk top edge.
             If QuadCalc.SideAEven = True Then

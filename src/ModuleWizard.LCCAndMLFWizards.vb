@@ -32,8 +32,8 @@ Partial Module ModuleWizard
             ' This appends to txtDecal, so anything it already holds stays in front of this decal.
             ' + binds tighter than &, so TotalPadstackCount + 1 is summed before joining; the
             ' extra one is the PAD 0 stack written below.
-            txtDecal = txtDecal & AsciiDecalName & " M 0 0 0 3 " & Shapecount & " 0 " & TotalPincount & " " & TotalPadstackCount + 1 & " 0" & vbCrLf & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer
-            txtDecal = txtDecal & " 17 42" & vbCrLf & "REF-DES" & vbCrLf & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer
+            txtDecal = txtDecal & AsciiDecalName & " M 0 0 0 3 " & Shapecount & " 0 " & TotalPincount & " " & TotalPadstackCount + 1 & " 0" & vbCrLf & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer
+            txtDecal = txtDecal & " 17 42" & vbCrLf & "REF-DES" & vbCrLf & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer
             txtDecal = txtDecal & " 17 43" & vbCrLf & "PART-TYPE" & vbCrLf & "0 0 0 0 " & AssyTextH & " " & AssyTextW & " " & AssemblyLayer
             txtDecal = txtDecal & " 17 42" & vbCrLf & "REF-DES" & vbCrLf
 
@@ -86,11 +86,11 @@ Partial Module ModuleWizard
             ' 2.25 and X1 0.3 give 2.25 + 0.15 + 0.4 = 2.8. The OPEN 4 corner carries a 0.5
             ' chamfer matching the pin 1 corner.
             txtDecal = txtDecal & _
-                        "OPEN 3 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                        "OPEN 3 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                         DimensX & " " & Round(rowy + HalfPadX + 0.4, 5) & vbCrLf & _
                         DimensX & " " & DimensY & vbCrLf & _
                         Round(rowx + HalfPadX + 0.4, 5) & " " & DimensY & _
-                        vbCrLf & "OPEN 4 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                        vbCrLf & "OPEN 4 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                         -DimensX & " " & Round(rowy + HalfPadX + 0.4, 5) & vbCrLf & _
                         -DimensX & " " & Round(DimensY - 0.5, 5) & vbCrLf & _
                         -Round(DimensX - 0.5, 5) & " " & DimensY & vbCrLf & _
@@ -98,13 +98,13 @@ Partial Module ModuleWizard
 
 
             txtDecal = txtDecal & vbCrLf & _
-                        "OPEN 3 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                        "OPEN 3 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                         DimensX & " " & -(Round(rowy + HalfPadX + 0.4, 5)) & vbCrLf & _
                         DimensX & " " & -(DimensY) & vbCrLf & _
                         Round(rowx + HalfPadX + 0.4, 5) & " " & -(DimensY)
 
             txtDecal = txtDecal & vbCrLf & _
-            "OPEN 3 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+            "OPEN 3 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
             -DimensX & " " & -(Round(rowy + HalfPadX + 0.4, 5)) & vbCrLf & _
             -DimensX & " " & -(DimensY) & vbCrLf & _
             -Round(rowx + HalfPadX + 0.4, 5) & " " & -(DimensY) & vbCrLf
@@ -217,8 +217,8 @@ BuildError:
             txtDecal = txtDecal & AsciiDecalName & " M 0 0 0 3 " & Shapecount
             ' The header declares 2 pins and 1 padstack, matching the two T lines and the single
             ' PAD 0 below.
-            txtDecal = txtDecal & " 0 2 1 0" & vbCrLf & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer
-            txtDecal = txtDecal & " 17 42" & vbCrLf & "REF-DES" & vbCrLf & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer
+            txtDecal = txtDecal & " 0 2 1 0" & vbCrLf & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer
+            txtDecal = txtDecal & " 17 42" & vbCrLf & "REF-DES" & vbCrLf & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer
             txtDecal = txtDecal & " 17 43" & vbCrLf & "PART-TYPE" & vbCrLf & "0 0 0 0 " & AssyTextH & " " & AssyTextW & " " & AssemblyLayer
             txtDecal = txtDecal & " 17 42" & vbCrLf & "REF-DES" & vbCrLf
 
@@ -263,23 +263,23 @@ BuildError:
             DimensX = Round(W_R1, 3)
             DimensY = Round(W_R2, 3)
             txtDecal = txtDecal & _
-                        "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                        "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                         -DimensX & Space & DimensY & vbCrLf & _
                         DimensX & Space & DimensY & _
-                        vbCrLf & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                        vbCrLf & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                         -DimensX & Space & -DimensY & vbCrLf & _
                         DimensX & Space & -(DimensY) & vbCrLf
 
             'watch out for creating slash in polarised sides
             If W_HasPolarity And TwoPinCalc.G1min > 1.4 Then
-                txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                      -DimensX & Space & DimensY & vbCrLf & _
                      -DimensX & Space & -(DimensY) & vbCrLf
                 ' The slash lines fall at -R1 + 0.15, + 0.30 and + 0.45.
                 Dim bp As Double = -DimensX
                 For inc = 1 To 3
                     bp = Round(bp + 0.15, 3)
-                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                          bp & Space & -(DimensY) & vbCrLf & _
                          bp & Space & DimensY & vbCrLf
                 Next

@@ -26,9 +26,9 @@ Partial Module ModuleWizard
 
             Dim pin As Double
 
-            txtDecal = txtDecal & AsciiDecalName & " M 0 0 0 3 " & Shapecount & " 0 2 1 0" & vbCrLf & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer
+            txtDecal = txtDecal & AsciiDecalName & " M 0 0 0 3 " & Shapecount & " 0 2 1 0" & vbCrLf & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer
 
-            txtDecal = txtDecal & " 17 42" & vbCrLf & "REF-DES" & vbCrLf & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer
+            txtDecal = txtDecal & " 17 42" & vbCrLf & "REF-DES" & vbCrLf & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer
 
             txtDecal = txtDecal & " 17 43" & vbCrLf & "PART-TYPE" & vbCrLf & "0 0 0 0 " & AssyTextH & " " & AssyTextW & " " & AssemblyLayer
 
@@ -80,13 +80,13 @@ Partial Module ModuleWizard
             ' 0.4. For example, W_X1 = 1.2 puts the lines at ±1.0, so brackets need W_R2 > 1.0.
             If DimensY > System.Math.Round(0.4 + HalfPadX, 3) Then
 
-                txtDecal = txtDecal & "OPEN 4 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & -DimensX & Space & System.Math.Round(0.4 + HalfPadX, 3) & vbCrLf & -DimensX & Space & DimensY & vbCrLf & DimensX & Space & DimensY & vbCrLf & DimensX & Space & System.Math.Round(0.4 + HalfPadX, 3)
+                txtDecal = txtDecal & "OPEN 4 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & -DimensX & Space & System.Math.Round(0.4 + HalfPadX, 3) & vbCrLf & -DimensX & Space & DimensY & vbCrLf & DimensX & Space & DimensY & vbCrLf & DimensX & Space & System.Math.Round(0.4 + HalfPadX, 3)
 
-                txtDecal = txtDecal & vbCrLf & "OPEN 4 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & -DimensX & Space & System.Math.Round(-0.4 - HalfPadX, 3) & vbCrLf & -DimensX & Space & -DimensY & vbCrLf & DimensX & Space & -DimensY & vbCrLf & DimensX & Space & System.Math.Round(-0.4 - HalfPadX, 3) & vbCrLf
+                txtDecal = txtDecal & vbCrLf & "OPEN 4 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & -DimensX & Space & System.Math.Round(-0.4 - HalfPadX, 3) & vbCrLf & -DimensX & Space & -DimensY & vbCrLf & DimensX & Space & -DimensY & vbCrLf & DimensX & Space & System.Math.Round(-0.4 - HalfPadX, 3) & vbCrLf
 
             Else
 
-                txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & -DimensX & Space & System.Math.Round(0.4 + HalfPadX, 3) & vbCrLf & DimensX & Space & System.Math.Round(0.4 + HalfPadX, 3) & vbCrLf & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & -DimensX & Space & System.Math.Round(-0.4 - HalfPadX, 3) & vbCrLf & DimensX & Space & System.Math.Round(-0.4 - HalfPadX, 3) & vbCrLf
+                txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & -DimensX & Space & System.Math.Round(0.4 + HalfPadX, 3) & vbCrLf & DimensX & Space & System.Math.Round(0.4 + HalfPadX, 3) & vbCrLf & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & -DimensX & Space & System.Math.Round(-0.4 - HalfPadX, 3) & vbCrLf & DimensX & Space & System.Math.Round(-0.4 - HalfPadX, 3) & vbCrLf
 
             End If
 

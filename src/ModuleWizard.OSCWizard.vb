@@ -41,8 +41,8 @@ Partial Module ModuleWizard
             ' txtDecal is appended to and never cleared here, so it must hold only what should
             ' come before this decal.
             txtDecal = txtDecal & AsciiDecalName & " M 0 0 0 3 " & Shapecount & " 0 " & TotalPincount & " " & TotalPadstackCount
-            txtDecal = txtDecal & " 0" & vbNewLine & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer
-            txtDecal = txtDecal & " 17 42" & vbNewLine & "REF-DES" & vbNewLine & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer
+            txtDecal = txtDecal & " 0" & vbNewLine & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer
+            txtDecal = txtDecal & " 17 42" & vbNewLine & "REF-DES" & vbNewLine & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer
             txtDecal = txtDecal & " 17 43" & vbNewLine & "PART-TYPE" & vbNewLine & "0 0 90 0 " & AssyTextH & " " & AssyTextW & " " & AssemblyLayer & " 17 42" & vbNewLine & "REF-DES" & vbNewLine
 
 
@@ -80,28 +80,28 @@ Partial Module ModuleWizard
             DimensX = Math.Round(W_R1, 3)
             If OSCCalc.DrawR2 = True Then
                 If OSCCalc.ShapeType = 0 Then
-                    txtDecal = txtDecal & "CLOSED 5 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine & -DimensX & " " & -DimensY & vbNewLine & DimensX & " " & -DimensY & vbNewLine & DimensX & " " & DimensY
+                    txtDecal = txtDecal & "CLOSED 5 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & -DimensX & " " & -DimensY & vbNewLine & DimensX & " " & -DimensY & vbNewLine & DimensX & " " & DimensY
                     txtDecal = txtDecal & vbNewLine & -DimensX & " " & DimensY & vbNewLine & -DimensX & " " & -DimensY & vbNewLine
                 ElseIf OSCCalc.ShapeType = 1 Then
                     Dim lngDimen As Double
                     lngDimen = OSCCalc.PadLocation(1, 1)
                     lngDimen = Math.Round(lngDimen + W_X1 / 2 + 0.4, 3)
-                    txtDecal = txtDecal & "OPEN 4 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine & DimensX & " " & lngDimen & vbNewLine & _
+                    txtDecal = txtDecal & "OPEN 4 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & DimensX & " " & lngDimen & vbNewLine & _
                         DimensX & " " & DimensY & vbNewLine & -DimensX & " " & DimensY & vbNewLine & -DimensX & " " & lngDimen
-                    txtDecal = txtDecal & vbNewLine & "OPEN 4 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine & DimensX & " " & -lngDimen & vbNewLine & _
+                    txtDecal = txtDecal & vbNewLine & "OPEN 4 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & DimensX & " " & -lngDimen & vbNewLine & _
                         DimensX & " " & -DimensY & vbNewLine & -DimensX & " " & -DimensY & vbNewLine & -DimensX & " " & -lngDimen & vbNewLine
 
                 ElseIf OSCCalc.ShapeType = 2 Then
-                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine & -DimensX & " " & DimensY & vbNewLine & DimensX & " " & DimensY
-                    txtDecal = txtDecal & vbNewLine & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine & -DimensX & " " & -DimensY & vbNewLine & DimensX & " " & -DimensY & vbNewLine
+                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & -DimensX & " " & DimensY & vbNewLine & DimensX & " " & DimensY
+                    txtDecal = txtDecal & vbNewLine & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & -DimensX & " " & -DimensY & vbNewLine & DimensX & " " & -DimensY & vbNewLine
                 ElseIf OSCCalc.ShapeType = 3 Then
                     ' ShapeType 3 draws from the G1min gap less 0.8 clearance, split evenly about
                     ' zero.
                     DimensX = Math.Round((OSCCalc.G1min - 0.8) / 2, 3)
-                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine & -DimensX & " " & DimensY & vbNewLine & DimensX & " " & DimensY
-                    txtDecal = txtDecal & vbNewLine & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine & -DimensX & " " & -DimensY & vbNewLine & DimensX & " " & -DimensY & vbNewLine
+                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & -DimensX & " " & DimensY & vbNewLine & DimensX & " " & DimensY
+                    txtDecal = txtDecal & vbNewLine & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & -DimensX & " " & -DimensY & vbNewLine & DimensX & " " & -DimensY & vbNewLine
                 ElseIf OSCCalc.ShapeType = 4 Then
-                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine & "0 " & -DimensY & vbNewLine & "0 " & DimensY & vbNewLine
+                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & "0 " & -DimensY & vbNewLine & "0 " & DimensY & vbNewLine
                 End If
             End If
 
@@ -115,8 +115,8 @@ Partial Module ModuleWizard
                 lngGap = W_pitch - W_X1 - 0.8
                 For i = 1 To TotalPincount / 2 - 1
                     DimensX = Math.Round(W_R1, 3)
-                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine & -DimensX & " " & DimensY & vbNewLine & -DimensX & " " & System.Math.Round(DimensY - lngGap, 3)
-                    txtDecal = txtDecal & vbNewLine & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine & DimensX & " " & DimensY & vbNewLine & DimensX & " " & System.Math.Round(DimensY - lngGap, 3) & vbNewLine
+                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & -DimensX & " " & DimensY & vbNewLine & -DimensX & " " & System.Math.Round(DimensY - lngGap, 3)
+                    txtDecal = txtDecal & vbNewLine & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & DimensX & " " & DimensY & vbNewLine & DimensX & " " & System.Math.Round(DimensY - lngGap, 3) & vbNewLine
                     ' Moves the start down one pitch to the next gap between pads.
                     DimensY = Math.Round(DimensY - W_pitch, 3)
                 Next i

@@ -60,7 +60,7 @@ Partial Module ModuleWizard
 
             'Now, construct the decal 
             txtDecal = txtDecal & AsciiDecalName & " M 0 0 0 3 " & Shapecount & " 0 " & TotalPincount & " " & TotalPadstackCount + 1 & " 0" & vbCrLf & "0 0 0 0 " _
-                & SilkTextH & " " & SilkTextW & " " & SilksceenLayer & " 17 42" & vbCrLf & "REF-DES" & vbCrLf & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer _
+                & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer & " 17 42" & vbCrLf & "REF-DES" & vbCrLf & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer _
                 & " 17 43" & vbCrLf & "PART-TYPE" & vbCrLf
 
             txtDecal = txtDecal & "0 0 0 0 " & AssyTextH & " " & AssyTextW & " " & AssemblyLayer & " 17 42" & vbCrLf & "REF-DES" & vbCrLf
@@ -116,22 +116,22 @@ Partial Module ModuleWizard
 
                 ' Four corners mirrored through both axes. Only the last block ends with a line
                 ' break; the others rely on the next block's leading one.
-                txtDecal = txtDecal & "OPEN 3 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf _
+                txtDecal = txtDecal & "OPEN 3 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf _
                   & DimensX & " " & Math.Round((rowy + HalfPadX + 0.4), 5) & vbCrLf _
                   & DimensX & " " & DimensY & vbCrLf _
                   & Math.Round((rowx + HalfPadX + 0.4), 5) & " " & DimensY
 
-                txtDecal = txtDecal & vbCrLf & "OPEN 3 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf _
+                txtDecal = txtDecal & vbCrLf & "OPEN 3 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf _
                   & -DimensX & " " & Math.Round((rowy + HalfPadX + 0.4), 5) & vbCrLf _
                   & -DimensX & " " & DimensY & vbCrLf _
                   & -Math.Round((rowx + HalfPadX + 0.4), 5) & " " & DimensY
 
-                txtDecal = txtDecal & vbCrLf & "OPEN 3 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf _
+                txtDecal = txtDecal & vbCrLf & "OPEN 3 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf _
                   & DimensX & " " & -Math.Round((rowy + HalfPadX + 0.4), 5) & vbCrLf _
                   & DimensX & " " & -DimensY & vbCrLf _
                   & Math.Round((rowx + HalfPadX + 0.4), 5) & " " & -DimensY
 
-                txtDecal = txtDecal & vbCrLf & "OPEN 3 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf _
+                txtDecal = txtDecal & vbCrLf & "OPEN 3 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf _
                   & -DimensX & " " & -Math.Round((rowy + HalfPadX + 0.4), 5) & vbCrLf _
                   & -DimensX & " " & -DimensY & vbCrLf _
                   & -Math.Round((rowx + HalfPadX + 0.4), 5) & " " & -DimensY & vbCrLf

@@ -117,8 +117,8 @@ Partial Module ModuleWizard
             ' The padstack total gets one extra for the default PAD 0 stack that is always written
             ' ahead of the per-pin stacks.
             txtRefDes(0) = txtDecal & AsciiDecalName & " M 0 0 0 3 " & Shapecount & " 0 " & TotalPincount & " " & TotalPadstackCount + 1
-            txtRefDes(1) = " 0" & vbCrLf & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer
-            txtRefDes(2) = " 17 42" & vbCrLf & "REF-DES" & vbCrLf & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer
+            txtRefDes(1) = " 0" & vbCrLf & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer
+            txtRefDes(2) = " 17 42" & vbCrLf & "REF-DES" & vbCrLf & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer
             txtRefDes(3) = " 17 43" & vbCrLf & "PART-TYPE" & vbCrLf & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & AssemblyLayer
             ' txtDecal already holds text from before this call, because txtRefDes(0) starts with
             ' its old value.
@@ -185,13 +185,13 @@ Partial Module ModuleWizard
                 DimensX = W_R1
                 DimensY = W_R2
 
-                txtDecal = txtDecal & "CLOSED 9 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & -DimensX & " " & Math.Round(-DimensY + 1, 5) & vbCrLf
+                txtDecal = txtDecal & "CLOSED 9 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & -DimensX & " " & Math.Round(-DimensY + 1, 5) & vbCrLf
                 txtDecal = txtDecal & Math.Round(-DimensX, 5) + 1 & " " & -DimensY & vbCrLf & Math.Round(DimensX - 1, 5) & " " & -DimensY & vbCrLf
                 txtDecal = txtDecal & DimensX & " " & Math.Round(-DimensY + 1, 5) & vbCrLf & DimensX & " " & Math.Round(DimensY - 1, 5) & vbCrLf
                 txtDecal = txtDecal & Math.Round(DimensX - 1, 5) & " " & DimensY & vbCrLf & Math.Round(-DimensX + 1, 5) & " " & DimensY & vbCrLf
                 txtDecal = txtDecal & -DimensX & " " & Math.Round(DimensY - 1, 5) & vbCrLf & -DimensX & " " & Math.Round(-DimensY + 1, 5) & vbCrLf
 
-                txtDecal = txtDecal & "Open 4 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & -DimensX & " " & Math.Round(DimensY - 1, 5) & vbCrLf
+                txtDecal = txtDecal & "Open 4 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & -DimensX & " " & Math.Round(DimensY - 1, 5) & vbCrLf
                 txtDecal = txtDecal & Math.Round(-DimensX + 1.5, 5) & " " & Math.Round(DimensY - 1, 5) & vbCrLf & Math.Round(-DimensX + 1.5, 5) & " " & Math.Round(DimensY - 1.5, 5) & vbCrLf
                 txtDecal = txtDecal & -DimensX & " " & Math.Round(DimensY - 1.5, 5) & vbCrLf
 
@@ -235,34 +235,34 @@ Partial Module ModuleWizard
                     If W_ThermalTab = True Then
                         If QuadCalc.DrawR1 = False Then
                             If QuadCalc.NumberOfSegments = 2 Then
-                                txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & -DimensX & " " & -DimensY & vbCrLf
+                                txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & -DimensX & " " & -DimensY & vbCrLf
                                 txtDecal = txtDecal & DimensX & " " & -DimensY
-                                txtDecal = txtDecal & vbCrLf & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & -DimensX & " " & DimensY & vbCrLf
+                                txtDecal = txtDecal & vbCrLf & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & -DimensX & " " & DimensY & vbCrLf
                                 txtDecal = txtDecal & DimensX & " " & DimensY & vbCrLf
                             Else
                                 'open 4
-                                txtDecal = txtDecal & "OPEN 4 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & -DimensX & " " & -Math.Round((W_Y2 / 2) + 0.4, 3) & vbCrLf
+                                txtDecal = txtDecal & "OPEN 4 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & -DimensX & " " & -Math.Round((W_Y2 / 2) + 0.4, 3) & vbCrLf
                                 txtDecal = txtDecal & -DimensX & " " & -DimensY & vbCrLf & DimensX & " " & -DimensY & vbCrLf & DimensX & " " & -Math.Round((W_Y2 / 2) + 0.4, 3)
-                                txtDecal = txtDecal & vbCrLf & "OPEN 4 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & -DimensX & " " & Math.Round((W_Y2 / 2) + 0.4, 3) & vbCrLf
+                                txtDecal = txtDecal & vbCrLf & "OPEN 4 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & -DimensX & " " & Math.Round((W_Y2 / 2) + 0.4, 3) & vbCrLf
                                 txtDecal = txtDecal & -DimensX & " " & DimensY & vbCrLf & DimensX & " " & DimensY & vbCrLf & DimensX & " " & Math.Round((W_Y2 / 2) + 0.4, 3) & vbCrLf
                             End If
                         Else
                             If QuadCalc.NumberOfSegments = 2 Then
                                 'open 2 left
-                                txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & -DimensX & " " & -DimensY & vbCrLf
+                                txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & -DimensX & " " & -DimensY & vbCrLf
                                 txtDecal = txtDecal & -DimensX & " " & DimensY
-                                txtDecal = txtDecal & vbCrLf & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & DimensX & " " & -DimensY & vbCrLf
+                                txtDecal = txtDecal & vbCrLf & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & DimensX & " " & -DimensY & vbCrLf
                                 txtDecal = txtDecal & DimensX & " " & DimensY & vbCrLf
                             Else
                                 If QuadCalc.NumberOfSegments = 6 Then
                                     'open 4
-                                    txtDecal = txtDecal & "OPEN 4 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & -Math.Round((W_X2 / 2) + 0.4, 3) & " " & -DimensY & vbCrLf
+                                    txtDecal = txtDecal & "OPEN 4 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & -Math.Round((W_X2 / 2) + 0.4, 3) & " " & -DimensY & vbCrLf
                                     txtDecal = txtDecal & -DimensX & " " & -DimensY & vbCrLf & -DimensX & " " & DimensY & vbCrLf & -Math.Round((W_X2 / 2) + 0.4, 3) & " " & DimensY
-                                    txtDecal = txtDecal & vbCrLf & "OPEN 4 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & Math.Round((W_X2 / 2) + 0.4, 3) & " " & -DimensY & vbCrLf
+                                    txtDecal = txtDecal & vbCrLf & "OPEN 4 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & Math.Round((W_X2 / 2) + 0.4, 3) & " " & -DimensY & vbCrLf
                                     txtDecal = txtDecal & DimensX & " " & -DimensY & vbCrLf & DimensX & " " & DimensY & vbCrLf & Math.Round((W_X2 / 2) + 0.4, 3) & " " & DimensY & vbCrLf
                                 Else
                                     'box case
-                                    txtDecal = txtDecal & "CLOSED 5 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & -DimensX & " " & -DimensY & vbCrLf
+                                    txtDecal = txtDecal & "CLOSED 5 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & -DimensX & " " & -DimensY & vbCrLf
                                     txtDecal = txtDecal & DimensX & " " & -DimensY & vbCrLf & DimensX & " " & DimensY & vbCrLf
                                     txtDecal = txtDecal & -DimensX & " " & DimensY & vbCrLf & -DimensX & " " & -DimensY & vbCrLf
                                 End If
@@ -270,7 +270,7 @@ Partial Module ModuleWizard
                         End If
 
                     Else
-                        txtDecal = txtDecal & "CLOSED 5 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & -DimensX & " " & -DimensY & vbCrLf
+                        txtDecal = txtDecal & "CLOSED 5 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & -DimensX & " " & -DimensY & vbCrLf
                         txtDecal = txtDecal & DimensX & " " & -DimensY & vbCrLf & DimensX & " " & DimensY & vbCrLf
                         txtDecal = txtDecal & -DimensX & " " & DimensY & vbCrLf & -DimensX & " " & -DimensY & vbCrLf
                     End If
@@ -279,24 +279,24 @@ Partial Module ModuleWizard
                     If QuadCalc.Pin1Location = "T" Then
                         If QuadCalc.SideAEven Then
                             'Then dot pin1 indicator at half pitch location
-                            txtDecal = txtDecal & "CIRCLE 2 0.6 " & SilksceenLayer & vbCrLf & Math.Round(-W_pitch / 2 - 0.3, 3) & " " & Math.Round(W_R2 - 1, 3) & vbCrLf
+                            txtDecal = txtDecal & "CIRCLE 2 0.6 " & SilkscreenLayer & vbCrLf & Math.Round(-W_pitch / 2 - 0.3, 3) & " " & Math.Round(W_R2 - 1, 3) & vbCrLf
                             txtDecal = txtDecal & Math.Round(-W_pitch / 2 + 0.3, 3) & " " & Math.Round(W_R2 - 1, 3) & vbCrLf
                         Else
                             'Then dot pin1 indicator at center
-                            txtDecal = txtDecal & "CIRCLE 2 0.6 " & SilksceenLayer & vbCrLf & Math.Round(-0.3, 5) & " " & Math.Round(W_R2 - 1, 5) & vbCrLf
+                            txtDecal = txtDecal & "CIRCLE 2 0.6 " & SilkscreenLayer & vbCrLf & Math.Round(-0.3, 5) & " " & Math.Round(W_R2 - 1, 5) & vbCrLf
                             txtDecal = txtDecal & Math.Round(0.3, 5) & " " & Math.Round(W_R2 - 1, 5) & vbCrLf
                         End If
                     Else
                         If QuadCalc.SSPolarity = "D" Then
                             Shapecount = Shapecount + 1
                             'print round dot
-                            txtDecal = txtDecal & "CIRCLE 2 0.6 " & SilksceenLayer & vbCrLf
+                            txtDecal = txtDecal & "CIRCLE 2 0.6 " & SilkscreenLayer & vbCrLf
                             txtDecal = txtDecal & Math.Round(-DimensX + 0.7, 5) & " " & DimensY - 1 & vbCrLf
                             txtDecal = txtDecal & Math.Round(-DimensX + 1.3, 5) & " " & DimensY - 1 & vbCrLf
                         ElseIf QuadCalc.SSPolarity = "T" Then
                             'print T shape at pin 1 location upper left corner
                             For i = 1 To 4
-                                txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf
+                                txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf
                                 txtDecal = txtDecal & Math.Round(-DimensX, 5) & " " & Math.Round(DimensY - SilkLineWidth * i, 5) & vbCrLf
                                 txtDecal = txtDecal & Math.Round(-DimensX + SilkLineWidth * i, 5) & " " & Math.Round(DimensY, 5) & vbCrLf
                             Next

@@ -40,8 +40,8 @@ Partial Module ModuleWizard
             txtDecal = txtDecal & AsciiDecalName & " M 0 0 0 3 " & Shapecount & " 0 " & TotalPincount & " " & TotalPadstackCount
             ' Three label records follow: REF-DES and PART-TYPE on silkscreen, then REF-DES on
             ' assembly.
-            txtDecal = txtDecal & " 0" & vbNewLine & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer
-            txtDecal = txtDecal & " 17 42" & vbNewLine & "REF-DES" & vbNewLine & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer
+            txtDecal = txtDecal & " 0" & vbNewLine & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer
+            txtDecal = txtDecal & " 17 42" & vbNewLine & "REF-DES" & vbNewLine & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer
             txtDecal = txtDecal & " 17 43" & vbNewLine & "PART-TYPE" & vbNewLine & "0 0 0 0 " & AssyTextH & " " & AssyTextW & " " & AssemblyLayer
             txtDecal = txtDecal & " 17 42" & vbNewLine & "REF-DES" & vbNewLine
 
@@ -93,36 +93,36 @@ Partial Module ModuleWizard
             If DualCalc.DrawSilk = True Then
                 If DualCalc.NumberOfSegments = 0 Then
                     ' A closed outline repeats its first point, hence 5 points for a rectangle.
-                    txtDecal = txtDecal & "CLOSED 5 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine
+                    txtDecal = txtDecal & "CLOSED 5 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine
                     txtDecal = txtDecal & -DimensX & " " & -DimensY & vbNewLine
                     txtDecal = txtDecal & DimensX & " " & -DimensY & vbNewLine
                     txtDecal = txtDecal & DimensX & " " & DimensY & vbNewLine
                     txtDecal = txtDecal & -DimensX & " " & DimensY & vbNewLine
                     txtDecal = txtDecal & -DimensX & " " & -DimensY & vbNewLine
                 ElseIf DualCalc.NumberOfSegments = 1 Then
-                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine
+                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine
                     ' A single segment is one vertical line through the centre, from -R2 to R2.
                     txtDecal = txtDecal & "0 " & -DimensY & vbNewLine
                     txtDecal = txtDecal & "0 " & DimensY & vbNewLine
                 ElseIf DualCalc.NumberOfSegments = 2 Then 'Cut off the bottom 
-                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine
+                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine
                     txtDecal = txtDecal & -DimensX & " " & -DimensY & vbNewLine
                     txtDecal = txtDecal & DimensX & " " & -DimensY & vbNewLine
-                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine
+                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine
                     txtDecal = txtDecal & -DimensX & " " & DimensY & vbNewLine
                     txtDecal = txtDecal & DimensX & " " & DimensY & vbNewLine
 
                 Else
                     ' Each side stops 0.3 past the pad half-width, leaving a gap of ±(HalfPadX +
                     ' 0.3) at x = ±R1. For example, W_X1 1.0 gives ends at y = ±0.8.
-                    txtDecal = txtDecal & "OPEN 4 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine
+                    txtDecal = txtDecal & "OPEN 4 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine
                     txtDecal = txtDecal & -DimensX & " " & Math.Round(-HalfPadX - 0.3, 3) & vbNewLine  '0.3 extends it past modificationsilk
                     txtDecal = txtDecal & -DimensX & " " & -DimensY & vbNewLine
                     txtDecal = txtDecal & DimensX & " " & -DimensY & vbNewLine
                     txtDecal = txtDecal & DimensX & " " & Math.Round(-HalfPadX - 0.3, 3) & vbNewLine
 
 
-                    txtDecal = txtDecal & "OPEN 4 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine
+                    txtDecal = txtDecal & "OPEN 4 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine
                     txtDecal = txtDecal & -DimensX & " " & Math.Round(HalfPadX + 0.3, 3) & vbNewLine  '0.3 extends it past modificationsilk
                     txtDecal = txtDecal & -DimensX & " " & DimensY & vbNewLine
                     txtDecal = txtDecal & DimensX & " " & DimensY & vbNewLine
@@ -182,8 +182,8 @@ err_SODWizard:
             'General Assembly Decal 
             txtDecal = txtDecal & AsciiDecalName & " M 0 0 0 3 " & Shapecount & " 0 " & TotalPincount & " " & TotalPadstackCount
             ' Labels use rotation 90 here, unlike the SOD decal.
-            txtDecal = txtDecal & " 0" & vbNewLine & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer
-            txtDecal = txtDecal & " 17 42" & vbNewLine & "REF-DES" & vbNewLine & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer
+            txtDecal = txtDecal & " 0" & vbNewLine & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer
+            txtDecal = txtDecal & " 17 42" & vbNewLine & "REF-DES" & vbNewLine & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer
             txtDecal = txtDecal & " 17 43" & vbNewLine & "PART-TYPE" & vbNewLine & "0 0 90 0 " & AssyTextH & " " & AssyTextW & " " & AssemblyLayer
             txtDecal = txtDecal & " 17 42" & vbNewLine & "REF-DES" & vbNewLine
             'Body
@@ -216,7 +216,7 @@ err_SODWizard:
             Call SimpleSilk()
 
             'placing circles over pin one in silkscreen 
-            txtDecal = txtDecal & "CIRCLE 2 0.6 " & SilksceenLayer & vbNewLine
+            txtDecal = txtDecal & "CIRCLE 2 0.6 " & SilkscreenLayer & vbNewLine
             ' A width-0.6 circle between -R1+0.7 and -R1+1.3, one unit below R2, marks pin one
             ' inside the silk outline.
             txtDecal = txtDecal & Math.Round((-DimensX) + 0.7, 5) & " " & DimensY - 1 & vbNewLine   'Silkscreen

@@ -104,7 +104,7 @@ Partial Public Class Wizard
         rowy = Round(rowy, 5)
         ' Header fields Shapecount, TotalPincount and TotalPadstackCount must be final here. All
         ' counting above has to run before this line.
-        txtDecal = txtDecal & AsciiDecalName & " M 0 0 0 3 " & Shapecount & " 0 " & TotalPincount & " " & TotalPadstackCount & " 0" & vbNewLine & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer & " 17 42" & vbNewLine & "REF-DES" & vbNewLine & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer & " 17 43" & vbNewLine & "PART-TYPE" & vbNewLine & "0 0 90 0 " & AssyTextH & " " & AssyTextW & " " & AssemblyLayer & " 17 42" & vbNewLine & "REF-DES" & vbNewLine
+        txtDecal = txtDecal & AsciiDecalName & " M 0 0 0 3 " & Shapecount & " 0 " & TotalPincount & " " & TotalPadstackCount & " 0" & vbNewLine & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer & " 17 42" & vbNewLine & "REF-DES" & vbNewLine & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer & " 17 43" & vbNewLine & "PART-TYPE" & vbNewLine & "0 0 90 0 " & AssyTextH & " " & AssyTextW & " " & AssemblyLayer & " 17 42" & vbNewLine & "REF-DES" & vbNewLine
 
         If W_ThermalTab Then 'Thermal Tab Pin
             ' Paste openings start from the tab's upper-left corner.
@@ -154,28 +154,28 @@ Partial Public Class Wizard
         If DrawSilk = True Then 'If the Skip Silk Box is unchecked then continue parsing Silk data
             If NumberOfSegments = 8 Then
                 ' W_X2 / 2 + 0.4 keeps the silk 0.4 clear of the tab edge.
-                txtDecal = txtDecal & "OPEN 3 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine & DimensX & " " & Round(rowy + HalfPadX + 0.4, 5) & vbNewLine & DimensX & " " & DimensY & vbNewLine & Round(W_X2 / 2 + 0.4, 5) & " " & DimensY
-                txtDecal = txtDecal & vbNewLine & "OPEN 3 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine & -DimensX & " " & Round(rowy + HalfPadX + 0.4, 5) & vbNewLine & -DimensX & " " & DimensY & vbNewLine & -Round(W_X2 / 2 + 0.4, 5) & " " & DimensY
-                txtDecal = txtDecal & vbNewLine & "OPEN 3 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine & DimensX & " " & -Round(rowy + HalfPadX + 0.4, 5) & vbNewLine & DimensX & " " & -DimensY & vbNewLine & Round(W_X2 / 2 + 0.4, 5) & " " & -DimensY
-                txtDecal = txtDecal & vbNewLine & "OPEN 3 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine & -DimensX & " " & -Round(rowy + HalfPadX + 0.4, 5) & vbNewLine & -DimensX & " " & -DimensY & vbNewLine & -Round(W_X2 / 2 + 0.4, 5) & " " & -DimensY & vbNewLine
+                txtDecal = txtDecal & "OPEN 3 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & DimensX & " " & Round(rowy + HalfPadX + 0.4, 5) & vbNewLine & DimensX & " " & DimensY & vbNewLine & Round(W_X2 / 2 + 0.4, 5) & " " & DimensY
+                txtDecal = txtDecal & vbNewLine & "OPEN 3 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & -DimensX & " " & Round(rowy + HalfPadX + 0.4, 5) & vbNewLine & -DimensX & " " & DimensY & vbNewLine & -Round(W_X2 / 2 + 0.4, 5) & " " & DimensY
+                txtDecal = txtDecal & vbNewLine & "OPEN 3 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & DimensX & " " & -Round(rowy + HalfPadX + 0.4, 5) & vbNewLine & DimensX & " " & -DimensY & vbNewLine & Round(W_X2 / 2 + 0.4, 5) & " " & -DimensY
+                txtDecal = txtDecal & vbNewLine & "OPEN 3 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & -DimensX & " " & -Round(rowy + HalfPadX + 0.4, 5) & vbNewLine & -DimensX & " " & -DimensY & vbNewLine & -Round(W_X2 / 2 + 0.4, 5) & " " & -DimensY & vbNewLine
             Else
                 If NumberOfSegments = 6 And DrawR1 = True Then
-                    txtDecal = txtDecal & "OPEN 4 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine & DimensX & " " & Round(rowy + HalfPadX + 0.4, 5) & vbNewLine & DimensX & " " & DimensY & vbNewLine & -DimensX & " " & DimensY & vbNewLine & -DimensX & " " & Round(rowy + HalfPadX + 0.4, 5)
-                    txtDecal = txtDecal & vbNewLine & "OPEN 4 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine & DimensX & " " & -Round(rowy + HalfPadX + 0.4, 5) & vbNewLine & DimensX & " " & -DimensY & vbNewLine & -DimensX & " " & -DimensY & vbNewLine & -DimensX & " " & -Round(rowy + HalfPadX + 0.4, 5) & vbNewLine
+                    txtDecal = txtDecal & "OPEN 4 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & DimensX & " " & Round(rowy + HalfPadX + 0.4, 5) & vbNewLine & DimensX & " " & DimensY & vbNewLine & -DimensX & " " & DimensY & vbNewLine & -DimensX & " " & Round(rowy + HalfPadX + 0.4, 5)
+                    txtDecal = txtDecal & vbNewLine & "OPEN 4 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & DimensX & " " & -Round(rowy + HalfPadX + 0.4, 5) & vbNewLine & DimensX & " " & -DimensY & vbNewLine & -DimensX & " " & -DimensY & vbNewLine & -DimensX & " " & -Round(rowy + HalfPadX + 0.4, 5) & vbNewLine
                 Else
                     If NumberOfSegments = 6 And DrawR1 = False Then
-                        txtDecal = txtDecal & "OPEN 4 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine & Round(W_X2 / 2 + 0.4, 5) & " " & DimensY & vbNewLine & DimensX & " " & DimensY & vbNewLine & DimensX & " " & -DimensY & vbNewLine & Round(W_X2 / 2 + 0.4, 5) & " " & -DimensY
-                        txtDecal = txtDecal & vbNewLine & "OPEN 4 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine & -Round(W_X2 / 2 + 0.4, 5) & " " & DimensY & vbNewLine & -DimensX & " " & DimensY & vbNewLine & -DimensX & " " & -DimensY & vbNewLine & -Round(W_X2 / 2 + 0.4, 5) & " " & -DimensY & vbNewLine
+                        txtDecal = txtDecal & "OPEN 4 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & Round(W_X2 / 2 + 0.4, 5) & " " & DimensY & vbNewLine & DimensX & " " & DimensY & vbNewLine & DimensX & " " & -DimensY & vbNewLine & Round(W_X2 / 2 + 0.4, 5) & " " & -DimensY
+                        txtDecal = txtDecal & vbNewLine & "OPEN 4 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & -Round(W_X2 / 2 + 0.4, 5) & " " & DimensY & vbNewLine & -DimensX & " " & DimensY & vbNewLine & -DimensX & " " & -DimensY & vbNewLine & -Round(W_X2 / 2 + 0.4, 5) & " " & -DimensY & vbNewLine
                     Else
                         If NumberOfSegments = 4 Then
-                            txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine & -DimensX & " " & DimensY & vbNewLine & -Round(W_X2 / 2 + 0.4, 5) & " " & DimensY
-                            txtDecal = txtDecal & vbNewLine & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine & -DimensX & " " & -DimensY & vbNewLine & -Round(W_X2 / 2 + 0.4, 5) & " " & -DimensY
-                            txtDecal = txtDecal & vbNewLine & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine & DimensX & " " & DimensY & vbNewLine & Round(W_X2 / 2 + 0.4, 5) & " " & DimensY
-                            txtDecal = txtDecal & vbNewLine & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine & DimensX & " " & -DimensY & vbNewLine & Round(W_X2 / 2 + 0.4, 5) & " " & -DimensY & vbNewLine
+                            txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & -DimensX & " " & DimensY & vbNewLine & -Round(W_X2 / 2 + 0.4, 5) & " " & DimensY
+                            txtDecal = txtDecal & vbNewLine & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & -DimensX & " " & -DimensY & vbNewLine & -Round(W_X2 / 2 + 0.4, 5) & " " & -DimensY
+                            txtDecal = txtDecal & vbNewLine & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & DimensX & " " & DimensY & vbNewLine & Round(W_X2 / 2 + 0.4, 5) & " " & DimensY
+                            txtDecal = txtDecal & vbNewLine & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & DimensX & " " & -DimensY & vbNewLine & Round(W_X2 / 2 + 0.4, 5) & " " & -DimensY & vbNewLine
                         Else
                             If NumberOfSegments = 2 And DrawR1 = True Then
-                                txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine & -DimensX & " " & DimensY & vbNewLine & DimensX & " " & DimensY
-                                txtDecal = txtDecal & vbNewLine & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine & -DimensX & " " & -DimensY & vbNewLine & DimensX & " " & -DimensY & vbNewLine
+                                txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & -DimensX & " " & DimensY & vbNewLine & DimensX & " " & DimensY
+                                txtDecal = txtDecal & vbNewLine & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & -DimensX & " " & -DimensY & vbNewLine & DimensX & " " & -DimensY & vbNewLine
                             Else
                                 If NumberOfSegments = 2 And DrawR1 = False Then
                                     DimensX = W_C1 - W_Y1 / 2
@@ -183,11 +183,11 @@ Partial Public Class Wizard
                                     ' inner edge. For example, C1 1.5, Y1 0.8 and X2 1.2 give 1.1,
                                     ' then 0.6 + 0.5 * 0.5 = 0.85.
                                     DimensX = W_X2 / 2 + 0.5 * (DimensX - W_X2 / 2)
-                                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine & -DimensX & " " & -DimensY & vbNewLine & -DimensX & " " & DimensY
-                                    txtDecal = txtDecal & vbNewLine & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine & DimensX & " " & -DimensY & vbNewLine & DimensX & " " & DimensY & vbNewLine
+                                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & -DimensX & " " & -DimensY & vbNewLine & -DimensX & " " & DimensY
+                                    txtDecal = txtDecal & vbNewLine & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & DimensX & " " & -DimensY & vbNewLine & DimensX & " " & DimensY & vbNewLine
                                 Else
                                     If NumberOfSegments = 1 Then
-                                        txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine
+                                        txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine
                                         txtDecal = txtDecal & "0 " & -DimensY & vbNewLine
                                         txtDecal = txtDecal & "0 " & DimensY & vbNewLine
                                     Else
@@ -208,7 +208,7 @@ Partial Public Class Wizard
         'Draw IPC Silkscreen Polarity dot
         If SSPolarity = "T" Then
             For k = 1 To 4
-                txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbNewLine & Round(-DimensX, 5) & " " & Round(DimensY - (AsyLineWidth * k), 5) & vbNewLine & Round(-DimensX + (AsyLineWidth * k), 5) & " " & Round(DimensY, 5) & vbNewLine
+                txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & Round(-DimensX, 5) & " " & Round(DimensY - (AsyLineWidth * k), 5) & vbNewLine & Round(-DimensX + (AsyLineWidth * k), 5) & " " & Round(DimensY, 5) & vbNewLine
             Next
         End If
 

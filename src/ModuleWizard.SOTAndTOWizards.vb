@@ -33,8 +33,8 @@ Partial Module ModuleWizard
             Dim txt(6), txt1(6), txt2(6) As String
 
             txt2 = {txtDecal, AsciiDecalName, " M 0 0 0 " & "3" & " " & Shapecount & " 0 " & TotalPincount & " " & TotalPadstackCount}
-            txt1 = {String.Concat(txt2), " 0" & vbCrLf & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer}
-            txt = {String.Concat(txt1), " 17 42" & vbCrLf & "REF-DES" & vbCrLf & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer}
+            txt1 = {String.Concat(txt2), " 0" & vbCrLf & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer}
+            txt = {String.Concat(txt1), " 17 42" & vbCrLf & "REF-DES" & vbCrLf & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer}
             txtDecal = String.Concat(txt)
             txt = {txtDecal, " 17 43" & vbCrLf & "PART-TYPE" & vbCrLf & "0 0 90 0 " & AssyTextH & " " & AssyTextW & " " & AssemblyLayer}
             txtDecal = String.Concat(txt)
@@ -74,7 +74,7 @@ Partial Module ModuleWizard
                     For i = 1 To 4
                         ' The step between these silk lines is AsyLineWidth, as in the assembly
                         ' hatch, while the drawn width is SilkLineWidth.
-                        txt = {txtDecal, "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf _
+                        txt = {txtDecal, "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf _
                                            & Math.Round(-DimensX, 5) & " " & Math.Round(DimensY - AsyLineWidth * i, 5) & vbCrLf _
                                            & Math.Round(-DimensX + AsyLineWidth * i, 5) & " " & Math.Round(DimensY, 5) & vbCrLf}
                         txtDecal = String.Concat(txt)
@@ -83,7 +83,7 @@ Partial Module ModuleWizard
             Else
                 If DualCalc.DrawR2 Then
                     ' This single vertical silk line at x = 0 spans from -R2 to +R2.
-                    txt = {txtDecal, "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf _
+                    txt = {txtDecal, "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf _
                                        & "0 " & -DimensY & vbCrLf _
                                        & "0 " & DimensY & vbCrLf}
                     txtDecal = String.Concat(txt)
@@ -142,8 +142,8 @@ BuildError:
             Dim txt(6), txt1(6), txt2(6) As String
 
             txt2 = {txtDecal, AsciiDecalName, " M 0 0 0 " & "3" & " " & Shapecount & " 0 " & TotalPincount & " " & TotalPadstackCount}
-            txt1 = {String.Concat(txt2), " 0" & vbCrLf & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer}
-            txt = {String.Concat(txt1), " 17 42" & vbCrLf & "REF-DES" & vbCrLf & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer}
+            txt1 = {String.Concat(txt2), " 0" & vbCrLf & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer}
+            txt = {String.Concat(txt1), " 17 42" & vbCrLf & "REF-DES" & vbCrLf & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer}
             txtDecal = String.Concat(txt)
             txt = {txtDecal, " 17 43" & vbCrLf & "PART-TYPE" & vbCrLf & "0 0 90 0 " & AssyTextH & " " & AssyTextW & " " & AssemblyLayer}
             txtDecal = String.Concat(txt)
@@ -260,8 +260,8 @@ BuildError:
             If TOCalc.DrawSilk Then Shapecount = Shapecount + 1
 
             txt2 = {txtDecal, AsciiDecalName, " M 0 0 0 " & "3" & " " & Shapecount & " 0 " & TotalPincount & " " & TotalPadstackCount}
-            txt1 = {String.Concat(txt2), " 0" & vbCrLf & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer}
-            txt = {String.Concat(txt1), " 17 42" & vbCrLf & "REF-DES" & vbCrLf & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer}
+            txt1 = {String.Concat(txt2), " 0" & vbCrLf & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer}
+            txt = {String.Concat(txt1), " 17 42" & vbCrLf & "REF-DES" & vbCrLf & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer}
             txtDecal = String.Concat(txt)
             txt = {txtDecal, " 17 43" & vbCrLf & "PART-TYPE" & vbCrLf & "0 0 90 0 " & AssyTextH & " " & AssyTextW & " " & AssemblyLayer}
             txtDecal = String.Concat(txt)
@@ -324,7 +324,7 @@ BuildError:
                     ' with C1 = 4 and Y1 = 1 the pad edge is at -3.5, and with C2 = 5 and Y2 = 6
                     ' the tab edge is at 2. The line then falls at -0.75.
                     DimensX = Math.Round(DimensX + (1 / 2) * (W_C2 - HalfPadX - DimensX), 3)
-                    txt = {txtDecal, "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf _
+                    txt = {txtDecal, "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf _
                            , DimensX & " " & -DimensY & vbCrLf _
                            , DimensX & " " & DimensY & vbCrLf}
                     txtDecal = String.Concat(txt)
@@ -333,7 +333,7 @@ BuildError:
                     ' The bracket stands 0.4 clear of the pin pads, and its arms reach 2 * W_R2
                     ' toward the tab.
                     DimensX = Math.Round(-W_C1 + HalfPadX + 0.4, 3)
-                    txt = {txtDecal, "OPEN 4 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf _
+                    txt = {txtDecal, "OPEN 4 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf _
                            , Math.Round(DimensX + (2 * W_R2), 3) & " " & -DimensY & vbCrLf _
                            , DimensX & " " & -DimensY & vbCrLf _
                            , DimensX & " " & DimensY & vbCrLf _

@@ -80,9 +80,9 @@ Partial Module ModuleWizard
             ' Text is appended to txtDecal, so anything already in it is kept ahead of this
             ' header.
             txtDecal = txtDecal & AsciiDecalName & " M 0 0 0 3 " & Shapecount & " 0 " & TotalPincount & " " & TotalPadstackCount _
-                    & " 0" & vbCrLf & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer _
+                    & " 0" & vbCrLf & "0 0 90 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer _
                     & " 17 42" & vbCrLf & "REF-DES" & vbCrLf & "0 0 90 0 " & SilkTextH & " " & SilkTextW _
-                    & " " & SilksceenLayer & " 17 43" & vbCrLf & "PART-TYPE" & vbCrLf & "0 0 90 0 " & AssyTextH _
+                    & " " & SilkscreenLayer & " 17 43" & vbCrLf & "PART-TYPE" & vbCrLf & "0 0 90 0 " & AssyTextH _
                     & " " & AssyTextW & " " & AssemblyLayer & " 17 42" & vbCrLf & "REF-DES" & vbCrLf
             'OK, ready to start drawing shapes, begin with the paste mask shapes
             If W_ThermalTab = True Then
@@ -135,28 +135,28 @@ Partial Module ModuleWizard
                 If DualCalc.NumberOfSegments = 6 And DualCalc.DrawR1 = True Then
                     ' Both lines stop 0.4 beyond the tab edge, e.g. W_Y2 = 3 gives ends at Y =
                     ' 1.9.
-                    txtDecal = txtDecal & "OPEN 4 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                    txtDecal = txtDecal & "OPEN 4 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                                DimensX & " " & Math.Round(W_Y2 / 2 + 0.4, 5) & vbCrLf & DimensX & " " & DimensY _
                                & vbCrLf & -DimensX & " " & DimensY & vbCrLf & -DimensX & " " & _
                                Math.Round(W_Y2 / 2 + 0.4, 5) & vbCrLf & "OPEN 4 " & SilkLineWidth & " " & _
-                               SilksceenLayer & vbCrLf & DimensX & " " & -Math.Round(W_Y2 / 2 + 0.4, 5) & vbCrLf _
+                               SilkscreenLayer & vbCrLf & DimensX & " " & -Math.Round(W_Y2 / 2 + 0.4, 5) & vbCrLf _
                                & DimensX & " " & -DimensY & vbCrLf & -DimensX & " " & -DimensY & vbCrLf & _
                                -DimensX & " " & -Math.Round(W_Y2 / 2 + 0.4, 5) & vbCrLf
                 Else
                     If DualCalc.NumberOfSegments = 6 And DualCalc.DrawR1 = False Then
                         ' Here the lines stop 0.4 beyond the tab edge in X instead of Y.
-                        txtDecal = txtDecal & "OPEN 4 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                        txtDecal = txtDecal & "OPEN 4 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                                    Math.Round(W_X2 / 2 + 0.4, 5) & " " & DimensY & vbCrLf & DimensX & " " & DimensY _
                                    & vbCrLf & DimensX & " " & -DimensY & vbCrLf & Math.Round(W_X2 / 2 + 0.4, 5) _
-                                   & " " & -DimensY & vbCrLf & "OPEN 4 " & SilkLineWidth & " " & SilksceenLayer _
+                                   & " " & -DimensY & vbCrLf & "OPEN 4 " & SilkLineWidth & " " & SilkscreenLayer _
                                    & vbCrLf & -Math.Round(W_X2 / 2 + 0.4, 5) & " " & DimensY & vbCrLf & -DimensX _
                                    & " " & DimensY & vbCrLf & -DimensX & " " & -DimensY & vbCrLf & _
                                    -Math.Round(W_X2 / 2 + 0.4, 5) & " " & -DimensY & vbCrLf
                     Else
                         If DualCalc.NumberOfSegments = 2 And DualCalc.DrawR1 = True Then
-                            txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                            txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                                        -DimensX & " " & DimensY & vbCrLf & DimensX & " " & DimensY & vbCrLf & "OPEN 2 " _
-                                       & SilkLineWidth & " " & SilksceenLayer & vbCrLf & -DimensX & " " & -DimensY & _
+                                       & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & -DimensX & " " & -DimensY & _
                                        vbCrLf & DimensX & " " & -DimensY & vbCrLf
                         Else
                             If DualCalc.NumberOfSegments = 2 And DualCalc.DrawR1 = False Then
@@ -165,18 +165,18 @@ Partial Module ModuleWizard
                                 ' Halfway between tab edge and pad edge, e.g. with W_X2 = 3: 1.5 +
                                 ' 0.5 * (5.25 - 1.5) = 3.375.
                                 DimensX = (W_X2 / 2) + (0.5 * (DimensX - (W_X2 / 2)))
-                                txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                                txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                                            -DimensX & " " & -DimensY & vbCrLf & -DimensX & " " & DimensY & vbCrLf _
-                                           & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & DimensX & _
+                                           & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & DimensX & _
                                            " " & -DimensY & vbCrLf & DimensX & " " & DimensY & vbCrLf
                             Else
                                 If DualCalc.NumberOfSegments = 1 Then
-                                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                                                "0 " & -DimensY & vbCrLf & "0 " & DimensY & vbCrLf
                                 Else
                                     ' Five points because the first corner is repeated to close
                                     ' the rectangle.
-                                    txtDecal = txtDecal & "CLOSED 5 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & _
+                                    txtDecal = txtDecal & "CLOSED 5 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & _
                                                -DimensX & " " & -DimensY & vbCrLf & DimensX & " " & -DimensY & vbCrLf & _
                                                DimensX & " " & DimensY & vbCrLf & -DimensX & " " & DimensY & vbCrLf & _
                                                -DimensX & " " & -DimensY & vbCrLf
@@ -191,7 +191,7 @@ Partial Module ModuleWizard
             DimensX = Math.Round(W_R1, 3)
             If DualCalc.SSPolarity = "D" Then
                 'Silk screen pin one polarity dot
-                txtDecal = txtDecal & "CIRCLE 2 0.6 " & SilksceenLayer & vbCrLf & Math.Round(-DimensX + 0.7, 5) & " " & _
+                txtDecal = txtDecal & "CIRCLE 2 0.6 " & SilkscreenLayer & vbCrLf & Math.Round(-DimensX + 0.7, 5) & " " & _
                            (DimensY - 1) & vbCrLf & Math.Round(-DimensX + 1.3, 5) & " " & (DimensY - 1) & vbCrLf
             Else
                 If DualCalc.SSPolarity = "T" Then
@@ -200,7 +200,7 @@ Partial Module ModuleWizard
                     For i As Integer = 1 To 4
                         ' Step size is AsyLineWidth, not SilkLineWidth, so the spacing follows the
                         ' assembly line width.
-                        txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & Math.Round(-DimensX, 5) _
+                        txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & Math.Round(-DimensX, 5) _
                                    & " " & Math.Round(DimensY - (AsyLineWidth * i), 5) & vbCrLf & Math.Round(-DimensX + (AsyLineWidth * i), 5) _
                                    & " " & Math.Round(DimensY, 5) & vbCrLf
                     Next i

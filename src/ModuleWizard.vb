@@ -212,7 +212,7 @@ Partial Module ModuleWizard
                 TotalPadstackCount = 1
             End If
 
-            txtDecal = txtDecal & AsciiDecalName & " M 0 0 0 3 " & Shapecount & " 0 " & TotalPincount & " " & TotalPadstackCount & " 0" & vbCrLf & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer & " 17 42" & vbCrLf & "REF-DES" & vbCrLf & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilksceenLayer & " 17 43" & vbCrLf & "PART-TYPE" & vbCrLf & "0 0 0 0 " & AssyTextH & " " & AssyTextW & " " & AssemblyLayer & " 17 42" & vbCrLf & "REF-DES" & vbCrLf
+            txtDecal = txtDecal & AsciiDecalName & " M 0 0 0 3 " & Shapecount & " 0 " & TotalPincount & " " & TotalPadstackCount & " 0" & vbCrLf & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer & " 17 42" & vbCrLf & "REF-DES" & vbCrLf & "0 0 0 0 " & SilkTextH & " " & SilkTextW & " " & SilkscreenLayer & " 17 43" & vbCrLf & "PART-TYPE" & vbCrLf & "0 0 0 0 " & AssyTextH & " " & AssyTextW & " " & AssemblyLayer & " 17 42" & vbCrLf & "REF-DES" & vbCrLf
 
             If W_HasFiducials = True Then
                 ' The two fiducial locations are held at PadArray - 1 and PadArray, after the
@@ -272,7 +272,7 @@ Partial Module ModuleWizard
             If W_HasPolarity = True Then
                 Shapecount += 4
                 For i = 1 To 4
-                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & Math.Round(-DimensX, 5) & " " & Math.Round(DimensY - SilkLineWidth * i, 5) & vbCrLf & Math.Round(-DimensX + SilkLineWidth * i, 5) & " " & Math.Round(DimensY, 5) & vbCrLf
+                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & Math.Round(-DimensX, 5) & " " & Math.Round(DimensY - SilkLineWidth * i, 5) & vbCrLf & Math.Round(-DimensX + SilkLineWidth * i, 5) & " " & Math.Round(DimensY, 5) & vbCrLf
                 Next
             End If
 

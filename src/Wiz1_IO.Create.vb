@@ -38,7 +38,7 @@ Partial Public Class Wiz1_IO
             End If
             ' CInt rounds fractional text to the nearest even integer, for example "2.5" becomes 2
             ' and "3.5" becomes 4.
-            Wizard.SilksceenLayer = CInt(TextBoxSilkLayer.Text)
+            Wizard.SilkscreenLayer = CInt(TextBoxSilkLayer.Text)
             Wizard.CourtyardLayer = CInt(TextBoxCYLayer.Text)
             Wizard.OutlineLayer = CInt(TextBox3DLayer.Text)
             Wizard.AssemblyLayer = CInt(TextBoxAssyLayer.Text)
@@ -375,7 +375,7 @@ Partial Public Class Wiz1_IO
     Public Sub CreateDecal()
         ' The layers are re-read from the boxes. There is no Try here, so text that is not a
         ' number throws to the caller.
-        Wizard.SilksceenLayer = CInt(TextBoxSilkLayer.Text)
+        Wizard.SilkscreenLayer = CInt(TextBoxSilkLayer.Text)
         Wizard.CourtyardLayer = CInt(TextBoxCYLayer.Text)
         Wizard.OutlineLayer = CInt(TextBox3DLayer.Text)
         Wizard.AssemblyLayer = CInt(TextBoxAssyLayer.Text)

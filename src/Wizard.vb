@@ -65,12 +65,12 @@ Partial Module ModuleWizard
         Public Shared Sub SimpleSilk()
             'Purpose of this subroutine is to construct a simple silkscreen rectangle around the perimeter of the part 
             'The silkscreen rectangle will assume a line width as defined in the database (SilkLineWidth)
-            'It will also sit on the layer as defined in the database SilksceenLayer
+            'It will also sit on the layer as defined in the database SilkscreenLayer
             DimensX = Math.Round(DimensX, 2)
             DimensY = Math.Round(DimensY, 2)
             ' The rectangle runs from -DimensX to DimensX, so here DimensX and DimensY are half
             ' the width and height. The fifth point repeats the first to close the shape.
-            txtDecal = txtDecal & "CLOSED 5 " & SilkLineWidth & " " & SilksceenLayer & vbCrLf & -DimensX & " " & -DimensY _
+            txtDecal = txtDecal & "CLOSED 5 " & SilkLineWidth & " " & SilkscreenLayer & vbCrLf & -DimensX & " " & -DimensY _
                       & vbCrLf & DimensX & " " & -DimensY & vbCrLf & DimensX & " " & DimensY _
                       & vbCrLf & -DimensX & " " & DimensY & vbCrLf & -DimensX & " " & -DimensY & vbCrLf
         End Sub
@@ -145,7 +145,7 @@ Partial Module ModuleWizard
             ' "#.0##" format drops the leading zero, so 0.5 prints as ".5".
             Left = (Math.Round(DimensX - 0.125, 3)).ToString("#.0##")
             intY = (Math.Round(DimensY, 3)).ToString("#.0##")
-            txtDecal = txtDecal & "CIRCLE 2 0.25 " & SilksceenLayer & vbCrLf & Left & " " & intY & vbCrLf
+            txtDecal = txtDecal & "CIRCLE 2 0.25 " & SilkscreenLayer & vbCrLf & Left & " " & intY & vbCrLf
             Right = (Math.Round(DimensX + 0.125, 3)).ToString("#.0##")
             txtDecal = txtDecal & Right & " " & intY & vbCrLf
         End Sub
