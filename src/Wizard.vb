@@ -260,17 +260,17 @@ Partial Module ModuleWizard
             ' Each cell is DimensX / X2PasteCount wide, 60% paste and 40% gap. With DimensX 5 and
             ' two columns, paste is 1.5, gap 1.0 and cell 2.5.
             Dim HvyExposedPaste As Double = 0.6 'Percentage Exposure Paste
-            Dim XWidthOfPaste, YWidthOfPaste, DenudtedLength As Double
+            Dim XWidthOfPaste, YWidthOfPaste, DenudedLength As Double
 
             'Set length of the paste shape and spacing in a serial fashion
             XWidthOfPaste = Math.Round(HvyExposedPaste * DimensX / X2PasteCount, 2)
             ' Row height divides by Y2PasteCount, while the number of rows is PasteCount /
             ' X2PasteCount, so the grid only fills DimensY when the two agree.
             YWidthOfPaste = Math.Round(HvyExposedPaste * DimensY / Y2PasteCount, 2)
-            DenudtedLength = Math.Round((1 - HvyExposedPaste) * DimensX / X2PasteCount, 2)
-            XSpacingDenuded = DenudtedLength
-            DenudtedLength = Math.Round((1 - HvyExposedPaste) * DimensY / Y2PasteCount, 2)
-            YSpacingDenuded = DenudtedLength
+            DenudedLength = Math.Round((1 - HvyExposedPaste) * DimensX / X2PasteCount, 2)
+            XSpacingDenuded = DenudedLength
+            DenudedLength = Math.Round((1 - HvyExposedPaste) * DimensY / Y2PasteCount, 2)
+            YSpacingDenuded = DenudedLength
 
             Dim PasteStartX, PasteStartY As Double
             ' Half a gap before the first shape centres each shape in its cell. Y is subtracted
