@@ -13,7 +13,7 @@ Partial Module ModuleWizard
 
             ' On any runtime error, control passes to BuildError. Text already appended to
             ' txtDecal stays in place.
-            On Error GoTo Err_Renamed
+            On Error GoTo ErrorHandler
 
             Dim a As Double
 
@@ -134,13 +134,13 @@ Partial Module ModuleWizard
             ' FatalError is cleared only when the whole decal was written.
             FatalError = False
             Exit Sub
-Err_Renamed:
+ErrorHandler:
             Call BuildError()
         End Sub
 #End Region
 
         Public Shared Sub CHPWizard()
-            On Error GoTo Err_Renamed
+            On Error GoTo ErrorHandler
 
             ' c is the pad centre-to-centre pitch and y the pad length along X, so c - y is the
             ' gap between pads. For example, W_C1 = 0.75 and W_Y1 = 0.8 give c = 1.5 and a gap of
@@ -297,7 +297,7 @@ Err_Renamed:
 
             FatalError = False
             Exit Sub
-Err_Renamed:
+ErrorHandler:
             Call BuildError()
         End Sub
 
