@@ -237,17 +237,17 @@ BuildError:
                 DimensY = 0
                 Call InspectionDot()
 
-                Dim playascius As Double = -W_L
+                Dim StrokeX As Double = -W_L
                 DimensY = Round(W_W, 3)
                 ' The strokes step by one line width from -W_L, so they touch and form a solid
                 ' band. For example, L 1.0 and width 0.1 give x = -0.9 to -0.2.
                 For inc = 1 To 8
-                    playascius = Round(playascius + AsyLineWidth, 3)
+                    StrokeX = Round(StrokeX + AsyLineWidth, 3)
 
                     ' These lines use the shared Space field as separator, not a literal space.
                     txtDecal = txtDecal & "OPEN 2 " & AsyLineWidth & Space & AssemblyLayer & vbCrLf
-                    txtDecal = txtDecal & playascius & Space & -(DimensY) & vbCrLf
-                    txtDecal = txtDecal & playascius & Space & DimensY & vbCrLf
+                    txtDecal = txtDecal & StrokeX & Space & -(DimensY) & vbCrLf
+                    txtDecal = txtDecal & StrokeX & Space & DimensY & vbCrLf
                 Next
 
             End If
