@@ -1,7 +1,7 @@
 Partial Public Class Wiz1_IO
     Inherits System.Windows.Forms.Form
 
-    Private Sub ListView1_CheckChanged(ByVal sender As Object, _
+    Private Sub ListView1_ItemCheck(ByVal sender As Object, _
           ByVal e As System.Windows.Forms.ItemCheckEventArgs) _
           Handles ListView1.ItemCheck
 
@@ -299,10 +299,10 @@ Partial Public Class Wiz1_IO
 
     End Sub
 
-    Private Sub RadioButtonManual_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButtonPadsManual.CheckedChanged
+    Private Sub RadioButtonPadsManual_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButtonPadsManual.CheckedChanged
         CheckToTurnOnLibName()
     End Sub
-    Private Sub RadioButtonAutoGen_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButtonPadsAutoGen.CheckedChanged
+    Private Sub RadioButtonPadsAutoGen_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButtonPadsAutoGen.CheckedChanged
         CheckToTurnOnLibName()
     End Sub
     Sub CheckToTurnOnLibName()
@@ -385,7 +385,7 @@ Partial Public Class Wiz1_IO
 
     End Sub
 
-    Private Sub ButtonBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonLibDirBrowse.Click
+    Private Sub ButtonLibDirBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonLibDirBrowse.Click
         If FolderBrowserDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             TextBoxLibDir.Text = FolderBrowserDialog1.SelectedPath
         End If
@@ -403,7 +403,7 @@ Partial Public Class Wiz1_IO
 
     End Sub
 
-    Private Sub ButtonClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCancel.Click
+    Private Sub ButtonCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCancel.Click
         Me.Close()
     End Sub
 

@@ -14,7 +14,7 @@ Partial Public Class Wiz1_IO
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub Wizard_Load(ByVal sender As System.Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub Wiz1_IO_Load(ByVal sender As System.Object, ByVal e As EventArgs) Handles MyBase.Load
         LabelUserProfile.Text = "Current User Profile: " & MainForm1.DatFile
         Panel1.Visible = False
 
@@ -422,7 +422,7 @@ Partial Public Class Wiz1_IO
         ListView1.Select()
     End Sub
 
-    Private Sub Wizard_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+    Private Sub Wiz1_IO_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         ' Clears batch mode so the next opening of the wizard starts in normal mode.
         MainForm1.BuildBatch = False
     End Sub
