@@ -226,25 +226,25 @@ Partial Public Class Wiz1_IO
     End Sub
 
     Private Sub MenuItemEditAttrib_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemEditAttrib.Click
-        Dim bAtttribErr As Boolean = False, intLeft, intHeight, intWidth As Integer, ListItemTxt As String
+        Dim bAttribErr As Boolean = False, intLeft, intHeight, intWidth As Integer, ListItemTxt As String
 
         ' These four names are locked against renaming. ListItemTxt holds the spelling shown in
         ' the message, e.g. ".Component".
         If ListView1.Items(ListIndex).Text.ToUpper = "COMPONENT" Then
-            bAtttribErr = True
+            bAttribErr = True
             ListItemTxt = ".Component"
         ElseIf ListView1.Items(ListIndex).Text.ToUpper = "PROCESS" Then
-            bAtttribErr = True
+            bAttribErr = True
             ListItemTxt = ".Process"
         ElseIf ListView1.Items(ListIndex).Text.ToUpper = "DESCRIPTION" Then
-            bAtttribErr = True
+            bAttribErr = True
             ListItemTxt = "Description"
         ElseIf ListView1.Items(ListIndex).Text.ToUpper = "ON-LINE-LINK" Then
-            bAtttribErr = True
+            bAttribErr = True
             ListItemTxt = "On-Line-Link"
         End If
 
-        If bAtttribErr Then
+        If bAttribErr Then
             MsgBox("Attribute '" & ListItemTxt & "' can not be changed", MsgBoxStyle.Exclamation)
             Exit Sub
         End If
