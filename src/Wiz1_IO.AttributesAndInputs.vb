@@ -5,7 +5,7 @@ Partial Public Class Wiz1_IO
           ByVal e As System.Windows.Forms.ItemCheckEventArgs) _
           Handles ListView1.ItemCheck
 
-        Dim strUPC As String = CStr(ListView1.Items(e.Index).Text).ToUpper
+        Dim strUPC As String = ListView1.Items(e.Index).Text.ToUpper
 
         ' Case-insensitive, so "Component" or "land" are kept unchecked too.
         If strUPC = "COMPONENT" Or strUPC = "PROCESS" Or strUPC = "LAND" Then
