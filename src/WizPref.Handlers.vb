@@ -78,7 +78,7 @@ Partial Public Class WizPref
     ''' </summary>
     Private Sub ListViewWizAttrib_CheckChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles ListViewWizAttrib.ItemCheck
         Dim item As String
-        item = ListViewWizAttrib.Items.Item(e.Index).Text.ToString.ToUpper
+        item = ListViewWizAttrib.Items.Item(e.Index).Text.ToUpper
         ' The comparison is made on upper-case text, so these three attributes can never be
         ' checked, whatever their case.
         If item = "COMPONENT" Or item = "PROCESS" Or item = "LAND" Then
