@@ -34,8 +34,7 @@ Partial Public Class Wiz1_IO
 
             ' Asked only when a part was already built. Answering No marks the part as new, so the
             ' next load does not ask again.
-            Dim msgResult As MsgBoxResult = MsgBox("Would you like to keep attributes you entered for the last part?", MsgBoxStyle.YesNo)
-            If msgResult = MsgBoxResult.Yes Then
+            If MsgBox("Would you like to keep attributes you entered for the last part?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 KeepAttributes = True
 
             Else
