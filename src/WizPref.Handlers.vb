@@ -27,18 +27,18 @@ Partial Public Class WizPref
     Private Sub Pref_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         If ToolBarButtonSave.Enabled Then
             Dim a As MsgBoxResult
-            ' Style 3 is Yes/No/Cancel: Yes saves, No closes without saving, Cancel keeps the
+            ' Yes/No/Cancel: Yes saves, No closes without saving, Cancel keeps the
             ' dialog open.
-            a = MsgBox("Save new Settings?", 3)
+            a = MsgBox("Save new Settings?", MsgBoxStyle.YesNoCancel)
             If a = MsgBoxResult.Yes Then
                 SaveChanges()
                 ' If the save found bad input the close is cancelled, so the user can correct the
                 ' values instead of losing them.
                 If BadInput Then
-                    e.Cancel = 1
+                    e.Cancel = True
                 End If
             ElseIf a = MsgBoxResult.Cancel Then
-                e.Cancel = 1
+                e.Cancel = True
             End If
         End If
 
@@ -62,8 +62,8 @@ Partial Public Class WizPref
     End Sub
     Public Sub AskToSave()
         Dim a As MsgBoxResult
-        ' Style 4 is Yes/No, so the user cannot cancel here.
-        a = MsgBox("Save new Settings?", 4)
+        ' Yes/No, so the user cannot cancel here.
+        a = MsgBox("Save new Settings?", MsgBoxStyle.YesNo)
         If a = MsgBoxResult.Yes Then
             SaveChanges()
         End If
@@ -579,7 +579,7 @@ Partial Public Class WizPref
         Next
         If selected = False Then : Exit Sub
         End If
-        K = MsgBox("Remove " & item & "?", 4)
+        K = MsgBox("Remove " & item & "?", MsgBoxStyle.YesNo)
         If K = MsgBoxResult.No Then
             Exit Sub
         End If
