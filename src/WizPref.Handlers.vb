@@ -73,7 +73,7 @@ Partial Public Class WizPref
 
 
     ''' <summary>
-    ''' A second ItemCheck handler, ListView1_ItemCheck2, also handles this event and marks the
+    ''' A second ItemCheck handler, ListViewWizAttrib_ItemCheck, also handles this event and marks the
     ''' settings changed.
     ''' </summary>
     Private Sub ListViewWizAttrib_CheckChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles ListViewWizAttrib.ItemCheck
@@ -101,7 +101,7 @@ Partial Public Class WizPref
     ''' Mouse-down sets Remove from whether any item is selected, while the selection handler above
     ''' goes by item count.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListViewWizAttrib.MouseDown
+    Private Sub ListViewWizAttrib_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListViewWizAttrib.MouseDown
         Dim lvi As ListViewItem
         Dim count As Integer
         Dim selItems As ListView.SelectedListViewItemCollection
@@ -323,7 +323,7 @@ Partial Public Class WizPref
     Private Sub CheckBoxPadsCreatePart_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxPadsCreatePart.CheckedChanged
         CADOptionChanged()
     End Sub
-    Private Sub RadioButtonAutoGen_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonPadsAutoGen.CheckedChanged
+    Private Sub RadioButtonPadsAutoGen_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonPadsAutoGen.CheckedChanged
         CADOptionChanged()
     End Sub
     Private Sub RadioButtonPadsManual_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonPadsManual.CheckedChanged
@@ -359,10 +359,10 @@ Partial Public Class WizPref
     Private Sub RadioButtonPadsV3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonPadsV3.CheckedChanged
         CADOptionChanged()
     End Sub
-    Private Sub RadioButtonPCADV02_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonPCAD02.CheckedChanged
+    Private Sub RadioButtonPCAD02_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonPCAD02.CheckedChanged
         CADOptionChanged()
     End Sub
-    Private Sub RadioButtonPCADV04_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonPCAD04.CheckedChanged
+    Private Sub RadioButtonPCAD04_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonPCAD04.CheckedChanged
         CADOptionChanged()
     End Sub
 
@@ -533,7 +533,7 @@ Partial Public Class WizPref
             SettingChanged()
         End If
     End Sub
-    Private Sub ListView1_ItemCheck2(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles ListViewWizAttrib.ItemCheck
+    Private Sub ListViewWizAttrib_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles ListViewWizAttrib.ItemCheck
         SettingChanged()
     End Sub
     Private Sub MenuItemAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemAdd.Click
@@ -648,12 +648,12 @@ error1:
     End Sub
 
 
-    Private Sub TextBoxWizLibDirectory_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxLibDir.TextChanged
+    Private Sub TextBoxLibDir_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxLibDir.TextChanged
         If EnableSave Then
             ToolBarButtonSave.Enabled = True
         End If
     End Sub
-    Private Sub TextBoxWizLibName_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxLibName.TextChanged
+    Private Sub TextBoxLibName_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxLibName.TextChanged
         If EnableSave Then
             ToolBarButtonSave.Enabled = True
         End If
