@@ -16,14 +16,14 @@ Partial Public Class WizPref
         Dim strTemp As String
         Dim strArray() As String
         Dim strValue As String
-        Dim Delimeters(1) As Char
-        Delimeters(0) = ";"
-        Delimeters(1) = "="
+        Dim Delimiters(1) As Char
+        Delimiters(0) = ";"
+        Delimiters(1) = "="
 
         ' The string is split on both ";" and "=", so an attribute name containing either
         ' character comes back as separate rows.
         strTemp = MainForm1.usrWizAttrib.Replace("WizAttrib=", "")
-        strArray = strTemp.Split(Delimeters)
+        strArray = strTemp.Split(Delimiters)
         Dim Reader As System.Collections.IEnumerator = strArray.GetEnumerator
         Dim k As Integer = 0
         Dim objItem As ListViewItem
@@ -80,7 +80,7 @@ Partial Public Class WizPref
         ' 1 to 3 drive the three check boxes. A value other than Y or N leaves that box as it was,
         ' and fewer than three fields raises an index error that ends at label 1.
         strTemp = MainForm1.usrWizSetting
-        strArray = strTemp.Split(Delimeters)
+        strArray = strTemp.Split(Delimiters)
         If strArray(1) = "Y" Then
             CheckBoxCAD.Checked = True
         ElseIf strArray(1) = "N" Then
@@ -101,18 +101,18 @@ Partial Public Class WizPref
         ' Only the text between the key and the next ";" or "=" is restored, so a path or name
         ' containing either character is cut short there.
         strTemp = MainForm1.usrWizLibDir
-        strArray = strTemp.Split(Delimeters)
+        strArray = strTemp.Split(Delimiters)
         TextBoxLibDir.Text = strArray(1)
 
         strTemp = MainForm1.usrWizLibName
-        strArray = strTemp.Split(Delimeters)
+        strArray = strTemp.Split(Delimiters)
         TextBoxLibName.Text = strArray(1)
         strTemp = MainForm1.usrWizCADName
-        strArray = strTemp.Split(Delimeters)
+        strArray = strTemp.Split(Delimiters)
         TextBoxCADFile.Text = strArray(1)
 
         strTemp = MainForm1.usrWizCADType
-        strArray = strTemp.Split(Delimeters)
+        strArray = strTemp.Split(Delimiters)
         Reader = strArray.GetEnumerator
         ' n ends as the index of the last field. When n is 0 the stored string had no "=" or ";",
         ' for example an empty string, so no format is selected and CheckBoxCAD is set.
@@ -197,7 +197,7 @@ Partial Public Class WizPref
         ' assembly line, courtyard line, 3D line, silk text W and H, assembly text W and H, solder
         ' mask pad, paste mask pad. Fields past index 11 are ignored.
         strTemp = MainForm1.usrWizDraw
-        strArray = strTemp.Split(Delimeters)
+        strArray = strTemp.Split(Delimiters)
         Reader = strArray.GetEnumerator
         n = -1
         While Reader.MoveNext
