@@ -475,7 +475,7 @@ Public Class PTH_PAD
 
     Sub DrawObject()
 
-        Gr = GetGRaphicsObject()
+        Gr = GetGraphicsObject()
         Gr.Clear(Color.Black)
 
         If Not RadioButtonRound.Checked Then
@@ -562,7 +562,7 @@ Public Class PTH_PAD
 
     End Sub
 
-    Function GetGRaphicsObject() As Graphics
+    Function GetGraphicsObject() As Graphics
 
         Dim BM As Bitmap
         Dim NewGraphics As Graphics
