@@ -158,7 +158,7 @@ Public Class PTH_PAD
         Calculate()
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxPlated.CheckedChanged
+    Private Sub CheckBoxPlated_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxPlated.CheckedChanged
         Calculate()
     End Sub
 
