@@ -426,7 +426,7 @@ Public Class PTH_PAD
 
     Sub CalculateCurrent()
 
-        Dim TempDbl As Double, CompAredDbl As Double, PourAreaDbl As Double, CircumLengthDbl As Double, SpokeAreaDbl As Double
+        Dim TempDbl As Double, CompAreaDbl As Double, PourAreaDbl As Double, CircumLengthDbl As Double, SpokeAreaDbl As Double
         Dim TempAreaDbl As Double
         Dim EnableStatusBuffer As Boolean
         Dim ThicknessInch As Double
@@ -443,12 +443,12 @@ Public Class PTH_PAD
 
         'comp pad lead area
         TempDbl = (CDbl(txtHoleX.Text) - 0.0504) * 0.03937007874015748 / 0.002
-        CompAredDbl = Math.PI * TempDbl ^ 2
+        CompAreaDbl = Math.PI * TempDbl ^ 2
 
         TempDbl = CDbl(txtHoleX.Text) * 0.03937007874015748 / 0.002
         PourAreaDbl = Math.PI * TempDbl ^ 2
 
-        TempAreaDbl = PourAreaDbl - CompAredDbl
+        TempAreaDbl = PourAreaDbl - CompAreaDbl
 
         If RadioButtonRectSlot.Checked Then
             CircumLengthDbl = (AntiPadY - AntiPadX) * 0.03937007874015748 / 0.002
