@@ -565,7 +565,6 @@ Public Class PTH_PAD
     Function GetGraphicsObject() As Graphics
 
         Dim BM As Bitmap
-        Dim NewGraphics As Graphics
 
         ' Each redraw gets a fresh bitmap the size of the viewer, and it is shown by being set as
         ' the Image.
@@ -573,8 +572,7 @@ Public Class PTH_PAD
         Dim OldImage As Image = PictureBoxViewer.Image
         PictureBoxViewer.Image = BM
         If OldImage IsNot Nothing Then OldImage.Dispose()
-        NewGraphics = Graphics.FromImage(BM)
-        Return NewGraphics
+        Return Graphics.FromImage(BM)
 
     End Function
 
