@@ -798,7 +798,7 @@ connectError:
     End Sub
 
     Public Sub DrawObject()
-        Gr = GetGRaphicsObject()                    '     Get a new graphics object
+        Gr = GetGraphicsObject()                    '     Get a new graphics object
         Gr.Clear(Color.Black)
         Gr.ScaleTransform(DrawScale, DrawScale)        '     Set the scale for the new object
         Call DrawViaPads()
@@ -841,7 +841,7 @@ connectError:
 
     End Sub
 
-    Public Function GetGRaphicsObject() As System.Drawing.Graphics
+    Public Function GetGraphicsObject() As System.Drawing.Graphics
 
         Dim bm As Bitmap
         Dim Gr As Graphics
