@@ -238,7 +238,7 @@ Public Class ViaCalc
         Else : Return
         End If
     End Sub
-    Private Sub TextBoxGrid_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxViaGrid.TextChanged
+    Private Sub TextBoxViaGrid_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxViaGrid.TextChanged
         If EnableCalc Then
             Call ClearPadStack()
         Else : Return
@@ -250,7 +250,7 @@ Public Class ViaCalc
         Else : Return
         End If
     End Sub
-    Private Sub ComboBoxEnviron_SelectedIndexChanged_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxEnviron.SelectedIndexChanged
+    Private Sub ComboBoxEnviron_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxEnviron.SelectedIndexChanged
         If EnableCalc Then
             txtBGAViaPadSize.Text = ""          ' BGA Via Pad size will need to be updated
             ButtonBGACalc.Enabled = True
