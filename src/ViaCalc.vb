@@ -844,7 +844,6 @@ connectError:
     Public Function GetGraphicsObject() As System.Drawing.Graphics
 
         Dim bm As Bitmap
-        Dim Gr As Graphics
 
         ' A new bitmap sized to the viewer replaces the picture box image on each draw.
         bm = New Bitmap(PictureBoxViewer.Width, PictureBoxViewer.Height)
@@ -852,9 +851,7 @@ connectError:
         Dim OldImage As Image = PictureBoxViewer.Image
         PictureBoxViewer.Image = bm
         If OldImage IsNot Nothing Then OldImage.Dispose()
-        Gr = Graphics.FromImage(bm)
-
-        Return Gr
+        Return Graphics.FromImage(bm)
 
     End Function
 
