@@ -271,7 +271,7 @@ Public Class ViaCalc
         Dim activeDoc As Object
         Dim units As Single
 
-        askPad2pads = MsgBox("Design must be open in PowerPCB." & Chr(13) & Chr(10) & _
+        askPad2pads = MsgBox("Design must be open in PowerPCB." & vbCrLf & _
                                  "If exists:" & txtViaName.Text & " will be overwritten..proceed?", MsgBoxStyle.YesNo)
         If askPad2pads = MsgBoxResult.No Then
             Exit Sub
