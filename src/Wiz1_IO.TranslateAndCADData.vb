@@ -182,9 +182,9 @@ Partial Public Class Wiz1_IO
 
         Dim strData As String
         Dim strDir As String
-        Dim strComma As String
+        Dim strPadTabs As String
         Dim intLastPos As Integer
-        Dim intCommaPos As Integer
+        Dim intLandPatternPos As Integer
         Dim index As Integer
         Dim strout As String
         Dim fsmaster As FileStream
@@ -358,9 +358,9 @@ skipmail:
                 If Not arrTmpoutC.Contains(arrMasterC(index)) Then
                     arrTmpoutC.Add(arrMasterC(index))
                     ' Each label missing from the existing header is added at its end, and one tab
-                    ' per added column goes into strComma. If two columns are added, every old row
+                    ' per added column goes into strPadTabs. If two columns are added, every old row
                     ' gets two empty cells so it lines up with the new header.
-                    strComma = strComma & vbTab
+                    strPadTabs = strPadTabs & vbTab
                 End If
             Next index
 
@@ -372,12 +372,12 @@ skipmail:
             On Error GoTo 0
             'Build the OUTPUT line of labels.  This is placed from the existing file and the tempfile
             For index = 0 To arrTmpoutC.Count - 1                   'rebuilds the Labels string
-                ' intCommaPos marks the Land Pattern column in the merged header and is used to
+                ' intLandPatternPos marks the Land Pattern column in the merged header and is used to
                 ' find this part's existing row; if no such column exists it stays 0 and the first
                 ' column is compared.
                 strNewColumnLabels = strNewColumnLabels & ((arrTmpoutC(index)).ToString) & vbTab
                 If ((arrTmpoutC(index)).ToString.ToUpper = "LAND PATTERN") Then
-                    intCommaPos = index
+                    intLandPatternPos = index
                 End If
                 Dim blnMatch As Boolean = False
                 Dim i As Integer                                'Loop thru the column data coming in
@@ -417,7 +417,7 @@ skipmail:
                 sData = line.Split(vbTab)
                 ' The part name is matched without regard to case. Every matching row asks again,
                 ' and each row the user keeps is replaced by the new contents.
-                If sData(intCommaPos).ToUpper = TextBoxPartName.Text.ToUpper Then
+                If sData(intLandPatternPos).ToUpper = TextBoxPartName.Text.ToUpper Then
                     answer = MsgBox("Part exsists in CAD Data File...overwrite?", MsgBoxStyle.YesNo)
                     ' No leaves the CAD data file untouched and deletes only the temp file.
                     If answer = vbNo Then                                                                               'vbNo = cancel button is hit in messagebox
@@ -430,7 +430,7 @@ skipmail:
                     strDir = strNewColumnContents                   'on the way to deleting the old line
                     blnWasReplaced = True
                 Else
-                    strDir = line & strComma                           'writes the Master file in a line
+                    strDir = line & strPadTabs                           'writes the Master file in a line
                 End If
                 myStreamWriter.WriteLine(strDir)
 
