@@ -112,8 +112,6 @@ Partial Public Class Wiz1_IO
                 MsgBox("Attribute already exists", MsgBoxStyle.Exclamation)
                 ResetList()
             Else
-                NewItem = New ListViewItem()
-
                 ' add new one
                 NewItem = New ListViewItem
 
