@@ -83,13 +83,13 @@ Partial Module ModuleWizard
                     txtDecal = txtDecal & "CLOSED 5 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & -DimensX & " " & -DimensY & vbNewLine & DimensX & " " & -DimensY & vbNewLine & DimensX & " " & DimensY
                     txtDecal = txtDecal & vbNewLine & -DimensX & " " & DimensY & vbNewLine & -DimensX & " " & -DimensY & vbNewLine
                 ElseIf OSCCalc.ShapeType = 1 Then
-                    Dim lngDimen As Double
-                    lngDimen = OSCCalc.PadLocation(1, 1)
-                    lngDimen = Math.Round(lngDimen + W_X1 / 2 + 0.4, 3)
-                    txtDecal = txtDecal & "OPEN 4 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & DimensX & " " & lngDimen & vbNewLine & _
-                        DimensX & " " & DimensY & vbNewLine & -DimensX & " " & DimensY & vbNewLine & -DimensX & " " & lngDimen
-                    txtDecal = txtDecal & vbNewLine & "OPEN 4 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & DimensX & " " & -lngDimen & vbNewLine & _
-                        DimensX & " " & -DimensY & vbNewLine & -DimensX & " " & -DimensY & vbNewLine & -DimensX & " " & -lngDimen & vbNewLine
+                    Dim dblDimen As Double
+                    dblDimen = OSCCalc.PadLocation(1, 1)
+                    dblDimen = Math.Round(dblDimen + W_X1 / 2 + 0.4, 3)
+                    txtDecal = txtDecal & "OPEN 4 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & DimensX & " " & dblDimen & vbNewLine & _
+                        DimensX & " " & DimensY & vbNewLine & -DimensX & " " & DimensY & vbNewLine & -DimensX & " " & dblDimen
+                    txtDecal = txtDecal & vbNewLine & "OPEN 4 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & DimensX & " " & -dblDimen & vbNewLine & _
+                        DimensX & " " & -DimensY & vbNewLine & -DimensX & " " & -DimensY & vbNewLine & -DimensX & " " & -dblDimen & vbNewLine
 
                 ElseIf OSCCalc.ShapeType = 2 Then
                     txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & -DimensX & " " & DimensY & vbNewLine & DimensX & " " & DimensY
@@ -106,17 +106,17 @@ Partial Module ModuleWizard
             End If
 
             'Silkscreen R1
-            Dim lngGap As Double
+            Dim dblGap As Double
             If OSCCalc.DrawR1 = True Then
                 DimensY = OSCCalc.PadLocation(1, 1)  'TOP PAD LOCAION
                 DimensY = Math.Round(DimensY - W_X1 / 2 - 0.4, 3)
                 ' Line length between neighbouring pads keeps 0.4 from each pad. For pitch 1.27
                 ' and W_X1 0.6, that is 0.07.
-                lngGap = W_pitch - W_X1 - 0.8
+                dblGap = W_pitch - W_X1 - 0.8
                 For i = 1 To TotalPincount / 2 - 1
                     DimensX = Math.Round(W_R1, 3)
-                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & -DimensX & " " & DimensY & vbNewLine & -DimensX & " " & System.Math.Round(DimensY - lngGap, 3)
-                    txtDecal = txtDecal & vbNewLine & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & DimensX & " " & DimensY & vbNewLine & DimensX & " " & System.Math.Round(DimensY - lngGap, 3) & vbNewLine
+                    txtDecal = txtDecal & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & -DimensX & " " & DimensY & vbNewLine & -DimensX & " " & System.Math.Round(DimensY - dblGap, 3)
+                    txtDecal = txtDecal & vbNewLine & "OPEN 2 " & SilkLineWidth & " " & SilkscreenLayer & vbNewLine & DimensX & " " & DimensY & vbNewLine & DimensX & " " & System.Math.Round(DimensY - dblGap, 3) & vbNewLine
                     ' Moves the start down one pitch to the next gap between pads.
                     DimensY = Math.Round(DimensY - W_pitch, 3)
                 Next i

@@ -140,14 +140,14 @@ Partial Module ModuleWizard
             'Rounding in X/Y is necessary to maintain symmetry. Otherwise, the length and width of the circle will differ
             DimensX = Math.Round(DimensX * 20, 0) / 20
             DimensY = Math.Round(DimensY * 20, 0) / 20
-            Dim Left, Right, intY As String
+            Dim Left, Right, strY As String
             ' The two points are the ends of a 0.25 diameter centred on (DimensX, DimensY). The
             ' "#.0##" format drops the leading zero, so 0.5 prints as ".5".
             Left = (Math.Round(DimensX - 0.125, 3)).ToString("#.0##")
-            intY = (Math.Round(DimensY, 3)).ToString("#.0##")
-            txtDecal = txtDecal & "CIRCLE 2 0.25 " & SilkscreenLayer & vbCrLf & Left & " " & intY & vbCrLf
+            strY = (Math.Round(DimensY, 3)).ToString("#.0##")
+            txtDecal = txtDecal & "CIRCLE 2 0.25 " & SilkscreenLayer & vbCrLf & Left & " " & strY & vbCrLf
             Right = (Math.Round(DimensX + 0.125, 3)).ToString("#.0##")
-            txtDecal = txtDecal & Right & " " & intY & vbCrLf
+            txtDecal = txtDecal & Right & " " & strY & vbCrLf
         End Sub
 
         Public Shared Sub ConstructPad()
