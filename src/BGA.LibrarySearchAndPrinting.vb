@@ -70,55 +70,55 @@ Partial Public Class BGA
         ListView1.Sorting = SortOrder.None
 
 
-        Dim ana_akim As System.IO.FileStream
-        Dim delta_akim As System.IO.StreamReader
+        Dim LibFileStream As System.IO.FileStream
+        Dim LibFileReader As System.IO.StreamReader
 
-        Dim buffer_metin As String
+        Dim LibLine As String
         Dim ColumnText() As String
-        Dim metin_kutusu As String
+        Dim ColumnName As String
         Dim ColumnCollection As IEnumerator
         Dim TabCount As Integer
 
 
         On Error GoTo L0
-        ana_akim = New System.IO.FileStream(PFileName, IO.FileMode.Open, IO.FileAccess.Read)
-        delta_akim = New System.IO.StreamReader(ana_akim)
+        LibFileStream = New System.IO.FileStream(PFileName, IO.FileMode.Open, IO.FileAccess.Read)
+        LibFileReader = New System.IO.StreamReader(LibFileStream)
 
         ' The UTC write time is kept alongside the path that was searched.
         PFileLastWriteTime = System.IO.File.GetLastWriteTimeUtc(PFileName)
 
         On Error GoTo L1
-        buffer_metin = delta_akim.ReadLine()
+        LibLine = LibFileReader.ReadLine()
 
 
         ' Only V3 and V4 text library headers are accepted.
-        If buffer_metin.StartsWith("PrivaRio V3 text Libfile") _
-            Or buffer_metin.StartsWith("PrivaRio V4 text Libfile") Then
+        If LibLine.StartsWith("PrivaRio V3 text Libfile") _
+            Or LibLine.StartsWith("PrivaRio V4 text Libfile") Then
 
-            buffer_metin = delta_akim.ReadLine()
+            LibLine = LibFileReader.ReadLine()
 
-            ColumnText = buffer_metin.Split(vbTab)
+            ColumnText = LibLine.Split(vbTab)
             ColumnCollection = ColumnText.GetEnumerator()
             ' From here on, errors go to L1, which reports them and then closes the streams at L2.
             On Error GoTo L1
             'Write the section header labels to the list view columns
 
             While ColumnCollection.MoveNext()
-                metin_kutusu = ColumnCollection.Current.ToString
-                metin_kutusu = metin_kutusu.Trim()
-                If metin_kutusu <> "" Then 'Eliminate the last cell
-                    If metin_kutusu.ToUpper().StartsWith(".") Then
+                ColumnName = ColumnCollection.Current.ToString
+                ColumnName = ColumnName.Trim()
+                If ColumnName <> "" Then 'Eliminate the last cell
+                    If ColumnName.ToUpper().StartsWith(".") Then
                         ' Columns whose header starts with "." get zero width. They stay hidden
                         ' but keep their index aligned with the data cells, including the
                         ' .COMPONENT column used for matching.
-                        ListView1.Columns.Add(metin_kutusu, 0, HorizontalAlignment.Left)
+                        ListView1.Columns.Add(ColumnName, 0, HorizontalAlignment.Left)
                     Else
-                        If metin_kutusu.ToUpper() = "DESCRIPTION" Then
-                            ListView1.Columns.Add(metin_kutusu, 480, HorizontalAlignment.Left)
-                        ElseIf metin_kutusu.ToUpper() = "LAND PATTERN" Then
-                            ListView1.Columns.Add(metin_kutusu, 210, HorizontalAlignment.Left)
+                        If ColumnName.ToUpper() = "DESCRIPTION" Then
+                            ListView1.Columns.Add(ColumnName, 480, HorizontalAlignment.Left)
+                        ElseIf ColumnName.ToUpper() = "LAND PATTERN" Then
+                            ListView1.Columns.Add(ColumnName, 210, HorizontalAlignment.Left)
                         Else
-                            ListView1.Columns.Add(metin_kutusu, 150, HorizontalAlignment.Left)
+                            ListView1.Columns.Add(ColumnName, 150, HorizontalAlignment.Left)
                         End If
                     End If
                 End If
@@ -126,33 +126,33 @@ Partial Public Class BGA
 
             'Read the entire file once more to find the number of components
 
-            While Not buffer_metin Is Nothing
+            While Not LibLine Is Nothing
                 i += 1
-                buffer_metin = delta_akim.ReadLine()
+                LibLine = LibFileReader.ReadLine()
             End While
 
             'Seek to 3rd line (first component line)
 
-            delta_akim.BaseStream.Seek(0, System.IO.SeekOrigin.Begin)
-            buffer_metin = delta_akim.ReadLine()
-            buffer_metin = delta_akim.ReadLine()
-            buffer_metin = delta_akim.ReadLine()
+            LibFileReader.BaseStream.Seek(0, System.IO.SeekOrigin.Begin)
+            LibLine = LibFileReader.ReadLine()
+            LibLine = LibFileReader.ReadLine()
+            LibLine = LibFileReader.ReadLine()
 
             ProgressBar1.Visible = True
 
             File_EOF = 0
 
-            While Not buffer_metin Is Nothing
+            While Not LibLine Is Nothing
 
                 File_EOF = File_EOF + 1
                 ProgressBar1.Value = 100 * (File_EOF / i)
-                ColumnText = buffer_metin.Split(vbTab)
+                ColumnText = LibLine.Split(vbTab)
                 ColumnCollection = ColumnText.GetEnumerator()
 
                 Dim ColumnData As New ArrayList
                 While ColumnCollection.MoveNext()
-                    metin_kutusu = ColumnCollection.Current.ToString
-                    ColumnData.Add(metin_kutusu)
+                    ColumnName = ColumnCollection.Current.ToString
+                    ColumnData.Add(ColumnName)
                 End While
 
                 'Reset match flag and TabCount
@@ -187,7 +187,7 @@ Partial Public Class BGA
                     ListView1.Items.Add(item)
                 End If
 
-                buffer_metin = delta_akim.ReadLine()
+                LibLine = LibFileReader.ReadLine()
 
             End While
 
@@ -210,8 +210,8 @@ L1:
         Resume L2
 
 L2:
-        delta_akim.Close()
-        ana_akim.Close()
+        LibFileReader.Close()
+        LibFileStream.Close()
 
         ' When nothing matched, TopItem is Nothing and selecting it throws. Resume Next lets the
         ' method finish after the no-match message.
@@ -241,7 +241,7 @@ L2:
         Dim countmax As Integer = 0
         Dim ColumnText() As String
         Dim ColumnCollection As IEnumerator
-        Dim buffer_metin As String
+        Dim Field As String
         Dim val As Integer
         Dim minus, plus As Single
 
@@ -272,10 +272,10 @@ L2:
                 ElseIf countmax = 13 Then                   'shift elements down one column with no rows
                     If count = 5 Then count = 6
                 End If
-                buffer_metin = ColumnCollection.Current.ToString
+                Field = ColumnCollection.Current.ToString
 
                 If count = 1 Then
-                    If buffer_metin <> "BGA" Then
+                    If Field <> "BGA" Then
                         Exit Sub
                     End If
                 Else
@@ -367,7 +367,7 @@ L2:
         Dim countmax As Integer = 0
         Dim ColumnText() As String
         Dim ColumnCollection As IEnumerator
-        Dim buffer_metin As String
+        Dim Field As String
         Dim val As Integer
         Dim minus, plus As Single
 
@@ -388,11 +388,11 @@ L2:
             While ColumnCollection.MoveNext()               'get the fields, check if valid
                 count += 1
 
-                buffer_metin = ColumnCollection.Current.ToString
+                Field = ColumnCollection.Current.ToString
 
                 If count = 1 Then 'the 1st entry is the component type
                     ' Only records of type LGA are compared. Every other type leaves Found False.
-                    If buffer_metin <> "LGA" Then
+                    If Field <> "LGA" Then
                         Exit Sub
                     End If
                 Else
