@@ -4,7 +4,7 @@ Option Explicit On
 Partial Public Class CAE
 	Inherits System.Windows.Forms.Form
     Public Sub ListView1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown
-        If e.KeyCode = 13 Then 'Enter to OK
+        If e.KeyCode = Keys.Enter Then 'Enter to OK
             OK()
         End If
     End Sub
@@ -722,7 +722,7 @@ Partial Public Class CAE
             TextBoxLmin.Visible = False
             TextBoxLmax.Visible = False
         ElseIf InputL = False Or InputS = False Or InputT = False Then
-            MsgBox("Enter a valid number for at least two of L, S or T", 0)
+            MsgBox("Enter a valid number for at least two of L, S or T", MsgBoxStyle.OkOnly)
             If InputL = False Then
                 TextBoxLmin.Select()
             ElseIf InputS = False Then
