@@ -125,7 +125,7 @@ Partial Public Class CHPA
             If Utils.CheckFileStatus(PFileLastWriteTime, PFileName) = 1 Then 'if this file has changed
                 If GroupBoxSearch.Visible Then
                     Dim Response As MsgBoxResult
-                    Response = MsgBox("File " & PFileName & " has changed." & Chr(13) & Chr(10) & "Would you like to re-load this file?", MsgBoxStyle.YesNo)
+                    Response = MsgBox("File " & PFileName & " has changed." & vbCrLf & "Would you like to re-load this file?", MsgBoxStyle.YesNo)
                     If Response = MsgBoxResult.Yes Then
                         ClearInputs()
                         Call GetSearchStr()
@@ -254,7 +254,7 @@ PrintDone:
                     Next I
                     ' ".Land" plus a tab is always appended above, so a tab is always found here.
                     I = CADline.LastIndexOf(Chr(9))
-                    CADline = CADline.Remove(I, 1) & Chr(13) & Chr(10)
+                    CADline = CADline.Remove(I, 1) & vbCrLf
 
                     If Not Wiz1_IO.CADFilename = "" Then CADD.write(CADline)
 
@@ -336,7 +336,7 @@ PrintDone:
                         If Not Wiz1_IO.CADFilename = "" Then
                             I = CADline.LastIndexOf(Chr(9))
                             CADline = CADline.Remove(I, 1)
-                            CADline = CADline & Chr(13) & Chr(10)
+                            CADline = CADline & vbCrLf
                             CADD.write(CADline)
                         End If
 

@@ -218,7 +218,7 @@ CancelPrint:
                         ProgressBar1.Visible = True
                         'Extract component information from the part record construct the type, decal and library with Wizard record
 
-                        Const CR As String = Chr(13) & Chr(10)
+                        Const CR As String = vbCrLf
                         Dim m As Integer, n As Integer, textTitle As String, libComp As String
                         Dim landColComp As Integer, numRecords As Integer
                         Dim proc As Integer

@@ -309,7 +309,7 @@ GetOut:
                         ' ".Component<tab>.Land<tab>Pitch" followed by CR/LF. ".Land" plus a tab
                         ' is always appended, so a tab is always found.
                         j = outLine.LastIndexOf(Chr(9))
-                        outLine = outLine.Remove(j, 1) & Chr(13) & Chr(10)
+                        outLine = outLine.Remove(j, 1) & vbCrLf
                         If Wiz1_IO.CADFilename <> "" Then TmpFile.write(outLine)
 
                         ParseProcess()
@@ -399,7 +399,7 @@ GetOut:
                                     ' Same trailing-tab replacement as the header line.
                                     j = outLine.LastIndexOf(Chr(9))
                                     outLine = outLine.Remove(j, 1)
-                                    outLine = outLine & Chr(13) & Chr(10)
+                                    outLine = outLine & vbCrLf
                                     TmpFile.write(outLine)
                                 End If
 
