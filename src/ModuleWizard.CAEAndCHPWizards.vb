@@ -70,7 +70,7 @@ Partial Module ModuleWizard
             DimensY = W_V2
             CourtYard()
 
-            ''''' Silksceen layer
+            ''''' Silkscreen layer
             DimensX = Math.Round(W_R1, 3)
             DimensY = DimensX
             HalfPadX = Math.Round(W_X1 / 2, 3)
@@ -223,7 +223,7 @@ ErrorHandler:
                 InspectionDot()
             End If
 
-            ''''''''''''''''''''''''''''''''' Assembly and Silksceen decals
+            ''''''''''''''''''''''''''''''''' Assembly and Silkscreen decals
             DimensX = W_L
             DimensY = W_W
             Simple3D()
