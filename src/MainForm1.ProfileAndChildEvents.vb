@@ -35,7 +35,7 @@ Partial Public Class MainForm1
         WizAddrUser = "WizAttrib="
 
         Try
-            fs = New FileStream(DatFileNameUsedforData, FileMode.Open)
+            fs = New FileStream(DatFileNameUsedforData, FileMode.OpenOrCreate)
             sr = New StreamReader(fs)
             ' The first line of the file is read and discarded; entries start on the second line.
             ' An empty file leaves GenLine as Nothing and the loop does not run.

@@ -287,9 +287,16 @@ Public Class MainWindowTests
         Assert.Equal("DfltDat=" & mine, dflt(1))
         Assert.DoesNotContain(File.ReadAllLines(mine), Function(l) l.StartsWith("DfltDat="))
 
-        StartProgram(folder)
+        main = StartProgram(folder)
         Assert.Equal("", BoxText())
         Assert.Equal("mine.dat", MainForm1.DatFile)
+
+        ' Reading a profile that does not exist yet creates it.
+        Dim fresh = Path.Combine(folder, "fresh.dat")
+        MainForm1.DatFile = "fresh.dat"
+        OnUi(Sub() main.ReadDat())
+        Assert.Equal("PrivaRio LP User Profile Version 4.20", File.ReadAllLines(fresh)(0))
+        Assert.Equal("", BoxText())
     End Sub
 
     <Fact>
