@@ -233,7 +233,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub Search_button_opens_one_Search_window_after_a_calculator_opened_from_it_was_closed()
+    Public Sub Search_and_Edit_PLB_buttons_open_one_window_each_after_a_calculator_opened_from_them_was_closed()
         Dim main = StartProgram()
         ClickToolbar(main, 2)
         Dim search = FindChild(Of Search)(main)
@@ -242,6 +242,15 @@ Public Class MainWindowTests
         OnUi(Sub() Field(main, "frmCallingCalculator").SetValue(main, search))
         ClickToolbar(main, 2)
         Assert.Single(OnUi(Function() main.MdiChildren.OfType(Of Search)().ToList()))
+
+        ' Edit PLB (behind the librarian option) the same way, with no calculator open.
+        OnUi(Sub() main.ToolBarButtonEditPLB.Enabled = True)
+        ClickToolbar(main, 3)
+        Dim editor = FindChild(Of EditPLB)(main)
+        Assert.NotNull(editor)
+        OnUi(Sub() Field(main, "frmCallingCalculator").SetValue(main, editor))
+        ClickToolbar(main, 3)
+        Assert.Single(OnUi(Function() main.MdiChildren.OfType(Of EditPLB)().ToList()))
     End Sub
 
     Private Shared Function AllControls(parent As Control) As List(Of Control)
