@@ -445,9 +445,9 @@ Partial Public Class MainForm1
                         fstreamRead.Close()
 
                         ' What remains should be a number, for example "4.2", which gives 4.2.
-                        ' CType parses it with the current culture's decimal separator.
+                        ' Val reads it with a period as the decimal separator; text that is no number gives 0.
                         dHead = dHead.Replace(strDatFileHeader & "Version ", "")
-                        Dim fDatVersion As Double = CType((dHead), Double)
+                        Dim fDatVersion As Double = Val(dHead)
                         ' Older files are opened only if the user confirms.
                         If fDatVersion < DatCompatibility Then
                             Dim msg As String = Messages.MessageYN("Selected user .dat file: " & vbCrLf & _

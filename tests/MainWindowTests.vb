@@ -336,6 +336,13 @@ Public Class MainWindowTests
         Answers.Enqueue(MsgBoxResult.No)    ' may not be compatible...continue?
         ClickToolbar(main, 4)
         Assert.Equal("default.dat", MainForm1.DatFile)
+        ' A .dat file that is no profile is asked about the same way.
+        Dim notes = Path.Combine(folder, "notes.dat")
+        File.WriteAllText(notes, "my notes" & vbCrLf)
+        ChooseProfile(notes)
+        Answers.Enqueue(MsgBoxResult.No)    ' may not be compatible...continue?
+        ClickToolbar(main, 4)
+        Assert.Equal("default.dat", MainForm1.DatFile)
         ' A preference save (Search's Preferences, Save) writes the profile in use, with its own header.
         ClickToolbar(main, 2)
         Dim search = FindChild(Of Search)(main)
@@ -347,6 +354,7 @@ Public Class MainWindowTests
         Assert.Contains("SearchPref", Dialogs)
         Assert.Equal("PrivaRio LP User Profile Version 4.20", File.ReadAllLines(Path.Combine(folder, "default.dat"))(0))
         Assert.Equal({"PrivaRio LP User Profile Version 4.05", "AutoChk=YES"}, File.ReadAllLines(old))
+        Assert.Equal({"my notes"}, File.ReadAllLines(notes))
     End Sub
 
     <Fact>
