@@ -67,6 +67,7 @@ Public Class SOTPref
 		End If
 	End Sub
 	Private Sub ComboBoxSOTPitch_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxSOTPitch.SelectedIndexChanged
+		If ComboBoxSOTPitch.SelectedIndex + 1 = SOTPitchIndex Then Exit Sub
 		If ToolBarButtonSave.Enabled Then
 			'Ask if ok to lose changes
 			txtMsg = Messages.MessageSaveChanges()
@@ -74,6 +75,11 @@ Public Class SOTPref
 			' row they were made in.
 			If txtMsg = "Y" Then
 				SaveChanges()
+			End If
+			' A failed save or a cancel stays on the previous pitch with the edits.
+			If (txtMsg = "Y" And Not Saved) Or txtMsg = "C" Then
+				ComboBoxSOTPitch.SelectedIndex = SOTPitchIndex - 1
+				Exit Sub
 			End If
 			ToolBarButtonSave.Enabled = False
 		End If

@@ -116,6 +116,32 @@ Public Class SOTTests
     End Sub
 
     <Fact>
+    Public Sub Preferences_keep_the_edits_when_a_pitch_change_is_cancelled_or_its_save_fails()
+        OnUi(Sub() MainForm1.OptionCalculator = True)
+        Dim f = DualJobs.Open(main, "SOT23")
+        Dim seen As New List(Of String)
+        DialogHandlers.Enqueue(Sub(dlg)
+                                   Dim pitch = DualJobs.C(Of ComboBox)(dlg, "ComboBoxSOTPitch")
+                                   Dim fab = DualJobs.C(Of TextBox)(dlg, "TextBoxSOTFabTol")
+                                   DualJobs.C(Of CheckBox)(dlg, "CheckBoxSOTSettings").Checked = True
+                                   fab.Text = "abc"
+                                   ' "Save changes?" Yes: the save stops at the invalid field.
+                                   Answers.Enqueue(MsgBoxResult.Yes)
+                                   pitch.SelectedIndex = 1
+                                   seen.Add(pitch.SelectedIndex & ";" & fab.Text)
+                                   Answers.Enqueue(MsgBoxResult.Cancel)
+                                   pitch.SelectedIndex = 2
+                                   seen.Add(pitch.SelectedIndex & ";" & fab.Text)
+                                   ' Closing asks again: No drops the edits.
+                                   Answers.Enqueue(MsgBoxResult.No)
+                                   dlg.DialogResult = DialogResult.Cancel
+                               End Sub)
+        DualJobs.ClickFormToolbar(f, 5)
+        Assert.Contains("Invalid entry for FabTol.", BoxText())
+        Assert.Equal({"0;abc", "0;abc"}, seen)
+    End Sub
+
+    <Fact>
     Public Sub Saving_preferences_keeps_the_SOT_library()
         OnUi(Sub() MainForm1.OptionCalculator = True)
         Dim f = DualJobs.Open(main, "SOT23")
