@@ -141,6 +141,29 @@ Public Class SOTTests
         Assert.Equal({"0;abc", "0;abc"}, seen)
     End Sub
 
+    <Theory, InlineData("SOT23"), InlineData("SOT223")>
+    Public Sub Batch_wizard_reports_a_data_file_it_cannot_create(code As String)
+        OnUi(Sub()
+                 MainForm1.OptionLibrarian = True
+                 MainForm1.ZENVEREXVersion = True
+             End Sub)
+        Dim f = DualJobs.Open(main, code)
+        DualJobs.Click(f, "ButtonSearch")
+        OnUi(Sub()
+                 For Each it As ListViewItem In DualJobs.C(Of ListView)(f, "ListView1").Items
+                     it.Selected = True
+                 Next
+             End Sub)
+        DialogHandlers.Enqueue(Sub(dlg)
+                                   MainForm1.SaveBatch = True
+                                   Wiz1_IO.TargetSystem = ""
+                                   Wiz1_IO.CADFilename = Path.Combine(Directory.GetCurrentDirectory(), "no-such-folder", "batch.plb")
+                                   dlg.DialogResult = DialogResult.OK
+                               End Sub)
+        DualJobs.ClickFormToolbar(f, 2)
+        Assert.StartsWith("Batch export stopped", BoxText().Split(vbLf(0)).Last())
+    End Sub
+
     <Fact>
     Public Sub Saving_preferences_keeps_the_SOT_library()
         OnUi(Sub() MainForm1.OptionCalculator = True)
