@@ -180,6 +180,7 @@ Module ModuleTOCalc
             ToeMax = ToeMin + ToeTol / 2
 
             dblTest = 2 * C1 - Y1
+            HeelTol = ModuleUtility.Utilities.CalculateXsideTol(S1Range, FabTol, AsyTol)
             HeelMin = (S1max - HeelTol - dblTest) / 2
             HeelMax = HeelMin + HeelTol / 2
 

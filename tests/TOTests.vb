@@ -89,7 +89,7 @@ Public Class TOTests
     End Sub
 
     <Fact>
-    Public Sub Lead_side_margins_follow_the_lead_width_tolerance()
+    Public Sub Lead_side_and_heel_margins_follow_the_lead_tolerances()
         OnUi(Sub() MainForm1.OptionCalculator = True)
         Dim f = DualJobs.Open(main, "TO")
         DualJobs.Enter(f, DualJobs.Data("TO").Part1)
@@ -101,6 +101,11 @@ Public Class TOTests
         Dim sideMin = (CDbl(DualJobs.TextOf(f, "txtX1")) - (0.51 + sideTol)) / 2
         Assert.Equal(sideMin.ToString("0.00"), DualJobs.TextOf(f, "txtSideMin"))
         Assert.Equal((sideMin + sideTol / 2).ToString("0.00"), DualJobs.TextOf(f, "txtSideMax"))
+        ' L and T1 give the leads S1 9.71 to 11.63; the tab's S2 range (0.96) has no part in the heel.
+        Dim heelTol = Math.Sqrt((11.63 - 9.71) ^ 2 + (2 * fab) ^ 2 + (2 * asy) ^ 2)
+        Dim heelMin = (11.63 - heelTol - (2 * CDbl(DualJobs.TextOf(f, "txtC1")) - CDbl(DualJobs.TextOf(f, "txtY1")))) / 2
+        Assert.Equal(heelMin.ToString("0.00"), DualJobs.TextOf(f, "txtHeelMin"))
+        Assert.Equal((heelMin + heelTol / 2).ToString("0.00"), DualJobs.TextOf(f, "txtHeelMax"))
     End Sub
 
 End Class
