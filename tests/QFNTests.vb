@@ -7,12 +7,14 @@ Public Class QFNTests
     Public Sub New()
         MainForm1.OptionCalculator = False
         MainForm1.OptionLibrarian = False
+        MainForm1.ZENVEREXVersion = False
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         StopProgram()
         MainForm1.OptionCalculator = False
         MainForm1.OptionLibrarian = False
+        MainForm1.ZENVEREXVersion = False
     End Sub
 
     <Fact>
@@ -271,6 +273,32 @@ Public Class QFNTests
         Assert.Contains("Wiz1_IO", Dialogs)
         Assert.Equal("QFN", Wizard.W_Type)
         Assert.Equal(OnUi(Function() f.TextBoxlandName.Text), Wizard.DecalName)
+    End Sub
+
+    ''' <summary>A batch whose CAD data file cannot be created (its folder is missing) stops and tells the user.</summary>
+    <Fact>
+    Public Sub Batch_data_file_that_cannot_be_created_is_reported()
+        Dim m = StartProgram()
+        MainForm1.OptionLibrarian = True
+        MainForm1.ZENVEREXVersion = True
+        ' A second part to select with the shipped one.
+        Dim row = LibRows("QFN").First(Function(r) Plain(r)(1) = "F")
+        File.AppendAllText(Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "SMN7351A.plb"), String.Join(vbTab, row) & vbCrLf)
+        Dim f = OpenFamily(Of QFN)(m, "QFN")
+        OnUi(Sub()
+                 f.ButtonSearch.PerformClick()
+                 For Each it As ListViewItem In f.ListView1.Items
+                     it.Selected = True
+                 Next
+             End Sub)
+        DialogHandlers.Enqueue(Sub(dlg)
+                                   MainForm1.SaveBatch = True
+                                   Wiz1_IO.TargetSystem = ""
+                                   Wiz1_IO.CADFilename = Path.Combine(Directory.GetCurrentDirectory(), "no-such-folder", "batch.plb")
+                                   dlg.DialogResult = DialogResult.OK
+                               End Sub)
+        ClickBar(f.ToolBar1, 2)
+        Assert.StartsWith("Batch export stopped", BoxText().Split(vbLf(0)).Last())
     End Sub
 
 End Class
