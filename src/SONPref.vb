@@ -104,13 +104,19 @@ Public Class SONPref
     End Sub
 
     Private Sub ComboBoxSONType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxSONType.SelectedIndexChanged
-        ' Any answer other than Y drops the edits, and the type switches in every case.
+        ' Y with a failed check keeps the old type and the edits; any other answer drops the edits,
+        ' and the type switches.
         If ToolBarButtonSave.Enabled = True Then
             txtMsg = ModuleMessages.Messages.MessageSaveChanges
 
             If txtMsg = "Y" Then
                 SaveChanges()
-
+                If Saved = False Then
+                    RemoveHandler ComboBoxSONType.SelectedIndexChanged, AddressOf ComboBoxSONType_SelectedIndexChanged
+                    ComboBoxSONType.SelectedIndex = SONTypeIndex - 1
+                    AddHandler ComboBoxSONType.SelectedIndexChanged, AddressOf ComboBoxSONType_SelectedIndexChanged
+                    Exit Sub
+                End If
             End If
 
             ToolBarButtonSave.Enabled = False

@@ -208,16 +208,27 @@ Public Class SONTests
         Dim m = StartProgram()
         MainForm1.OptionCalculator = True
         Dim f = OpenFamily(Of SON)(m, "SON")
+        Dim kept As String = Nothing
+        Dim keptType As Integer = -1
+        Answers.Enqueue(MsgBoxResult.Yes)   ' save the changes before switching; the save fails
+        Answers.Enqueue(MsgBoxResult.Ok)
         Answers.Enqueue(MsgBoxResult.Yes)   ' save the changes before switching
         Answers.Enqueue(MsgBoxResult.No)
         DialogHandlers.Enqueue(Sub(d)
                                    Dim p = CType(d, SONPref)
                                    p.CheckBoxSONSettings.Checked = True
+                                   p.TextBoxSONFabTol.Text = "0,14x"
+                                   p.ComboBoxSONType.SelectedIndex = 1
+                                   ' A failed save keeps the type and the edit.
+                                   keptType = p.ComboBoxSONType.SelectedIndex
+                                   kept = p.TextBoxSONFabTol.Text
                                    p.TextBoxSONFabTol.Text = "0.14"
                                    p.ComboBoxSONType.SelectedIndex = 1
                                    p.Close()
                                End Sub)
         ClickBar(f.ToolBar1, 5)
+        Assert.Equal(0, keptType)
+        Assert.Equal("0,14x", kept)
         Assert.StartsWith("SON1=1;", MainForm1.usrSON(1))
         Assert.Contains("SON1=1;", DatText())
     End Sub
