@@ -287,12 +287,12 @@ Public Class BGAPref
     Sub SaveChanges()
         Dim NewString As String
         Dim Index, Count As Integer
+        Saved = False
         CheckInputs()
 
         If InputsOK = False Then
             Exit Sub
         Else
-            Saved = False
             'Save BGA settings
             Count = BGABallIndex
             If Count = 1 Then

@@ -343,27 +343,36 @@ Public Class BGATests
     End Sub
 
     <Fact>
-    Public Sub BGA_preferences_keep_an_edit_that_fails_to_save_when_the_ball_size_is_switched()
+    Public Sub BGA_preferences_keep_an_edit_that_fails_to_save_when_the_ball_size_is_switched_or_the_form_closed()
         Dim b = OpenLicensed("BGA")
         Dim kept As String = Nothing
         Dim ballSize As Integer = -1
+        Dim stayedOpen As Boolean
         DialogHandlers.Enqueue(Sub(f) f.BeginInvoke(New MethodInvoker(Sub()
                                    Dim d = CType(f, BGAPref)
                                    d.CheckBoxBGASettings.Checked = True
+                                   ' A first save succeeds.
+                                   ClickBar(d.ToolBar1, 1)
                                    d.TextBoxBGAFabTol.Text = "0,05x"
                                    ' Switching asks to save the change first ("Yes"); the save fails.
                                    Answers.Enqueue(MsgBoxResult.Yes)
                                    d.ComboBoxBGABall.SelectedIndex = 1
                                    kept = d.TextBoxBGAFabTol.Text
                                    ballSize = d.ComboBoxBGABall.SelectedIndex
+                                   ' Closing asks again ("Yes"); the save fails, so the form stays open.
+                                   Answers.Enqueue(MsgBoxResult.Yes)
+                                   ClickBar(d.ToolBar1, 0)
+                                   stayedOpen = d.Visible
                                    Answers.Enqueue(MsgBoxResult.No)
                                    ClickBar(d.ToolBar1, 0)
                                End Sub)))
         OnUi(Sub() ClickBar(b.ToolBar1, 5))
         Assert.Equal({"BGAPref"}, Dialogs.ToArray())
-        Assert.Equal("Save changes?" & vbLf & "Invalid entry for Fabrication Tol.." & vbLf & "Save changes?", BoxText())
+        Assert.Equal("Save changes?" & vbLf & "Invalid entry for Fabrication Tol.." & vbLf &
+                     "Save changes?" & vbLf & "Invalid entry for Fabrication Tol.." & vbLf & "Save changes?", BoxText())
         Assert.Equal("0,05x", kept)
         Assert.Equal(0, ballSize)
+        Assert.True(stayedOpen)
     End Sub
 
     <Fact>
