@@ -150,11 +150,11 @@ Partial Public Class Wiz1_IO
 
             ' search for match
             For index = 0 To ListView1.Items.Count - 1
-                If ListView1.Items(index).Text.ToUpper = TextBox1.Text.ToUpper Then
+                If index <> ListIndex AndAlso ListView1.Items(index).Text.ToUpper = TextBox1.Text.ToUpper Then
                     ListIndex = index
                     MsgBox("Attribute already exists", MsgBoxStyle.Exclamation)
                     ResetList()
-                    Exit For
+                    Exit Sub
                 End If
             Next
 

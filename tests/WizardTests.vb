@@ -388,6 +388,13 @@ Public Class WizardTests
                             w.TextBox1.Text = "Color"
                             w.ButtonOk.PerformClick()
                             Assert.Equal("Color", row.Text)
+                            ' A name another row has, in any case, is refused and renames neither row.
+                            row.Selected = True
+                            w.MenuItemEditAttrib.PerformClick()
+                            w.TextBox1.Text = "description"
+                            w.ButtonOk.PerformClick()
+                            Assert.Equal("Color", row.Text)
+                            Assert.Single(w.ListView1.Items.Cast(Of ListViewItem)(), Function(i) i.Text = "Description")
                             row.Selected = True
                             w.MenuItemEditValue.PerformClick()
                             w.TextBox1.Text = "red"
@@ -399,6 +406,7 @@ Public Class WizardTests
                             w.MenuItemEditAttrib.PerformClick()
                             w.ButtonCreate.PerformClick()
                         End Sub)
+        Assert.Contains("Attribute already exists", BoxText())
         Assert.Contains("Attribute 'Description' can not be changed", BoxText())
         Dim partFile = File.ReadAllText(Path.Combine(Plugins, "part.p"))
         Assert.Contains("""Color"" red" & vbCrLf, partFile)
