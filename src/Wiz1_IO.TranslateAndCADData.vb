@@ -416,8 +416,9 @@ skipmail:
             Do Until line Is Nothing
                 sData = line.Split(vbTab)
                 ' The part name is matched without regard to case. Every matching row asks again,
-                ' and each row the user keeps is replaced by the new contents.
-                If sData(intLandPatternPos).ToUpper = TextBoxPartName.Text.ToUpper Then
+                ' and each row the user keeps is replaced by the new contents. A blank or shorter row
+                ' matches nothing and is copied like the others.
+                If sData.Length > intLandPatternPos AndAlso sData(intLandPatternPos).ToUpper = TextBoxPartName.Text.ToUpper Then
                     answer = MsgBox("Part exsists in CAD Data File...overwrite?", MsgBoxStyle.YesNo)
                     ' No leaves the CAD data file untouched and deletes only the temp file.
                     If answer = vbNo Then                                                                               'vbNo = cancel button is hit in messagebox

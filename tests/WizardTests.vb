@@ -309,6 +309,14 @@ Public Class WizardTests
         Assert.Equal(4, lines.Length)
         Assert.StartsWith(component & vbTab & process & vbTab & land & vbTab & "other-part", lines(3))
         Assert.Equal(lines(1).Split(vbTab(0)).Length, lines(3).Split(vbTab(0)).Length)
+
+        ' A blank line in the file is kept as it is, and the new part still goes at the end.
+        File.AppendAllText(plb, vbCrLf)
+        AddToCadFile(calc, plb, "THIRD-PART")
+        lines = File.ReadAllLines(plb)
+        Assert.Equal(6, lines.Length)
+        Assert.Equal("", lines(4))
+        Assert.StartsWith(component & vbTab & process & vbTab & land & vbTab & "THIRD-PART", lines(5))
         Assert.Equal(0, Directory.GetFiles(Path.GetDirectoryName(plb), "$TempFile$*").Length)
     End Sub
 
