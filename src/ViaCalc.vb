@@ -680,7 +680,7 @@ connectError:
 
         ButtonBGACalc.Enabled = True
         ButtonAppCalc.Enabled = False
-        ButtonImport.Enabled = True
+        ButtonImport.Enabled = InputOK
 
     End Sub
 

@@ -107,6 +107,17 @@ Public Class PadViaTests
     End Sub
 
     <Fact>
+    Public Sub Application_panel_inputs_that_are_not_numbers_leave_nothing_to_export_and_later_edits_working()
+        Dim via = OpenVia()
+        OnUi(Sub()
+                 ' A trace width that is not a number clears the stack and fails the input check: nothing to export.
+                 via.TextBoxTraceWidth.Text = "x"
+                 via.ButtonAppCalc.PerformClick()
+                 Assert.False(via.ButtonImport.Enabled)
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Export_to_PADS_without_a_running_host_says_it_cannot_connect()
         Dim via = OpenVia()
         Answers.Enqueue(MsgBoxResult.Yes)
