@@ -169,7 +169,7 @@ Public Class ViaCalc
         ' ratio.
         If EnableCalc Then
             EnableCalc = False
-            If IsNumeric(TextBoxPCBThick.Text) Then
+            If IsNumeric(TextBoxPCBThick.Text) And IsNumeric(txtFinishedHole.Text) Then
                 ' Ratio = thickness / finished hole, e.g. 1.75 / 0.25 = 7.0.
                 Dim AspectR As Single = CDbl(TextBoxPCBThick.Text) / CDbl(txtFinishedHole.Text)
                 txtAspectRatio.Text = AspectR.ToString("#.0")
@@ -182,7 +182,7 @@ Public Class ViaCalc
         If EnableCalc Then
             EnableCalc = False
 
-            If IsNumeric(TextBoxCurrentmA.Text) Then
+            If IsNumeric(TextBoxCurrentmA.Text) And IsNumeric(txtFinishedHole.Text) Then
 
                 ' Zero or negative current selects the text for retyping and leaves vias required
                 ' unchanged.

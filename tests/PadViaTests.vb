@@ -114,6 +114,10 @@ Public Class PadViaTests
                  via.TextBoxTraceWidth.Text = "x"
                  via.ButtonAppCalc.PerformClick()
                  Assert.False(via.ButtonImport.Enabled)
+                 ' With the hole cleared, a typed thickness or current has nothing to divide by and computes nothing.
+                 via.TextBoxPCBThick.Text = "1.60"
+                 via.TextBoxCurrentmA.Text = "500"
+                 Assert.Equal({"", ""}, {via.txtAspectRatio.Text, via.txtViasReq.Text})
              End Sub)
     End Sub
 
