@@ -173,8 +173,8 @@ Public Class ViaCalc
                 ' Ratio = thickness / finished hole, e.g. 1.75 / 0.25 = 7.0.
                 Dim AspectR As Single = CDbl(TextBoxPCBThick.Text) / CDbl(txtFinishedHole.Text)
                 txtAspectRatio.Text = AspectR.ToString("#.0")
-                EnableCalc = True
             End If
+            EnableCalc = True
         Else : Return
         End If
     End Sub

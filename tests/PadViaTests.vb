@@ -118,6 +118,11 @@ Public Class PadViaTests
                  via.TextBoxPCBThick.Text = "1.60"
                  via.TextBoxCurrentmA.Text = "500"
                  Assert.Equal({"", ""}, {via.txtAspectRatio.Text, via.txtViasReq.Text})
+                 ' A cleared thickness does not stop the next edit from allowing a new calculation.
+                 via.TextBoxPCBThick.Text = ""
+                 via.TextBoxTraceWidth.Text = "0.15"
+                 via.ButtonAppCalc.PerformClick()
+                 Assert.Equal("VIA25H55", via.txtViaName.Text)
              End Sub)
     End Sub
 
