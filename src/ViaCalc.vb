@@ -413,6 +413,7 @@ connectError:
         ' calculate minimum viagrid, then minimum via pad size
         '   = Max{(2 * via to pad spacing) + via hole size , current spacing}
         ViaGridMinimum = Math.Sqrt(2 * (BGAPitch ^ 2))      ' calculate minimum via grid based on passing traces
+        If Not IsNumeric(TextBoxBGAPad2ViaSpace.Text) Then Exit Sub
         ' Doubled because the diagonal holds one space on each side of the via pad, between two
         ' half BGA pads.
         Space = 2 * CDbl(TextBoxBGAPad2ViaSpace.Text)

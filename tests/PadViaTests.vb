@@ -107,7 +107,7 @@ Public Class PadViaTests
     End Sub
 
     <Fact>
-    Public Sub Application_panel_inputs_that_are_not_numbers_leave_nothing_to_export_and_later_edits_working()
+    Public Sub Via_inputs_that_are_not_numbers_compute_nothing_and_stop_no_later_edit()
         Dim via = OpenVia()
         OnUi(Sub()
                  ' A trace width that is not a number clears the stack and fails the input check: nothing to export.
@@ -123,6 +123,11 @@ Public Class PadViaTests
                  via.TextBoxTraceWidth.Text = "0.15"
                  via.ButtonAppCalc.PerformClick()
                  Assert.Equal("VIA25H55", via.txtViaName.Text)
+                 ' A space that is not a number leaves the BGA Calculate that a new environment enables with no result.
+                 via.TextBoxBGAPad2ViaSpace.Text = "x"
+                 via.ComboBoxEnviron.SelectedIndex = 0
+                 via.ButtonBGACalc.PerformClick()
+                 Assert.Equal("", via.txtBGAViaPadSize.Text)
              End Sub)
     End Sub
 
