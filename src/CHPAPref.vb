@@ -72,9 +72,15 @@ Public Class CHPAPref
 	Private Sub ComboBoxCHPAType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxCHPAType.SelectedIndexChanged
 		If ToolBarButtonSave.Enabled Then
 			txtMsg = ModuleMessages.Messages.MessageSaveChanges()
-			' Any reply other than "Y" discards the edits, since the reload below overwrites the
-			' boxes; there is no way to stay on the old class here.
+			' A "Y" whose save fails stays on the old class with the edits. Any other reply discards
+			' the edits, since the reload below overwrites the boxes.
 			If txtMsg = "Y" Then SaveChanges()
+			If txtMsg = "Y" And Not Saved Then
+				RemoveHandler ComboBoxCHPAType.SelectedIndexChanged, AddressOf ComboBoxCHPAType_SelectedIndexChanged
+				ComboBoxCHPAType.SelectedIndex = CHPATypeIndex - 1
+				AddHandler ComboBoxCHPAType.SelectedIndexChanged, AddressOf ComboBoxCHPAType_SelectedIndexChanged
+				Exit Sub
+			End If
 			ToolBarButtonSave.Enabled = False
 		End If
 		EnableSave = False

@@ -104,14 +104,25 @@ Public Class CHPATests
         Dim folder = Directory.GetCurrentDirectory()
         MainForm1.OptionCalculator = True
         Dim f = Open(Of CHPA)(m, "CHPA")
+        Dim typeBefore, typeAfter As Integer
+        Dim kept As String = Nothing
         DialogHandlers.Enqueue(Sub(d)
                                    Dim p = CType(d, CHPAPref)
                                    p.CheckBoxCHPASettings.Checked = True
+                                   ' Switching the class asks to save ("Yes"); the save fails, so the class and the edit stay.
+                                   p.TextBoxCHPAFabTol.Text = "0,12x"
+                                   typeBefore = p.ComboBoxCHPAType.SelectedIndex
+                                   Answers.Enqueue(MsgBoxResult.Yes)
+                                   p.ComboBoxCHPAType.SelectedIndex = (typeBefore + 1) Mod p.ComboBoxCHPAType.Items.Count
+                                   typeAfter = p.ComboBoxCHPAType.SelectedIndex
+                                   kept = p.TextBoxCHPAFabTol.Text
                                    p.TextBoxCHPAFabTol.Text = "0.12"
                                    p.SaveChanges()
                                    p.Close()
                                End Sub)
         Bar(f.ToolBar1, 5)
+        Assert.Equal(typeBefore, typeAfter)
+        Assert.Equal("0,12x", kept)
         ' Its own key (not the Chip keys CHP1/CHP2), so the Chip settings stay as they were.
         Dim chip = MainForm1.usrCHP(1)
         Assert.Contains("CHPA1=1;", File.ReadAllText(DatPath()))
