@@ -100,8 +100,14 @@ Public Class OSCPref
             ' first check with user if he/she intends to save changes
             txtMsg = ModuleMessages.Messages.MessageSaveChanges
             If txtMsg = "Y" Then SaveChanges()
-            ' Save is turned off whatever the answer. Unsaved edits are then overwritten by the
-            ' reload below.
+            ' A "Y" whose save fails stays on the old lead type with the edits.
+            If txtMsg = "Y" And Not Saved Then
+                RemoveHandler ComboBoxOSCType.SelectedIndexChanged, AddressOf ComboBoxOSCType_SelectedIndexChanged
+                ComboBoxOSCType.SelectedIndex = OSCTypeIndex - 1
+                AddHandler ComboBoxOSCType.SelectedIndexChanged, AddressOf ComboBoxOSCType_SelectedIndexChanged
+                Exit Sub
+            End If
+            ' Otherwise Save is turned off, and unsaved edits are overwritten by the reload below.
             ToolBarButtonSave.Enabled = False
         End If
 

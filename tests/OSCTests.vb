@@ -369,10 +369,20 @@ Public Class OSCTests
         Dim folder = Directory.GetCurrentDirectory()
         MainForm1.OptionCalculator = True
         Dim f = Open(Of OSC)(m, "OSC")
+        Dim typeAfter As Integer = -1
+        Dim kept As String = Nothing
         DialogHandlers.Enqueue(Sub(d)
                                    Dim p = CType(d, OSCPref)
                                    ' The corner-concave row carries the "use my settings" flag for every style.
                                    p.CheckBoxOSCSettings.Checked = True
+                                   ' Switching the lead type asks to save ("Yes"); the save fails, so the type and the edit stay.
+                                   Dim fab = p.TextBoxOSCFabTol.Text
+                                   p.TextBoxOSCFabTol.Text = "0,12x"
+                                   Answers.Enqueue(MsgBoxResult.Yes)
+                                   p.ComboBoxOSCType.SelectedIndex = 1
+                                   typeAfter = p.ComboBoxOSCType.SelectedIndex
+                                   kept = p.TextBoxOSCFabTol.Text
+                                   p.TextBoxOSCFabTol.Text = fab
                                    p.SaveChanges()
                                    p.ComboBoxOSCType.SelectedIndex = 1     ' side concave (2V)
                                    p.CheckBoxOSCSettings.Checked = True
@@ -381,6 +391,8 @@ Public Class OSCTests
                                    p.Close()
                                End Sub)
         Bar(f.ToolBar1, 5)
+        Assert.Equal(0, typeAfter)
+        Assert.Equal("0,12x", kept)
         Assert.Contains("OSC2V=1;", File.ReadAllText(DatPath()))
         m = StartProgram(folder)
         MainForm1.OptionCalculator = True
