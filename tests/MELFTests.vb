@@ -251,7 +251,12 @@ Public Class MELFTests
                  MainForm1.SessionLibFiles = MainForm1.SessionLibFiles & ";" & libPath
                  setLib(libPath)
              End Sub)
-        Dim f = TwoPinJobs.Open(main, d.Code)
+        BatchAll(TwoPinJobs.Open(main, d.Code), cad)
+    End Sub
+
+    ''' <summary>Selects every part that the calculator's search lists and runs its batch wizard, writing only the CAD
+    ''' data file cad.</summary>
+    Friend Shared Sub BatchAll(f As Form, cad As String)
         TwoPinJobs.Click(f, "ButtonSearch")
         OnUi(Sub()
                  For Each it As ListViewItem In TwoPinJobs.C(Of ListView)(f, "ListView1").Items

@@ -284,20 +284,7 @@ Public Class QFNTests
         ' A second part to select with the shipped one.
         Dim row = LibRows("QFN").First(Function(r) Plain(r)(1) = "F")
         File.AppendAllText(Path.Combine(Directory.GetCurrentDirectory(), "CAD Data", "SMN7351A.plb"), String.Join(vbTab, row) & vbCrLf)
-        Dim f = OpenFamily(Of QFN)(m, "QFN")
-        OnUi(Sub()
-                 f.ButtonSearch.PerformClick()
-                 For Each it As ListViewItem In f.ListView1.Items
-                     it.Selected = True
-                 Next
-             End Sub)
-        DialogHandlers.Enqueue(Sub(dlg)
-                                   MainForm1.SaveBatch = True
-                                   Wiz1_IO.TargetSystem = ""
-                                   Wiz1_IO.CADFilename = Path.Combine(Directory.GetCurrentDirectory(), "no-such-folder", "batch.plb")
-                                   dlg.DialogResult = DialogResult.OK
-                               End Sub)
-        ClickBar(f.ToolBar1, 2)
+        MELFTests.BatchAll(OpenFamily(Of QFN)(m, "QFN"), Path.Combine(Directory.GetCurrentDirectory(), "no-such-folder", "batch.plb"))
         Assert.StartsWith("Batch export stopped", BoxText().Split(vbLf(0)).Last())
     End Sub
 

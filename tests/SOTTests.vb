@@ -147,20 +147,7 @@ Public Class SOTTests
                  MainForm1.OptionLibrarian = True
                  MainForm1.ZENVEREXVersion = True
              End Sub)
-        Dim f = DualJobs.Open(main, code)
-        DualJobs.Click(f, "ButtonSearch")
-        OnUi(Sub()
-                 For Each it As ListViewItem In DualJobs.C(Of ListView)(f, "ListView1").Items
-                     it.Selected = True
-                 Next
-             End Sub)
-        DialogHandlers.Enqueue(Sub(dlg)
-                                   MainForm1.SaveBatch = True
-                                   Wiz1_IO.TargetSystem = ""
-                                   Wiz1_IO.CADFilename = Path.Combine(Directory.GetCurrentDirectory(), "no-such-folder", "batch.plb")
-                                   dlg.DialogResult = DialogResult.OK
-                               End Sub)
-        DualJobs.ClickFormToolbar(f, 2)
+        MELFTests.BatchAll(DualJobs.Open(main, code), Path.Combine(Directory.GetCurrentDirectory(), "no-such-folder", "batch.plb"))
         Assert.StartsWith("Batch export stopped", BoxText().Split(vbLf(0)).Last())
     End Sub
 
