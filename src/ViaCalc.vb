@@ -737,9 +737,9 @@ connectError:
         Dim ViaCurrent As Single
         Dim OuterDia As Single
         ' Use plating thickness of 0.002 inches
-        OuterDia = (CDbl(txtFinishedHole.Text) - 0.0504) * 0.03937007874015748 / 0.002
-        InnerArea = Math.PI * (OuterDia ^ 2)
         OuterDia = CDbl(txtFinishedHole.Text) * 0.03937007874015748 / 0.002
+        InnerArea = Math.PI * (OuterDia ^ 2)
+        OuterDia = (CDbl(txtFinishedHole.Text) + 0.0504) * 0.03937007874015748 / 0.002
         TotalArea = Math.PI * (OuterDia ^ 2)
         Dim LocalD As Single = TotalArea - InnerArea
         ' Changed pwr from 0.763 to 0.725 as change from first edition of IPC 2251 to second edition

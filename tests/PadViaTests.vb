@@ -87,7 +87,8 @@ Public Class PadViaTests
         Dim via = OpenVia()
         OnUi(Sub()
                  Assert.Equal("VIA25H55", via.txtViaName.Text)
-                 Assert.Equal("730", via.TextBoxCurrentmA.Text.Split(" "c)(0))
+                 ' The plating lies outside the 0.25 mm finished hole, as vias required counts it.
+                 Assert.Equal("850", via.TextBoxCurrentmA.Text.Split(" "c)(0))
                  Assert.Equal(".55", via.txtViaPadSize.Text)
                  Assert.Equal(".55", via.txtBGAViaPadSize.Text)
                  Assert.NotNull(via.PictureBoxViewer.Image)
