@@ -438,6 +438,7 @@ Partial Public Class MainForm1
                         'save default dat file header
                         Dim dHead As String
                         dHead = sRead.ReadLine
+                        If dHead Is Nothing Then dHead = "" ' an empty file has no first line
                         ' The header as read is kept so later writes to this file can reuse it.
                         DatFileHeader = dHead 'save dat file header for file updates
 

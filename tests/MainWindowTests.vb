@@ -343,6 +343,13 @@ Public Class MainWindowTests
         Answers.Enqueue(MsgBoxResult.No)    ' may not be compatible...continue?
         ClickToolbar(main, 4)
         Assert.Equal("default.dat", MainForm1.DatFile)
+        ' So is an empty one.
+        Dim empty = Path.Combine(folder, "empty.dat")
+        File.WriteAllText(empty, "")
+        ChooseProfile(empty)
+        Answers.Enqueue(MsgBoxResult.No)    ' may not be compatible...continue?
+        ClickToolbar(main, 4)
+        Assert.Equal("default.dat", MainForm1.DatFile)
         ' A preference save (Search's Preferences, Save) writes the profile in use, with its own header.
         ClickToolbar(main, 2)
         Dim search = FindChild(Of Search)(main)
