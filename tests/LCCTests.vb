@@ -92,6 +92,15 @@ Public Class LCCTests
         Assert.Contains("Invalid entry for L1min.", BoxText())
     End Sub
 
+    ''' <summary>A batch whose CAD data file cannot be created (its folder is missing) stops and tells the user.</summary>
+    <Fact>
+    Public Sub Batch_data_file_that_cannot_be_created_is_reported()
+        Dim m = StartProgram()
+        MainForm1.ZENVEREXVersion = True
+        MELFTests.BatchAll(Open(Of LCC)(m, "LCC"), Path.Combine(Directory.GetCurrentDirectory(), "no-such-folder", "batch.plb"))
+        Assert.Equal("Error saving data", BoxText().Split(vbLf(0)).Last())
+    End Sub
+
     <Fact>
     Public Sub Preferences_are_saved_read_back_and_used()
         Dim m = StartProgram()

@@ -49,6 +49,13 @@ Public Class TOTests
     End Sub
 
     <Fact>
+    Public Sub Batch_data_file_that_cannot_be_created_is_reported()
+        OnUi(Sub() MainForm1.ZENVEREXVersion = True)
+        MELFTests.BatchAll(DualJobs.Open(main, "TO"), Path.Combine(Directory.GetCurrentDirectory(), "no-such-folder", "batch.plb"))
+        Assert.Equal("Error saving data", BoxText().Split(vbLf(0)).Last())
+    End Sub
+
+    <Fact>
     Public Sub Preferences_are_saved_read_back_and_used()
         DualJobs.PrefJob(main, "TO", GetType(TOPref), "CheckBoxTOSettings", "TextBoxTOFabTol", "TO")
     End Sub
